@@ -1,0 +1,8 @@
+#Region "Imports"
+
+
+#End Region
+
+Public Class SourceCodeBuilder
+
+End Class

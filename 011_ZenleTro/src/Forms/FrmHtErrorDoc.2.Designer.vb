@@ -1,0 +1,234 @@
+Namespace Forms
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FrmHtErrorDoc
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form  remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    'Elle peut être modifiée à l'aide du Concepteur Windows Form.  
+    'Ne la modifiez pas à l'aide de l'éditeur de code.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmHtErrorDoc))
+        Me.LayoutControl1 = New DevExpress.XtraLayout.LayoutControl
+        Me.BtnOk = New DevExpress.XtraEditors.SimpleButton
+        Me.BtnCancel = New DevExpress.XtraEditors.SimpleButton
+        Me.TxtUrl = New DevExpress.XtraEditors.TextEdit
+        Me.ComboTypeError = New DevExpress.XtraEditors.ComboBoxEdit
+        Me.LabelControl1 = New DevExpress.XtraEditors.LabelControl
+        Me.LayoutControlGroup1 = New DevExpress.XtraLayout.LayoutControlGroup
+        Me.LayoutControlItem1 = New DevExpress.XtraLayout.LayoutControlItem
+        Me.LayoutControlItem2 = New DevExpress.XtraLayout.LayoutControlItem
+        Me.LayoutControlItem3 = New DevExpress.XtraLayout.LayoutControlItem
+        Me.LayoutControlItem4 = New DevExpress.XtraLayout.LayoutControlItem
+        Me.LayoutControlItem5 = New DevExpress.XtraLayout.LayoutControlItem
+        Me.EmptySpaceItem1 = New DevExpress.XtraLayout.EmptySpaceItem
+        Me.EmptySpaceItem2 = New DevExpress.XtraLayout.EmptySpaceItem
+        Me.CtlHelp1 = New ZenleTro.Controls.CtlHelp
+        Me.LayoutControlItem6 = New DevExpress.XtraLayout.LayoutControlItem
+        CType(Me.LayoutControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutControl1.SuspendLayout()
+        CType(Me.TxtUrl.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ComboTypeError.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'LayoutControl1
+        '
+        Me.LayoutControl1.AllowCustomizationMenu = False
+        Me.LayoutControl1.Controls.Add(Me.CtlHelp1)
+        Me.LayoutControl1.Controls.Add(Me.BtnOk)
+        Me.LayoutControl1.Controls.Add(Me.BtnCancel)
+        Me.LayoutControl1.Controls.Add(Me.TxtUrl)
+        Me.LayoutControl1.Controls.Add(Me.ComboTypeError)
+        Me.LayoutControl1.Controls.Add(Me.LabelControl1)
+        resources.ApplyResources(Me.LayoutControl1, "LayoutControl1")
+        Me.LayoutControl1.Name = "LayoutControl1"
+        Me.LayoutControl1.Root = Me.LayoutControlGroup1
+        '
+        'BtnOk
+        '
+        resources.ApplyResources(Me.BtnOk, "BtnOk")
+        Me.BtnOk.Name = "BtnOk"
+        Me.BtnOk.StyleController = Me.LayoutControl1
+        '
+        'BtnCancel
+        '
+        resources.ApplyResources(Me.BtnCancel, "BtnCancel")
+        Me.BtnCancel.Name = "BtnCancel"
+        Me.BtnCancel.StyleController = Me.LayoutControl1
+        '
+        'TxtUrl
+        '
+        resources.ApplyResources(Me.TxtUrl, "TxtUrl")
+        Me.TxtUrl.Name = "TxtUrl"
+        Me.TxtUrl.StyleController = Me.LayoutControl1
+        '
+        'ComboTypeError
+        '
+        resources.ApplyResources(Me.ComboTypeError, "ComboTypeError")
+        Me.ComboTypeError.Name = "ComboTypeError"
+        Me.ComboTypeError.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(CType(resources.GetObject("ComboTypeError.Properties.Buttons"), DevExpress.XtraEditors.Controls.ButtonPredefines))})
+        Me.ComboTypeError.StyleController = Me.LayoutControl1
+        '
+        'LabelControl1
+        '
+        resources.ApplyResources(Me.LabelControl1, "LabelControl1")
+        Me.LabelControl1.Name = "LabelControl1"
+        Me.LabelControl1.StyleController = Me.LayoutControl1
+        '
+        'LayoutControlGroup1
+        '
+        resources.ApplyResources(Me.LayoutControlGroup1, "LayoutControlGroup1")
+        Me.LayoutControlGroup1.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.LayoutControlGroup1.GroupBordersVisible = False
+        Me.LayoutControlGroup1.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem1, Me.LayoutControlItem2, Me.LayoutControlItem3, Me.LayoutControlItem4, Me.LayoutControlItem5, Me.EmptySpaceItem1, Me.EmptySpaceItem2, Me.LayoutControlItem6})
+        Me.LayoutControlGroup1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlGroup1.Name = "Root"
+        Me.LayoutControlGroup1.Size = New System.Drawing.Size(411, 136)
+        Me.LayoutControlGroup1.Spacing = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.LayoutControlGroup1.TextVisible = False
+        '
+        'LayoutControlItem1
+        '
+        Me.LayoutControlItem1.Control = Me.LabelControl1
+        resources.ApplyResources(Me.LayoutControlItem1, "LayoutControlItem1")
+        Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutControlItem1.MinSize = New System.Drawing.Size(260, 17)
+        Me.LayoutControlItem1.Name = "LayoutControlItem1"
+        Me.LayoutControlItem1.Size = New System.Drawing.Size(369, 22)
+        Me.LayoutControlItem1.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem1.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem1.TextToControlDistance = 0
+        Me.LayoutControlItem1.TextVisible = False
+        '
+        'LayoutControlItem2
+        '
+        Me.LayoutControlItem2.Control = Me.ComboTypeError
+        resources.ApplyResources(Me.LayoutControlItem2, "LayoutControlItem2")
+        Me.LayoutControlItem2.Location = New System.Drawing.Point(0, 22)
+        Me.LayoutControlItem2.Name = "LayoutControlItem2"
+        Me.LayoutControlItem2.Size = New System.Drawing.Size(391, 24)
+        Me.LayoutControlItem2.TextSize = New System.Drawing.Size(89, 13)
+        '
+        'LayoutControlItem3
+        '
+        Me.LayoutControlItem3.Control = Me.TxtUrl
+        resources.ApplyResources(Me.LayoutControlItem3, "LayoutControlItem3")
+        Me.LayoutControlItem3.Location = New System.Drawing.Point(0, 46)
+        Me.LayoutControlItem3.Name = "LayoutControlItem3"
+        Me.LayoutControlItem3.Size = New System.Drawing.Size(391, 24)
+        Me.LayoutControlItem3.TextSize = New System.Drawing.Size(89, 13)
+        '
+        'LayoutControlItem4
+        '
+        Me.LayoutControlItem4.Control = Me.BtnCancel
+        resources.ApplyResources(Me.LayoutControlItem4, "LayoutControlItem4")
+        Me.LayoutControlItem4.Location = New System.Drawing.Point(267, 82)
+        Me.LayoutControlItem4.MaxSize = New System.Drawing.Size(124, 34)
+        Me.LayoutControlItem4.MinSize = New System.Drawing.Size(124, 34)
+        Me.LayoutControlItem4.Name = "LayoutControlItem4"
+        Me.LayoutControlItem4.Size = New System.Drawing.Size(124, 34)
+        Me.LayoutControlItem4.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem4.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem4.TextToControlDistance = 0
+        Me.LayoutControlItem4.TextVisible = False
+        '
+        'LayoutControlItem5
+        '
+        Me.LayoutControlItem5.Control = Me.BtnOk
+        resources.ApplyResources(Me.LayoutControlItem5, "LayoutControlItem5")
+        Me.LayoutControlItem5.Location = New System.Drawing.Point(143, 82)
+        Me.LayoutControlItem5.MaxSize = New System.Drawing.Size(124, 34)
+        Me.LayoutControlItem5.MinSize = New System.Drawing.Size(124, 34)
+        Me.LayoutControlItem5.Name = "LayoutControlItem5"
+        Me.LayoutControlItem5.Size = New System.Drawing.Size(124, 34)
+        Me.LayoutControlItem5.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem5.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem5.TextToControlDistance = 0
+        Me.LayoutControlItem5.TextVisible = False
+        '
+        'EmptySpaceItem1
+        '
+        resources.ApplyResources(Me.EmptySpaceItem1, "EmptySpaceItem1")
+        Me.EmptySpaceItem1.Location = New System.Drawing.Point(0, 82)
+        Me.EmptySpaceItem1.Name = "EmptySpaceItem1"
+        Me.EmptySpaceItem1.Size = New System.Drawing.Size(143, 34)
+        Me.EmptySpaceItem1.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'EmptySpaceItem2
+        '
+        resources.ApplyResources(Me.EmptySpaceItem2, "EmptySpaceItem2")
+        Me.EmptySpaceItem2.Location = New System.Drawing.Point(0, 70)
+        Me.EmptySpaceItem2.Name = "EmptySpaceItem2"
+        Me.EmptySpaceItem2.Size = New System.Drawing.Size(391, 12)
+        Me.EmptySpaceItem2.TextSize = New System.Drawing.Size(0, 0)
+        '
+        'CtlHelp1
+        '
+        resources.ApplyResources(Me.CtlHelp1, "CtlHelp1")
+        Me.CtlHelp1.Cursor = System.Windows.Forms.Cursors.Help
+        Me.CtlHelp1.MinimumSize = New System.Drawing.Size(18, 18)
+        Me.CtlHelp1.Name = "CtlHelp1"
+        Me.CtlHelp1.TabStop = False
+        '
+        'LayoutControlItem6
+        '
+        Me.LayoutControlItem6.Control = Me.CtlHelp1
+        resources.ApplyResources(Me.LayoutControlItem6, "LayoutControlItem6")
+        Me.LayoutControlItem6.Location = New System.Drawing.Point(369, 0)
+        Me.LayoutControlItem6.MaxSize = New System.Drawing.Size(22, 0)
+        Me.LayoutControlItem6.MinSize = New System.Drawing.Size(22, 22)
+        Me.LayoutControlItem6.Name = "LayoutControlItem6"
+        Me.LayoutControlItem6.Size = New System.Drawing.Size(22, 22)
+        Me.LayoutControlItem6.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
+        Me.LayoutControlItem6.TextSize = New System.Drawing.Size(0, 0)
+        Me.LayoutControlItem6.TextToControlDistance = 0
+        Me.LayoutControlItem6.TextVisible = False
+        '
+        'FrmHtErrorDoc
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.LayoutControl1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FrmHtErrorDoc"
+        Me.ShowInTaskbar = False
+        CType(Me.LayoutControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutControl1.ResumeLayout(False)
+        CType(Me.TxtUrl.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ComboTypeError.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlGroup1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.EmptySpaceItem2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LayoutControlItem6, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,75 @@
+Namespace Forms
+Partial Class FrmMain
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents PMPrOp_SaveZIP As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI100 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI125 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI150 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI175 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI200 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageManagementLanguage As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMLanguage As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents RPGPagePublication As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RPGPageTemplate As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BBIPagePublicationFtp As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageManagementReferencement As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RPGPageClipboard As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BBIPageClipboardPaste As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageStylesBody As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageStylesWorkSpace As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementBorderColor As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementTextFontSize As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMFontSize As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents RPGElementBackground As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BBIElementAdvencedOpen As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RPGElementAdvanced As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BBIElementBorderSize As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementBorderStyle As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMBorderStyle As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents PMBorderSize As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents PMBorderSizeBEISize As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents PMBorderSizeBEISizeEditor As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Friend WithEvents BBIElementSpacingMargin As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementSpacingPadding As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementBackgroundColor As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementBackgroundImage As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIProjectPagesPreference As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIProjectPublicationFtp As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageTemplateOpen As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMTemplate As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents BBIElementBackgroundRepeat As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMBackRepeat As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents BBIElementClipboardCopy As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RPGElementClipboard As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents BSIHelp As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BSIHelpBBIVideo As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BSIHelpBBIForum As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ToolTipCRibbon As DevExpress.Utils.ToolTipController
+    Friend WithEvents BBIElementZonesStyles As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RPGElementZonesStyles As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents PMStylesZones As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents GDDColorBBIDefault As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMFontSizeBBIDefault As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIAppSave As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIAppUndo As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIAppRedo As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementClipboardCut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementClipboardPaste As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents DockPanelStyles As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents ControlContainer1 As DevExpress.XtraBars.Docking.ControlContainer
+    Friend WithEvents CtlStyles As Controls.CtlStyles
+    Friend WithEvents PanelContainerSelect As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents PMBorderSizeBBIDefault As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMBorderStyleBBIDefault As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMBackRepeatBBIDefault As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BSIElementAdvencedTools As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BSIElementAdvencedCadreEdit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementZonesStylesState As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMStylesZonesStates As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents BBIPageStylesPageLinks As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIDuplicateToTemplate As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMFontSizeBEISize2 As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemTextEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
+End Class
+End Namespace

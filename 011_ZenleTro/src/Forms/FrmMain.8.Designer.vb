@@ -1,0 +1,73 @@
+Namespace Forms
+Partial Class FrmMain
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents PMTextBBISubscript As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMTextBBISuperscript As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMTextBBIStrikeThrough As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GDDSpecialCharacter As DevExpress.XtraBars.Ribbon.GalleryDropDown
+    Friend WithEvents BSIElementModel As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BBIElementModelPlusSaveNew As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BIElementModelName As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BBIElementModelPlusEdit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIElementModelPlusSave As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ToolTipCPM As DevExpress.Utils.ToolTipController
+    Friend WithEvents DockPanelPack As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents ControlContainer4 As DevExpress.XtraBars.Docking.ControlContainer
+    Friend WithEvents CtlElementPack As zenleTro.Controls.CtlElementPack
+    Friend WithEvents RPGElementInsert As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RPGElementLink As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents GDDFontBSIAdd As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents GDDFontBBIAddFile As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GDDFontBSIDownload As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents GDDFontBBIDownloadMyFont As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GDDFontBBIRight As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GDDFontBSIDelete As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents GDDFontBSIFreeFont As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents GDDFontBBIDownloadFontCom As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BSIPageDocumentGrid As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BBIPageDocumentGridActivate As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BEIPageDocumentGridWidth As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemSpinEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Friend WithEvents BEIPageDocumentGridHeight As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemSpinEdit2 As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Friend WithEvents RPGSelectionCenter As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents PMCenterStylesZones As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents BCISelectionCenterV As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BCISelectionCenterH As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBI_DB As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GDDColorBBIPipette As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIProjectOperations As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMProjOperations As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents PMPrOp_Notes As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI50 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PMZoomBBI75 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageStyleSizePubl_Width As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BBIPageStyleSizePubl As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BBIPageStyleSizePubl_Height As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BBIPageStyleSizePubl_Width_Default As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBIPageStyleSizePubl_Width_100 As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBIPageStyleSizePubl_Height_Default As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBIPageStyleSizePubl_Height_Adapt As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBIPageStyleSizePubl_Height_AutoRel As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBIPageStylesFullScreen As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RPGSelectionSize As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents PMElemSize As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents PMElemSizeBCIPx As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents PMElemSizeBCIPercent As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents PMElemSizeBCIAuto As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BBISizeWidth As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBISizeHeight As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarCheckItem2 As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BarCheckItem3 As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BCISizeWidthPx As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BCISizeWidthPercent As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents PMElemSizeBCI100Percent As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents PMPageResponsive As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents PMPageRespBBIPageFullScreen As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBGAppLike As DevExpress.XtraBars.BarButtonGroup
+    Friend WithEvents BBIAppLike As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BBIPageManagementDictionary As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BSIHelpBBIJSBin As DevExpress.XtraBars.BarButtonItem
+End Class
+End Namespace

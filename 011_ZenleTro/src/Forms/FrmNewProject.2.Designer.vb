@@ -1,0 +1,74 @@
+Namespace Forms
+Partial Class FrmNewProject
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents WizardControl1 As DevExpress.XtraWizard.WizardControl
+    Friend WithEvents PageStart As DevExpress.XtraWizard.WelcomeWizardPage
+    Friend WithEvents PagePassWord As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents PageFinish As DevExpress.XtraWizard.CompletionWizardPage
+    Friend WithEvents LayoutControl_Page1 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents RadioWorkType_tmp As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents TxtProjectName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents CtliziConLocal1 As ZenleTro.Controls.CtlBrilavikConLocal
+    Friend WithEvents ImgComboLanguage As DevExpress.XtraEditors.ImageComboBoxEdit
+    Friend WithEvents RadioWithPassWord As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents RadioWithOnlineConnection As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem7 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl_Page2 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents TxtConfirmPassword As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents TxtPassWord As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlGroup2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem15 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents TxtAnswer As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem19 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem20 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem3 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents PageTeamWorkConnexion As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents CtlBrilavikConFTP1 As ZenleTro.Controls.CtlBrilavikConFTP
+    Friend WithEvents EmptySpaceItem2 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents PageTeamConfig As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents LayoutControl_Page3 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents RadioTeamConfig As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents LayoutControlItem26 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem1 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LayoutControlItem27 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LayoutControlItem31 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PageOnlineConnexion As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents CtlBrilavikConFTP2 As ZenleTro.Controls.CtlBrilavikConFTP
+    Friend WithEvents PageModel As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents LayoutControl_PageFin As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup4 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents CheckOpenProject As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LayoutControlItem40 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem4 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents ImageCollectionFlag As DevExpress.Utils.ImageCollection
+    Friend WithEvents ImageCollectionFlag32 As DevExpress.Utils.ImageCollection
+    Friend WithEvents ComboQuestion As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LblWorkServer As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblTeamConfig As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblPassWordProtected As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblDefaultFile As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblLanguage As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblLocalPath As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblWokType As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LblProjectName As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LayoutLblProjectName As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutLblWokType As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutLblLocalPath As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutLblLanguage As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutLblDefaultFile As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutLblPassWordProtected As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

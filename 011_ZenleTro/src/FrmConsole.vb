@@ -1,0 +1,3 @@
+Public Class FrmConsole
+
+End Class

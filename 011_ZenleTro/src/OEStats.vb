@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members.
+''' </summary>
+Public Class OEStats
+
+End Class

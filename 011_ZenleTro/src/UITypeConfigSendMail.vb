@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members, so it adds nothing beyond Object.
+''' </summary>
+Public Class UITypeConfigSendMail
+
+End Class

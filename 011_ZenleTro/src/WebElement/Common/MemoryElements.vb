@@ -1,0 +1,152 @@
+Imports ZenleTro.WebElement.Elements
+Namespace WebElement.Common
+    ''' <summary>
+    ''' Catalogue of element types, one ElementItem per AddControl call. Duplicates are not checked,
+    ''' so the Find methods return the first match.
+    ''' </summary>
+    Friend NotInheritable Class MemoryElements
+        Private _ElementsItems As New List(Of ElementItem)
+        Friend Property ElementsItems() As List(Of ElementItem)
+            Get
+                Return _ElementsItems
+            End Get
+            Set(ByVal value As List(Of ElementItem))
+                _ElementsItems = value
+            End Set
+        End Property
+
+        Private _StylesModels As New StylesManager.StylesModels
+        Friend Property StylesModels() As StylesManager.StylesModels
+            Get
+                Return _StylesModels
+            End Get
+            Set(ByVal value As StylesManager.StylesModels)
+                _StylesModels = value
+            End Set
+        End Property
+
+
+        Friend Function AddControl(ByVal DLLFile As String, ByVal Type As Type) As ElementItem
+            Try
+                Dim ElementItem As New ElementItem
+                ElementItem.Type = Type
+                ElementItem.DLLFile = DLLFile
+
+                ' The instance exists only to read ElementInfo and UniqueName. The type must
+                ' derive from ElementBase and have a constructor taking a Page and two strings.
+                Dim oArguments() As Object = _
+                    {New Page(), "", ""}
+                Dim oElementBase As ElementBase = _
+                    CType(Activator.CreateInstance(Type, oArguments), ElementBase)
+                ElementItem.ElementInfo = oElementBase.ElementInfo
+                ElementItem.UniqueName = oElementBase.UniqueName
+
+                _ElementsItems.Add(ElementItem)
+                Return ElementItem
+            Catch ex As Exception
+                ' On any failure, including a type without that constructor, the error is reported
+                ' and nothing is added to the catalogue.
+                OEBug.Capture(ex, True, True, "")
+                Return Nothing
+            End Try
+        End Function
+
+        Friend Function FindControlByTypeName(ByVal TypeName As String) As ElementItem
+            For Each Item As ElementItem In _ElementsItems
+                ' Ordinal, case-sensitive match against the namespace-qualified type name.
+                If String.Equals(Item.Type.FullName, TypeName) Then
+                    Return Item
+                End If
+            Next
+            Return Nothing
+        End Function
+
+        Friend Function FindControlByUniqueName(ByVal UniqueName As String) As ElementItem
+            For Each Item As ElementItem In _ElementsItems
+                If String.Equals(Item.UniqueName, UniqueName) Then
+                    Return Item
+                End If
+            Next
+            Return Nothing
+        End Function
+    End Class
+
+    Friend NotInheritable Class ElementItem
+        Private _UniqueName As String
+        Friend Property UniqueName() As String
+            Get
+                Return _UniqueName
+            End Get
+            Set(ByVal value As String)
+                _UniqueName = value
+            End Set
+        End Property
+
+        Private _Type As Type
+        Friend Property Type() As Type
+            Get
+                Return _Type
+            End Get
+            Set(ByVal value As Type)
+                _Type = value
+            End Set
+        End Property
+        Private _DLLFile As String
+        Friend Property DLLFile() As String
+            Get
+                Return _DLLFile
+            End Get
+            Set(ByVal value As String)
+                _DLLFile = value
+            End Set
+        End Property
+
+        Private _ElementInfo As ElementInfo
+        Friend Property ElementInfo() As ElementInfo
+            Get
+                Return _ElementInfo
+            End Get
+            Set(ByVal value As ElementInfo)
+                _ElementInfo = value
+            End Set
+        End Property
+    End Class
+
+    Friend NotInheritable Class PropertyGridConf
+        Friend Shared Sub SetConf(ByVal PropertyGrid As DevExpress.XtraVerticalGrid.PropertyGridControl)
+            ' A grid that already has default editors is treated as configured, so repeated calls
+            ' neither re-add editors nor attach the header handler twice.
+            If PropertyGrid.DefaultEditors.Count > 0 Then Exit Sub
+
+            Dim IntRepositoryRepositoryItemMemoEdit As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
+            ' "D" limits the numeric mask to whole numbers, matching Integer properties.
+            IntRepositoryRepositoryItemMemoEdit.Mask.EditMask = "D"
+            IntRepositoryRepositoryItemMemoEdit.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.Numeric
+            PropertyGrid.DefaultEditors.Add(GetType(Integer), IntRepositoryRepositoryItemMemoEdit)
+
+            Dim RepositoryItemPictureEdit As New DevExpress.XtraEditors.Repository.RepositoryItemImageEdit
+            PropertyGrid.DefaultEditors.Add(GetType(Image), RepositoryItemPictureEdit)
+
+            Dim RepositoryItemCheckEdit As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+            PropertyGrid.DefaultEditors.Add(GetType(Boolean), RepositoryItemCheckEdit)
+
+            Dim RepositoryItemColorEdit As New DevExpress.XtraEditors.Repository.RepositoryItemColorEdit
+            PropertyGrid.DefaultEditors.Add(GetType(Color), RepositoryItemColorEdit)
+
+            AddHandler PropertyGrid.CustomDrawRowHeaderCell, AddressOf PropertyGrid_CustomDrawRowHeaderCell
+        End Sub
+
+        Private Shared Sub PropertyGrid_CustomDrawRowHeaderCell(ByVal sender As Object, ByVal e As DevExpress.XtraVerticalGrid.Events.CustomDrawRowHeaderCellEventArgs)
+            ' Captions may carry a prefix before the first "|", and only the text after it is
+            ' shown, e.g. "Layout | Width" becomes "Width". A "|" at position 0 leaves the caption
+            ' unchanged.
+            Dim Ind As Integer = e.Caption.IndexOf("|")
+            If Ind > 0 Then
+                Ind = Ind + 1
+                e.Caption = e.Caption.Substring(Ind, (e.Caption.Length - Ind)).Trim
+            End If
+        End Sub
+    End Class
+
+
+End Namespace

@@ -1,0 +1,22 @@
+Imports zenleTro.WebElement.WebSite.Config
+
+Namespace WebElement.DataType
+
+    ''' <summary>
+    ''' MicroData
+    ''' </summary>
+    <Serializable()> Public Class MicroData
+        ''' <summary>
+        ''' List of data
+        ''' </summary>
+        Dim _Data As Dictionary(Of String, String)
+        ''' <summary>
+        ''' To string
+        ''' </summary>
+        Public Overrides Function ToString() As String
+            ' A fixed label, so editors show "MicroData" whatever the dictionary holds.
+            Return "MicroData"
+        End Function
+    End Class
+
+End Namespace

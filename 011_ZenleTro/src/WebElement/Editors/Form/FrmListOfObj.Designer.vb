@@ -1,0 +1,48 @@
+Namespace WebElement.Editors.Form
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FrmListOfObj
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmListOfObj))
+        Me.CtlEditListOf = New ZenleTro.WebElement.Editors.Control.CtlEditListOf()
+        Me.SuspendLayout()
+        '
+        'CtlEditListOf
+        '
+        resources.ApplyResources(Me.CtlEditListOf, "CtlEditListOf")
+        Me.CtlEditListOf.Element = Nothing
+        Me.CtlEditListOf.Name = "CtlEditListOf"
+        Me.CtlEditListOf.StartObj = Nothing
+        '
+        'FrmListOfObj
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.CtlEditListOf)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FrmListOfObj"
+        Me.ShowInTaskbar = False
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents CtlEditListOf As ZenleTro.WebElement.Editors.Control.CtlEditListOf
+End Class
+End Namespace

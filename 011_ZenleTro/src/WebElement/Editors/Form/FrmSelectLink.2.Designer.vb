@@ -1,0 +1,6 @@
+Namespace WebElement.Editors.Form
+Partial Class FrmSelectLink
+    Inherits OEXtraForm
+
+End Class
+End Namespace

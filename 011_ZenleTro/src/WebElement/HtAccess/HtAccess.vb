@@ -1,0 +1,697 @@
+Imports ZenleTro.Tools.Common
+Imports ZenleTro.Tools.Path
+Imports ZenleTro.WebSite.SiteMap
+Imports ZenleTro.WebSite.Config
+Imports ZenleTro.Tools.WebService
+Imports ZenleTro.Modules.ModMsgBox
+
+Namespace WebElement.HtAccess
+
+    ''' <summary>
+    ''' Access rules of one site. Removing a command takes two steps. It is first flagged Delete, so
+    ''' SaveRender can still see it and schedule its file for deletion. Only CleanHtAccess takes it
+    ''' out of ListHtCde.
+    ''' </summary>
+    <Serializable()> _
+    Friend Class HtAccess
+        Implements IDisposable
+
+        Private _ListHtCde As List(Of HtCommand)
+        Private _ListHtPasswrd As List(Of HtPasswd)
+
+        ''' <summary>
+        ''' Created on first read, so callers never get Nothing here.
+        ''' </summary>
+        Friend Property ListHtCde() As List(Of HtCommand)
+            Get
+                If _ListHtCde Is Nothing Then
+                    _ListHtCde = New List(Of HtCommand)
+                End If
+                Return _ListHtCde
+            End Get
+            Set(ByVal value As List(Of HtCommand))
+                _ListHtCde = value
+            End Set
+        End Property
+
+        Friend Property ListHtPasswrd() As List(Of HtPasswd)
+            Get
+                If _ListHtPasswrd Is Nothing Then
+                    _ListHtPasswrd = New List(Of HtPasswd)
+                End If
+                Return _ListHtPasswrd
+            End Get
+            Set(ByVal value As List(Of HtPasswd))
+                _ListHtPasswrd = value
+            End Set
+        End Property
+
+        Friend Overridable Sub Dispose() Implements IDisposable.Dispose
+            For Each Cde As HtCommand In _ListHtCde
+                Cde.Dispose()
+            Next
+            _ListHtCde = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' Uses Equals, so an equal command already in the list blocks the add even if it is
+        ''' flagged Delete. Returns True only when the command was added.
+        ''' </summary>
+        Friend Function AddHtCommand(ByVal HtCde As HtCommand) As Boolean
+            If ListHtCde.Contains(HtCde) Then
+                Return False
+            Else
+                ListHtCde.Add(HtCde)
+                Return True
+            End If
+        End Function
+        ''' <summary>
+        ''' Index in ListHtCde of the first protection command whose base link equals Path exactly
+        ''' (ordinal, case-sensitive). Nothing entries and commands flagged Delete are skipped.
+        ''' Returns -1 when none matches.
+        ''' </summary>
+        Friend Function ContainHtPwdProtectCde(ByVal Path As String) As Integer
+            Dim pPath As String
+
+            For Each Cde As HtCommand In ListHtCde
+                If Cde Is Nothing OrElse Cde.Delete Then Continue For
+                If Cde.Type = EnuType.Security Then
+                    pPath = DirectCast(Cde, HtCdePwdProtect).Path.GetBaseLink
+                    If pPath.Equals(Path) Then Return ListHtCde.IndexOf(Cde)
+
+                End If
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>
+        ''' Only the first command with this ID is considered. The user must confirm; on refusal or
+        ''' an unknown ID nothing changes and False is returned.
+        ''' </summary>
+        Friend Function DeleteCommandByID(ByVal ID As String) As Boolean
+            For Each Cde As HtCommand In ListHtCde
+                If Cde.ID = ID Then
+                    If Not OEMsgBox(String.Format(My.Resources.Text.Control._0156, Cde.Title, Cde.ToString), MsgBoxType.Question_YesNo) = MsgBoxReturn.Yes Then Return False
+                    Cde.Delete = True
+                    Return True
+                End If
+            Next
+            Return False
+        End Function
+
+        Friend Function DeleteCdePwdProtect(ByVal Path As String) As OESuccess
+            Dim Cde As HtCommand
+            ' Confirmation is asked before the lookup, so the user can confirm and still get Err
+            ' when no live protection exists for Path.
+            If Not OEMsgBox(My.Resources.Text.Control._0155, MsgBoxType.Question_YesNo) = MsgBoxReturn.Yes Then Return OESuccess.No
+            Dim i As Integer = ContainHtPwdProtectCde(Path)
+            If Not i >= 0 Then Return OESuccess.Err
+            Cde = DirectCast(ListHtCde(i), HtCommand)
+            Cde.Delete = True
+            Return OESuccess.Yes
+        End Function
+
+        ''' <summary>
+        ''' The count includes commands flagged Delete, so the result is a valid index into
+        ''' ListHtCde.
+        ''' </summary>
+        Friend Function FindHtCde(ByVal Id As String) As Integer
+            Dim index As Integer
+
+            For Each Cde As HtCommand In ListHtCde
+                If Cde.ID = Id Then Return index
+                index += 1
+            Next
+
+            Return -1
+        End Function
+        ''' <summary>
+        ''' Writes every .htaccess file under LocalRootPath and the password files, and fills the
+        ''' upload and delete lists. With CompleteUpload every written file is listed for upload;
+        ''' otherwise only files holding a command with IsUpdate set. Delete and IsUpdate flags are
+        ''' left as they are; CleanHtAccess resets them.
+        ''' </summary>
+        Friend Function SaveRender(ByRef ListHtFileToUpload As List(Of InfoFile), ByRef ListHtFileToDelete As List(Of String), ByVal CompleteUpload As Boolean) As Boolean
+            Dim IsUpdate As Boolean
+            Dim HtAccessFilePath As String = String.Empty
+            Dim ListHtAccessRendered As New List(Of String)
+            Dim ListInMemory As New List(Of InfoFile)
+            Dim ListHtCodeInMemory As New Dictionary(Of String, List(Of HtCommand))
+            Dim HtProtect As HtCdePwdProtect
+            Dim Path As String
+            Dim KeyValue As KeyValuePair(Of String, List(Of HtCommand))
+            Dim htContent As String
+            Dim CodeHt As HtCommand
+            Dim HtPasswrd As HtPasswd
+
+            'Création en mémoire d'un dictionary (clef= path) possédant une collection de commande
+            For Each CodeHt In ListHtCde
+                If CodeHt.IsUpdate Then IsUpdate = True
+                If CodeHt.Delete Then Continue For
+                ' Error documents and free scripts all share the single .htaccess at the site
+                ' root. Protection commands are placed per folder in the next loop.
+                If CodeHt.Type = EnuType.Security Then Continue For
+                If Not ListHtCodeInMemory.ContainsKey(".htaccess") Then
+                    ListHtCodeInMemory.Add(".htaccess", New List(Of HtCommand))
+                End If
+                ListHtCodeInMemory(".htaccess").Add(CodeHt)
+            Next
+
+            ' Protection commands flagged Delete are visited too, so their .htaccess can be
+            ' scheduled for deletion.
+            For Each CodeHt In ListHtCde
+                If CodeHt.Type = EnuType.Security Then
+                    HtProtect = DirectCast(CodeHt, HtCdePwdProtect)
+
+                    Path = HtProtect.Path.GetBaseLink
+                    ' A folder protection goes in that folder's .htaccess, a page protection in
+                    ' the one of the page's parent folder. The folder is empty for the site root
+                    ' and for pages with no parent folder.
+                    HtAccessFilePath = CombinePath(FindHtAccessFolder(Path), ".htaccess", "/"c)
+
+                    If HtProtect.Delete Then
+                        ' This deletion is undone at the end if another live command still renders
+                        ' into the same file.
+                        If Not ListHtFileToDelete.Contains(HtAccessFilePath) Then ListHtFileToDelete.Add(HtAccessFilePath)
+                    Else
+                        'S'il n'existe pas le path 
+                        If Not ListHtCodeInMemory.ContainsKey(HtAccessFilePath) Then
+                            ListHtCodeInMemory.Add(HtAccessFilePath, New List(Of HtCommand))
+                        End If
+                        'On ajoute le code.
+                        ListHtCodeInMemory(HtAccessFilePath).Add(HtProtect)
+                        'S'il s'agit d'une protection par login on le sauvegarde
+                        If HtProtect.TypProtect = HtCdePwdProtect.EnuTypProtect.User Then
+                            HtPasswrd = FindHtPassword(HtProtect.IdHtpasswd)
+                            If Not ListHtPasswrd.Contains(HtPasswrd) Then ListHtPasswrd.Add(HtPasswrd)
+                        End If
+                    End If
+                End If
+            Next
+
+            For Each KeyValue In ListHtCodeInMemory
+                ' Reset per file, so only the commands in this file decide whether it is uploaded.
+                IsUpdate = False
+                Path = KeyValue.Key
+
+                'Head
+                htContent = HeadRender()
+
+                For Each CodeHt In KeyValue.Value
+                    htContent = String.Concat(htContent, CodeHt.Render, vbCrLf)
+                    If CodeHt.IsUpdate Then IsUpdate = True
+                Next
+
+                ' A failed write stops the whole save. Files already written stay on disk, and the
+                ' lists keep what was added so far.
+                If Not WriteHtAccess(CombinePath(LocalRootPath, Path, "/"c), htContent) Then Return False
+                ListHtAccessRendered.Add(Path)
+               
+
+                If IsUpdate Or CompleteUpload Then
+                    WorkingSystem.CreateListingFolder(ListHtFileToUpload, Path)
+                    ListHtFileToUpload.Add(New InfoFile(Path, CombinePath(LocalRootPath, Path, "/"c)))
+                End If
+            Next
+
+            ' Password file names are added to ListHtAccessRendered as well, so they are kept off
+            ' the delete list below.
+            If Not SaveHtPasswrdRender(ListHtPasswrd, ListHtFileToUpload, ListHtFileToDelete, ListHtAccessRendered, CompleteUpload) Then
+                OEMsgBox(My.Resources.Text.MsgBox._0126, MsgBoxType.Err)
+                Return False
+            End If
+
+            ' A file rewritten in this pass wins over a deletion queued for it earlier. For
+            ' example, when one of two page protections in the same folder was removed, the
+            ' folder's .htaccess is uploaded, not deleted.
+            For Each ht As String In ListHtAccessRendered
+                ListHtFileToDelete.Remove(ht)
+            Next
+            Return True
+        End Function
+        ''' <summary>
+        ''' Folder, relative to the site root, whose .htaccess holds the rule for path; empty means
+        ''' the site root.
+        ''' </summary>
+        Private Function FindHtAccessFolder(ByVal path As String) As String
+            If path.Equals("/") Or path.Equals(String.Empty) Then Return String.Empty
+            If IsDirectory(path) Then Return path
+            If GetParentDirectory(path).Equals(String.Empty) Then Return String.Empty
+
+            Return GetParentDirectory(path)
+
+        End Function
+
+        Friend Sub CleanHtAccess()
+            ' Iterates a copy because PhysicalDeleteCommand removes from ListHtCde, and changing a
+            ' list inside its own For Each throws. The copies are matched back by ID, not by
+            ' reference.
+            For Each Cde As HtCommand In Serialization.Clone(_ListHtCde)
+                If Cde.Delete Then PhysicalDeleteCommand(Cde)
+            Next
+
+            ' Clearing IsUpdate makes the next save without CompleteUpload upload only files
+            ' changed after this point.
+            For Each Cde As HtCommand In ListHtCde
+                Cde.IsUpdate = False
+            Next
+            For Each Ht As HtPasswd In ListHtPasswrd
+                Ht.IsUpdate = False
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' True only when a protection command not flagged Delete exists for exactly this base
+        ''' link.
+        ''' </summary>
+        Friend Function IsSecure(ByVal PagePath As String) As Boolean
+            Dim i As Integer = ContainHtPwdProtectCde(PagePath)
+            If i < 0 Then Return False
+            If ListHtCde(i).Delete Then Return False
+            Return True
+        End Function
+
+        Friend Function FindHtPassword(ByVal ID As String) As HtPasswd
+            For Each Pwd As HtPasswd In ListHtPasswrd
+                If Pwd.Id = ID Then Return Pwd
+            Next
+            Return Nothing
+        End Function
+
+        Private Function SaveFolderRender(ByVal htcde As HtCdePwdProtect, ByVal path As String, ByRef ListHtFileToUpload As List(Of InfoFile), ByRef ListHtFileExist As List(Of String), ByVal CompleteUpload As Boolean) As Boolean
+            Dim localPath As String = CombinePath(LocalRootPath, path, "\"c)
+            localPath = CombinePath(localPath, ".htaccess", "\"c)
+            Dim relative As String
+
+            Dim htcontent As String = HeadRender() & htcde.Render & vbCrLf
+
+            If Not WriteHtAccess(localPath, htcontent) Then Return False
+
+
+            relative = CombinePath(path, ".htaccess", "/"c)
+            If htcde.IsUpdate Or CompleteUpload Then
+                WorkingSystem.CreateListingFolder(ListHtFileToUpload, relative)
+                ListHtFileToUpload.Add(New InfoFile(relative, CombinePath(LocalRootPath, relative, "/"c)))
+            End If
+
+            ListHtFileExist.Add(relative)
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Shows the error with the path and returns False; callers stop saving on False.
+        ''' </summary>
+        Private Function WriteHtAccess(ByVal htAccessPath As String, ByVal strFile As String) As Boolean
+            If Not OEIO.StreamWriter.WriteText(htAccessPath, strFile, False, True, True) = OESuccess.Yes Then
+                OEMsgBox(My.Resources.Text.MsgBox._0127 & htAccessPath, MsgBoxType.Err)
+                Return False
+            End If
+
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Every generated .htaccess starts with this block, which uses Apache Order/Deny
+        ''' directives to refuse web access to the .htaccess file itself.
+        ''' </summary>
+        Private Function HeadRender() As String
+            Dim render As String = String.Concat("#Protect .htaccess", vbCrLf)
+            render = String.Concat(render, "<Files .htaccess>", vbCrLf)
+            render = String.Concat(render, "order deny,allow", vbCrLf)
+            render = String.Concat(render, "deny from all", vbCrLf)
+            render = String.Concat(render, "</Files>", vbCrLf)
+            render &= vbCrLf
+
+            Return render
+        End Function
+
+        Private Function ListInfoFileContain(ByVal ListInfoFile As List(Of InfoFile), ByVal Search As InfoFile) As Integer
+            Dim index As Integer
+            For Each item As InfoFile In ListInfoFile
+                If item.RelativePath = Search.RelativePath Then Return index
+                index += 1
+            Next
+            Return -1
+        End Function
+
+        Private Function SaveHtPasswrdRender(ByRef PasswordList As List(Of HtPasswd), ByRef ListHtFileToUpload As List(Of InfoFile), ByRef ListHtFileToDelete As List(Of String), ByRef ListHtFileExist As List(Of String), ByVal CompleteUpload As Boolean) As Boolean
+            Dim Path As String
+            For Each Ht As HtPasswd In PasswordList
+                ' Stops at the first password file that fails to save; earlier ones stay listed.
+                If Not Ht.SaveRender Then Return False
+                ' The name must stay in step with the AuthUserFile line of
+                ' HtCdePwdProtect.RenderUser, e.g. Id "7" gives ".htpasswd_7" at the site root.
+                Path = String.Concat(".htpasswd", "_", Ht.Id)
+                If Ht.IsUpdate Or CompleteUpload Then
+                    ListHtFileToUpload.Add(New InfoFile(Path, CombinePath(LocalRootPath, Path, "/"c)))
+                End If
+                ListHtFileExist.Add(Path)
+            Next
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Removes the first command with that ID; does nothing if none is found.
+        ''' </summary>
+        Private Sub PhysicalDeleteCommand(ByVal HtCde As HtCommand)
+            Dim index As Integer = FindHtCde(HtCde.ID)
+            If index < 0 Then Exit Sub ' pas trouvé!
+            ListHtCde.RemoveAt(index)
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' One ErrorDocument line in the root .htaccess. Each setter sets IsUpdate so the file is
+    ''' uploaded again.
+    ''' </summary>
+    <Serializable()> _
+    Friend NotInheritable Class HtCdeErrorDocument
+        Inherits HtCommand
+
+        Private _ErrorCode As String
+        Private _Url As ZenleTro.WebElement.LinksManager.Link
+
+        Friend Property ErrorCode() As String
+            Get
+                Return _ErrorCode
+            End Get
+            Set(ByVal value As String)
+                _ErrorCode = value
+                IsUpdate = True
+            End Set
+        End Property
+        Friend Property Url() As ZenleTro.WebElement.LinksManager.Link
+            Get
+                Return _Url
+            End Get
+            Set(ByVal value As ZenleTro.WebElement.LinksManager.Link)
+                _Url = value
+                IsUpdate = True
+            End Set
+        End Property
+
+        Sub New(ByVal PErrorCode As String, ByVal PUrl As String, ByVal PTitle As String)
+            MyBase.Type = EnuType.ErrorDocument
+            MyBase.Title = PTitle
+            ErrorCode = PErrorCode
+            Url = New ZenleTro.WebElement.LinksManager.Link
+            Url.UpdateLink(ZenleTro.WebElement.LinksManager.Link.EnuLinkType.FreeUrl, PUrl)
+            IsUpdate = True
+        End Sub
+        Friend Sub Update(ByVal PErrorCode As String, ByVal PUrl As String, ByVal PTitle As String)
+            MyBase.Title = PTitle
+            ErrorCode = PErrorCode
+            ' Reuses the existing Url object, so Update cannot follow Dispose.
+            Url.UpdateLink(ZenleTro.WebElement.LinksManager.Link.EnuLinkType.FreeUrl, PUrl)
+            IsUpdate = True
+        End Sub
+        Friend Overrides Sub Dispose()
+            MyBase.Type = EnuType.ErrorDocument
+            ErrorCode = Nothing
+            Url.Dispose()
+            MyBase.Dispose()
+        End Sub
+        Public Overrides Function ToString() As String
+            Return String.Concat(Url.GetLink)
+        End Function
+        Friend Overrides Function Render() As String
+            ' The enum value goes through the Object overload of String.Concat, so its member name
+            ' is written as the directive. Renaming EnuType.ErrorDocument changes the output. E.g.
+            ' code "404" and a link whose GetLink is "/404.html" give "ErrorDocument 404
+            ' /404.html".
+            Return String.Concat(MyBase.Type, " ", ErrorCode, " ", Url.GetLink)
+        End Function
+    End Class
+    <Serializable()> _
+    Friend NotInheritable Class HtCdeFreeScript
+        Inherits HtCommand
+
+        Private _FreeScript As String
+
+        Friend Property FreeScript() As String
+            Get
+                Return _FreeScript
+            End Get
+            Set(ByVal value As String)
+                _FreeScript = value
+                IsUpdate = True
+            End Set
+        End Property
+
+        Sub New(ByVal script As String)
+            MyBase.Type = EnuType.FreeScript
+            MyBase.Title = My.Resources.Text.Control._0150
+            _FreeScript = script
+            IsUpdate = True
+        End Sub
+
+        Friend Overrides Sub Dispose()
+            _FreeScript = Nothing
+            MyBase.Dispose()
+        End Sub
+
+        Public Overrides Function ToString() As String
+            ' Shows at most the first 30 characters.
+            Return Left(_FreeScript, 30)
+        End Function
+
+        ''' <summary>
+        ''' The script is written verbatim between blank lines, after a "#FreeScript" marker line.
+        ''' Nothing is checked, so any text here ends up in the root .htaccess.
+        ''' </summary>
+        Friend Overrides Function Render() As String
+            Return String.Concat(vbCrLf, "#FreeScript", vbCrLf, _FreeScript, vbCrLf)
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Protection of one page or folder, either by login against a .htpasswd_ file or by a list of
+    ''' allowed IPs. Path is fixed at construction.
+    ''' </summary>
+    <Serializable()> _
+    Friend NotInheritable Class HtCdePwdProtect
+        Inherits HtCommand
+
+        Friend Enum EnuTypProtect
+            User
+            IP
+        End Enum
+
+        Private _Path As ZenleTro.WebElement.LinksManager.Link
+        Private _RootPath As String
+        Private _ListIP As List(Of String)
+        Private _IdHtpasswd As String
+        Private _TypProtect As EnuTypProtect
+
+        Friend Property ListIP() As List(Of String)
+            Get
+                If _ListIP Is Nothing Then
+                    _ListIP = New List(Of String)
+                End If
+                Return _ListIP
+            End Get
+            Set(ByVal value As List(Of String))
+                _ListIP = value
+                IsUpdate = True
+            End Set
+        End Property
+
+        Friend ReadOnly Property Path() As ZenleTro.WebElement.LinksManager.Link
+            Get
+                Return _Path
+            End Get
+        End Property
+        Friend Property RootPath() As String
+            Get
+                ' Filled from the connection's "RootPath" parameter on the first read while empty;
+                ' a value that was set explicitly is kept.
+                If String.IsNullOrEmpty(_RootPath) AndAlso WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") Then
+                    _RootPath = WorkingSystem.OnlineConnection.ListParam("RootPath")
+                End If
+                Return _RootPath
+            End Get
+            Set(ByVal value As String)
+                _RootPath = value
+                IsUpdate = True
+            End Set
+        End Property
+
+
+        Friend Property IdHtpasswd() As String
+            Get
+                Return _IdHtpasswd
+            End Get
+            Set(ByVal value As String)
+                _IdHtpasswd = value
+                IsUpdate = True
+            End Set
+        End Property
+
+        Friend Property TypProtect() As EnuTypProtect
+            Get
+                Return _TypProtect
+            End Get
+            Set(ByVal value As EnuTypProtect)
+                _TypProtect = value
+                IsUpdate = True
+            End Set
+        End Property
+
+        Sub New(ByVal PPath As ZenleTro.WebElement.LinksManager.Link)
+            _Path = PPath
+            MyBase.Type = EnuType.Security
+            MyBase.Title = My.Resources.Text.Control._0151
+            IsUpdate = True
+        End Sub
+        Friend Overrides Sub Dispose()
+            _Path.Dispose()
+            _Path = Nothing
+            _RootPath = Nothing
+            _ListIP.Clear()
+            _ListIP = Nothing
+            _IdHtpasswd = Nothing
+            ' Assigning Nothing resets the enum to its first member, User.
+            _TypProtect = Nothing
+            MyBase.Dispose()
+        End Sub
+
+        Public Overrides Function Equals(ByVal obj As Object) As Boolean
+            If Not MyBase.Equals(obj) Then Return False
+
+            Dim HtPwd As HtCdePwdProtect = TryCast(obj, HtCdePwdProtect)
+
+            If HtPwd Is Nothing Then Return False
+            If Path.CompareTo(HtPwd.Path) = -1 Then Return False
+            If Not IdHtpasswd = HtPwd.IdHtpasswd Then Return False
+            If Not ListIP.Equals(HtPwd.ListIP) Then Return False
+            If Not TypProtect = HtPwd.TypProtect Then Return False
+
+            Return True
+        End Function
+
+        Public Overrides Function ToString() As String
+            Dim typeText As String
+            If _TypProtect = EnuTypProtect.IP Then
+                typeText = My.Resources.Text.Control._0175
+            Else
+                typeText = My.Resources.Text.Control._0176
+            End If
+
+            Dim link As String = Path.GetBaseLink
+            If link = "" Then
+                Return String.Concat(typeText, My.Resources.Text.Control._0177)
+            End If
+
+            If IsDirectory(link) Then
+                Return String.Concat(typeText, My.Resources.Text.Control._0178, link)
+            Else
+                Return String.Concat(typeText, My.Resources.Text.Control._0179, Path.GetLink)
+            End If
+        End Function
+
+        ''' <summary>
+        ''' Protection needs a non-empty "RootPath" connection parameter, because RenderUser reads
+        ''' it without checking and builds the AuthUserFile path from it.
+        ''' </summary>
+        Friend Shared Function IsPossible() As Boolean
+            If Not WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") Then Return False
+            If String.IsNullOrEmpty(WorkingSystem.OnlineConnection.ListParam("RootPath")) Then Return False
+            Return True
+        End Function
+
+
+        Friend Function ListIPToString() As String
+            Dim s As String = String.Empty
+            For Each ip As String In ListIP
+                If Not String.IsNullOrEmpty(s) Then
+                    s = String.Concat(s, ", ")
+                End If
+                s = String.Concat(s, ip)
+            Next
+            Return s
+        End Function
+
+        Friend Overrides Function Render() As String
+            If TypProtect = EnuTypProtect.IP Then
+                Return RenderIP()
+            Else
+                Return RenderUser()
+            End If
+        End Function
+
+        Private Function RenderIP() As String
+            Dim html As String = String.Empty
+            Dim htLink As String
+            Dim activeLanguage As Language
+
+            ' With no IP in the list nothing is rendered, so the file holds only the header and
+            ' the target is not restricted.
+            If ListIP.Count <= 0 Then Return html
+            If IsDirectory(Path.GetBaseLink) Then
+                html = String.Concat(vbCrLf, "order deny,allow", vbCrLf)
+                html = html & "Deny from all" & vbCrLf
+                For Each ip As String In ListIP
+                    html = html & "Allow from " & ip & vbCrLf
+                Next
+                Return html
+            End If
+
+            ' A page has one file name per active language, so each gets its own <Files> block.
+            ' The leading "/" is stripped because <Files> matches a bare file name.
+            For Each activeLanguage In GlobalConfiguration.ListLanguage.ListOfActiveLanguage
+                htLink = GetFileOrFolderName(Path.GetLink(activeLanguage.Code), True)
+                If htLink.StartsWith("/") Then htLink = htLink.Substring(1, htLink.Length - 1)
+
+                html = String.Concat(vbCrLf, html, "<Files ", htLink, ">", vbCrLf)
+                html = String.Concat(html, "order deny,allow", vbCrLf)
+                html = String.Concat(html, "Deny from all", vbCrLf)
+                For Each ip As String In ListIP
+                    html = html & "Allow from " & ip & vbCrLf
+                Next
+                html = String.Concat(vbCrLf, html, "</Files>", vbCrLf)
+
+            Next
+
+            Return html
+        End Function
+
+        Private Function RenderUser() As String
+            ' Read without a key check; see IsPossible.
+            Dim serverRootPath As String = WorkingSystem.OnlineConnection.ListParam("RootPath")
+            Dim link As String
+            Dim header As String = String.Empty
+            Dim htLink As String
+            Dim activeLanguage As Language
+
+            If Not serverRootPath.EndsWith("/") Then serverRootPath &= "/"
+
+            ' E.g. RootPath "/home/site" and Id "7" give "AuthUserFile /home/site/.htpasswd_7",
+            ' the file written by SaveHtPasswrdRender.
+            header = String.Concat("AuthUserFile ", serverRootPath, ".htpasswd", "_", IdHtpasswd, vbCrLf)
+            ' /dev/null means no group file is used.
+            header = String.Concat(header, "AuthGroupFile /dev/null", vbCrLf)
+            header = String.Concat(header, "AuthName ", Chr(34), My.Resources.Text.Control._0174, Chr(34), vbCrLf)
+            header = String.Concat(header, "AuthType Basic", vbCrLf)
+            ' Login is required only for GET and POST requests.
+            header = String.Concat(header, "<LIMIT GET POST>", vbCrLf)
+            header = String.Concat(header, "Require valid-user", vbCrLf)
+            header = String.Concat(header, "</LIMIT>", vbCrLf)
+
+            ' A folder protection applies the header to the whole folder. A page gets it wrapped
+            ' in one <Files> block per active language.
+            If IsDirectory(Path.GetBaseLink) Then
+                Return header
+            End If
+
+            link = String.Empty
+            For Each activeLanguage In GlobalConfiguration.ListLanguage.ListOfActiveLanguage
+                htLink = GetFileOrFolderName(Path.GetLink(activeLanguage.Code), True)
+                If htLink.StartsWith("/") Then htLink = htLink.Substring(1, htLink.Length - 1)
+                link = String.Concat(vbCrLf, link, "<Files ", Chr(34), htLink, Chr(34), ">", vbCrLf, header)
+                link = String.Concat(vbCrLf, link, "</Files>", vbCrLf)
+            Next
+            Return link
+        End Function
+    End Class
+
+End Namespace

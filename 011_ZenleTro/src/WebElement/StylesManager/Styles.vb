@@ -1,0 +1,1153 @@
+Imports System.ComponentModel
+Imports System.Drawing.Design
+Imports ZenleTro.WebElement.StylesManager.CssItems.Converter
+Imports ZenleTro.WebElement.StylesManager.CssItems
+Imports ZenleTro.WebElement.Common
+
+Namespace WebElement.StylesManager
+    ''' <summary>
+    ''' Holds one element's style values and renders them as a CSS declaration string. It is marked
+    ''' Serializable, so binary serialization also needs every CssItems field type to be
+    ''' serializable. Child items are created on first read and handed this object as their IUpdated
+    ''' owner.
+    ''' </summary>
+    <Serializable()> _
+    Public Class Styles
+        Implements IDisposable, IUpdated
+
+#Region " Declare variables "
+        ''' <summary>
+        ''' The three NonSerialized fields are render-cache state, not style data. After
+        ''' deserialization they start at their defaults, and the values are not carried over.
+        ''' </summary>
+        <NonSerialized()> Private _IsUpdated As Boolean
+        ''' <summary>
+        ''' Holds the last string built by ToCss. It is returned unchanged while _IsUpdated stays
+        ''' False and the background image text matches _OldBackImage.
+        ''' </summary>
+        <NonSerialized()> Private _ToCssCache As String
+        ''' <summary>
+        ''' Holds the background image text used for the cached string. The image is resolved
+        ''' against a Page on every call, and _IsUpdated does not track that change, so it is
+        ''' compared separately.
+        ''' </summary>
+        <NonSerialized()> Private _OldBackImage As String
+
+        Private _Background As CssItems.CssBackground
+        Private _Left As CssItems.CssUnit
+        Private _Top As CssItems.CssUnit
+        Private _Right As CssItems.CssUnit
+        Private _Bottom As CssItems.CssUnit
+        Private _Width As CssItems.CssUnit
+        Private _Height As CssItems.CssUnit
+        Private _Border As CssItems.CssBorder
+        Private _BorderTop As CssItems.CssBorder
+        Private _BorderLeft As CssItems.CssBorder
+        Private _BorderRight As CssItems.CssBorder
+        Private _BorderBottom As CssItems.CssBorder
+        Private _Clear As CssItems.CssEnum.Clear
+        Private _Color As Color
+        Private _Cursor As CssItems.CssEnum.Cursor
+        Private _Direction As CssItems.CssEnum.Direction
+        Private _Display As CssItems.CssEnum.Display
+        Private _Float As CssItems.CssEnum.Float
+        Private _Font As CssItems.CssFont
+        Private _LetterSpacing As CssItems.CssUnit
+        Private _LineHeight As CssItems.CssUnit
+        Private _Margin As CssItems.CssSpacing
+        Private _Padding As CssItems.CssSpacing
+        Private _MaxHeight As CssItems.CssUnit
+        Private _MaxWidth As CssItems.CssUnit
+        Private _MinHeight As CssItems.CssUnit
+        Private _MinWidth As CssItems.CssUnit
+        Private _Opacity As Integer
+        Private _Overflow As CssItems.CssEnum.Overflow
+        Private _OverflowX As CssItems.CssEnum.Overflow
+        Private _OverflowY As CssItems.CssEnum.Overflow
+        Private _TextAlign As CssItems.CssEnum.TextAlign
+        Private _TextDecoration As CssItems.CssEnum.TextDecoration
+        Private _TextIndent As CssItems.CssUnit
+        Private _TextTransform As CssItems.CssEnum.TextTransform
+        Private _VerticalAlign As CssItems.CssEnum.VerticalAlign
+        Private _Visibility As CssItems.CssEnum.Visibility
+        Private _WhiteSpace As CssItems.CssEnum.WhiteSpace
+        Private _WordSpacing As CssItems.CssUnit
+        Private _PositionType As CssItems.CssEnum.PositionMode
+
+
+#End Region
+
+#Region " Properties "
+
+        ''' <summary>
+        ''' Setters on this class set the flag, and ToCss clears it. Setting it to True from outside
+        ''' forces the next ToCss to rebuild instead of returning the cache.
+        ''' </summary>
+        Public Property IsUpdated() As Boolean Implements Common.IUpdated.IsUpdated
+            Get
+                Return _IsUpdated
+            End Get
+            Set(ByVal value As Boolean)
+                _IsUpdated = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for positiontype
+        ''' </summary>
+        ''' <remarks></remarks>
+        <Browsable(False)> _
+        Public Property PositionType() As CssEnum.PositionMode
+            Get
+                Return _PositionType
+            End Get
+            Set(ByVal Value As CssEnum.PositionMode)
+                _PositionType = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for background
+        ''' </summary>
+        ''' <remarks></remarks>
+        <[ReadOnly](True), _
+        LocalizableCatAtt("_Att01"), _
+        LocalizableNameAtt("_0001_N"), _
+        LocalizableDescrAtt("_0001_D")> _
+        Public Property Background() As CssItems.CssBackground
+            Get
+                ' Created on first access rather than in the constructor, so every getter returns
+                ' an object and never Nothing. After Dispose clears the field, the next read
+                ' creates a fresh default item.
+                If _Background Is Nothing Then _Background = New CssItems.CssBackground(Me)
+                Return _Background
+            End Get
+            Set(ByVal Value As CssItems.CssBackground)
+                _Background = Value
+                ' Links the assigned item back to this object as its IUpdated owner, the same link
+                ' that the lazy getter creates through the constructor argument.
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0002_N"), _
+        LocalizableDescrAtt("_0002_D")> _
+        Public Property Border() As CssItems.CssBorder
+            Get
+                If _Border Is Nothing Then _Border = New CssItems.CssBorder(Me)
+                Return _Border
+            End Get
+            Set(ByVal Value As CssItems.CssBorder)
+                _Border = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0003_N"), _
+        LocalizableDescrAtt("_0003_D")> _
+        Public Property BorderTop() As CssItems.CssBorder
+            Get
+                If _BorderTop Is Nothing Then _BorderTop = New CssItems.CssBorder(Me)
+                Return _BorderTop
+            End Get
+            Set(ByVal Value As CssItems.CssBorder)
+                _BorderTop = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0004_N"), _
+        LocalizableDescrAtt("_0004_D")> _
+        Public Property BorderLeft() As CssItems.CssBorder
+            Get
+                If _BorderLeft Is Nothing Then _BorderLeft = New CssItems.CssBorder(Me)
+                Return _BorderLeft
+            End Get
+            Set(ByVal Value As CssItems.CssBorder)
+                _BorderLeft = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0005_N"), _
+        LocalizableDescrAtt("_0005_D")> _
+        Public Property BorderRight() As CssItems.CssBorder
+            Get
+                If _BorderRight Is Nothing Then _BorderRight = New CssItems.CssBorder(Me)
+                Return _BorderRight
+            End Get
+            Set(ByVal Value As CssItems.CssBorder)
+                _BorderRight = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0006_N"), _
+        LocalizableDescrAtt("_0006_D")> _
+         Public Property BorderBottom() As CssItems.CssBorder
+            Get
+                If _BorderBottom Is Nothing Then _BorderBottom = New CssItems.CssBorder(Me)
+                Return _BorderBottom
+            End Get
+            Set(ByVal Value As CssItems.CssBorder)
+                _BorderBottom = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for bottom
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0028_N"), _
+        LocalizableDescrAtt("_0028_D")> _
+            Public Property Bottom() As CssItems.CssUnit
+            Get
+                If _Bottom Is Nothing Then _Bottom = New CssItems.CssUnit(Me)
+                Return _Bottom
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _Bottom = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for right
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0061_N"), _
+        LocalizableDescrAtt("_0061_D")> _
+            Public Property Right() As CssItems.CssUnit
+            Get
+                If _Right Is Nothing Then _Right = New CssItems.CssUnit(Me)
+                Return _Right
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _Right = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for clear
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0029_N"), _
+        LocalizableDescrAtt("_0029_D")> _
+            Public Property Clear() As CssEnum.Clear
+            Get
+                Return _Clear
+            End Get
+            Set(ByVal Value As CssEnum.Clear)
+                _Clear = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+
+        ''' <summary>
+        ''' Settings for cursor
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0030_N"), _
+        LocalizableDescrAtt("_0030_D")> _
+            Public Property Cursor() As CssEnum.Cursor
+            Get
+                Return _Cursor
+            End Get
+            Set(ByVal Value As CssEnum.Cursor)
+                _Cursor = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for display
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0031_N"), _
+        LocalizableDescrAtt("_0031_D")> _
+            Public Property Display() As CssEnum.Display
+            Get
+                Return _Display
+            End Get
+            Set(ByVal Value As CssEnum.Display)
+                _Display = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for float
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0032_N"), _
+        LocalizableDescrAtt("_0032_D")> _
+            Public Property Float() As CssEnum.Float
+            Get
+                Return _Float
+            End Get
+            Set(ByVal Value As CssEnum.Float)
+                _Float = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for left
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0033_N"), _
+        LocalizableDescrAtt("_0033_D")> _
+            Public Property Left() As CssItems.CssUnit
+            Get
+                If _Left Is Nothing Then _Left = New CssItems.CssUnit(Me)
+                Return _Left
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _Left = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for overflow
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0034_N"), _
+        LocalizableDescrAtt("_0034_D")> _
+            Public Property Overflow() As CssEnum.Overflow
+            Get
+                Return _Overflow
+            End Get
+            Set(ByVal Value As CssEnum.Overflow)
+                _Overflow = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for overflow
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0035_N"), _
+        LocalizableDescrAtt("_0035_D")> _
+            Public Property OverflowX() As CssEnum.Overflow
+            Get
+                Return _OverflowX
+            End Get
+            Set(ByVal Value As CssEnum.Overflow)
+                _OverflowX = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for overflow
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0036_N"), _
+        LocalizableDescrAtt("_0036_D")> _
+            Public Property OverflowY() As CssEnum.Overflow
+            Get
+                Return _OverflowY
+            End Get
+            Set(ByVal Value As CssEnum.Overflow)
+                _OverflowY = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for top
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0037_N"), _
+        LocalizableDescrAtt("_0037_D")> _
+            Public Property Top() As CssItems.CssUnit
+            Get
+                If _Top Is Nothing Then _Top = New CssItems.CssUnit(Me)
+                Return _Top
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _Top = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for visibility
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0039_N"), _
+        LocalizableDescrAtt("_0039_D")> _
+            Public Property Visibility() As CssEnum.Visibility
+            Get
+                Return _Visibility
+            End Get
+            Set(ByVal Value As CssEnum.Visibility)
+                _Visibility = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for color
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0007_N"), _
+        LocalizableDescrAtt("_0007_D"), _
+        TypeConverter(GetType(TConvCssColor))> _
+            Public Property Color() As Color
+            Get
+                Return _Color
+            End Get
+            Set(ByVal Value As Color)
+                _Color = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for direction
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0008_N"), _
+        LocalizableDescrAtt("_0008_D")> _
+            Public Property Direction() As CssEnum.Direction
+            Get
+                Return _Direction
+            End Get
+            Set(ByVal Value As CssEnum.Direction)
+                _Direction = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for font
+        ''' </summary>
+        ''' <remarks></remarks>
+        <[ReadOnly](True), _
+        LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0009_N"), _
+        LocalizableDescrAtt("_0009_D")> _
+            Public Property Font() As CssItems.CssFont
+            Get
+                If _Font Is Nothing Then _Font = New CssItems.CssFont(Me)
+                Return _Font
+            End Get
+            Set(ByVal Value As CssItems.CssFont)
+                _Font = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for letter-spacing
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0010_N"), _
+        LocalizableDescrAtt("_0010_D")> _
+            Public Property LetterSpacing() As CssItems.CssUnit
+            Get
+                If _LetterSpacing Is Nothing Then _LetterSpacing = New CssItems.CssUnit(Me)
+                Return _LetterSpacing
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _LetterSpacing = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for line-height
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0011_N"), _
+        LocalizableDescrAtt("_0011_D")> _
+        Public Property LineHeight() As CssItems.CssUnit
+            Get
+                If _LineHeight Is Nothing Then _LineHeight = New CssItems.CssUnit(Me)
+                Return _LineHeight
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _LineHeight = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for text-align
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+       LocalizableNameAtt("_0012_N"), _
+       LocalizableDescrAtt("_0012_D")> _
+        Public Property TextAlign() As CssEnum.TextAlign
+            Get
+                Return _TextAlign
+            End Get
+            Set(ByVal Value As CssEnum.TextAlign)
+                _TextAlign = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for vertical-align
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0013_N"), _
+        LocalizableDescrAtt("_0013_D")> _
+        Public Property VerticalAlign() As CssEnum.VerticalAlign
+            Get
+                Return _VerticalAlign
+            End Get
+            Set(ByVal Value As CssEnum.VerticalAlign)
+                _VerticalAlign = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for text-decoration
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0014_N"), _
+        LocalizableDescrAtt("_0014_D")> _
+        Public Property TextDecoration() As CssEnum.TextDecoration
+            Get
+                Return _TextDecoration
+            End Get
+            Set(ByVal Value As CssEnum.TextDecoration)
+                _TextDecoration = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for text-indent
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0015_N"), _
+        LocalizableDescrAtt("_0015_D")> _
+        Public Property TextIndent() As CssItems.CssUnit
+            Get
+                If _TextIndent Is Nothing Then _TextIndent = New CssItems.CssUnit(Me)
+                Return _TextIndent
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _TextIndent = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for text-transform
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0016_N"), _
+        LocalizableDescrAtt("_0016_D")> _
+        Public Property TextTransform() As CssEnum.TextTransform
+            Get
+                Return _TextTransform
+            End Get
+            Set(ByVal Value As CssEnum.TextTransform)
+                _TextTransform = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for white-space
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0017_N"), _
+        LocalizableDescrAtt("_0017_D")> _
+        Public Property WhiteSpace() As CssEnum.WhiteSpace
+            Get
+                Return _WhiteSpace
+            End Get
+            Set(ByVal Value As CssEnum.WhiteSpace)
+                _WhiteSpace = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for word-spacing
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0018_N"), _
+        LocalizableDescrAtt("_0018_D")> _
+            Public Property WordSpacing() As CssItems.CssUnit
+            Get
+                If _WordSpacing Is Nothing Then _WordSpacing = New CssItems.CssUnit(Me)
+                Return _WordSpacing
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _WordSpacing = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for height
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att05"), _
+        LocalizableNameAtt("_0019_N"), _
+        LocalizableDescrAtt("_0019_D")> _
+        Public Property Height() As CssItems.CssUnit
+            Get
+                If _Height Is Nothing Then _Height = New CssItems.CssUnit(Me)
+                Return _Height
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _Height = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for maxheight
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att05"), _
+        LocalizableNameAtt("_0020_N"), _
+        LocalizableDescrAtt("_0020_D")> _
+        Public Property MaxHeight() As CssItems.CssUnit
+            Get
+                If _MaxHeight Is Nothing Then _MaxHeight = New CssItems.CssUnit(Me)
+                Return _MaxHeight
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _MaxHeight = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for minheight
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att05"), _
+        LocalizableNameAtt("_0021_N"), _
+        LocalizableDescrAtt("_0021_D")> _
+        Public Property MinHeight() As CssItems.CssUnit
+            Get
+                If _MinHeight Is Nothing Then _MinHeight = New CssItems.CssUnit(Me)
+                Return _MinHeight
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _MinHeight = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for width
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att05"), _
+        LocalizableNameAtt("_0022_N"), _
+        LocalizableDescrAtt("_0022_D")> _
+        Public Property Width() As CssItems.CssUnit
+            Get
+                If _Width Is Nothing Then _Width = New CssItems.CssUnit(Me)
+                Return _Width
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _Width = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for maxwidth
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att05"), _
+        LocalizableNameAtt("_0023_N"), _
+        LocalizableDescrAtt("_0023_D")> _
+         Public Property MaxWidth() As CssItems.CssUnit
+            Get
+                If _MaxWidth Is Nothing Then _MaxWidth = New CssItems.CssUnit(Me)
+                Return _MaxWidth
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _MaxWidth = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for minwidth
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att05"), _
+        LocalizableNameAtt("_0024_N"), _
+        LocalizableDescrAtt("_0024_D")> _
+            Public Property MinWidth() As CssItems.CssUnit
+            Get
+                If _MinWidth Is Nothing Then _MinWidth = New CssItems.CssUnit(Me)
+                Return _MinWidth
+            End Get
+            Set(ByVal Value As CssItems.CssUnit)
+                _MinWidth = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for margin
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att06"), _
+        LocalizableNameAtt("_0026_N"), _
+        LocalizableDescrAtt("_0026_D")> _
+        Public Property Margin() As CssItems.CssSpacing
+            Get
+                If _Margin Is Nothing Then _Margin = New CssItems.CssSpacing(Me)
+                Return _Margin
+            End Get
+            Set(ByVal Value As CssItems.CssSpacing)
+                _Margin = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for padding
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att06"), _
+        LocalizableNameAtt("_0027_N"), _
+        LocalizableDescrAtt("_0027_D")> _
+               Public Property Padding() As CssItems.CssSpacing
+            Get
+                If _Padding Is Nothing Then _Padding = New CssItems.CssSpacing(Me)
+                Return _Padding
+            End Get
+            Set(ByVal Value As CssItems.CssSpacing)
+                _Padding = Value
+                Value.IUpdated = Me
+                _IsUpdated = True
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for opacity
+        ''' </summary>
+        ''' <remarks></remarks>
+        <LocalizableCatAtt("_Att07"), _
+        LocalizableNameAtt("_0025_N"), _
+        LocalizableDescrAtt("_0025_D")> _
+        Public Property Opacity() As Integer
+            Get
+                ' A stored 0 means unset, which covers a new object and one after Dispose. It
+                ' reads as 100, fully opaque.
+                If _Opacity = 0 Then _Opacity = 100
+                Return _Opacity
+            End Get
+            Set(ByVal Value As Integer)
+                ' Anything outside 1 to 100 is stored as 100. For example, 0, -5 and 150 all
+                ' become 100, so the stored value always stays in 1 to 100 once set.
+                If Value <= 0 Or Value > 100 Then Value = 100
+                _Opacity = Value
+                _IsUpdated = True
+            End Set
+        End Property
+
+#End Region
+
+#Region " Constructor "
+        ''' <summary>
+        ''' Starts flagged as updated, so the first ToCss builds the string instead of returning the
+        ''' empty cache.
+        ''' </summary>
+        Public Sub New()
+            _IsUpdated = True
+        End Sub
+
+        ''' <summary>
+        ''' Any exception raised while parsing, such as from ColorTranslator.FromHtml, propagates
+        ''' out of this constructor.
+        ''' </summary>
+        Public Sub New(ByVal Css As String)
+            _IsUpdated = True
+
+            ' Parsing goes through the public setters and getters, so the lazy child items are
+            ' created and linked here as they are needed.
+            Me.FromCss(Css)
+        End Sub
+
+#End Region
+
+#Region " Functions "
+
+        ''' <summary>
+        ''' Releases the child items and resets every value. Most enums go back to novalue, but
+        ''' PositionType goes to relative.
+        ''' </summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+
+            ' Class Object
+            If _Background IsNot Nothing Then _Background.Dispose()
+            If _Left IsNot Nothing Then _Left.Dispose()
+            If _Top IsNot Nothing Then _Top.Dispose()
+            If _Width IsNot Nothing Then _Width.Dispose()
+            If _Height IsNot Nothing Then _Height.Dispose()
+            If _Border IsNot Nothing Then _Border.Dispose()
+            If _BorderTop IsNot Nothing Then _BorderTop.Dispose()
+            If _BorderLeft IsNot Nothing Then _BorderLeft.Dispose()
+            If _BorderRight IsNot Nothing Then _BorderRight.Dispose()
+            If _BorderBottom IsNot Nothing Then _BorderBottom.Dispose()
+            If _Bottom IsNot Nothing Then _Bottom.Dispose()
+            If _LetterSpacing IsNot Nothing Then _LetterSpacing.Dispose()
+            If _LineHeight IsNot Nothing Then _LineHeight.Dispose()
+            If _MaxHeight IsNot Nothing Then _MaxHeight.Dispose()
+            If _MaxWidth IsNot Nothing Then _MaxWidth.Dispose()
+            If _MinHeight IsNot Nothing Then _MinHeight.Dispose()
+            If _MinWidth IsNot Nothing Then _MinWidth.Dispose()
+            If _TextIndent IsNot Nothing Then _TextIndent.Dispose()
+            If _WordSpacing IsNot Nothing Then _WordSpacing.Dispose()
+            ' Values
+            _Background = Nothing
+            _Left = Nothing
+            _Top = Nothing
+            _Width = Nothing
+            _Height = Nothing
+            _Border = Nothing
+            _BorderTop = Nothing
+            _BorderLeft = Nothing
+            _BorderRight = Nothing
+            _BorderBottom = Nothing
+            _Bottom = Nothing
+            _Clear = CssEnum.Clear.novalue
+            ' Nothing for a Color is Color.Empty, which ColorTranslator.ToHtml turns into an empty
+            ' string.
+            _Color = Nothing
+            _Cursor = CssEnum.Cursor.novalue
+            _Direction = CssEnum.Direction.novalue
+            _Display = CssEnum.Display.novalue
+            _Float = CssEnum.Float.novalue
+            _LetterSpacing = Nothing
+            _LineHeight = Nothing
+            _Margin = Nothing
+            _Padding = Nothing
+            _MaxHeight = Nothing
+            _MaxWidth = Nothing
+            _MinHeight = Nothing
+            _MinWidth = Nothing
+            ' Resets to 0, which the Opacity getter reports as 100.
+            _Opacity = Nothing
+            _Overflow = CssEnum.Overflow.novalue
+            _OverflowX = CssEnum.Overflow.novalue
+            _OverflowY = CssEnum.Overflow.novalue
+            _TextAlign = CssEnum.TextAlign.novalue
+            _TextDecoration = CssEnum.TextDecoration.novalue
+            _TextIndent = Nothing
+            _TextTransform = CssEnum.TextTransform.novalue
+            _VerticalAlign = CssEnum.VerticalAlign.novalue
+            _Visibility = CssEnum.Visibility.novalue
+            _WhiteSpace = CssEnum.WhiteSpace.novalue
+            _WordSpacing = Nothing
+            _PositionType = CssEnum.PositionMode.relative
+        End Sub
+
+        ''' <summary>
+        ''' Reads a "name: value; name: value" list into the properties. Names are matched without
+        ''' regard to case, and unknown names are ignored. When a name appears twice, the later one
+        ''' is applied last.
+        ''' </summary>
+        Private Sub FromCss(ByVal Css As String)
+            ' Null or empty input leaves every property at its default.
+            If String.IsNullOrEmpty(Css) Then Exit Sub
+
+            ' Ein Quellhtml kann http: enthalten, was nicht fälschlicherweise an den CssString weiter gegeben werden soll!
+            Css = Css.Replace(":/", "!/")
+
+            ' A trailing ";" gives an empty part, which fails the length check below and is
+            ' skipped.
+            Dim StyleParts() As String = Css.Split(";"c)
+            For Each Part As String In StyleParts
+                Dim PropertyValue() As String = Part.Split(":"c)
+                If PropertyValue.Length >= 2 Then
+                    ' The check runs on the untrimmed text. A part like " : x" passes, trims to an
+                    ' empty name and then matches no case.
+                    If String.IsNullOrEmpty(PropertyValue(0)) Or String.IsNullOrEmpty(PropertyValue(1)) Then Continue For
+                    Dim PropertyName As String = PropertyValue(0).Trim()
+                    Dim Value As String = PropertyValue(1).Trim()
+
+                    ' Only the name is lowercased. The value is passed on with its original case.
+                    Select Case PropertyName.ToLower
+                        ' Enum values go through the CssEnumConverter helpers. Unit, border and
+                        ' spacing values are handed to the child's SetCss, which does its own
+                        ' parsing.
+                        Case "position" : Me.PositionType = CssItems.CssEnumConverter.PositionTypeFromCss(Value)
+                        Case "left" : Me.Left.SetCss(Value)
+                        Case "top" : Me.Top.SetCss(Value)
+                        Case "width" : Me.Width.SetCss(Value)
+                        Case "height" : Me.Height.SetCss(Value)
+                        ' ColorTranslator.FromHtml accepts "#rrggbb", "#rgb" and known color
+                        ' names. Other text can make it throw, and that is not caught here.
+                        Case "background-color" : Me.Background.Color = ColorTranslator.FromHtml(Value)
+                        Case "background-repeat" : Me.Background.Repeat = CssItems.CssEnumConverter.RepeatFromCss(Value)
+                        Case "background-position" : Me.Background.Position.SetCss(Value)
+                        Case "background-attachment" : Me.Background.Attachment = CssItems.CssEnumConverter.AttachmentFromCss(Value)
+                        Case "border" : Me.Border.SetCss(Value)
+                        Case "border-bottom" : Me.BorderBottom.SetCss(Value)
+                        Case "border-top" : Me.BorderTop.SetCss(Value)
+                        Case "border-left" : Me.BorderLeft.SetCss(Value)
+                        Case "border-right" : Me.BorderRight.SetCss(Value)
+                        Case "bottom" : Me.Bottom.SetCss(Value)
+                        Case "right" : Me.Right.SetCss(Value)
+                        Case "clear" : Me.Clear = CssItems.CssEnumConverter.ClearFromCss(Value)
+                        ' Same parsing and the same exception behaviour as background-color.
+                        Case "color" : Me.Color = ColorTranslator.FromHtml(Value)
+                        Case "cursor" : Me.Cursor = CssItems.CssEnumConverter.CursorFromCss(Value)
+                        Case "direction" : Me.Direction = CssItems.CssEnumConverter.DirectionFromCss(Value)
+                        Case "display" : Me.Display = CssItems.CssEnumConverter.DisplayFromCss(Value)
+                        Case "float" : Me.Float = CssItems.CssEnumConverter.FloatFromCss(Value)
+                        Case "font-style" : Me.Font.Style = CssItems.CssEnumConverter.FontStyleFromCss(Value)
+                        Case "font-variant" : Me.Font.Variante = CssItems.CssEnumConverter.FontVariantFromCss(Value)
+                        Case "font-weight" : Me.Font.Weight = CssItems.CssEnumConverter.FontWeightFromCss(Value)
+                        Case "font-size" : Me.Font.Size.SetCss(Value)
+                        ' The family text is stored as given, quotes and commas included, and it
+                        ' is written back unchanged by ToCss.
+                        Case "font-family" : Me.Font.Family = Value
+                        Case "letter-spacing" : Me.LetterSpacing.SetCss(Value)
+                        Case "line-height" : Me.LineHeight.SetCss(Value)
+                        Case "margin" : Me.Margin.SetCss(Value)
+                        Case "padding" : Me.Padding.SetCss(Value)
+                        Case "max-height" : Me.MaxHeight.SetCss(Value)
+                        Case "max-width" : Me.MaxWidth.SetCss(Value)
+                        Case "min-height" : Me.MinHeight.SetCss(Value)
+                        Case "min-width" : Me.MinWidth.SetCss(Value)
+                        Case "opacity"
+                            ' Resets first, which the setter stores as 100. A value that fails to
+                            ' parse or parses to 0 therefore leaves the element fully opaque.
+                            Me.Opacity = 0
+                            Dim dValue As Decimal = 0
+                            ' A fixed en-US culture makes "0.5" parse with a dot on any machine
+                            ' culture. AllowDecimalPoint rejects signs, exponents and thousands
+                            ' separators.
+                            Dim culture As Globalization.CultureInfo = Globalization.CultureInfo.CreateSpecificCulture("en-US")
+                            ' On failure, TryParse sets dValue to 0, which the next line treats as
+                            ' no value.
+                            Decimal.TryParse(Value, Globalization.NumberStyles.AllowDecimalPoint, culture, dValue)
+                            If dValue = 0 Then Continue For
+                            ' Values up to 1 are read as fractions, and larger ones as percent.
+                            ' For example, 0.5 becomes 50, 1 becomes 100 and 40 stays 40. A value
+                            ' of 150 reaches the setter and is stored as 100.
+                            If dValue <= 1 Then dValue = dValue * 100
+                            ' Convert.ToInt32 rounds a decimal half to even, so 0.125 gives 12.5
+                            ' and then 12.
+                            Me.Opacity = Convert.ToInt32(dValue)
+
+                        Case "overflow" : Me.Overflow = CssItems.CssEnumConverter.OverflowFromCss(Value)
+                        Case "overflow-x" : Me.OverflowX = CssItems.CssEnumConverter.OverflowFromCss(Value)
+                        Case "overflow-y" : Me.OverflowY = CssItems.CssEnumConverter.OverflowFromCss(Value)
+                        Case "text-align" : Me.TextAlign = CssItems.CssEnumConverter.TextAlignFromCss(Value)
+                        Case "text-decoration" : Me.TextDecoration = CssItems.CssEnumConverter.TextDecorationFromCss(Value)
+                        Case "text-indent" : Me.TextIndent.SetCss(Value)
+                        Case "text-transform" : Me.TextTransform = CssItems.CssEnumConverter.TextTransformFromCss(Value)
+                        Case "vertical-align" : Me.VerticalAlign = CssItems.CssEnumConverter.VerticalAlignFromCss(Value)
+                        Case "visibility" : Me.Visibility = CssItems.CssEnumConverter.VisibilityFromCss(Value)
+                        Case "white-space" : Me.WhiteSpace = CssItems.CssEnumConverter.WhiteSpaceFromCss(Value)
+                        Case "word-spacing" : Me.WordSpacing.SetCss(Value)
+
+                    End Select
+                End If
+            Next Part
+        End Sub
+
+        ''' <summary>
+        ''' Builds the declaration string in a fixed order. Under CSS rules the later declaration
+        ''' wins, so the border sides override the border shorthand, and overflow-x and overflow-y
+        ''' override overflow.
+        ''' </summary>
+        Public Function ToCss(ByVal Page As Page) As String
+            Dim BackImage As String = String.Empty
+            ' Resolved on every call, even when the cache is used, because the result depends on
+            ' the Page passed in.
+            BackImage = Me.Background.ImageLink.ToCss(Page)
+
+            ' Returns the cache only when no setter has run since the last build and the resolved
+            ' image text is the same as last time.
+            If _IsUpdated = False And String.Equals(_OldBackImage, BackImage) Then Return _ToCssCache
+
+            Dim Value As New System.Text.StringBuilder
+
+            ' Add Display Style
+            Value.Append(StylesUtils.ConcatCSSValue("display:", CssEnumConverter.DisplayToCss(Me.Display), ";"))
+
+            ' Add PositionStyle
+            Value.Append(StylesUtils.ConcatCSSValue("position:", CssEnumConverter.PositionTypeToCss(Me.PositionType), ";"))
+
+            ' Add Selectorbuilder Styles
+            Value.Append(StylesUtils.ConcatCSSValue("left:", Left.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("top:", Top.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("bottom:", Bottom.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("right:", Right.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("width:", Width.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("height:", Height.ToCss(), ";"))
+
+            ' Add Background Styles
+            Value.Append(StylesUtils.ConcatCSSValue("background-image:", BackImage, ";"))
+            ' An unset background colour is Color.Empty, which ToHtml renders as an empty string.
+            Value.Append(StylesUtils.ConcatCSSValue("background-color:", ColorTranslator.ToHtml(Me.Background.Color), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("background-repeat:", CssEnumConverter.RepeatToCss(Me.Background.Repeat), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("background-position:", Me.Background.Position.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("background-attachment:", CssEnumConverter.AttachmentToCss(Me.Background.Attachment), ";"))
+
+            ' Add Border Styles
+            Value.Append(StylesUtils.ConcatCSSValue("border:", Me.Border.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("border-bottom:", Me.BorderBottom.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("border-top:", Me.BorderTop.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("border-left:", Me.BorderLeft.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("border-right:", Me.BorderRight.ToCss(), ";"))
+
+            ' Add Display Styles
+            Value.Append(StylesUtils.ConcatCSSValue("clear:", CssEnumConverter.ClearToCss(Me.Clear), ";"))
+
+            ' Add Font Styles
+            Value.Append(StylesUtils.ConcatCSSValue("color:", ColorTranslator.ToHtml(Color), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("cursor:", CssEnumConverter.CursorToCss(Me.Cursor), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("direction:", CssEnumConverter.DirectionToCss(Me.Direction), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("float:", CssEnumConverter.FloatToCss(Me.Float), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("font-style:", CssEnumConverter.FontStyleToCss(Me.Font.Style), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("font-variant:", CssEnumConverter.FontVariantToCss(Me.Font.Variante), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("font-weight:", CssEnumConverter.FontWeightToCss(Me.Font.Weight), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("font-size:", Me.Font.Size.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("line-height:", Me.LineHeight.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("font-family:", Me.Font.Family, ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("letter-spacing:", Me.LetterSpacing.ToCss(), ";"))
+
+            ' Add Spacing Styles
+            Value.Append(StylesUtils.ConcatCSSValue("margin:", Me.Margin.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("padding:", Me.Padding.ToCss(), ";"))
+
+            ' Add Dimension Styles
+            Value.Append(StylesUtils.ConcatCSSValue("max-height:", Me.MaxHeight.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("max-width:", Me.MaxWidth.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("min-height:", Me.MinHeight.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("min-width:", Me.MinWidth.ToCss(), ";"))
+
+            ' Add Opacity Styles
+            If Me.Opacity > 0 And Me.Opacity < 100 Then
+                ' The / operator gives a Double, so 50 renders as "0.5". ToString uses the current
+                ' culture, and the replace turns a decimal comma into the dot that CSS needs.
+                Value.Append(StylesUtils.ConcatCSSValue("opacity:", (Me.Opacity / 100).ToString().Replace(",", "."), ";"))
+                ' Writes the same value in the older Internet Explorer filter syntax, for example
+                ' alpha(Opacity=50).
+                Value.Append(StylesUtils.ConcatCSSValue("filter:", "alpha(Opacity=" & Me.Opacity.ToString & ")", ";"))
+            End If
+
+            ' Add Overflow Styles
+            Value.Append(StylesUtils.ConcatCSSValue("overflow:", CssEnumConverter.OverflowToCss(Me.Overflow), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("overflow-x:", CssEnumConverter.OverflowToCss(Me.OverflowX), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("overflow-y:", CssEnumConverter.OverflowToCss(Me.OverflowY), ";"))
+
+            ' Add Text Styles
+            Value.Append(StylesUtils.ConcatCSSValue("text-align:", CssEnumConverter.TextAlignToCss(Me.TextAlign), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("text-decoration:", CssEnumConverter.TextDecorationToCss(Me.TextDecoration), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("text-indent:", Me.TextIndent.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("text-transform:", CssEnumConverter.TextTransformToCss(Me.TextTransform), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("vertical-align:", CssEnumConverter.VerticalAlignToCss(Me.VerticalAlign), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("visibility:", CssEnumConverter.VisibilityToCss(Me.Visibility), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("white-space:", CssEnumConverter.WhiteSpaceToCss(Me.WhiteSpace), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("word-spacing:", Me.WordSpacing.ToCss(), ";"))
+            ' Cleanse
+            Me._IsUpdated = False
+            Me._ToCssCache = Value.ToString()
+            Me._OldBackImage = BackImage
+            Return Me._ToCssCache
+
+        End Function
+
+        ''' <summary>
+        ''' Returns a fixed label rather than the CSS, so any display of this object shows the same
+        ''' text whatever its settings are.
+        ''' </summary>
+        Public Overrides Function ToString() As String
+            Return "Styles CSS"
+        End Function
+
+#End Region
+
+    End Class
+End Namespace

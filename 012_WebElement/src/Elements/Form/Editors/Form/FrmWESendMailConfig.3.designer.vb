@@ -1,0 +1,6 @@
+Namespace Elements.Form.Editors.Form
+Partial Class FrmWESendMailConfig
+    Inherits zenleTro.OEXtraForm
+
+End Class
+End Namespace
