@@ -11,6 +11,65 @@ Module BaseForm
     Friend _CurrentFrmPageEdit As Forms.FrmPageEdit
     Friend _CurrentFrmPageView As Forms.FrmPageView
 
+    ''' <summary>
+    ''' The main window, set by its Load handler.
+    ''' </summary>
+    Friend Property CurrentFrmMain As Forms.FrmMain
+
+    ''' <summary>
+    ''' The project dialogs are made on first use and made again once disposed, so every caller
+    ''' shares one open instance.
+    ''' </summary>
+    Private _CurrentFrmOpenProject As Forms.FrmOpenProject
+    Friend ReadOnly Property CurrentFrmOpenProject As Forms.FrmOpenProject
+        Get
+            If _CurrentFrmOpenProject Is Nothing OrElse _CurrentFrmOpenProject.IsDisposed Then _CurrentFrmOpenProject = New Forms.FrmOpenProject
+            Return _CurrentFrmOpenProject
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Set to Nothing when a project starts, so the next use builds a library for that project.
+    ''' </summary>
+    Private _CurrentFrmLibrary As Forms.FrmLibrary
+    Friend Property CurrentFrmLibrary As Forms.FrmLibrary
+        Get
+            If _CurrentFrmLibrary Is Nothing OrElse _CurrentFrmLibrary.IsDisposed Then _CurrentFrmLibrary = New Forms.FrmLibrary
+            Return _CurrentFrmLibrary
+        End Get
+        Set(value As Forms.FrmLibrary)
+            _CurrentFrmLibrary = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The new-project dialog that is open, if any; the ribbon brings it forward instead of opening
+    ''' a second one.
+    ''' </summary>
+    Friend CurrenFrmNewProject As Forms.FrmNewProject
+
+    ''' <summary>
+    ''' Gives the keyboard focus back to the browser of the current page editor.
+    ''' </summary>
+    Friend Sub CurrentFrmPageEditSetBrowserFocus()
+        If _CurrentFrmPageEdit IsNot Nothing AndAlso _CurrentFrmPageEdit.BrowserEditor IsNot Nothing Then
+            _CurrentFrmPageEdit.BrowserEditor.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the code editor of the current page in the main window's code panel.
+    ''' </summary>
+    Friend Sub LoadDockPanelCode()
+        If _CurrentFrmPageEdit Is Nothing Then Exit Sub
+        Dim codeEditor As Controls.CtlCodePageEditor = _CurrentFrmPageEdit.CtlCodePageEditor
+        If Not CurrentFrmMain.DockPanelCode.Controls.Contains(codeEditor) Then
+            CurrentFrmMain.DockPanelCode.Controls.Clear()
+            CurrentFrmMain.DockPanelCode.Controls.Add(codeEditor)
+        End If
+        codeEditor.Activate()
+    End Sub
+
     Friend Property CurrentFrmPageEdit As Forms.FrmPageEdit
         Get
             Return _CurrentFrmPageEdit
@@ -20,10 +79,8 @@ Module BaseForm
             ' Setting an editor clears the viewer, so the two are never current at the same
             ' time.
             _CurrentFrmPageView = Nothing
-            ' Selection is started only for a real editor. Setting Nothing just reloads the
-            ' ribbon pages.
-            If _CurrentFrmPageEdit IsNot Nothing Then Forms.Main.RibbonCore.RPPage.All.StartSelect()
-            My.Forms.FrmMain.LoadRP()
+            ' The ribbon tabs and side panels follow the new editor; Nothing hides the page tabs.
+            CurrentFrmMain.LoadCurrentSelection()
         End Set
     End Property
 
@@ -35,7 +92,7 @@ Module BaseForm
             _CurrentFrmPageView = value
             ' Setting a viewer clears the editor, and the ribbon is rebuilt for the viewer.
             _CurrentFrmPageEdit = Nothing
-            My.Forms.FrmMain.LoadRP()
+            CurrentFrmMain.LoadCurrentSelection()
         End Set
     End Property
 

@@ -100,7 +100,7 @@ Public NotInheritable Class OEApplication
             Common.CurPipette = New Cursor(Tools.Path.GetStructurePath(Enu.StructureType.ApplicationLocalConfig, "", "Palette\Pipette.cur"))
 
             Frm.SplashSetText(My.Resources.Text.Other._0021)
-            Dim ProjectPath As String = BaseForm.CurrentFrmOpenProject
+            Dim ProjectPath As String = BaseForm.CurrentFrmOpenProject.ActifPath
 
             'Start Tool
             _loopId = "17 "

@@ -465,27 +465,6 @@ Partial Friend NotInheritable Class FrmMain
         Return dockManagerState
     End Function
 
-    ''' <summary>
-    ''' That is the state of the dock manager when calling DockManager.BeginUpdate()
-    ''' </summary>
-    ''' <remarks></remarks>
-    Private Class DockManagerState
-        Public DockPanel As New Dictionary(Of String, DockPanelState)
-    End Class
-
-    ''' <summary>
-    ''' That is the state of each Dock Panel when calling the DockPanel.BeginUpdate()
-    ''' </summary>
-    ''' <remarks></remarks>
-    Private Class DockPanelState
-        Property Dock As DockingStyle
-        Property Size As Drawing.Size
-        Property FloatLocation As Drawing.Point
-        Property FloatSize As Drawing.Size
-        Property OriginalSize As Drawing.Size
-        Property Bounds As Rectangle
-    End Class
-
     Friend Sub SaveUserUIConfigDockManager2()
     End Sub
 

@@ -1,7 +1,7 @@
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmSendError
-    Inherits zenleTro.Forms.OEXtraForm
+    Inherits zenleTro.OEXtraForm
 
     'Form réécrit la méthode dispose pour nettoyer la liste des composants.
     <System.Diagnostics.DebuggerNonUserCode()> _

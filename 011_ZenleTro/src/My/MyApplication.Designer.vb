@@ -17,7 +17,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.ZenleTro.FrmMain
+            Me.MainForm = Global.ZenleTro.Forms.FrmMain
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _

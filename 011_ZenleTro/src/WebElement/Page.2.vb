@@ -26,11 +26,11 @@ Namespace WebElement
         '*** Agit comme un équivalent de la class script
 
         '*** Type de rendu (Export/Editor)
-        Private _RenderMode As EnuTypeRenderMode = EnuTypeRenderMode.Editor
+        'Private _RenderMode As EnuTypeRenderMode = EnuTypeRenderMode.Editor ' (declared in Page.vb; one declaration builds)
 
         '=> Type annexe pour le rendu
         '(par ex pour EnuTypeRenderMode = upload savoir le sous type de rendu soit via filemanager soit via version static)
-        Private _RenderSubMode As EnuTypeRenderSubMode = EnuTypeRenderSubMode.Local
+        'Private _RenderSubMode As EnuTypeRenderSubMode = EnuTypeRenderSubMode.Local ' (declared in Page.vb; one declaration builds)
 
 
         '*** Titre de la page

@@ -11,9 +11,9 @@ Namespace WebElement
 Partial Public NotInheritable Class Page
     Implements IDisposable
 
-    <System.NonSerialized> Private _RenderSubMode As EnuTypeRenderSubMode
-    <NonSerialized> Private _ElementsCache As Dictionary(Of String, ElementBase)
-    <NonSerialized> Private _ElementsTemplatesCache As Dictionary(Of String, ElementBase)
+    '<System.NonSerialized> Private _RenderSubMode As EnuTypeRenderSubMode
+    '<NonSerialized> Private _ElementsCache As Dictionary(Of String, ElementBase)
+    '<NonSerialized> Private _ElementsTemplatesCache As Dictionary(Of String, ElementBase)
 
 #Region " ELEMENTS CACHE "
 

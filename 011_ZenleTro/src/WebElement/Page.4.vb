@@ -9,8 +9,8 @@ Namespace WebElement
 
 
 #Region "DECLARATIONS"
-		<NonSerialized()> Private _ScriptManager As Common.ScriptManager
-		<NonSerialized()> Private _BufferVarJS As String
+		'<NonSerialized()> Private _ScriptManager As Common.ScriptManager
+		'<NonSerialized()> Private _BufferVarJS As String
 
 
 #End Region

@@ -8,8 +8,8 @@ Partial Public NotInheritable Class Page
     ''' <summary>
     ''' This field is excluded from serialization.
     ''' </summary>
-    <NonSerialized()>
-    Private _BufferVarJS As String
+    '<NonSerialized()>
+    'Private _BufferVarJS As String ' (declared in Page.vb; one declaration builds)
 
 #Region "Render"
 

@@ -39,7 +39,7 @@ Namespace WebElement
             ''' <summary>
             ''' Profondeur max lors de la recherche récursive pour la gestion d'un mode 1 langue
             ''' </summary>
-            Const MaxRecursionDepth As Int32 = 120 ' (un site aa 41 niveaux de profondeur max)
+            'Const MaxRecursionDepth As Int32 = 120 ' (un site aa 41 niveaux de profondeur max) ' (declared in Page.5.vb; one declaration builds)
 
             ''' <summary>
             ''' Met à jour la langue par défaut de toutes les pages au travers de liens

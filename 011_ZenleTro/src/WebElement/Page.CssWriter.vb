@@ -149,8 +149,8 @@ Namespace WebElement
 #Region "Ellement"
 
 #Region "Script"
-        <NonSerialized>
-        Private _BufferVarJS As String
+        '<NonSerialized>
+        'Private _BufferVarJS As String ' (declared in Page.vb; one declaration builds)
         Private Sub RenderBufferVarJsToFile()
             Dim js As String = _BufferVarJS
             Dim filePath As String = Tools.Path.CombinePath(Tools.Common.GlobalConfiguration.LocalRootPath, VarJsFilePath, "/"c)

@@ -11,7 +11,7 @@ Imports TextEdit = DevExpress.XtraEditors.TextEdit
 
 Namespace WebElement.Editors.Form
 Partial Public Class FrmSelectLink
-    Inherits Tools.OEXtraForm
+    Inherits zenleTro.OEXtraForm
 
     Private _LastOnChangeText As String = ""
     Private _LastFilterText As String = ""

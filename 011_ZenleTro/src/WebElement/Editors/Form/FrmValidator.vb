@@ -2,7 +2,7 @@ Imports DevExpress.Utils.Controls
 
 Namespace WebElement.Editors.Form
 Friend NotInheritable Class FrmValidator
-    Inherits WebElement.OEXtraForm
+    Inherits zenleTro.OEXtraForm
 
 
     Private _Validator As DataType.Validator

@@ -1,7 +1,7 @@
 Namespace WebElement.Editors.Form
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmVisiblePerLanguage
-    Inherits WebElement.Editors.Form.OEXtraForm
+    Inherits zenleTro.OEXtraForm
 
     'Form remplace la méthode Dispose pour nettoyer la liste des composants.
     <System.Diagnostics.DebuggerNonUserCode()> _

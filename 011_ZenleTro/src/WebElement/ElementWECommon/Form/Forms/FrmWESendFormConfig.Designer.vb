@@ -1,7 +1,7 @@
 Namespace WebElement.ElementWECommon.Form.Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmWESendFormConfig
-    Inherits zenleTro.WebElement.OEXtraForm
+    Inherits zenleTro.OEXtraForm
 
     'Form remplace la méthode Dispose pour nettoyer la liste des composants.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,6 +1,6 @@
 Namespace WebElement.ElementWECommon.Form.Forms
 Partial Class FrmWESendMailConfig
-    Inherits zenleTro.WebElement.ElementWECommon.Form.OEXtraForm
+    Inherits zenleTro.OEXtraForm
 
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     'Elle peut être modifiée à l'aide du Concepteur Windows Form.  
