@@ -1,3 +1,4 @@
+Namespace Controls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CtlPropertyGridInfo
     Inherits DevExpress.XtraEditors.XtraUserControl
@@ -109,3 +110,4 @@ Partial Class CtlPropertyGridInfo
     Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
 
 End Class
+End Namespace

@@ -1,4 +1,5 @@
 Imports DevExpress.XtraVerticalGrid
+Namespace Controls
 
 Public Class CtlPropertyGridInfo
 
@@ -22,3 +23,4 @@ Public Class CtlPropertyGridInfo
         ClearText()
     End Sub
 End Class
+End Namespace

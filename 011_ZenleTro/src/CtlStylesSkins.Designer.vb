@@ -1,3 +1,4 @@
+Namespace Controls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CtlStylesSkins
     Inherits DevExpress.XtraEditors.XtraUserControl
@@ -246,3 +247,4 @@ Partial Class CtlStylesSkins
     Friend WithEvents BBIContextApply As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents BBIContextEdit As DevExpress.XtraBars.BarButtonItem
 End Class
+End Namespace

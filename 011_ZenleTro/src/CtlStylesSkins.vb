@@ -10,6 +10,7 @@ Imports zenleTro.Modules
 Imports zenleTro.Tools
 Imports zenleTro.WebElement.StylesManager
 Imports zenleTro.WebServiceSkins
+Namespace Controls
 
 Public Class CtlStylesSkins
 
@@ -1279,3 +1280,4 @@ Public Class CtlStylesSkins
     End Sub
 #End Region
 End Class
+End Namespace

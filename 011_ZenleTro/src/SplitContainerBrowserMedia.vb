@@ -1,3 +1,4 @@
+Namespace Controls
 ''' <summary>
 ''' Split container whose splitter follows the mouse while dragging and whose splitter button
 ''' toggles the collapsed state.
@@ -215,3 +216,4 @@ Public Class SplitContainerBrowserMedia
     End Sub
 
 End Class
+End Namespace

@@ -8,6 +8,7 @@ Imports DevExpress.XtraEditors.Drawing
 Imports DevExpress.Utils.Drawing
 Imports DevExpress.Utils.Internal
 Imports DevExpress.Utils.Gesture
+Namespace Controls
 
 Friend Class SplitContainerControlEx
 	Inherits SplitContainerControl
@@ -37,3 +38,4 @@ Friend Class SplitContainerViewInfoEx
 	End Sub
 
 End Class
+End Namespace

@@ -8,11 +8,12 @@ Public Delegate Sub ActionWait(arg As Wait.ActionArg)
 ''' <summary>
 ''' Runs a job on the calling thread while the wait window (FrmWait) shows its texts and progress.
 ''' The window lives on its own thread, made once by Init, so it keeps painting and its stop
-''' button keeps answering while the job holds the main thread. Every member is shared: the
-''' instance in Tools.Frm.Wait and the type name reach the same window. Jobs may nest; only the
-''' outermost one shows and hides the window.
+''' button keeps answering while the job holds the main thread. The members are shared (but
+''' IsRunning, which a derived wait counts its own way): the instance in Tools.Frm.Wait, a derived
+''' wait and the type name all reach the same window. Jobs may nest; only the outermost one shows
+''' and hides the window.
 ''' </summary>
-Public NotInheritable Class Wait
+Public Class Wait
 
     Public Enum WaitIconType
         Loading
@@ -91,7 +92,7 @@ Public NotInheritable Class Wait
     ''' Makes the wait window on its own thread and returns once it can take calls.
     ''' </summary>
     Public Shared Sub Init()
-        If _Form IsNot Nothing Then Exit Sub
+        If _Form IsNot Nothing AndAlso Not _Form.IsDisposed Then Exit Sub
         Dim ready As New ManualResetEvent(False)
         _Thread = New Thread(Sub()
                                  _Form = New FrmWait(Tools.Frm.Wait)
@@ -103,6 +104,18 @@ Public NotInheritable Class Wait
         _Thread.SetApartmentState(ApartmentState.STA)
         _Thread.Start()
         ready.WaitOne(10000)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the wait window over parentForm with the given texts until Terminate, without a job.
+    ''' </summary>
+    Public Shared Sub Init(parentForm As Form, lockUser As Boolean, text1 As String, Optional text2 As String = "", Optional iconType As WaitIconType = WaitIconType.Loading)
+        Init()
+        UserStop = False
+        _Form.StartWait(parentForm, lockUser)
+        _Form.SetText1(text1)
+        If Not String.IsNullOrEmpty(text2) Then _Form.SetText2(text2)
+        _Form.SetPicIcon(iconType)
     End Sub
 
 #Region " Run"
@@ -181,7 +194,7 @@ Public NotInheritable Class Wait
 
 #Region " State"
 
-    Public Shared ReadOnly Property IsRunning As Boolean
+    Public Overridable ReadOnly Property IsRunning As Boolean
         Get
             Return _Level > 0
         End Get

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class CtlSiteMap
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CtlSiteMap))
-        Me.TreeListSiteMap = New zenleTro.Controls.OEXtraTreeList()
+        Me.TreeListSiteMap = New zenleTro.OEXtraTreeList()
         Me.ObjectName = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.Extension = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.CreationDate = New DevExpress.XtraTreeList.Columns.TreeListColumn()

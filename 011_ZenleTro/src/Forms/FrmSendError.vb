@@ -18,13 +18,13 @@ Friend NotInheritable Class FrmSendError
 #Region "Private Variables"
 
     Private _ErrorMsg As String
-    Private _OEEx As OEException
+    Private _OEEx As OEBug.OEException
 
 #End Region
 
 #Region "New"
 
-    Public Sub New(ByVal errorMsg As String, ByVal oeex As OEException)
+    Public Sub New(ByVal errorMsg As String, ByVal oeex As OEBug.OEException)
         MyBase.New()
         Me.InitializeComponent()
         Me._ErrorMsg = errorMsg

@@ -73,9 +73,9 @@ Namespace Tools
             Return True
         End Function
 
-        Friend Shared Function CreateElementInstance(ByVal typeElem As Type, ByVal page As Page, ByVal parentID As String, ByVal templateName As String) As Elements.ElementBase
+        Friend Shared Function CreateElementInstance(ByVal typeElem As Type, ByVal page As Page, ByVal parentID As String, ByVal templateName As String) As WebElement.Elements.ElementBase
 
-            Dim inst As Elements.ElementBase
+            Dim inst As WebElement.Elements.ElementBase
 
             ' Only the direct base type is checked. A GElement subclass gets the solution's
             ' UniqueName from its assembly's "Data" resources as an extra first constructor
@@ -87,7 +87,7 @@ Namespace Tools
                 Dim solution_uniqueName As String = man.GetString("UniqueName")
                 inst = elemAssembly.CreateInstance(typeElem.FullName, False, Reflection.BindingFlags.Default, Nothing, New Object() {solution_uniqueName, page, parentID, templateName}, Nothing, Nothing)
             Else
-                inst = CType(Activator.CreateInstance(typeElem, New Object() {page, parentID, templateName}), Elements.ElementBase)
+                inst = CType(Activator.CreateInstance(typeElem, New Object() {page, parentID, templateName}), WebElement.Elements.ElementBase)
             End If
 
             Return inst
@@ -234,19 +234,19 @@ Namespace Tools
 #Region "Element"
 
         'refresh de.modifs de styles
-        Public Shared Sub RefreshStylesElement(ByVal element As Elements.ElementBase, ByVal zoneName As String)
+        Public Shared Sub RefreshStylesElement(ByVal element As WebElement.Elements.ElementBase, ByVal zoneName As String)
 
             If BaseForm.CurrentFrmPageEdit Is Nothing Then Exit Sub
 
             If BaseForm.CurrentFrmPageEdit.InvokeRequired Then
                 ' BeginInvoke moves the update to the UI thread without waiting, so the caller
                 ' returns before the styles are refreshed.
-                BaseForm.CurrentFrmPageEdit.BeginInvoke(New Action(Of Elements.ElementBase, String)(AddressOf _RefreshStylesElementZN), New Object() {element, zoneName})
+                BaseForm.CurrentFrmPageEdit.BeginInvoke(New Action(Of WebElement.Elements.ElementBase, String)(AddressOf _RefreshStylesElementZN), New Object() {element, zoneName})
             Else
                 Call _RefreshStylesElementZN(element, zoneName)
             End If
         End Sub
-        Private Shared Sub _RefreshStylesElementZN(ByVal element As Elements.ElementBase, ByVal zoneName As String)
+        Private Shared Sub _RefreshStylesElementZN(ByVal element As WebElement.Elements.ElementBase, ByVal zoneName As String)
 
             ' This check is repeated because BeginInvoke only queues the call, and the editor may
             ' be closed before it runs.
@@ -255,17 +255,17 @@ Namespace Tools
         End Sub
 
         'refresh de.modifs de styles
-        Public Shared Sub RefreshStylesElement(ByVal element As Elements.ElementBase)
+        Public Shared Sub RefreshStylesElement(ByVal element As WebElement.Elements.ElementBase)
 
             If BaseForm.CurrentFrmPageEdit Is Nothing Then Exit Sub
 
             If BaseForm.CurrentFrmPageEdit.InvokeRequired Then
-                BaseForm.CurrentFrmPageEdit.BeginInvoke(New Action(Of Elements.ElementBase)(AddressOf _RefreshStylesElement), New Object() {element})
+                BaseForm.CurrentFrmPageEdit.BeginInvoke(New Action(Of WebElement.Elements.ElementBase)(AddressOf _RefreshStylesElement), New Object() {element})
             Else
                 Call _RefreshStylesElement(element)
             End If
         End Sub
-        Private Shared Sub _RefreshStylesElement(ByVal element As Elements.ElementBase)
+        Private Shared Sub _RefreshStylesElement(ByVal element As WebElement.Elements.ElementBase)
 
             If BaseForm.CurrentFrmPageEdit Is Nothing Then Exit Sub
             BaseForm.CurrentFrmPageEdit.LiveUpdateStyles(element)
@@ -279,16 +279,16 @@ Namespace Tools
         End Sub
 
         'refresh de.modifs de html
-        Public Shared Sub RefreshHtmlElement(ByVal element As Elements.ElementBase)
+        Public Shared Sub RefreshHtmlElement(ByVal element As WebElement.Elements.ElementBase)
             If BaseForm.CurrentFrmPageEdit Is Nothing Then Exit Sub
 
             If BaseForm.CurrentFrmPageEdit.InvokeRequired Then
-                BaseForm.CurrentFrmPageEdit.BeginInvoke(New Action(Of Elements.ElementBase)(AddressOf _RefreshHtmlElement), New Object() {element})
+                BaseForm.CurrentFrmPageEdit.BeginInvoke(New Action(Of WebElement.Elements.ElementBase)(AddressOf _RefreshHtmlElement), New Object() {element})
             Else
                 Call _RefreshHtmlElement(element)
             End If
         End Sub
-        Private Shared Sub _RefreshHtmlElement(ByVal element As Elements.ElementBase)
+        Private Shared Sub _RefreshHtmlElement(ByVal element As WebElement.Elements.ElementBase)
             If BaseForm.CurrentFrmPageEdit Is Nothing Then Exit Sub
 
             BaseForm.CurrentFrmPageEdit.LiveUpdateHtmlElement(element)
@@ -383,7 +383,7 @@ Namespace Tools
 
 #Region "Tri des coordonées d'une liste"
 
-        Private Shared Function _CompareElemCoords(ByVal first As Elements.ElementBase, ByVal second As Elements.ElementBase) As Integer
+        Private Shared Function _CompareElemCoords(ByVal first As WebElement.Elements.ElementBase, ByVal second As WebElement.Elements.ElementBase) As Integer
             Return first.BufferedSortCriteria.CompareTo(second.BufferedSortCriteria)
         End Function
 
@@ -392,14 +392,14 @@ Namespace Tools
         ''' </summary>
         ''' <param name="elements">Elements à trier (sur place)</param>
         ''' <param name="recalculateCoordinates">Forcer l'extraction des coordonnées par Fluid pour mettre à jour les valeurs tampon</param>
-        Public Shared Sub SortElementsByCoords(ByVal elements As List(Of Elements.ElementBase), Optional ByVal recalculateCoordinates As Boolean = True)
+        Public Shared Sub SortElementsByCoords(ByVal elements As List(Of WebElement.Elements.ElementBase), Optional ByVal recalculateCoordinates As Boolean = True)
             ' Lists with fewer than two elements return early, before any coordinate refresh.
             If elements Is Nothing OrElse elements.Count < 2 Then Return
-            If recalculateCoordinates Then Elements.ElementBase.ResetBufferedCoordinates(elements, True)
+            If recalculateCoordinates Then WebElement.Elements.ElementBase.ResetBufferedCoordinates(elements, True)
             ' List.Sort is not stable, so elements with equal criteria may change order. With
             ' recalculateCoordinates False, the order relies on whatever buffered values are
             ' already stored.
-            elements.Sort(New Comparison(Of Elements.ElementBase)(AddressOf _CompareElemCoords))
+            elements.Sort(New Comparison(Of WebElement.Elements.ElementBase)(AddressOf _CompareElemCoords))
         End Sub
 #End Region
 

@@ -46,6 +46,7 @@ namespace DevExpress.XtraLayout
         public string ToolTip { get; set; }
         public string ToolTipTitle { get; set; }
         public ToolTipIconType ToolTipIconType { get; set; }
+        public string IconToolTip { get; set; }
     }
 
     public class LayoutGroupItemTextOptions
@@ -463,7 +464,11 @@ namespace DevExpress.XtraLayout
                 _paint.Clear();
                 _expandHeaders.Clear();
                 var hidden = new HashSet<BaseLayoutItem>();
-                foreach (BaseLayoutItem h in HiddenItems) hidden.Add(h);
+                foreach (BaseLayoutItem h in HiddenItems)
+                {
+                    hidden.Add(h);
+                    foreach (var c in h.HostedControls()) c.Visible = false;
+                }
                 var r = DisplayRectangle;
                 LayoutItem(_root, this, new Rectangle(r.X, r.Y, Math.Max(r.Width, 1), Math.Max(r.Height, 1)), hidden, true);
             }

@@ -37,11 +37,18 @@ namespace DevExpress.XtraTreeList.ViewInfo
 
 namespace DevExpress.XtraTreeList.Blending
 {
+    public class AlphaStyles
+    {
+        private readonly Dictionary<string, int> _values = new Dictionary<string, int>();
+        public void AddReplace(string key, int alpha) { _values[key] = alpha; }
+        public int this[string key] { get { int v; return _values.TryGetValue(key, out v) ? v : 255; } }
+    }
+
     public class XtraTreeListBlending : Component
     {
-        public XtraTreeListBlending() { AlphaStyles = new Hashtable(); }
+        public XtraTreeListBlending() { AlphaStyles = new AlphaStyles(); }
         public XtraTreeListBlending(IContainer container) : this() { if (container != null) container.Add(this); }
-        public Hashtable AlphaStyles { get; private set; }
+        public AlphaStyles AlphaStyles { get; private set; }
         public TreeList TreeListControl { get; set; }
         public bool Enabled { get; set; }
     }
@@ -82,7 +89,7 @@ namespace DevExpress.XtraTreeList
 
     public class TreeListOptionsLayout { public bool AddNewColumns { get; set; } }
     public class TreeListOptionsMenu { public bool EnableColumnMenu { get; set; } public bool EnableFooterMenu { get; set; } }
-    public class TreeListOptionsNavigation { public bool AutoMoveRowFocus { get; set; } public bool EnterMovesNextColumn { get; set; } public bool UseTabKey { get; set; } }
+    public class TreeListOptionsNavigation { public bool MoveOnEdit { get; set; } public bool AutoMoveRowFocus { get; set; } public bool EnterMovesNextColumn { get; set; } public bool UseTabKey { get; set; } }
 
     public class TreeListOptionsSelection
     {
