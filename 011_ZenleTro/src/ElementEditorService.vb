@@ -15,14 +15,14 @@ Public Class ElementEditorService
 
 	End Sub
 
-	Public Sub DropDownControl(control As Control) Implements Design.IWindowsFormsEditorService.DropDownControl
+	Public Sub DropDownControl(control As System.Windows.Forms.Control) Implements Design.IWindowsFormsEditorService.DropDownControl
 
 	End Sub
 
 	''' <summary>
 	''' Only ShowDialog does anything, so only modal editors can return a value here.
 	''' </summary>
-	Public Function ShowDialog(dialog As Form) As DialogResult Implements Design.IWindowsFormsEditorService.ShowDialog
+	Public Function ShowDialog(dialog As System.Windows.Forms.Form) As DialogResult Implements Design.IWindowsFormsEditorService.ShowDialog
 		Return dialog.ShowDialog()
 	End Function
 

@@ -2,7 +2,6 @@
 // IBeforeResourceLoad, IAfterResponse, IBeforeMenu), the request types handed to them, and the event arguments
 // of the WebView (console messages, browser keys, load completed / load error).
 using System;
-using System.Collections.Generic;
 
 namespace CefSharp
 {

@@ -190,7 +190,7 @@ End Class
 ''' The browser can call only public members of a COM-visible object, so this class must stay public
 ''' and ComVisible.
 ''' </summary>
-<Security.Permissions.PermissionSet(Security.Permissions.SecurityAction.Demand, Name:="FullTrust")> _
+<System.Security.Permissions.PermissionSet(System.Security.Permissions.SecurityAction.Demand, Name:="FullTrust")> _
 <System.Runtime.InteropServices.ComVisible(True)> _
 Public NotInheritable Class CtlLibraryDownloadFromJs
     Private _CtlLibraryDownload As CtlLibraryDownload

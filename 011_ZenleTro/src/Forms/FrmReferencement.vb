@@ -18,7 +18,7 @@ Friend NotInheritable Class FrmReferencement
     Private _currentPage As WebElement.Page
     Private _Title As LocalizableString
 
-    Public Sub New(ByVal CurrentPage As WebElement.Page)
+    Public Sub New(ByVal CurrentPage As WebElement.Page, Optional ByVal FocusName As String = Nothing)
         Me.InitializeComponent()
         _currentPage = CurrentPage
         _Title = CurrentPage.Title
@@ -50,7 +50,36 @@ Friend NotInheritable Class FrmReferencement
 
         Me.Text = Me.Text + " - " + GlobalConfiguration.ListLanguage.GetLanguage(CurrentPage.Culture).Name
 
+        ' The page analyser names the field to fix: the title, description or keywords, or a meta tag.
+        Select Case If(FocusName, "").ToLower()
+            Case ""
+            Case "title"
+                Me.ActiveControl = Txt_title
+            Case "description"
+                Me.ActiveControl = MemoEdit_Description
+            Case "keywords"
+                Me.ActiveControl = txt_keyword
+            Case Else
+                For Each item As Object In ComboMetaTagName.Properties.Items
+                    If item.ToString().ToLower().Contains("""" & FocusName.ToLower() & """") Then
+                        ComboMetaTagName.SelectedItem = item
+                        Me.ActiveControl = MemoMetaTagValue
+                        Exit For
+                    End If
+                Next
+        End Select
     End Sub
+
+    Private _Recorded As Boolean
+
+    ''' <summary>
+    ''' True once OK saved the values into the page.
+    ''' </summary>
+    Friend ReadOnly Property Recorded As Boolean
+        Get
+            Return _Recorded
+        End Get
+    End Property
 
     Private Sub LoadMetasTags()
         _listMeta = New String(22) {"name=""author""", "name=""category""", "name=""copyright""", "name=""distribution""", "name=""publisher""", "name=""expires""", "name=""googlebot""", "name=""google-site-verification""", "name=""identifier-url""", "name=""language""", "name=""msvalidate.01""", "name=""publisher""", "name=""rating""", "name=""reply-to""", "name=""rev""", "name=""revisit-after""", "name=""robots""", "name=""subject""", "name=""y_key""", "http(-equiv=""refresh"")", "http(-equiv=""robots"")", "http(-equiv=""pragma"")", "http(-equiv=""window-target"")"}
@@ -73,6 +102,7 @@ Friend NotInheritable Class FrmReferencement
 
     Private Sub Btn_Ok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_Ok.Click
         Save()
+        _Recorded = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
     End Sub

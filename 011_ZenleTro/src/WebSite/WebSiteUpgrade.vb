@@ -9,7 +9,7 @@ Imports zenleTro.Modules.ModMsgBox
 Imports ZenleTro.My.Resources
 
 Namespace WebSite
-    Friend NotInheritable Class WebSiteUpgrade
+    Friend NotInheritable Class Upgrade
 
         ''' <summary>
         ''' Each fix runs when the project is older than its threshold, in ascending order, so a

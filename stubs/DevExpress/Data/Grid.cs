@@ -94,7 +94,17 @@ namespace DevExpress.XtraGrid
         public ControlNavigatorSettings EmbeddedNavigator { get; private set; }
         public bool UseEmbeddedNavigator { get; set; }
         public object MenuManager { get; set; }
-        public ToolTipController ToolTipController { get; set; }
+        private ToolTipController _toolTipController;
+        public ToolTipController ToolTipController
+        {
+            get { return _toolTipController; }
+            set
+            {
+                if (_toolTipController != null) _toolTipController.RemoveClientControl(this);
+                _toolTipController = value;
+                if (value != null) value.AddClientControl(this);
+            }
+        }
 
         public BaseView GetViewAt(Point pt) { return ClientRectangle.Contains(pt) ? _mainView : null; }
 

@@ -424,7 +424,17 @@ namespace DevExpress.XtraLayout
         public bool AllowCustomizationMenu { get; set; }
         public bool AllowCustomization { get; set; }
         public object Images { get; set; }
-        public ToolTipController ToolTipController { get; set; }
+        private ToolTipController _toolTipController;
+        public ToolTipController ToolTipController
+        {
+            get { return _toolTipController; }
+            set
+            {
+                if (_toolTipController != null) _toolTipController.RemoveClientControl(this);
+                _toolTipController = value;
+                if (value != null) value.AddClientControl(this);
+            }
+        }
         public OptionsCustomizationForm OptionsCustomizationForm { get; private set; }
         public OptionsView OptionsView { get; private set; }
 

@@ -285,6 +285,7 @@ namespace DevExpress.XtraTreeList
         private BorderStyles _borderStyle = BorderStyles.Default;
         private TreeListViewInfo _viewInfo;
         private TreeListNode _editNode;
+        private bool _focusCancelled;
 
         public TreeList()
         {
@@ -318,7 +319,17 @@ namespace DevExpress.XtraTreeList
         public TreeListAppearanceCollection Appearance { get; private set; }
         public RepositoryItemCollection RepositoryItems { get; private set; }
         public UserLookAndFeel LookAndFeel { get; private set; }
-        public ToolTipController ToolTipController { get; set; }
+        private ToolTipController _toolTipController;
+        public ToolTipController ToolTipController
+        {
+            get { return _toolTipController; }
+            set
+            {
+                if (_toolTipController != null) _toolTipController.RemoveClientControl(this);
+                _toolTipController = value;
+                if (value != null) value.AddClientControl(this);
+            }
+        }
         public object ColumnsImageList { get; set; }
         public string ImageIndexFieldName { get; set; }
         public string KeyFieldName { get; set; }
@@ -403,7 +414,12 @@ namespace DevExpress.XtraTreeList
 
         // ---- nodes ----
         public void BeginUnboundLoad() { _loadCount++; BeginUpdate(); }
-        public void EndUnboundLoad() { if (_loadCount > 0) _loadCount--; EndUpdate(); }
+        public void EndUnboundLoad()
+        {
+            if (_loadCount > 0) _loadCount--;
+            EndUpdate();
+            if (_loadCount == 0 && _pendingStyle.Count > 0 && IsHandleCreated && !_styleScheduled) { _styleScheduled = true; BeginInvoke((MethodInvoker)ApplyPendingStyles); }
+        }
 
         public TreeListNode AppendNode(object nodeData, TreeListNode parentNode)
         {
@@ -574,6 +590,8 @@ namespace DevExpress.XtraTreeList
             foreach (var n in AllNodes(_nodes)) RefreshNode(n);
         }
 
+        /// <summary>Sets the node's text now; its images and style (from the handlers) follow when the tree is idle,
+        /// as the handlers expect the node to be complete (its Tag set).</summary>
         internal void RefreshNode(TreeListNode node)
         {
             var cols = VisibleColumns();
@@ -585,9 +603,39 @@ namespace DevExpress.XtraTreeList
                 if (i > 0) { if (t.Length == 0) continue; sb.Append("   "); }
                 sb.Append(t);
             }
-            var view = node.View;
-            if (view.Text != sb.ToString()) view.Text = sb.ToString();
+            if (node.View.Text != sb.ToString()) node.View.Text = sb.ToString();
+            ScheduleStyle(node);
+        }
 
+        private readonly HashSet<TreeListNode> _pendingStyle = new HashSet<TreeListNode>();
+        private bool _styleScheduled;
+
+        private void ScheduleStyle(TreeListNode node)
+        {
+            _pendingStyle.Add(node);
+            if (_styleScheduled || !IsHandleCreated || _loadCount > 0) return;
+            _styleScheduled = true;
+            BeginInvoke((MethodInvoker)ApplyPendingStyles);
+        }
+
+        private void ApplyPendingStyles()
+        {
+            _styleScheduled = false;
+            var nodes = new List<TreeListNode>(_pendingStyle);
+            _pendingStyle.Clear();
+            foreach (var n in nodes) if (n.TreeList == this && n.Owner != null && n.Owner.Items.Contains(n)) ApplyStyle(n);
+        }
+
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            if (_pendingStyle.Count > 0 && !_styleScheduled) { _styleScheduled = true; BeginInvoke((MethodInvoker)ApplyPendingStyles); }
+        }
+
+        private void ApplyStyle(TreeListNode node)
+        {
+            var view = node.View;
+            var cols = VisibleColumns();
             int image = node.ImageIndex, select = node.SelectImageIndex >= 0 ? node.SelectImageIndex : node.ImageIndex;
             if (GetSelectImage != null)
             {
@@ -607,6 +655,7 @@ namespace DevExpress.XtraTreeList
             if (GetStateImage != null) { var s = new GetStateImageEventArgs(node, state); GetStateImage(this, s); state = s.NodeImageIndex; }
             if (!CheckBoxes && base.StateImageList != null) view.StateImageIndex = state;
 
+            Color back = Color.Empty;
             if (NodeCellStyle != null || CustomDrawNodeCell != null)
             {
                 var app = new AppearanceObject();
@@ -618,9 +667,10 @@ namespace DevExpress.XtraTreeList
                 if (CustomDrawNodeCell != null) CustomDrawNodeCell(this, new CustomDrawNodeCellEventArgs(col, node, app));
                 view.NodeFont = app.Font == Font ? null : app.Font;
                 view.ForeColor = app.ForeColor == ForeColor ? Color.Empty : app.ForeColor;
-                view.BackColor = app.BackColor == BackColor ? Color.Empty : app.BackColor;
+                if (app.BackColor != BackColor) back = app.BackColor;
             }
-            if (Selection.Contains(node) && node != _focused) view.BackColor = SystemColors.GradientInactiveCaption;
+            if (Selection.Contains(node) && node != _focused) back = SystemColors.GradientInactiveCaption;
+            view.BackColor = back;
         }
 
         internal void PaintSelection(TreeListNode node) { RefreshNode(node); }
@@ -727,8 +777,10 @@ namespace DevExpress.XtraTreeList
             {
                 if (value == _focused) return;
                 if (value == null) { ChangeFocus(null); return; }
+                _focusCancelled = false;
                 SelectedNode = value.View;
-                if (SelectedNode != value.View) ChangeFocus(value); // not shown (hidden node or no handle yet)
+                // Without a handle (or for a hidden node) the TreeView raises no selection events.
+                if (_focused != value && !_focusCancelled) ChangeFocus(value);
             }
         }
 
@@ -742,6 +794,7 @@ namespace DevExpress.XtraTreeList
             var args = new BeforeFocusNodeEventArgs(_focused, node);
             if (BeforeFocusNode != null) BeforeFocusNode(this, args);
             e.Cancel = !args.CanFocus;
+            _focusCancelled = e.Cancel;
         }
 
         protected override void OnAfterSelect(TreeViewEventArgs e)

@@ -156,7 +156,8 @@ namespace DevExpress.XtraTreeList.Nodes
         public TreeListNode ParentNode { get; internal set; }
         public TreeListNodes Nodes { get; private set; }
         public int Id { get; private set; }
-        public object Tag { get; set; }
+        private object _tag;
+        public object Tag { get { return _tag; } set { _tag = value; if (TreeList != null) TreeList.RefreshNode(this); } }
         public int Level { get { int l = 0; for (var p = ParentNode; p != null; p = p.ParentNode) l++; return l; } }
         public TreeListNode FirstNode { get { return Nodes.FirstNode; } }
         public TreeListNode LastNode { get { return Nodes.LastNode; } }

@@ -197,7 +197,17 @@ namespace DevExpress.XtraVerticalGrid
         public RepositoryItemCollection RepositoryItems { get; private set; }
         public VGridOptionsBehavior OptionsBehavior { get; private set; }
         public object ImageList { get; set; }
-        public ToolTipController ToolTipController { get; set; }
+        private ToolTipController _toolTipController;
+        public ToolTipController ToolTipController
+        {
+            get { return _toolTipController; }
+            set
+            {
+                if (_toolTipController != null) _toolTipController.RemoveClientControl(this);
+                _toolTipController = value;
+                if (value != null) value.AddClientControl(this);
+            }
+        }
         public int TopVisibleRowIndex { get; set; }
         public bool AutoGenerateRows { get; set; }
 

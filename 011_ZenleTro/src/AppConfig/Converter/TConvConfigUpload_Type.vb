@@ -10,7 +10,7 @@ Namespace AppConfig.Converter
             MyBase.New(GetType(ApplicationConfig.EnuTypeUpload))
         End Sub
 
-        Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
+        Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As System.Type) As Object
             ' destinationType is ignored, so the localized label is returned for every requested
             ' type.
             Select Case CType(value, Short)

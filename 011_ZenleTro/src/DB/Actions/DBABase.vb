@@ -52,7 +52,7 @@ Public MustInherit Class DBABase
     End Property
     Private _Name As String
 
-    Public ReadOnly Property DSIUniqueID As String Implements Exchange.IDBSerializable.DSIUniqueID
+    Public ReadOnly Property DSIUniqueID As String Implements Packs.IDynStructItem.DSIUniqueID
         Get
             ' Created on first read as "WP" plus the first 10 hex digits of a GUID, 12 characters
             ' in all. The field is serialized, so it survives save and load.
@@ -86,7 +86,7 @@ Public MustInherit Class DBABase
     End Property
     <NonSerialized> Private _JSONParams As Dictionary(Of String, Object)
 
-    Public Property OEDescription As WebElement.DataType.LocalizableString
+    Public Property OEDescription As WebElement.DataType.LocalizableString Implements IDAUnit.OEDescription
         Get
             If _OEDescription Is Nothing Then _OEDescription = New WebElement.DataType.LocalizableString
             Return _OEDescription
@@ -269,19 +269,19 @@ Public MustInherit Class DBABase
         Dim u = DSIUniqueID
     End Sub
 
-    Public Overridable Function DSIAllUsedSources(Optional accList As List(Of String) = Nothing) As List(Of String)
+    Public Overridable Function DSIAllUsedSources(Optional accList As List(Of String) = Nothing) As List(Of String) Implements Packs.IDynStructItem.DSIAllUsedSources
         Return accList
     End Function
 
-    Public Overridable Function DSIAllUsedItems(Optional accList As List(Of Packs.IDynStructItem) = Nothing) As List(Of Packs.IDynStructItem)
+    Public Overridable Function DSIAllUsedItems(Optional accList As List(Of Packs.IDynStructItem) = Nothing) As List(Of Packs.IDynStructItem) Implements Packs.IDynStructItem.DSIAllUsedItems
         Return accList
     End Function
 
-    Public Overridable Function DSIPrintCaption(Optional infoType As Integer = 0) As String
+    Public Overridable Function DSIPrintCaption(Optional infoType As Integer = 0) As String Implements Packs.IDynStructItem.DSIPrintCaption
         Return Name() & " (" & Type & ")"
     End Function
 
-    Public Function DSIIsFromPack(packPref As String, Optional packElIDs As List(Of String) = Nothing, Optional pageElements As List(Of zenleTro.WebElement.Elements.ElementBase) = Nothing) As Boolean
+    Public Function DSIIsFromPack(packPref As String, Optional packElIDs As List(Of String) = Nothing, Optional pageElements As List(Of zenleTro.WebElement.Elements.ElementBase) = Nothing) As Boolean Implements Packs.IDynStructItem.DSIIsFromPack
         If DBTools.S0(packPref) OrElse InheritedReadOnly() Then Return False
 
         ' Uses raw _Name to avoid the renaming side effect of Name. Example: packPref "P" matches

@@ -146,7 +146,7 @@ Namespace DB.DBSrc
 
         End Function
 
-        Public Function ParentDB() As DBDatabase
+        Public Function ParentDB() As DBDatabase Implements IDBEntity.ParentDB
 
             If Me.ParentTable Is Nothing Then
                 Return Nothing
@@ -193,7 +193,7 @@ Namespace DB.DBSrc
             Return DBTabColumnName()
         End Function
 
-        Public Function OEFullName() As String
+        Public Function OEFullName() As String Implements IDBEntity.OEFullName
 
             If DBTools.S0(Me.ColumnName()) OrElse _ParentSource Is Nothing Then Return ""
             Dim fullName As String = _ParentSource.OEFullName()
@@ -207,7 +207,7 @@ Namespace DB.DBSrc
 
         End Function
 
-        Public Function URI() As String
+        Public Function URI() As String Implements IDBEntity.URI
             Return OEFullName()
         End Function
 
@@ -254,7 +254,7 @@ Namespace DB.DBSrc
 
         End Function
 
-        Public Function JSONSerializeParams(Optional withName As Boolean = False) As Dictionary(Of String, Object) Implements IDBEntity.JSONSerializeParams
+        Public Function JSONSerializeParams(Optional withName As Boolean = False) As Dictionary(Of String, Object)
 
             ' Keys are the field names and must match those read in SetByJSONParams. ParentSource
             ' is not written, and _CustomParams is stored as the same dictionary object.
@@ -275,7 +275,7 @@ Namespace DB.DBSrc
 
         End Function
 
-        Public Sub SetByJSONParams(json As Dictionary(Of String, Object)) Implements IDBEntity.SetByJSONParams
+        Public Sub SetByJSONParams(json As Dictionary(Of String, Object))
 
             ' Keys that are absent leave the current values unchanged.
             If json Is Nothing Then Exit Sub

@@ -88,7 +88,7 @@ Public Class DBTable
         AddSource(source)
     End Sub
 
-    Public Function ParentDB() As DBDatabase
+    Public Function ParentDB() As DBDatabase Implements IDBEntity.ParentDB
         Return DB
     End Function
 
@@ -505,7 +505,7 @@ Public Class DBTable
     ''' <summary>
     ''' Example: "&lt;parent OEFullName&gt;.Users". Empty when there is no OEName or no parent DB.
     ''' </summary>
-    Public Function OEFullName() As String
+    Public Function OEFullName() As String Implements IDBEntity.OEFullName
         If (S0(OEName) OrElse _ParentDB Is Nothing) Then
             Return ""
         End If

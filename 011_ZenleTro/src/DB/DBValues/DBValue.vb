@@ -133,7 +133,7 @@ Namespace DB.DBValues
         ''' <summary>
         ''' Inherited from Parent Page
         ''' </summary>
-        Public Property Inherited As Boolean Implements Exchange.IDBSerializableAdv.Inherited
+        Public Property Inherited As Boolean
             Get
                 Return _Inherited
             End Get
@@ -155,7 +155,7 @@ Namespace DB.DBValues
         ''' <value></value>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Property OEDescription As LocalizableString Implements Exchange.IDBSerializableAdv.OEDescription
+        Public Property OEDescription As LocalizableString
             Get
                 If _OEDescription Is Nothing Then _OEDescription = New LocalizableString
                 Return _OEDescription
@@ -170,7 +170,7 @@ Namespace DB.DBValues
         ''' Indicates if the referenced value should be exported into the action pack too
         ''' </summary>
         ''' <remarks></remarks>
-        Public Property PackParameter As Boolean Implements Packs.IDynStructItem.PackParameter
+        Public Property PackParameter As Boolean
 
         ''' <summary>
         ''' Globally Unique ID (Value not persistent, always regenerated when cleared)
@@ -196,7 +196,7 @@ Namespace DB.DBValues
         ''' </summary>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Function ValSrcType() As EnuDBType Implements IDynStructItem.ValSrcType
+        Public Function ValSrcType() As EnuDBType
             'Harmonized since DBAction Update, always DBValue type since
             'it is also the type of the container
             Return Type

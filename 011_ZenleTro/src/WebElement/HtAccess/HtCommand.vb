@@ -2,6 +2,18 @@ Imports zenleTro.Tools
 
 Namespace WebElement.HtAccess
 
+    ''' <summary>
+    ''' Kind of .htaccess command; Security commands go to the .htaccess of their own folder,
+    ''' the others to the one at the site root.
+    ''' </summary>
+    Friend Enum EnuType
+        Security
+        ErrorDocument
+        FreeScript
+        URLRewriting
+        Redirect
+    End Enum
+
     <Serializable>
     Public MustInherit Class HtCommand
         Implements IDisposable

@@ -251,5 +251,26 @@ Namespace WebElement.StylesManager.CssItems
             point = 7
             pica = 8
         End Enum
+
+        <TypeConverter(GetType(TConvCssEnumInset))>
+        Public Enum Inset As Short
+            novalue = 0
+            no
+            inset
+        End Enum
+
+        <TypeConverter(GetType(TConvCssEnumBackgroundSize))>
+        Public Enum BGSize As Short
+            novalue = 0
+            cover
+            contain
+        End Enum
+
+        <TypeConverter(GetType(TConvCssEnumBorderCollapse))>
+        Public Enum BorderCollapse As Short
+            novalue = 0
+            collapse
+            separate
+        End Enum
     End Class
 End Namespace

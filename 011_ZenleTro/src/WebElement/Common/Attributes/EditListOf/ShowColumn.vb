@@ -9,10 +9,22 @@ Namespace WebElement.Common.Attributes.EditListOf
 Public Class ShowColumn
         Inherits System.Attribute
 
+        ''' <summary>
+        ''' Editor shown in the column; None (the parameterless form) leaves the column's default editor.
+        ''' </summary>
+        Public Enum EnuRepositoryType
+            None
+            RepositoryItemCheck
+            RepositoryItemPicture
+            RepositoryItemText
+            RepositoryItemMemo
+            RepositoryItemRadio
+        End Enum
+
 #Region "New"
 
         ''' <summary>
-        ''' This form leaves RepositoryType as Nothing and WidthObj and HeightObj at 0. Readers have
+        ''' This form leaves RepositoryType at None and WidthObj and HeightObj at 0. Readers have
         ''' to treat these values as "not given".
         ''' </summary>
         Public Sub New()
@@ -23,7 +35,7 @@ Public Class ShowColumn
         ''' The properties are read-only, so this constructor is the only place the type and size
         ''' can be set.
         ''' </summary>
-        Public Sub New(ByVal RepositoryType As Type, ByVal WidthObj As Integer, ByVal HeightObj As Integer)
+        Public Sub New(ByVal RepositoryType As EnuRepositoryType, ByVal WidthObj As Integer, ByVal HeightObj As Integer)
             _RepositoryType = RepositoryType
             _WidthObj = WidthObj
             _HeightObj = HeightObj
@@ -39,7 +51,7 @@ Public Class ShowColumn
 
         Private _WidthObj As Integer
         Private _HeightObj As Integer
-        Private _RepositoryType As Type
+        Private _RepositoryType As EnuRepositoryType
 
         Friend ReadOnly Property HeightObj() As Integer
             Get
@@ -54,7 +66,7 @@ Public Class ShowColumn
         End Property
 
 
-        Friend ReadOnly Property RepositoryType() As Type
+        Friend ReadOnly Property RepositoryType() As EnuRepositoryType
             Get
                 Return _RepositoryType
             End Get
