@@ -58,11 +58,22 @@ Friend NotInheritable Class FrmLibrary
         End Set
     End Property
 
-    Friend ReadOnly Property LinkValue() As String
+    ''' <summary>
+    ''' Set by an editor before SelectLink to show the current link; the chosen file after Yes.
+    ''' </summary>
+    Friend Property LinkValue() As String
         Get
             Return _LinkValue
         End Get
+        Set(ByVal value As String)
+            _LinkValue = value
+        End Set
     End Property
+
+    ''' <summary>
+    ''' True when the LinkValue given by the caller is a free URL and not a file of the library.
+    ''' </summary>
+    Friend Property ExternalUrl As Boolean
 
     ''' <summary>
     ''' True once any tab's list has become the active list. That first happens in the load tick or
@@ -127,6 +138,8 @@ Friend NotInheritable Class FrmLibrary
             LayoutControlItem4.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
             LayoutControlItem5.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
             BBI_UploadRessource.Enabled = False
+            ' The current link of the caller is shown unless it is a free URL.
+            If Not ExternalUrl AndAlso Not String.IsNullOrEmpty(_LinkValue) Then TextEditLinkValue.Text = _LinkValue
         End If
         ' Starts the deferred load that AsyncLoad_Tick performs.
         AsyncLoad.Enabled = True

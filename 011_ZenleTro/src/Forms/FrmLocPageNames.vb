@@ -1,6 +1,5 @@
 Imports zenleTro.WebElement.DataType
 Imports zenleTro.WebElement.LinksManager
-Imports zenleTro.WebSite.UIAction
 
 Namespace Forms
 ''' <summary>
@@ -45,7 +44,7 @@ Friend NotInheritable Class FrmLocPageNames
     ''' Shows the dialog; validation is True when the user confirmed, and the edited names are
     ''' returned. Otherwise the given names come back unchanged.
     ''' </summary>
-    Friend Shared Function OpenDialog(relativePath As String, names As LocalizableString, ByRef validation As Boolean, owner As IWin32Window, isFolder As Boolean, linksMap As LinksMap) As LocalizableString
+    Friend Shared Function OpenDialog(relativePath As String, names As LocalizableString, ByRef validation As Boolean, owner As IWin32Window, isFolder As Boolean, linksMap As WebElement.LinksManager.LinksMap) As LocalizableString
         validation = False
         Using frm As New FrmLocPageNames(relativePath, names, isFolder)
             If frm.ShowDialog(owner) <> DialogResult.OK Then Return names
@@ -61,7 +60,7 @@ Friend NotInheritable Class FrmLocPageNames
                 ' An empty box removes the translation of that language.
                 _Names.RemoveByCulture(kv.Key)
             Else
-                Various.BrilavikValidChar(name, False)
+                WebSite.UIAction.Various.BrilavikValidChar(name, False)
                 _Names.SetValue(name, kv.Key)
             End If
         Next

@@ -73,7 +73,7 @@ Friend Class NewProjectCreateActions
     ''' init create varaible
     ''' </summary>
     Private Sub _Init()
-        Dim tempLocalConn As New WebSite.Connection.LocalConnection(Config.ConnectionUsage.Work, Path.GetStructurePath(Enu.StructureType.DefaultWebSiteFolder, "", ""))
+        Dim tempLocalConn As New Connection.LocalConnection(Config.ConnectionUsage.Work, Path.GetStructurePath(Enu.StructureType.DefaultWebSiteFolder, "", ""))
 
         ' Going through the property also updates the assistant path; the next line sets it again
         ' from the chosen name.
@@ -207,7 +207,7 @@ Friend Class NewProjectCreateActions
     End Enum
 
     Private Function _Action() As EnuCreateActionResult
-        Dim tempLocalConn As WebSite.Connection.LocalConnection = AssistantLocal.GetConnection()
+        Dim tempLocalConn As Connection.LocalConnection = AssistantLocal.GetConnection()
         If tempLocalConn Is Nothing Then
             Return EnuCreateActionResult.Cancelled
         End If
@@ -215,7 +215,7 @@ Friend Class NewProjectCreateActions
 
         If _TeamWork = False Then
             'create base config
-            _TempGlobalConf = New WebSite.Config.GlobalConfig(True, Config.WorkType.SoloWork, tempLocalConn.ConnectionPath)
+            _TempGlobalConf = New Config.GlobalConfig(True, Config.WorkType.SoloWork, tempLocalConn.ConnectionPath)
             _TempGlobalConf.WorkingSystem.SetWorkConnection(tempLocalConn)
             _TempGlobalConf.TripleDES = New TripleDES
         Else
@@ -228,7 +228,7 @@ Friend Class NewProjectCreateActions
                 Return EnuCreateActionResult.Cancelled
             End If
 
-            _TempGlobalConf = New WebSite.Config.GlobalConfig(True, Config.WorkType.TeamWork, tempLocalConn.ConnectionPath)
+            _TempGlobalConf = New Config.GlobalConfig(True, Config.WorkType.TeamWork, tempLocalConn.ConnectionPath)
             _TempGlobalConf.TripleDES = New TripleDES
         End If
 
@@ -303,7 +303,7 @@ Friend Class NewProjectCreateActions
                         Next
                         tempErrExist = True
                     Else
-                        Dim tempPath As WebSite.Connection.LocalConnection = AssistantLocal.GetConnection
+                        Dim tempPath As Connection.LocalConnection = AssistantLocal.GetConnection
                         If tempPath Is Nothing Then
                             tempErrExist = True
                             tempMsg &= vbNewLine & My.Resources.Text.MsgBox._0154
@@ -339,7 +339,7 @@ Friend Class NewProjectCreateActions
     ''' <param name="ftpConnection"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function _SearchValidFolderName(defaultFolder As String, ftpConnection As WebSite.Connection.FTPConnection) As String
+    Private Function _SearchValidFolderName(defaultFolder As String, ftpConnection As Connection.FTPConnection) As String
         ' Only one trailing slash is removed. Example: "/www/" gives "/www/zenleTro", then
         ' "/www/zenleTro(1)", "/www/zenleTro(2)" and so on.
         If defaultFolder.EndsWith("/") Then
@@ -352,7 +352,7 @@ Friend Class NewProjectCreateActions
             Return tempDefaultPath
         End If
 
-        Dim tempdefaultExist As WebSite.SiteMap.FilesMap = ftpConnection.GetListElement(tempDefaultPath, "", False, True)
+        Dim tempdefaultExist As SiteMap.FilesMap = ftpConnection.GetListElement(tempDefaultPath, "", False, True)
         ' An existing folder with no files and no subfolders counts as free.
         If tempdefaultExist.CollFile.Count = 0 And tempdefaultExist.CollFolder.Count = 0 Then
             Return tempDefaultPath
@@ -528,12 +528,12 @@ Friend Class NewProjectCreateActions
 
         Frm.Wait.SetText2(My.Resources.Text.Wait._0082, True)
 
-        Dim tempUser As WebSite.Users.User
+        Dim tempUser As Users.User
 
         If _PassWordProtected = True Or _TempGlobalConf.WorkType = Config.WorkType.TeamWork Then
-            tempUser = New WebSite.Users.User("ADMIN", "", "", "", "", Nothing)
+            tempUser = New Users.User("ADMIN", "", "", "", "", Nothing)
         Else
-            tempUser = New WebSite.Users.User("ADMIN", "", "", "", "", Nothing)
+            tempUser = New Users.User("ADMIN", "", "", "", "", Nothing)
         End If
 
         Dim tempUserConnection As New Config.UserConfigConn(_TempGlobalConf.LocalRootPath, New Config.UserConfig(tempUser, _TempGlobalConf.IDProject))
@@ -731,7 +731,7 @@ SortSortieDeFonction:
             tempFilelist.Add(New SiteMap.InfoFile(namef, Path.CombinePath(tempConn.ConnectionPath, namef, "/"c)))
         Next
 
-        Dim tempTrtError As List(Of String) = _TempGlobalConf.WorkingSystem.WorkConnection.MoveElement(tempFilelist, WebSite.Connection.BrilavikConnection.ActionDirection.ToDistantConnection, True, False, False, True)
+        Dim tempTrtError As List(Of String) = _TempGlobalConf.WorkingSystem.WorkConnection.MoveElement(tempFilelist, Connection.BrilavikConnection.ActionDirection.ToDistantConnection, True, False, False, True)
 
         ' A missing error list counts as failure, just like a non-empty one.
         If tempTrtError Is Nothing OrElse tempTrtError.Count > 0 Then
@@ -746,7 +746,7 @@ SortSortieDeFonction:
     Private Sub CancelCreateProject()
         ' Deleting and recreating the root leaves an empty folder at LocalRootPath. This needs
         ' _TempGlobalConf, so it may only run after _Action has built it.
-        Dim tempConn As New WebSite.Connection.LocalConnection(Config.ConnectionUsage.Work, _TempGlobalConf.LocalRootPath)
+        Dim tempConn As New Connection.LocalConnection(Config.ConnectionUsage.Work, _TempGlobalConf.LocalRootPath)
 
         tempConn.Delete("")
         tempConn.Create("")

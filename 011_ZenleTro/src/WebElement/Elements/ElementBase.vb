@@ -16,7 +16,7 @@ Namespace WebElement.Elements
     ''' render state must be set again after loading, while element info and the script lists come
     ''' back empty through their lazy getters.
     ''' </summary>
-    <Serializable()> Public Class ElementBase
+    <Serializable()> Partial Public Class ElementBase
         Implements IDisposable
 
         Private _ID As String

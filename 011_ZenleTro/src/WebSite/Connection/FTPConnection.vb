@@ -71,16 +71,16 @@ Namespace WebSite.Connection
             Return Nothing
         End Function
 
-        Friend Overrides Function GetListElement(ByVal folderParentPath As String, Optional ByVal searchPattern As String = "", Optional ByVal isRecursive As Boolean = False, Optional ByVal withBrilavikFolder As Boolean = False) As WebSite.SiteMap.FilesMap
+        Friend Overrides Function GetListElement(ByVal folderParentPath As String, Optional ByVal searchPattern As String = "", Optional ByVal isRecursive As Boolean = False, Optional ByVal withBrilavikFolder As Boolean = False) As SiteMap.FilesMap
             Return Nothing
         End Function
 
 
-        Friend Overrides Function GetSiteMap() As WebSite.SiteMap.FilesMap
+        Friend Overrides Function GetSiteMap() As SiteMap.FilesMap
             Return Nothing
         End Function
 
-        Friend Overrides Function RefreshSiteMap() As WebSite.SiteMap.FilesMap
+        Friend Overrides Function RefreshSiteMap() As SiteMap.FilesMap
             Return Nothing
         End Function
         Friend Overrides Function GetPropertiesInfos(ByVal elementPath As String, ByRef updateDate As Date, ByRef totalLenght As Long, ByRef lightLenght As Long, ByRef pageCount As Short, ByRef folderCount As Short) As List(Of String)
@@ -90,11 +90,11 @@ Namespace WebSite.Connection
 #End Region
 
 #Region "New"
-        Public Sub New(ByVal connectionUsage As WebSite.Config.ConnectionUsage)
+        Public Sub New(ByVal connectionUsage As Config.ConnectionUsage)
             MyBase.New(connectionUsage)
             ' A new connection stays inactive until CheckActivated sees all four required values.
             Activated = False
-            TypeConnection = WebSite.Config.BrilavikConnectionType.Ftp
+            TypeConnection = Config.BrilavikConnectionType.Ftp
             _FTPError = False
         End Sub
 #End Region
@@ -348,7 +348,7 @@ Namespace WebSite.Connection
             Return Nothing
         End Function
 
-        Friend Overrides Function MoveElement(ByVal elementList As List(Of WebSite.SiteMap.InfoFile), ByVal direction As BrilavikConnection.ActionDirection, ByVal withShowing As Boolean, ByVal withSynchro As Boolean, ByVal withCheck As Boolean, ByVal withRecusive As Boolean) As List(Of String)
+        Friend Overrides Function MoveElement(ByVal elementList As List(Of SiteMap.InfoFile), ByVal direction As BrilavikConnection.ActionDirection, ByVal withShowing As Boolean, ByVal withSynchro As Boolean, ByVal withCheck As Boolean, ByVal withRecusive As Boolean) As List(Of String)
             Return Nothing
         End Function
         Friend Overrides Function MoveConfigFile(ByVal typeConfig As StructureType, ByVal localRoot As String, ByVal direction As BrilavikConnection.ActionDirection) As Boolean
@@ -360,7 +360,7 @@ Namespace WebSite.Connection
 
 #Region "Synchro"
 
-        Friend Overrides Function SynchroServerToLocal(ByRef listElementToGet As List(Of WebSite.SiteMap.InfoFile), ByVal folderPath As String, ByVal locConnection As LocalConnection, ByVal withRecusive As Boolean) As List(Of String)
+        Friend Overrides Function SynchroServerToLocal(ByRef listElementToGet As List(Of SiteMap.InfoFile), ByVal folderPath As String, ByVal locConnection As LocalConnection, ByVal withRecusive As Boolean) As List(Of String)
             Return Nothing
         End Function
 
@@ -391,7 +391,7 @@ Namespace WebSite.Connection
 #Region "Management"
 
 #Region "Delete"
-        Friend Overrides Function Create(ByVal elementPath As String) As WebSite.SiteMap.InfoFile
+        Friend Overrides Function Create(ByVal elementPath As String) As SiteMap.InfoFile
             Return Nothing
         End Function
 
@@ -399,7 +399,7 @@ Namespace WebSite.Connection
             Return OESuccess.No
         End Function
 
-        Friend Overrides Function Rename(ByVal oldElementPath As String, ByVal newElementPath As String) As WebSite.SiteMap.InfoFile
+        Friend Overrides Function Rename(ByVal oldElementPath As String, ByVal newElementPath As String) As SiteMap.InfoFile
             Return Nothing
         End Function
 #End Region
@@ -425,7 +425,7 @@ Namespace WebSite.Connection
             Return OESuccess.No
         End Function
 
-        Friend Overrides Function IsLockConfig(ByVal typeConfig As StructureType) As WebSite.Config.Lock.LockContent
+        Friend Overrides Function IsLockConfig(ByVal typeConfig As StructureType) As Config.Lock.LockContent
             Return Nothing
         End Function
 
@@ -631,7 +631,7 @@ Namespace WebSite.Connection
         ''' Online usage gives "On_" plus the serial; every other usage gives "Wo_" plus the serial.
         ''' </summary>
         Friend Function GetSerialWithPrefix() As String
-            If ConnectionUsage = WebSite.Config.ConnectionUsage.Online Then
+            If ConnectionUsage = Config.ConnectionUsage.Online Then
                 Return "On_" & Serial
             Else
                 Return "Wo_" & Serial

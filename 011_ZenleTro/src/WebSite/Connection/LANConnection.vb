@@ -30,7 +30,7 @@ Namespace WebSite.Connection
         ''' The base constructor stores the usage. The type is then fixed to Lan so callers can tell
         ''' this connection apart from other BrilavikConnection kinds.
         ''' </summary>
-        Public Sub New(ByVal connectionUsage As WebSite.Config.ConnectionUsage)
+        Public Sub New(ByVal connectionUsage As Config.ConnectionUsage)
             MyBase.New(connectionUsage)
             TypeConnection = Config.BrilavikConnectionType.Lan
         End Sub

@@ -285,7 +285,7 @@ Friend NotInheritable Class LinksMap
     ''' Recursively collects old and new paths for every subfolder and main file below folderMaps.
     ''' The folder itself is not added. Dictionary.Add throws if a path is already present.
     ''' </summary>
-    Friend Shared Sub Add_MAJLinkMapAction(ByRef linksPageList As Dictionary(Of String, String), ByRef folderList As Dictionary(Of String, String), ByRef folderMaps As WebSite.SiteMap.FilesMap, oldParentPath As String, newParentPath As String)
+    Friend Shared Sub Add_MAJLinkMapAction(ByRef linksPageList As Dictionary(Of String, String), ByRef folderList As Dictionary(Of String, String), ByRef folderMaps As SiteMap.FilesMap, oldParentPath As String, newParentPath As String)
         For Each fileMapBrotherFolder In folderMaps.CollFolder
             Dim oldPath = fileMapBrotherFolder.FilePath
             Dim newPath = fileMapBrotherFolder.FilePath

@@ -334,7 +334,7 @@ Namespace WebSite.UIAction
                 If listPageNotUnlocked.Contains(pofcSave.Key.PageConnection.DataPagePath) Then
                     pagesUnlocking.Remove(pofcSave.Key.DataPagePath)
                 Else
-                    listLockContent.Add(New WebSite.Config.Lock.LockContent(pofcSave.Key.DataPagePath, False, WebSite.Config.Lock.LockContent.WhoLock.NoBody))
+                    listLockContent.Add(New Config.Lock.LockContent(pofcSave.Key.DataPagePath, False, Config.Lock.LockContent.WhoLock.NoBody))
                     ProcessTools.SendPageClosed(pofcSave.Key.DataPagePath)
                     ' CurrentFrmPageEdit is cleared before Close, so it never points at a closed
                     ' window.
@@ -493,7 +493,7 @@ Namespace WebSite.UIAction
                 End If
 
                 If listPageTemplate.Count = 0 Then Exit Sub
-                Dim localConnection As New LocalConnection(WebSite.Config.ConnectionUsage.Work, GlobalConfiguration.LocalRootPath)
+                Dim localConnection As New LocalConnection(Config.ConnectionUsage.Work, GlobalConfiguration.LocalRootPath)
                 Dim listActions As New List(Of LinkAction)
                 Dim listExcludePage As New List(Of String)
 
@@ -568,7 +568,7 @@ Namespace WebSite.UIAction
             'do not update this template, he must be update before
 
             'Data template page has been updated in the memory PageList and get by FindPagesByTemplate
-            Dim localConnection As New LocalConnection(WebSite.Config.ConnectionUsage.Work, GlobalConfiguration.LocalRootPath)
+            Dim localConnection As New LocalConnection(Config.ConnectionUsage.Work, GlobalConfiguration.LocalRootPath)
 
             Frm.Wait.SetText1(My.Resources.Text.Wait._0204, Wait.WaitIconType.Loading, True)
             Dim index As Integer = 1

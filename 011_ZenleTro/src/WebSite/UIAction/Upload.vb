@@ -100,7 +100,7 @@ Namespace WebSite.UIAction
 
             Try
                 Dim raporDt As DataTable = CType(GlobalConfiguration.WorkingSystem.OnlineConnection, FTPConnection).OpenFtpDataTable(String.Empty)
-                Dim uploadAnalyseAllFile = WebSite.ConfigSite.UploadAllFileList.Open(GlobalConfiguration.LocalRootPath)
+                Dim uploadAnalyseAllFile = ConfigSite.UploadAllFileList.Open(GlobalConfiguration.LocalRootPath)
 
                 Dim compareString As String = "Backup/"
                 For Each ftpRaportRow As DataRow In raporDt.Rows
@@ -142,7 +142,7 @@ Namespace WebSite.UIAction
                     End If
                 Next
                 ' Save runs even when Open returned Nothing.
-                WebSite.ConfigSite.UploadAllFileList.Save(uploadAnalyseAllFile, GlobalConfiguration.LocalRootPath)
+                ConfigSite.UploadAllFileList.Save(uploadAnalyseAllFile, GlobalConfiguration.LocalRootPath)
 
             Catch ex As Exception
                 ' Any exception is only captured. OnlineUpload still goes on to the upload dialog.
@@ -250,14 +250,14 @@ Namespace WebSite.UIAction
                 If OEIO.Directory.Exists(Upload_TempDirectoryPath, True, True) = OESuccess.Yes AndAlso OEIO.Directory.Delete(Upload_TempDirectoryPath, True, False, True) <> OESuccess.Yes Then
                     OEMsgBox(Text.MsgBox._0222 & vbCrLf & Upload_TempDirectoryPath & vbCrLf & Text.MsgBox._0223, ModMsgBox.MsgBoxType.Err, "")
                     OEMsgBox(Text.MsgBox._0224, ModMsgBox.MsgBoxType.Info, "")
-                    Upload_TempDirectoryPath = Path.CombinePath(tempPath, Path.SearchFolderName("", New LocalConnection(WebSite.Config.ConnectionUsage.Work, tempPath), GlobalConfiguration.SiteName.Trim), "/")
+                    Upload_TempDirectoryPath = Path.CombinePath(tempPath, Path.SearchFolderName("", New LocalConnection(Config.ConnectionUsage.Work, tempPath), GlobalConfiguration.SiteName.Trim), "/")
                 End If
 
                 'Supprime le dossier de backup si precedement cree: 
                 If OEIO.Directory.Exists(Upload_TempDirectoryBackupPath, True, True) = OESuccess.Yes AndAlso OEIO.Directory.Delete(Upload_TempDirectoryBackupPath, True, False, True) <> OESuccess.Yes Then
                     OEMsgBox(Text.MsgBox._0222 & vbCrLf & Upload_TempDirectoryBackupPath & vbCrLf & Text.MsgBox._0223, ModMsgBox.MsgBoxType.Err, "")
                     OEMsgBox(Text.MsgBox._0224, ModMsgBox.MsgBoxType.Info, "")
-                    Upload_TempDirectoryBackupPath = Path.CombinePath(tempPath, Path.SearchFolderName("", New LocalConnection(WebSite.Config.ConnectionUsage.Work, tempPath), GlobalConfiguration.SiteName.Trim & "_Backup"), "/")
+                    Upload_TempDirectoryBackupPath = Path.CombinePath(tempPath, Path.SearchFolderName("", New LocalConnection(Config.ConnectionUsage.Work, tempPath), GlobalConfiguration.SiteName.Trim & "_Backup"), "/")
                 End If
 
                 ' Both folders must be created; if either fails, False is returned and callers

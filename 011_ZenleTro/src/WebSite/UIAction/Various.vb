@@ -212,7 +212,7 @@ Friend NotInheritable Class Various
         End If
         Tools.Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0087, Tools.Path.GetFileOrFolderName(oldPath)))
         'charge la liste des fichiers et dossier pour le IAMAJ
-        Dim rootlistElement As WebSite.SiteMap.FilesMap = Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.GetListElement(oldPath, "", True, False)
+        Dim rootlistElement As SiteMap.FilesMap = Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.GetListElement(oldPath, "", True, False)
         If rootlistElement Is Nothing Then
             OError.ShowUserError("01 2 1 01")
             Return False
@@ -258,7 +258,7 @@ Friend NotInheritable Class Various
 
         ' This is read before the move for the same reason as in FolderRename: the source holds
         ' nothing once moved.
-        Dim rootListElement As WebSite.SiteMap.FilesMap = Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.GetListElement(sourceFolder, "", True, False)
+        Dim rootListElement As SiteMap.FilesMap = Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.GetListElement(sourceFolder, "", True, False)
         If rootListElement Is Nothing Then
             OError.ShowUserError("01 2 0 25")
             Return False
@@ -337,7 +337,7 @@ Friend NotInheritable Class Various
     ''' <param name="newFolderPath"></param>
     ''' <param name="folderChildren"></param>
     ''' <remarks></remarks>
-    Private Shared Sub MAJRenameLinksMapFolder(oldFolderPath As String, newFolderPath As String, folderChildren As WebSite.SiteMap.FilesMap)
+    Private Shared Sub MAJRenameLinksMapFolder(oldFolderPath As String, newFolderPath As String, folderChildren As SiteMap.FilesMap)
 
         'chargement de la liste des folder à renomme
         Dim lstMap As New Dictionary(Of String, String)

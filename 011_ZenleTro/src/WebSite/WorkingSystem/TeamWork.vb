@@ -935,7 +935,7 @@ Namespace WebSite.WorkingSystem
         ''' </summary>
         Private Function BrilavikConnectionCompare(firstWorkConnection As BrilavikConnection, secondWorkConnection As BrilavikConnection) As Boolean
             If Not firstWorkConnection.TypeConnection = secondWorkConnection.TypeConnection Then Return False
-            If firstWorkConnection.TypeConnection = WebSite.Config.BrilavikConnectionType.Lan Then
+            If firstWorkConnection.TypeConnection = Config.BrilavikConnectionType.Lan Then
                 Dim LanConnCompare As LANConnection = CType(firstWorkConnection, LANConnection)
                 If Not LanConnCompare.ConnectionPath = CType(WorkConnection, LANConnection).ConnectionPath Then Return False
             Else

@@ -26,7 +26,7 @@ Namespace WebSite.Config.Lock
         ''' <summary>
         ''' Import le fichier de config IdxConfigLock
         ''' </summary>
-        Friend Function Import(nbTry As Integer, workConnection As WebSite.Connection.BrilavikConnection, localConnectionPath As String) As Boolean
+        Friend Function Import(nbTry As Integer, workConnection As Connection.BrilavikConnection, localConnectionPath As String) As Boolean
 
             ' Polls once a second for up to nbTry tries. It returns True as soon as the current
             ' user holds the lock, without moving the file.
