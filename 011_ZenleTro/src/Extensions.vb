@@ -276,4 +276,12 @@ Public Class SkinsImages
 
 End Class
 
+''' <summary>
+''' The design-time designer named by the SkinsImages attributes. Their images come from the skin
+''' libraries at run time, so it adds nothing to the standard component designer.
+''' </summary>
+Public Class ImageCollectionDesignerEx
+    Inherits System.ComponentModel.Design.ComponentDesigner
+End Class
+
 #End Region

@@ -25,7 +25,7 @@ Partial Class CtlFileSystem
         Me.TreeList = New DevExpress.XtraTreeList.TreeList()
         Me.ObjectName = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.FullPath = New DevExpress.XtraTreeList.Columns.TreeListColumn()
-        Me.SkinsImages16 = New zenleTro.Controls.SkinsImages16(Me.components)
+        Me.SkinsImages16 = New zenleTro.SkinsImages16(Me.components)
         CType(Me.TreeList, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SkinsImages16, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()

@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class CtlSiteMap
         ' The root maps to an empty path, meaning an upload at the site root.
         Dim SelectedPath = If(_selectedTypeNode = OENode.OERoot, "", GetNode_FullPath(_selectedNode))
 
-        WebSite.UIAction.Upload.bh(True, SelectedPath)
+        WebSite.UIAction.Upload.OnlineUpload(True, SelectedPath)
     End Sub
 
 #Region "User interface event"

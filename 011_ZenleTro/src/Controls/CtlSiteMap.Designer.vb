@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class CtlSiteMap
         Me.TypeNode = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.Serial = New DevExpress.XtraTreeList.Columns.TreeListColumn()
         Me.Score = New DevExpress.XtraTreeList.Columns.TreeListColumn()
-        Me.SkinsImages16 = New zenleTro.Controls.SkinsImages16(Me.components)
+        Me.SkinsImages16 = New zenleTro.SkinsImages16(Me.components)
         Me.ToolTipController = New DevExpress.Utils.ToolTipController(Me.components)
         Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()

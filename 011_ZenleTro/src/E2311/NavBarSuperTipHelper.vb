@@ -102,4 +102,11 @@ Public Class MyNavBarSuperToolTipHelperItem
         End Set
     End Property
 End Class
+
+''' <summary>
+''' The items of MyNavBarSuperTipHelper, one per NavBarGroup that has a SuperTip.
+''' </summary>
+Public Class MyNavBarSuperToolTipItemsCollection
+    Inherits System.Collections.ObjectModel.Collection(Of MyNavBarSuperToolTipHelperItem)
+End Class
 End Namespace

@@ -20,7 +20,7 @@ Namespace Forms
         ''' The selection starts empty. IsSelected and the Elements getter both treat an empty list
         ''' as "nothing selected".
         ''' </summary>
-        Private _Elements As New List(Of Elements.ElementBase)
+        Private _Elements As New List(Of WebElement.Elements.ElementBase)
         ''' <summary>
         ''' Zone defaults to "Body" until another zone is chosen. Dispose sets it to Nothing, not
         ''' back to "Body".
@@ -88,14 +88,14 @@ Namespace Forms
         ''' <summary>
         ''' Liste d'éléments
         ''' </summary>
-        Friend Property Elements() As List(Of Elements.ElementBase)
+        Friend Property Elements() As List(Of WebElement.Elements.ElementBase)
             Get
                 ' A Nothing field, after Dispose or an assignment of Nothing, is replaced by a new
                 ' empty list, so callers always receive a list.
-                If _Elements Is Nothing Then _Elements = New List(Of Elements.ElementBase)
+                If _Elements Is Nothing Then _Elements = New List(Of WebElement.Elements.ElementBase)
                 Return _Elements
             End Get
-            Set(ByVal value As List(Of Elements.ElementBase))
+            Set(ByVal value As List(Of WebElement.Elements.ElementBase))
                 _Elements = value
             End Set
         End Property
@@ -108,7 +108,7 @@ Namespace Forms
 
             ' Returns True on the first element whose ID equals elementID. An empty selection
             ' gives False.
-            For Each el As Elements.ElementBase In Elements
+            For Each el As WebElement.Elements.ElementBase In Elements
                 If el.ID.Equals(elementID) Then
                     Return True
                 End If

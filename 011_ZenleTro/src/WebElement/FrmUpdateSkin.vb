@@ -15,7 +15,7 @@ Friend NotInheritable Class FrmUpdateSkin
         SplitContainerControl2.Panel1.Controls.Add(_CtlBrowser)
 
     End Sub
-    Friend Function OpenFile(ByVal [file] As String, Optional autoSelectCss As AutoSelectCss = Nothing) As Boolean
+    Friend Function OpenFile(ByVal [file] As String, Optional autoSelectCss As StylesManager.AutoSelectCss = Nothing) As Boolean
         _File = [file]
         Me._StylesSkinModel = DirectCast(Serialization.DeserializeFile([file], Serialization.EnuFileType.StylesSkinModel, Nothing), StylesManager.StylesSkinModel)
 
@@ -208,7 +208,7 @@ Friend NotInheritable Class FrmUpdateSkin
 
     End Sub
 
-    Private Sub OpenLinksEdit(Optional autoSelectCss As AutoSelectCss = Nothing)
+    Private Sub OpenLinksEdit(Optional autoSelectCss As StylesManager.AutoSelectCss = Nothing)
 
         Dim frm = New Editors.Form.FrmPageFontLinks(Me.StylesSkinModel.GetZone(CtlStylesCss.SelectedZone.Name).StylesLinks, autoSelectCss)
         If frm.ShowDialog() = DialogResult.OK Then
@@ -256,7 +256,7 @@ Friend NotInheritable Class FrmUpdateSkin
         End If
     End Sub
 
-    Private _AutoOpenLinks As AutoSelectCss
+    Private _AutoOpenLinks As StylesManager.AutoSelectCss
     Private WithEvents _CtlBrowser As CtlBrowser
 
 

@@ -1054,7 +1054,7 @@ Public Class PageDynStructure
 
         '' go through the values in the database
         If (DBSrc.DBDatabase.MainDB IsNot Nothing) Then
-            Dim gi As DBGlobalInfo = DBSrc.DBDatabase.MainDB.GlobalInfo
+            Dim gi As DB.DynGlobalInfo = DBSrc.DBDatabase.MainDB.GlobalInfo
 
             If (gi IsNot Nothing) Then
                 If (gi.UpdateLinks(linksPage, export)) Then DBSrc.DBDatabase.MainDB.SetModified()

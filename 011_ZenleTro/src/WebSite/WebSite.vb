@@ -11,7 +11,7 @@ Imports zenleTro.WebSite.Users
 
 Namespace WebSite
 
-    Friend NotInheritable Class WebSite
+    Partial Friend NotInheritable Class WebSite
 
 #Region " Import All Dossier "
 

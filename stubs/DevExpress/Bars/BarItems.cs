@@ -593,7 +593,6 @@ namespace DevExpress.XtraBars
 
         public int GroupIndex { get; set; }
         public CheckBoxVisibility CheckBoxVisibility { get; set; }
-        public CheckStyles CheckStyle { get; set; }
         public object BindableChecked { get { return isChecked; } set { Checked = value is bool && (bool)value; } }
 
         public bool Checked
@@ -644,7 +643,6 @@ namespace DevExpress.XtraBars
     }
 
     public enum CheckBoxVisibility { None, BeforeText, AfterText }
-    public enum CheckStyles { Standard, Radio }
 
     /// <summary>A text label in a bar or status bar.</summary>
     public class BarStaticItem : BarItem
@@ -681,19 +679,27 @@ namespace DevExpress.XtraBars
     }
 
     /// <summary>A sub-menu: a drop-down button in bars, a menu entry with children in menus. Popup is raised before it opens.</summary>
-    public class BarSubItem : BarItem
+    public class BarSubItem : BarCustomContainerItem
+    {
+        public BarSubItem() { }
+        public BarSubItem(BarManager manager, string caption) : base(manager, caption) { }
+        public BarSubItem(BarManager manager, string caption, BarItem[] items) : base(manager, caption, items) { }
+    }
+
+    /// <summary>Base of the items that hold links of their own and show them in a sub-menu.</summary>
+    public class BarCustomContainerItem : BarItem
     {
         readonly BarItemLinkCollection itemLinks;
         readonly LinksInfo linksPersistInfo;
         readonly List<ToolStripDropDownItem> shown = new List<ToolStripDropDownItem>();
 
-        public BarSubItem()
+        public BarCustomContainerItem()
         {
             itemLinks = new BarItemLinkCollection(true, Rebuild);
             linksPersistInfo = new LinksInfo(itemLinks);
         }
-        public BarSubItem(BarManager manager, string caption) : this() { Caption = caption; if (manager != null) manager.Items.Add(this); }
-        public BarSubItem(BarManager manager, string caption, BarItem[] items) : this(manager, caption) { itemLinks.AddRange(items); }
+        public BarCustomContainerItem(BarManager manager, string caption) : this() { Caption = caption; if (manager != null) manager.Items.Add(this); }
+        public BarCustomContainerItem(BarManager manager, string caption, BarItem[] items) : this(manager, caption) { itemLinks.AddRange(items); }
 
         public event EventHandler Popup;
         public event EventHandler CloseUp;
@@ -735,7 +741,7 @@ namespace DevExpress.XtraBars
     }
 
     /// <summary>A container whose links show in a sub-menu.</summary>
-    public class BarLinkContainerItem : BarSubItem { }
+    public class BarLinkContainerItem : BarCustomContainerItem { }
 
     /// <summary>A row of buttons shown side by side in a ribbon group.</summary>
     public class BarButtonGroup : BarItem

@@ -17,6 +17,8 @@ namespace DevExpress.XtraBars
     {
         void ShowPopupFrom(BarItemLink activator, Point screenPoint);
         void HidePopup();
+        event EventHandler Popup;
+        event EventHandler CloseUp;
     }
 
     public class BarOptions
@@ -39,6 +41,8 @@ namespace DevExpress.XtraBars
         public bool AllowLinkLighting { get; set; } = true;
         public bool AllowLinkLightingLock { get; set; }
         public DefaultBoolean ShowLinksInMenu { get; set; }
+        public Size DefaultGlyphSize { get; set; } = new Size(16, 16);
+        public Size DefaultLargeGlyphSize { get; set; } = new Size(32, 32);
     }
 
     /// <summary>Shared look settings of bars and dock panels (kept, not drawn).</summary>
@@ -214,7 +218,7 @@ namespace DevExpress.XtraBars
     public class Bar : Component
     {
         readonly BarItemLinkCollection itemLinks;
-        readonly ToolStrip strip;
+        readonly DevExpress.XtraBars.Controls.CustomBarControl barControl;
         BarDockStyle dockStyle = BarDockStyle.Top;
         StandaloneBarDockControl standalone;
         bool visible = true;
@@ -222,7 +226,7 @@ namespace DevExpress.XtraBars
 
         public Bar()
         {
-            strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.Top, Stretch = true };
+            barControl = new DevExpress.XtraBars.Controls.CustomBarControl { GripStyle = ToolStripGripStyle.Hidden, Dock = System.Windows.Forms.DockStyle.Top, Stretch = true };
             itemLinks = new BarItemLinkCollection(false, Rebuild);
             LinksPersistInfo = new LinksInfo(itemLinks);
             OptionsBar = new BarOptions();
@@ -234,7 +238,7 @@ namespace DevExpress.XtraBars
 
         public BarManager Manager { get; internal set; }
         public string BarName { get; set; }
-        public string Text { get { return text; } set { text = value ?? ""; strip.Text = text; } }
+        public string Text { get { return text; } set { text = value ?? ""; barControl.Text = text; } }
         public int DockCol { get; set; }
         public int DockRow { get; set; }
         public Point FloatLocation { get; set; }
@@ -244,12 +248,12 @@ namespace DevExpress.XtraBars
         public BarOptions OptionsBar { get; private set; }
         public AppearanceObject Appearance { get; private set; }
         public BarItemLinkCollection ItemLinks { get { return itemLinks; } }
-        public Size Size { get { return strip.Size; } }
-        public Rectangle Bounds { get { return strip.Bounds; } }
-        public Control DockControl { get { return strip.Parent; } }
+        public Size Size { get { return barControl.Size; } }
+        public Rectangle Bounds { get { return barControl.Bounds; } }
+        public Control DockControl { get { return barControl.Parent; } }
 
         /// <summary>The ToolStrip that shows this bar.</summary>
-        public ToolStrip Strip { get { return strip; } }
+        public ToolStrip Strip { get { return barControl; } }
 
         public BarDockStyle DockStyle
         {
@@ -269,8 +273,8 @@ namespace DevExpress.XtraBars
             set
             {
                 visible = value;
-                strip.Visible = value;
-                var dc = strip.Parent as BarDockControl; if (dc != null) dc.Fit();
+                barControl.Visible = value;
+                var dc = barControl.Parent as BarDockControl; if (dc != null) dc.Fit();
             }
         }
 
@@ -283,10 +287,10 @@ namespace DevExpress.XtraBars
 
         void Rebuild()
         {
-            strip.SuspendLayout();
-            itemLinks.FillInto(strip.Items);
-            strip.ResumeLayout();
-            var dc = strip.Parent as BarDockControl; if (dc != null) dc.Fit();
+            barControl.SuspendLayout();
+            itemLinks.FillInto(barControl.Items);
+            barControl.ResumeLayout();
+            var dc = barControl.Parent as BarDockControl; if (dc != null) dc.Fit();
         }
 
         internal void Place()
@@ -297,27 +301,27 @@ namespace DevExpress.XtraBars
             if (target == null) return;
             if (dockStyle == BarDockStyle.Left || dockStyle == BarDockStyle.Right)
             {
-                strip.Dock = System.Windows.Forms.DockStyle.Left;
-                strip.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow;
+                barControl.Dock = System.Windows.Forms.DockStyle.Left;
+                barControl.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow;
             }
             else
             {
-                strip.Dock = System.Windows.Forms.DockStyle.Top;
-                strip.LayoutStyle = OptionsBar.MultiLine ? ToolStripLayoutStyle.Flow : ToolStripLayoutStyle.HorizontalStackWithOverflow;
+                barControl.Dock = System.Windows.Forms.DockStyle.Top;
+                barControl.LayoutStyle = OptionsBar.MultiLine ? ToolStripLayoutStyle.Flow : ToolStripLayoutStyle.HorizontalStackWithOverflow;
             }
-            if (Manager != null && Manager.StatusBar == this) strip.RenderMode = ToolStripRenderMode.System;
-            if (strip.Parent != target)
+            if (Manager != null && Manager.StatusBar == this) barControl.RenderMode = ToolStripRenderMode.System;
+            if (barControl.Parent != target)
             {
-                var old = strip.Parent as BarDockControl;
-                target.Controls.Add(strip);
-                strip.BringToFront();
+                var old = barControl.Parent as BarDockControl;
+                target.Controls.Add(barControl);
+                barControl.BringToFront();
                 if (old != null) old.Fit();
             }
         }
 
         protected override void Dispose(bool disposing)
         {
-            if (disposing) strip.Dispose();
+            if (disposing) barControl.Dispose();
             base.Dispose(disposing);
         }
     }
@@ -473,4 +477,16 @@ namespace DevExpress.XtraBars
             if (dropDown != null && dropDown.Visible) dropDown.Close(ToolStripDropDownCloseReason.CloseCalled);
         }
     }
+}
+
+namespace DevExpress.XtraBars.Controls
+{
+    /// <summary>The ToolStrip that shows a bar.</summary>
+    public class CustomBarControl : ToolStrip { }
+}
+
+namespace DevExpress.XtraBars.Forms
+{
+    /// <summary>A sub-menu window (menus here are ToolStrip drop-downs; no window of this type is opened).</summary>
+    public class SubMenuControlForm : Form { }
 }

@@ -434,8 +434,8 @@ namespace DevExpress.XtraBars.Docking
         void ApplyOriginalSize()
         {
             if (ParentPanel != null) return;
-            if ((dock == DockingStyle.Left || dock == DockingStyle.Right) && originalSize.Width > 0 && Width <= 0) Width = originalSize.Width;
-            if ((dock == DockingStyle.Top || dock == DockingStyle.Bottom) && originalSize.Height > 0 && Height <= 0) Height = originalSize.Height;
+            if ((dock == DockingStyle.Left || dock == DockingStyle.Right) && originalSize.Width > 0) Width = originalSize.Width;
+            if ((dock == DockingStyle.Top || dock == DockingStyle.Bottom) && originalSize.Height > 0) Height = originalSize.Height;
         }
 
         void UpdateGripPadding()

@@ -17,7 +17,7 @@ namespace DevExpress.XtraNavBar
     [Flags] public enum NavBarDragDrop { None = 0, Default = 1, AllowDrag = 2, AllowDrop = 4, AllowOuterDrop = 8 }
     public enum NavBarViewKind { Default, ExplorerBar, SideBar, NavigationPane }
     public enum SkinExplorerBarViewScrollStyle { Default, ScrollBar, ScrollButtons }
-    public enum NavBarHintObjectType { None, Group, GroupLink, NavBarItemLink = GroupLink }
+    public enum NavBarHintObjectType { None, Group, GroupLink, Item = GroupLink, NavBarItemLink = GroupLink }
 
     public class NavBarAppearances
     {
@@ -222,8 +222,6 @@ namespace DevExpress.XtraNavBar
         internal NavItemCollection(NavBarControl nav) { this.nav = nav; }
         public NavBarItem this[int index] { get { return (NavBarItem)List[index]; } }
         public NavBarItem this[string name] { get { foreach (NavBarItem i in List) if (i.Name == name) return i; return null; } }
-        public NavBarItem Item(int index) { return this[index]; }
-        public NavBarItem Item(string name) { return this[name]; }
         public NavBarItem Add() { var i = new NavBarItem(); Add(i); return i; }
         public int Add(NavBarItem item) { if (List.Contains(item)) return List.IndexOf(item); return List.Add(item); }
         public void AddRange(NavBarItem[] items) { foreach (var i in items) Add(i); }

@@ -661,17 +661,14 @@ namespace DevExpress.XtraBars.Ribbon.Gallery
                     if (!it.Visible) continue;
                     visibleItems++;
                     var item = it;
-                    var b = new CheckBox
+                    var b = new Button
                     {
-                        Appearance = System.Windows.Forms.Appearance.Button,
                         Size = new Size(itemW, itemH),
                         Image = item.Image,
                         Text = ShowItemText ? item.Caption : "",
                         TextImageRelation = TextImageRelation.ImageBeforeText,
                         ImageAlign = ShowItemText ? ContentAlignment.MiddleLeft : ContentAlignment.MiddleCenter,
                         TextAlign = ContentAlignment.MiddleLeft,
-                        Checked = item.Checked,
-                        AutoCheck = false,
                         Enabled = item.Enabled,
                         Margin = new Padding(1),
                         FlatStyle = FlatStyle.Flat
@@ -681,7 +678,7 @@ namespace DevExpress.XtraBars.Ribbon.Gallery
                     b.Click += (s, e) => owner.RaiseItemClick(item);
                     b.MouseEnter += (s, e) => owner.RaiseItemHover(item);
                     b.MouseLeave += (s, e) => owner.RaiseItemLeave(item);
-                    EventHandler changed = (s, e) => { b.Image = item.Image; b.Checked = item.Checked; b.FlatAppearance.BorderSize = item.Checked ? 2 : 0; };
+                    EventHandler changed = (s, e) => { b.Image = item.Image; b.FlatAppearance.BorderSize = item.Checked ? 2 : 0; };
                     item.Changed += changed;
                     b.Disposed += (s, e) => item.Changed -= changed;
                     grid.Controls.Add(b);

@@ -4,7 +4,7 @@ Namespace DB.Actions
     ''' editors list it.
     ''' </summary>
     Public Interface IDAUnit
-        Inherits Packs.IDynStructItem
+        Inherits Packs.IDynStructItem, IDisposable
         Property Name(Optional testUnique As Boolean = True) As String
         Property DynS As WebElement.PageDynStructure
         ReadOnly Property Type() As String

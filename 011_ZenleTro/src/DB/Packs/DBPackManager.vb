@@ -533,7 +533,7 @@ SelectFileLabel:
         ''' wizard pass, and finally the ID lists and the shift. Nothing is placed if any step
         ''' before the unpack returns Nothing.
         ''' </summary>
-        Public Shared Function Unpack(withUnpackWizard As Boolean, fname$, packStored As DBPackStored, r_listElemID As List(Of String), packContents As WebElement.Elements.Packs.WEPackContents, ByRef autoCreatedPages As Dictionary(Of String, String), Optional posX As Integer = -1, Optional posY As Integer = 1) As DBElementPack
+        Public Shared Function Unpack(withUnpackWizard As Boolean, fname$, packStored As DBPackStored, r_listElemID As List(Of String), packContents As WEPackContents, ByRef autoCreatedPages As Dictionary(Of String, String), Optional posX As Integer = -1, Optional posY As Integer = 1) As DBElementPack
             Dim PForm = DBTools.CurrForm : If PForm Is Nothing Then Return Nothing
             Dim page_act = DBTools.CurrPage : If page_act Is Nothing Then Return Nothing
             Dim pDS As WebElement.PageDynStructure = page_act.DB : If pDS Is Nothing Then Return Nothing

@@ -26,6 +26,34 @@ Namespace WebElement.Common
         End Property
 
 
+        ''' <summary>
+        ''' Style models of the open site (the application's, the generic elements' and the site's own).
+        ''' </summary>
+        Friend ReadOnly Property CurrentStylesModels() As StylesManager.StylesModels
+            Get
+                Return _StylesModels
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Skins that come with the application (ElementsLibrary), loaded at start-up.
+        ''' </summary>
+        Friend Property SkinsApplication() As New List(Of StylesManager.StylesSkinModel)
+
+        ''' <summary>
+        ''' Default skins of the site's generic elements; emptied with them by RemoveAllGeneric.
+        ''' </summary>
+        Friend Property SkinsDefaultGeneric() As New List(Of StylesManager.StylesSkinModel)
+
+        ''' <summary>
+        ''' Removes the generic elements (types derived from GElement, loaded from the site's DLLs)
+        ''' from the catalogue, with their default skins.
+        ''' </summary>
+        Friend Sub RemoveAllGeneric()
+            _ElementsItems.RemoveAll(Function(item) item.Type IsNot Nothing AndAlso item.Type.BaseType IsNot Nothing AndAlso item.Type.BaseType.Name.Equals("GElement"))
+            SkinsDefaultGeneric.Clear()
+        End Sub
+
         Friend Function AddControl(ByVal DLLFile As String, ByVal Type As Type) As ElementItem
             Try
                 Dim ElementItem As New ElementItem

@@ -438,9 +438,9 @@ Namespace WebElement.Elements
         ''' Removing a handler that is not attached does nothing, so this can run on every open and
         ''' after every load.
         ''' </summary>
-        Protected Friend Overridable Sub OnOpen(ByVal ConfigStylesZones As List(Of StylesManager.ConfigStylesZone))
+        Protected Friend Overridable Sub OnOpen(ByVal ConfigStylesZones As List(Of StylesManager.ConfigStylesZone), Optional ByVal deleteOldZones As Boolean = True)
             ' ustawianie kofnigu styli dla strefy symlowanie dla typow elementow ktore nie podaja config styli
-            StylesSkin.SetConfig(ConfigStylesZones)
+            StylesSkin.SetConfig(Me, ConfigStylesZones, deleteOldZones)
 
             'ustawia reset event jesli uzywaj¹ tego samego kalsy base
             RemoveHandler ResizeEnd, AddressOf Element_Save
@@ -515,7 +515,7 @@ Namespace WebElement.Elements
 
         End Sub
 
-        Protected Friend Overridable Function OnFrmEditListOfAddNewItem(ByVal AddButton As CtlEditListOf.AddButton, ByVal SelectedNodeTag As CtlEditListOf.NodeTag) As List(Of Object)
+        Protected Friend Overridable Function OnFrmEditListOfAddNewItem(ByVal AddButton As Editors.EditListOfCommon.AddButton, ByVal SelectedNodeTag As Editors.EditListOfCommon.NodeTag) As List(Of Object)
             Return Nothing
         End Function
 
@@ -523,10 +523,10 @@ Namespace WebElement.Elements
         ''' Default list editor config with a single "Default" add button; derived types override
         ''' this for their own buttons.
         ''' </summary>
-        Protected Friend Overridable Function OnFrmEditListOfGetFormConfig() As CtlEditListOf.EditConfig
-            Dim AddButtons As New List(Of CtlEditListOf.AddButton)
-            AddButtons.Add(New CtlEditListOf.AddButton("Default", My.Resources.Text.Other._0032, Nothing))
-            Dim mCtlEditListOfConfig As New CtlEditListOf.EditConfig(My.Resources.Text.Other._0033, My.Resources.Text.Other._0034, AddButtons)
+        Protected Friend Overridable Function OnFrmEditListOfGetFormConfig() As Editors.EditListOfCommon.EditConfig
+            Dim AddButtons As New List(Of Editors.EditListOfCommon.AddButton)
+            AddButtons.Add(New Editors.EditListOfCommon.AddButton("Default", My.Resources.Text.Other._0032, Nothing))
+            Dim mCtlEditListOfConfig As New Editors.EditListOfCommon.EditConfig(My.Resources.Text.Other._0033, My.Resources.Text.Other._0034, AddButtons)
             Return mCtlEditListOfConfig
         End Function
 

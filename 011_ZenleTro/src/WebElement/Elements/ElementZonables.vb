@@ -68,7 +68,7 @@ Namespace WebElement.Elements
         ''' Each template takes its position mode from the DEFAULT section data before the zones are
         ''' added. The base OnOpen runs last, so it gets all six zones in the list.
         ''' </summary>
-        Protected Overrides Sub OnOpen(ByVal configStylesZones As List(Of ConfigStylesZone), Optional deleteOldZones As Boolean = True)
+        Protected Friend Overrides Sub OnOpen(ByVal configStylesZones As List(Of ConfigStylesZone), Optional deleteOldZones As Boolean = True)
             Dim sectionSMedia As SectionsData = SectionsMedia.GetSectionsData([DEFAULT])
 
             Templates.SetTemplate("Content", sectionSMedia.GetSectionData(SectionsData.EnuPanelName.Content).PositionMode, CssItems.CssEnum.Overflow.novalue)
@@ -87,7 +87,7 @@ Namespace WebElement.Elements
             ' it by the same literal.
             configStylesZones.Add(New ConfigStylesZone("Wrap_Columns", "Column wrapper", "", hideFromJs))
 
-            MyBase.OnOpen(configStylesZones)
+            MyBase.OnOpen(configStylesZones, deleteOldZones)
 
         End Sub
 
@@ -296,7 +296,7 @@ Namespace WebElement.Elements
             ''' The owner's prefix is copied before the base OnOpen, so the zone names match the
             ''' owner's.
             ''' </summary>
-            Protected Overrides Sub OnOpen()
+            Protected Friend Overrides Sub OnOpen()
                 If _element Is Nothing Then
 
                 Else

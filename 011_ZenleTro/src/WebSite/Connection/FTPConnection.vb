@@ -372,7 +372,7 @@ Namespace WebSite.Connection
 
 #Region "Information"
 
-        Friend Overrides Function FileNameExist(ByVal filePath As String, Optional ByVal exactName As Boolean = False) As Tools.Enu.OESuccess
+        Friend Overrides Function FileNameExist(ByVal filePath As String, Optional ByVal exactName As Boolean = False) As OESuccess
             Return OESuccess.No
         End Function
 
@@ -382,7 +382,7 @@ Namespace WebSite.Connection
         Friend Overrides Function GetFileLenght(ByVal path As String) As Long
             Return Nothing
         End Function
-        Friend Overrides Function Duplicate(ByVal sourcePath As String, ByVal destinationPath As String) As Tools.Enu.OESuccess
+        Friend Overrides Function Duplicate(ByVal sourcePath As String, ByVal destinationPath As String) As OESuccess
             Return OESuccess.No
         End Function
 
@@ -395,7 +395,7 @@ Namespace WebSite.Connection
             Return Nothing
         End Function
 
-        Friend Overrides Function Delete(ByVal elementPath As String) As Tools.Enu.OESuccess
+        Friend Overrides Function Delete(ByVal elementPath As String) As OESuccess
             Return OESuccess.No
         End Function
 
@@ -404,13 +404,13 @@ Namespace WebSite.Connection
         End Function
 #End Region
 
-        Friend Overrides Function Exist(ByVal elementPath As String) As Tools.Enu.OESuccess
+        Friend Overrides Function Exist(ByVal elementPath As String) As OESuccess
             Return OESuccess.No
         End Function
         Friend Overrides Function ReadFile(ByVal filePath As String) As List(Of String)
             Return Nothing
         End Function
-        Friend Overrides Function WriteFile(ByVal filePath As String, ByVal content As String) As Tools.Enu.OESuccess
+        Friend Overrides Function WriteFile(ByVal filePath As String, ByVal content As String) As OESuccess
             Return OESuccess.No
         End Function
 

@@ -41,7 +41,7 @@ Namespace Forms.RibbonCore.RPPage
         End Sub
 
         Private Shared Sub BBIPagePublicationFtp_ItemClick(sender As Object, e As ItemClickEventArgs)
-            WebSite.UIAction.Upload.Start(False, Nothing)
+            WebSite.UIAction.Upload.OnlineUpload(False, Nothing)
         End Sub
 
 

@@ -36,7 +36,7 @@ Public NotInheritable Class RPGPublication
 #Region "Publication"
     Private Shared Sub BBIProjectPublicationFtp_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-        WebSite.UIAction.Upload.bh(False, Nothing)
+        WebSite.UIAction.Upload.OnlineUpload(False, Nothing)
 
     End Sub
     ''' <summary>

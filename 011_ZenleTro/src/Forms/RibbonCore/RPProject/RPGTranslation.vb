@@ -32,7 +32,7 @@ Public NotInheritable Class RPGTranslation
 #Region "Programme"
     Private Shared Sub BBIProjectTranslation_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
 
-        WebSite.UIAction.Translation.bf()
+        WebSite.UIAction.Translation.NewTranslation()
 
     End Sub
     Private Shared Sub BBIProjectTranslationList_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)

@@ -30,7 +30,7 @@ Public Class CtlFormLinks
         _Page = pPage
         _FormLinks = pFormLinks
         _TypeElementAutorize = pTypeElementAutorize
-        Dim listeElem = _Page.AllElementsCache(False)
+        Dim listeElem = _Page.GetElementsCache(False)
         ' Cleaning first means the lists below are built only from links whose element is still on
         ' the page.
         CleanLink(listeElem)

@@ -28,7 +28,7 @@ Public Class CtlPageElement
         Dim cpt As Integer
         ' cpt counts only items actually added, so it stays equal to the combo index while
         ' elements are skipped.
-        For Each Elem As ElementBase In _Page.AllElementsCache(False)
+        For Each Elem As ElementBase In _Page.GetElementsCache(False)
             ' Body and hidden-edit elements are never offered.
             If Elem.IsXBody = True Or Elem.ElementType = ElementBase.EnuElementType.HiddenEdit Then Continue For
             If _TypeElementAutorize.Contains(Elem.UniqueName) = True Then

@@ -21,7 +21,7 @@ Partial Class FrmCodeBlock
 	<System.Diagnostics.DebuggerStepThrough()> _
 	Private Sub InitializeComponent()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmCodeBlock))
-		Me.CtlCodeEdit1 = New ZenleTro.WebElement.Editors.Form.CtlCodeEdit()
+		Me.CtlCodeEdit1 = New zenleTro.CtlCodeEdit()
 		Me.SuspendLayout()
 		'
 		'CtlCodeEdit1
@@ -42,6 +42,6 @@ Partial Class FrmCodeBlock
 		Me.ResumeLayout(False)
 
 	End Sub
-	Friend WithEvents CtlCodeEdit1 As ZenleTro.WebElement.Editors.Form.CtlCodeEdit
+	Friend WithEvents CtlCodeEdit1 As zenleTro.CtlCodeEdit
 End Class
 End Namespace

@@ -197,7 +197,7 @@ Public Class WEPack
         Return info
     End Function
 
-    Protected Overrides Sub OnOpen()
+    Protected Friend Overrides Sub OnOpen()
         MyBase.OnOpen()
     End Sub
 
@@ -238,7 +238,7 @@ Public Class WEPack
 
     End Sub
 
-    Private Sub DB_IDBSerializable_SetInherited(parentLevel As Integer, ds As PageDynStructure) Implements DB.Exchange.IDBSerializableAdv.SetInherited
+    Private Sub DB_IDBSerializable_SetInherited(parentLevel As Integer, Optional ds As PageDynStructure = Nothing) Implements DB.Exchange.IDBSerializableAdv.SetInherited
         Me.SetInherited(parentLevel, ds)
     End Sub
 

@@ -52,6 +52,8 @@ Namespace WebElement.StylesManager.CssItems
             Return 0
         End Function
 
+        <LocalizableNameAtt("_0106_N")>
+        <LocalizableDescrAtt("_0106_D")>
         Public Property HShadow As CssUnit
             Get
                 If _HShadow Is Nothing Then _HShadow = New CssUnit(StyleName, CssBase)
@@ -66,6 +68,8 @@ Namespace WebElement.StylesManager.CssItems
             End Set
         End Property
 
+        <LocalizableNameAtt("_0107_N")>
+        <LocalizableDescrAtt("_0107_D")>
         Public Property VShadow As CssUnit
             Get
                 If _VShadow Is Nothing Then _VShadow = New CssUnit(StyleName, CssBase)
@@ -80,6 +84,8 @@ Namespace WebElement.StylesManager.CssItems
             End Set
         End Property
 
+        <LocalizableNameAtt("_0108_N")>
+        <LocalizableDescrAtt("_0108_D")>
         Public Property Blur As CssUnit
             Get
                 If _Blur Is Nothing Then _Blur = New CssUnit(StyleName, CssBase)
@@ -94,6 +100,8 @@ Namespace WebElement.StylesManager.CssItems
             End Set
         End Property
 
+        <LocalizableNameAtt("_0110_N")>
+        <LocalizableDescrAtt("_0110_D")>
         Public Property Color As Color
             Get
                 Return _Color

@@ -26,7 +26,7 @@ Namespace Forms.Main.RibbonCore.RPPage
         End Sub
 
         Private Shared Sub BBIPagePublicationFtp_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-            UIAction.Upload.ak(False, Nothing)
+            UIAction.Upload.OnlineUpload(False, Nothing)
         End Sub
     End Class
 End Namespace

@@ -15,7 +15,7 @@ Namespace Forms.Main.RibbonCore.RPProject
         End Sub
 
         Private Shared Sub BBIProjectTranslation_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
-            WebSite.UIAction.Translation.aj()
+            WebSite.UIAction.Translation.NewTranslation()
         End Sub
         Private Shared Sub BBIProjectTranslationList_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
             WebSite.UIAction.Translation.ListTranslation()

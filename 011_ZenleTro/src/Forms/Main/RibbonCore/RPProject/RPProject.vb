@@ -341,7 +341,7 @@ Namespace Forms.Main.RibbonCore.RPProject
         End Sub
 
         Private Shared Sub BBIProjectPublicationFtp_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-            WebSite.UIAction.Upload.a(False, Nothing)
+            WebSite.UIAction.Upload.OnlineUpload(False, Nothing)
         End Sub
 
         Private Shared Sub BBIProjetLocalPublication_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)

@@ -35,6 +35,13 @@ Public Class ShowColumn
         ''' The properties are read-only, so this constructor is the only place the type and size
         ''' can be set.
         ''' </summary>
+        ''' <summary>
+        ''' Editor given, size left at 0 (not given).
+        ''' </summary>
+        Public Sub New(ByVal RepositoryType As EnuRepositoryType)
+            _RepositoryType = RepositoryType
+        End Sub
+
         Public Sub New(ByVal RepositoryType As EnuRepositoryType, ByVal WidthObj As Integer, ByVal HeightObj As Integer)
             _RepositoryType = RepositoryType
             _WidthObj = WidthObj

@@ -49,7 +49,7 @@ Public Class FrmConfigPopupMenu
     Private _MenuConfig_Hook As String
     Private _MenuConfig_Trigger As List(Of String)
     Private _MenuConfig_EventType As Short
-    Private _page As Elements.Page
+    Private _page As WebElement.Page
     Private _Modified As Boolean
     Private Property Modified As Boolean
         Get
