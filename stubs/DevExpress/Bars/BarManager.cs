@@ -328,7 +328,7 @@ namespace DevExpress.XtraBars
 
     /// <summary>Base of the menus that drop down (PopupMenu, ApplicationMenu, GalleryDropDown): a ContextMenuStrip of links.</summary>
     [ToolboxItem(false)]
-    public abstract class PopupMenuBase : Component, IDXDropDownControl
+    public abstract class PopupMenuBase : Component, IDXDropDownControl, ISupportInitialize
     {
         internal static readonly List<PopupMenuBase> Open = new List<PopupMenuBase>();
         readonly BarItemLinkCollection itemLinks;
@@ -398,6 +398,8 @@ namespace DevExpress.XtraBars
             menu.Show(screenPoint);
         }
         public void HidePopup() { if (menu.Visible) menu.Close(ToolStripDropDownCloseReason.CloseCalled); }
+        public void BeginInit() { }
+        public void EndInit() { }
 
         protected override void Dispose(bool disposing)
         {
@@ -416,7 +418,7 @@ namespace DevExpress.XtraBars
 
     /// <summary>A panel of any controls that drops down under a bar button (shown in a ToolStripDropDown).</summary>
     [ToolboxItem(false)]
-    public class PopupControlContainer : Panel, IDXDropDownControl
+    public class PopupControlContainer : Panel, IDXDropDownControl, ISupportInitialize
     {
         ToolStripDropDown dropDown;
         ToolStripControlHost host;
@@ -471,6 +473,9 @@ namespace DevExpress.XtraBars
             Activator = activator;
             ShowPopup(Manager, screenPoint);
         }
+
+        public void BeginInit() { }
+        public void EndInit() { }
 
         public void HidePopup()
         {

@@ -315,7 +315,7 @@ namespace DevExpress.XtraBars.Docking
 
     /// <summary>A panel docked to a side of its form (or inside a container panel), with a caption bar and a resize edge.</summary>
     [ToolboxItem(false)]
-    public class DockPanel : Panel
+    public class DockPanel : Panel, ISupportInitialize
     {
         internal DockManager manager;
         readonly Panel header;
@@ -351,6 +351,8 @@ namespace DevExpress.XtraBars.Docking
         public event DockPanelEventHandler ClosedPanel;
         public event DockPanelEventHandler VisibilityChanged;
 
+        public void BeginInit() { }
+        public void EndInit() { }
         public DockPanelOptions Options { get; private set; }
         public AppearanceObject Appearance { get; private set; }
         public CustomHeaderButtonCollection CustomHeaderButtons { get; private set; }

@@ -11,7 +11,7 @@ namespace DevExpress.XtraWizard
     public enum WizardStyle { Wizard97, WizardAero }
 
     [ToolboxItem(false)]
-    public class BaseWizardPage : Panel
+    public class BaseWizardPage : Panel, ISupportInitialize
     {
         bool allowNext = true, allowBack = true, allowCancel = true, allowFinish = true;
         public BaseWizardPage() { Dock = DockStyle.Fill; Visible = false; }
@@ -20,6 +20,8 @@ namespace DevExpress.XtraWizard
         public bool AllowBack { get { return allowBack; } set { allowBack = value; Refresh(); } }
         public bool AllowCancel { get { return allowCancel; } set { allowCancel = value; Refresh(); } }
         public bool AllowFinish { get { return allowFinish; } set { allowFinish = value; Refresh(); } }
+        public void BeginInit() { }
+        public void EndInit() { }
         public new void Refresh() { var w = Owner; if (w != null) w.UpdateButtons(); }
     }
 
