@@ -49,6 +49,35 @@ Module BaseForm
     Friend CurrenFrmNewProject As Forms.FrmNewProject
 
     ''' <summary>
+    ''' The element finder of the page script, made on first use; its caches are refreshed by page
+    ''' saves only once it exists (FrmFindElementIsCreate).
+    ''' </summary>
+    Private _CurrentFrmFindElement As FrmFindElement
+    Friend ReadOnly Property CurrentFrmFindElement As FrmFindElement
+        Get
+            If _CurrentFrmFindElement Is Nothing OrElse _CurrentFrmFindElement.IsDisposed Then _CurrentFrmFindElement = New FrmFindElement
+            Return _CurrentFrmFindElement
+        End Get
+    End Property
+
+    Friend ReadOnly Property FrmFindElementIsCreate As Boolean
+        Get
+            Return _CurrentFrmFindElement IsNot Nothing AndAlso Not _CurrentFrmFindElement.IsDisposed
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The HTML block editor of the property grid, made on first use.
+    ''' </summary>
+    Private _CurrentFrmHTML As FrmHTML
+    Friend ReadOnly Property CurrentFrmHTML As FrmHTML
+        Get
+            If _CurrentFrmHTML Is Nothing OrElse _CurrentFrmHTML.IsDisposed Then _CurrentFrmHTML = New FrmHTML
+            Return _CurrentFrmHTML
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Gives the keyboard focus back to the browser of the current page editor.
     ''' </summary>
     Friend Sub CurrentFrmPageEditSetBrowserFocus()

@@ -12,12 +12,48 @@ Public Class CtlBrowser
     Private _StartupUrl As String = "about:blank"
     Private _BoundObject As Object
     Private _Title As String
+    Private _AuthorizeNavigation As Boolean = True
+    Private _LoadErrorHandler As EventHandler(Of LoadErrorEventArgs)
+    Private _HistoryCount As Integer
+    Private _HistoryIndex As Integer = -1
+    Private _ZoomLevel As Integer = 100
+    Private _Wait As WaitChrome
 
     Public Event BrowserConsoleMessage(sender As Object, e As ConsoleMessageEventArgs)
     Public Event BrowserKeyDown(sender As Object, e As BrowserKeyEventArgs)
-    Public Event BrowserAfterNavigate(sender As Object, Url As String)
+    Public Event BrowserAfterNavigate(sender As Object, uri As Uri)
     Public Event BrowserBeforeNavigate(sender As Object, Url As String)
     Public Event BrowserTitleChanged(sender As Object, Title As String)
+    ''' <summary>
+    ''' Raised before each request of the view; abord is read by nothing.
+    ''' </summary>
+    Public Event BrowserBeforeBrowse(sender As Object, request As IRequest, navigationType As NavigationType, isRedirect As Boolean, ByRef abord As Boolean)
+    ''' <summary>
+    ''' The download events of the view (a file the view does not show). The view of CefSharp 1
+    ''' used here starts no download, so they are raised by nothing yet.
+    ''' </summary>
+    Public Event BrowserFileDownloadStarted(sender As Object, typeMime As String, fileName As String, fileSize As Long, ByRef abord As Boolean)
+    Public Event BrowserFileDownloadProgress(sender As Object, percentage As Integer, ByRef abord As Boolean)
+    Public Event BrowserFileDownloadCompleted(sender As Object, typeMime As String, fileName As String, tempFile As String)
+
+    ''' <summary>
+    ''' The settings of the view; the engine reads the ones it knows.
+    ''' </summary>
+    Public Class BrowserSettings
+        Inherits CefSharp.BrowserSettings
+        Public Property DomPasteDisabled As Boolean
+        Public Property WebSecurityDisabled As Boolean
+        Public Property FileAccessFromFileUrlsAllowed As Boolean
+        Public Property UniversalAccessFromFileUrlsAllowed As Boolean
+        Public Property JavaScriptOpenWindowsDisallowed As Boolean
+        Public Property FullscreenEnabled As Boolean
+        Public Property HistoryDisabled As Boolean
+        Public Property HyperlinkAuditingDisabled As Boolean
+        Public Property JavaDisabled As Boolean
+        Public Property ShrinkStandaloneImagesToFit As Boolean
+        Public Property TabToLinksDisabled As Boolean
+        Public Property UserStyleSheetEnabled As Boolean
+    End Class
 
     Public Sub New()
         InitializeComponent()
@@ -25,6 +61,16 @@ Public Class CtlBrowser
     Public Sub New(ByVal PageCacheDisabled As Boolean)
         InitializeComponent()
         _PageCacheDisabled = PageCacheDisabled
+    End Sub
+    ''' <summary>
+    ''' A view opening url with these settings; the page's script reaches boundObject.
+    ''' </summary>
+    Public Sub New(ByVal settings As CefSharp.BrowserSettings, ByVal url As String, Optional ByVal boundObject As Object = Nothing)
+        InitializeComponent()
+        _BrowserSettings = settings
+        If settings IsNot Nothing Then _PageCacheDisabled = settings.PageCacheDisabled
+        If Not String.IsNullOrEmpty(url) Then _StartupUrl = url
+        _BoundObject = boundObject
     End Sub
     ''' <summary>
     ''' The Chromium view exists only while this control has a window handle, so recreating the
@@ -67,13 +113,18 @@ Public Class CtlBrowser
     ''' handle exists do not reach the running view.
     ''' </summary>
     Private Sub StartBrowserControl()
-        _BrowserSettings = New BrowserSettings()
-        _BrowserSettings.TextAreaResizeDisabled = True
-        _BrowserSettings.PageCacheDisabled = _PageCacheDisabled
+        If _BrowserControl IsNot Nothing Then Exit Sub
+        If _BrowserSettings Is Nothing Then
+            _BrowserSettings = New BrowserSettings()
+            _BrowserSettings.TextAreaResizeDisabled = True
+            _BrowserSettings.PageCacheDisabled = _PageCacheDisabled
+        End If
         _BrowserSettings.LocalStorageDisabled = True
         _BrowserSettings.ApplicationCacheDisabled = True
 
         _BrowserControl = New WebView(_StartupUrl, _BrowserSettings)
+        _HistoryCount = 1
+        _HistoryIndex = 0
 
         _BrowserControl.Dock = DockStyle.Fill
         ' BoundObject has to be assigned before the handle is created to be passed to the view.
@@ -88,17 +139,57 @@ Public Class CtlBrowser
         AddHandler _BrowserControl.PropertyChanged, AddressOf HandleBrowserPropertyChanged
         AddHandler _BrowserControl.ConsoleMessage, AddressOf HandleConsoleMessage
         AddHandler _BrowserControl.BrowserKeyEvent, AddressOf HandleKeyDown
+        AddHandler _BrowserControl.LoadError, AddressOf HandleLoadError
+        SetZoomLevel(_ZoomLevel)
+    End Sub
+    ''' <summary>
+    ''' Opens url with these settings (a control made by the designer starts on about:blank); the
+    ''' page's script reaches boundObject.
+    ''' </summary>
+    Public Sub StartBrowserControl(ByVal url As String, ByVal settings As CefSharp.BrowserSettings, ByVal boundObject As Object)
+        _StartupUrl = url
+        _BrowserSettings = settings
+        _BoundObject = boundObject
+        If _BrowserControl Is Nothing Then
+            If IsHandleCreated AndAlso Not IsInDesignMode() Then StartBrowserControl()
+        Else
+            _BrowserControl.BoundObject = boundObject
+            Navigate(url, True)
+        End If
     End Sub
     ''' <summary>
     ''' Handlers are detached before disposal so no events are raised for a disposed view.
     ''' </summary>
-    Private Sub StopBrowserControl()
+    Public Sub StopBrowserControl()
+        If _BrowserControl Is Nothing Then Exit Sub
         RemoveHandler _BrowserControl.PropertyChanged, AddressOf HandleBrowserPropertyChanged
         RemoveHandler _BrowserControl.ConsoleMessage, AddressOf HandleConsoleMessage
         RemoveHandler _BrowserControl.BrowserKeyEvent, AddressOf HandleKeyDown
+        RemoveHandler _BrowserControl.LoadError, AddressOf HandleLoadError
 
         Controls.Remove(_BrowserControl)
         _BrowserControl.Dispose()
+        _BrowserControl = Nothing
+    End Sub
+    ''' <summary>
+    ''' A failed load goes to the handler set by CustomLoadErrorHandler, else to the JavaScript log.
+    ''' </summary>
+    Private Sub HandleLoadError(sender As Object, e As LoadErrorEventArgs)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of Object, LoadErrorEventArgs)(AddressOf HandleLoadError), sender, e)
+            Exit Sub
+        End If
+        If _LoadErrorHandler IsNot Nothing Then
+            _LoadErrorHandler(Me, e)
+        Else
+            Tools.Various.AddJsLog("Load error : " & e.FailedUrl & " - " & e.ErrorText)
+        End If
+    End Sub
+    Public Sub CustomLoadErrorHandler(ByVal handler As EventHandler(Of LoadErrorEventArgs))
+        _LoadErrorHandler = handler
+    End Sub
+    Public Sub RestoreDefLoadErrorHandler()
+        _LoadErrorHandler = Nothing
     End Sub
     Private Sub HandleKeyDown(sender As Object, e As BrowserKeyEventArgs)
         ' The key handler waits on the UI thread with Invoke, while console and property changes
@@ -147,7 +238,9 @@ Public Class CtlBrowser
                 If _BrowserControl.IsLoading = True Then
                     RaiseEvent BrowserBeforeNavigate(Me, _BrowserControl.Address)
                 Else
-                    RaiseEvent BrowserAfterNavigate(Me, _BrowserControl.Address)
+                    Dim uri As Uri = Nothing
+                    Uri.TryCreate(_BrowserControl.Address, UriKind.Absolute, uri)
+                    RaiseEvent BrowserAfterNavigate(Me, uri)
                 End If
         End Select
     End Sub
@@ -168,6 +261,9 @@ Public Class CtlBrowser
             Return Nothing
         End Try
     End Function
+    Public Function InvokeScriptWaitResult(Script As String, TimeOut As Integer) As Object
+        Return InvokeScript(Script, TimeOut)
+    End Function
     Public Function InvokeScript(Script As String) As Object
         Try
             ' The default timeout is 10 seconds.
@@ -181,11 +277,64 @@ Public Class CtlBrowser
     ''' Load errors are shown to the user and not rethrown.
     ''' </summary>
     Public Sub Navigate(Url As String)
+        Navigate(Url, False)
+    End Sub
+    ''' <summary>
+    ''' While AuthorizeNavigation is False only a load made with authorize True goes through.
+    ''' </summary>
+    Public Sub Navigate(Url As String, authorize As Boolean)
+        If Not (authorize OrElse AuthorizeNavigation) Then Exit Sub
+        If DisabledLoadingExternalUrl AndAlso (Url.StartsWith("http://", StringComparison.OrdinalIgnoreCase) OrElse Url.StartsWith("https://", StringComparison.OrdinalIgnoreCase)) Then Exit Sub
         Try
             _BrowserControl.Load(Url)
+            _HistoryIndex += 1
+            _HistoryCount = _HistoryIndex + 1
         Catch ex As Exception
             OEBug.Show(ex, "", "Url:" & Url)
         End Try
+    End Sub
+    Public ReadOnly Property CanGoBack As Boolean
+        Get
+            Return _HistoryIndex > 0
+        End Get
+    End Property
+    Public ReadOnly Property CanGoForward As Boolean
+        Get
+            Return _HistoryIndex < _HistoryCount - 1
+        End Get
+    End Property
+    ''' <summary>
+    ''' Loads made by the page itself follow this; Navigate(url, True) always loads.
+    ''' </summary>
+    Public Property AuthorizeNavigation As Boolean
+        Get
+            Return _AuthorizeNavigation
+        End Get
+        Set(value As Boolean)
+            _AuthorizeNavigation = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' True keeps the view on local pages: Navigate skips http and https addresses.
+    ''' </summary>
+    Public Property DisabledLoadingExternalUrl As Boolean
+    Friend Property ParentFrmPageEdit As Forms.FrmPageEdit
+    ''' <summary>
+    ''' Zoom in percent (100 = normal).
+    ''' </summary>
+    Public Sub SetZoomLevel(ByVal zoomPercent As Integer)
+        _ZoomLevel = zoomPercent
+        If _BrowserControl IsNot Nothing Then _BrowserControl.Font = New Font(Me.Font.FontFamily, Me.Font.Size * zoomPercent / 100.0F)
+    End Sub
+    ''' <summary>
+    ''' The wait window shown over the application while the view works (a download for example).
+    ''' </summary>
+    Public Sub WaitOpen(text1 As String, text2 As String, iconType As Tools.Frm.WaitIconType)
+        If _Wait Is Nothing Then _Wait = New WaitChrome
+        _Wait.Open(text1, text2, CType(iconType, Wait.WaitIconType))
+    End Sub
+    Public Sub WaitClose()
+        If _Wait IsNot Nothing Then _Wait.Close()
     End Sub
     Public Sub Undo()
         _BrowserControl.Undo()
@@ -210,9 +359,11 @@ Public Class CtlBrowser
         _BrowserControl.CloseDevTools()
     End Sub
     Public Sub Back()
+        If CanGoBack Then _HistoryIndex -= 1
         _BrowserControl.Back()
     End Sub
     Public Sub Forward()
+        If CanGoForward Then _HistoryIndex += 1
         _BrowserControl.Forward()
     End Sub
     <ComponentModel.Browsable(False)>
@@ -297,6 +448,11 @@ Public Class CtlBrowser
     End Property
 
 
+    Private Sub OnBeforeBrowse(request As IRequest)
+        Dim abord As Boolean = False
+        RaiseEvent BrowserBeforeBrowse(Me, request, NavigationType.Other, False, abord)
+    End Sub
+
     Private Class BrowserControlHandler
         Implements IBeforePopup, IBeforeResourceLoad, IAfterResponse, IBeforeMenu
 
@@ -315,6 +471,7 @@ Public Class CtlBrowser
             Return False
         End Function
         Public Sub HandleBeforeResourceLoad(ByVal browserControl As IWebBrowser, ByVal requestResponse As IRequestResponse) Implements IBeforeResourceLoad.HandleBeforeResourceLoad
+            _CtlBrowser.OnBeforeBrowse(requestResponse.Request)
         End Sub
         ''' <summary>
         ''' The current IsWebBrowserContextMenuEnabled value is read on every request, so changing

@@ -11,7 +11,7 @@ Partial Public Class CtlCodeEditBase
     Private _IsReady As Boolean
     Private _IsChanged As Boolean
     Private _ThemeName As String = "default"
-    Private _ScriptType As EnuScriptType
+    Private _ScriptType As WebElement.Common.EnuScriptType
     Private _MemoCollapse As String
     Private _IsDisabled As Boolean
     Private _IntellisenseList As Dictionary(Of String, List(Of IntellisenseItem))
@@ -165,11 +165,11 @@ Partial Public Class CtlCodeEditBase
     End Property
 
     <System.ComponentModel.Browsable(False)>
-    Public Property ScriptType() As EnuScriptType
+    Public Property ScriptType() As WebElement.Common.EnuScriptType
         Get
             Return _ScriptType
         End Get
-        Set(value As EnuScriptType)
+        Set(value As WebElement.Common.EnuScriptType)
             _ScriptType = value
         End Set
     End Property
@@ -178,7 +178,7 @@ Partial Public Class CtlCodeEditBase
         Get
             ' Tern assistance is on only for custom and Html script types.
             Select Case ScriptType
-                Case EnuScriptType.custom, EnuScriptType.Html
+                Case WebElement.Common.EnuScriptType.custom, WebElement.Common.EnuScriptType.Html
                     Return True
                 Case Else
                     Return False
@@ -192,11 +192,11 @@ Partial Public Class CtlCodeEditBase
     Public Event EdReadOnlyChanged(sender As CtlCodeEditBase, value As Boolean)
     Public Event EdMemoCollapseChanged(sender As CtlCodeEditBase, value As String)
     Public Event EdGetSelectedHtmlID(sender As CtlCodeEditBase, ByRef value As String)
-    Public Event EdBlockAdd(sender As CtlCodeEditBase, scriptType As WebElement.EnuScriptType, scriptPosition As WebElement.EnuScriptPosition)
+    Public Event EdBlockAdd(sender As CtlCodeEditBase, scriptType As WebElement.Common.EnuScriptType, scriptPosition As WebElement.Common.EnuScriptPosition)
     Public Event EdBlockShow(sender As CtlCodeEditBase, elemID As String)
     Public Event EdBlockDelete(sender As CtlCodeEditBase, elemID As String)
-    Public Event EdBlockMoveUp(sender As CtlCodeEditBase, keyName As String, scriptPosition As WebElement.EnuScriptPosition, scriptType As WebElement.EnuScriptType)
-    Public Event EdBlockMoveDown(sender As CtlCodeEditBase, keyName As String, scriptPosition As WebElement.EnuScriptPosition, scriptType As WebElement.EnuScriptType)
+    Public Event EdBlockMoveUp(sender As CtlCodeEditBase, keyName As String, scriptPosition As WebElement.Common.EnuScriptPosition, scriptType As WebElement.Common.EnuScriptType)
+    Public Event EdBlockMoveDown(sender As CtlCodeEditBase, keyName As String, scriptPosition As WebElement.Common.EnuScriptPosition, scriptType As WebElement.Common.EnuScriptType)
     Public Event EdApplyChange(sender As CtlCodeEditBase)
 
 
@@ -265,7 +265,7 @@ Partial Public Class CtlCodeEditBase
 
     Public Sub CmdSelectHtmlID(id As String)
         ' Applies only to PageHtml editors; other script types ignore the call.
-        If IsBrowserInitialized And ScriptType = EnuScriptType.PageHtml Then
+        If IsBrowserInitialized And ScriptType = WebElement.Common.EnuScriptType.PageHtml Then
             CtlBrowser.InvokeScript("SelectHtmlID(""" & id & """)")
         End If
     End Sub
@@ -334,14 +334,14 @@ Partial Public Class CtlCodeEditBase
 #End Region
 
     Public Sub CreateEditor()
-        CreateEditor("", EnuScriptType.None)
+        CreateEditor("", WebElement.Common.EnuScriptType.None)
     End Sub
 
     ''' <summary>
     ''' State is stored before the browser is created because the page reads it back through the Js
     ''' callbacks. These fields are set directly, so EdMemoCollapseChanged is not raised here.
     ''' </summary>
-    Public Sub CreateEditor(sourceCode As String, scriptType As EnuScriptType, Optional memoCollapse As String = "", Optional disabled As Boolean = False, Optional intellisenseList As Dictionary(Of String, List(Of IntellisenseItem)) = Nothing)
+    Public Sub CreateEditor(sourceCode As String, scriptType As WebElement.Common.EnuScriptType, Optional memoCollapse As String = "", Optional disabled As Boolean = False, Optional intellisenseList As Dictionary(Of String, List(Of IntellisenseItem)) = Nothing)
         _SourceCode = sourceCode
         _MemoCollapse = memoCollapse
         _IsDisabled = disabled
@@ -653,9 +653,9 @@ Partial Public Class CtlCodeEditBase
     Public Function JsGetLintType() As String
         ' Maps custom to "js" and Css to "css". Html and every other type get "custom".
         Select Case ScriptType
-            Case EnuScriptType.custom
+            Case WebElement.Common.EnuScriptType.custom
                 Return "js"
-            Case EnuScriptType.Css
+            Case WebElement.Common.EnuScriptType.Css
                 Return "css"
             Case Else
                 Return "custom"
@@ -682,7 +682,7 @@ Partial Public Class CtlCodeEditBase
         Me.BeginInvoke(New Action(Of String, Integer, Integer)(AddressOf _JsMoveUp), keyName, scriptPosition, scriptType)
     End Sub
     Private Sub _JsMoveUp(keyName As String, scriptPosition As Integer, scriptType As Integer)
-        RaiseEvent EdBlockMoveUp(Me, keyName, scriptPosition, CType(scriptType, EnuScriptType))
+        RaiseEvent EdBlockMoveUp(Me, keyName, scriptPosition, CType(scriptType, WebElement.Common.EnuScriptType))
     End Sub
 
     Public Sub JsMoveDown(keyName As String, scriptPosition As Integer, scriptType As Integer)
@@ -690,7 +690,7 @@ Partial Public Class CtlCodeEditBase
     End Sub
 
     Private Sub _JsMoveDown(keyName As String, scriptPosition As Integer, scriptType As Integer)
-        RaiseEvent EdBlockMoveDown(Me, keyName, scriptPosition, CType(scriptType, EnuScriptType))
+        RaiseEvent EdBlockMoveDown(Me, keyName, scriptPosition, CType(scriptType, WebElement.Common.EnuScriptType))
     End Sub
 
     ''' <summary>

@@ -34,7 +34,7 @@ Public Class DBFormEditElement
         _UpdateOnHMChange()
         ' Conditions are loaded only once, so later refreshes keep the condition selection.
         If ListC.Items.Count < 1 Then
-            For Each cd As Actions.DBCondition In _El.Page.DynConditions
+            For Each cd As DB.Actions.DBCondition In _El.Page.DynConditions
                 ListC.Items.Add(cd.Name)
             Next
             If ListC.Items.Count > 0 Then
@@ -103,7 +103,7 @@ Public Class DBFormEditElement
     Private Sub _UpdateOnConditionChange()
         TBCondition.Clear()
         If ListC.SelectedIndex < 0 Then Exit Sub
-        Dim c As Actions.DBCondition = _El.Page.DynConditions(ListC.SelectedIndex)
+        Dim c As DB.Actions.DBCondition = _El.Page.DynConditions(ListC.SelectedIndex)
         TBCondition.Text = c.Print
     End Sub
 
@@ -135,7 +135,7 @@ Public Class DBFormEditElement
     Private Sub _UpdateSrc()
         Dim selectedSrc As Integer = ListSrc.SelectedIndex
         ListSrc.Items.Clear()
-        Dim srcContainers As New List(Of Exchange.DataContainerBase)
+        Dim srcContainers As New List(Of DB.Exchange.DataContainerBase)
         Dim srcIDS As New List(Of String)
         Dim WEs = _El.Page.AllElementsCache(True)
         _GetSrcList(srcContainers, srcIDS)
@@ -168,7 +168,7 @@ Public Class DBFormEditElement
 
     Private Sub _UpdateActions()
         ListA.Items.Clear()
-        For Each ev As Actions.DBEvent In _El.Page.DynEvents
+        For Each ev As DB.Actions.DBEvent In _El.Page.DynEvents
             If ev.Type <> "Event.OnLoad" Then Continue For
             For Each ap In ev.ActionPacks
                 For Each a In ap.Actions
@@ -197,14 +197,14 @@ Public Class DBFormEditElement
     ''' input container. ListSrc rows and _LinkValueWithSrcN both index into this order, so all
     ''' three must keep the same order.
     ''' </summary>
-    Private Sub _GetSrcList(ByRef containers As List(Of Exchange.DataContainerBase), ByRef ids As List(Of String))
+    Private Sub _GetSrcList(ByRef containers As List(Of DB.Exchange.DataContainerBase), ByRef ids As List(Of String))
 
         'Database values
         For Each a In _El.Page.DynActions
             Dim sq = a.SQLGen
             If sq IsNot Nothing Then
-                If TypeOf (sq) Is Exchange.DBSQLBaseRead Then
-                    Dim sqlItems = CType(sq, Exchange.DBSQLBaseRead).SQLItems
+                If TypeOf (sq) Is DB.Exchange.DBSQLBaseRead Then
+                    Dim sqlItems = CType(sq, DB.Exchange.DBSQLBaseRead).SQLItems
                     For Each si In sqlItems
                         If si.IsColumn Then
                             containers.Add(a.SQLGen.ResultContainer)
@@ -234,9 +234,9 @@ Public Class DBFormEditElement
     ''' Rebuilds the source list and picks entry srcI, which is assumed to equal the ListSrc row. A
     ''' negative or out-of-range index, or lists of unequal length, leave v unchanged.
     ''' </summary>
-    Private Sub _LinkValueWithSrcN(ByVal v As DBValues.DBValue, ByVal srcI As Integer)
+    Private Sub _LinkValueWithSrcN(ByVal v As DB.DBValues.DBValue, ByVal srcI As Integer)
         If srcI < 0 Then Exit Sub
-        Dim cont As New List(Of Exchange.DataContainerBase)
+        Dim cont As New List(Of DB.Exchange.DataContainerBase)
         Dim ids As New List(Of String)
         _GetSrcList(cont, ids)
         If cont.Count = ids.Count Then
@@ -252,7 +252,7 @@ Public Class DBFormEditElement
         Return _El.HtmlModifiers(ListM.SelectedIndex)
     End Function
 
-    Private Function _CurrCondition() As Actions.DBCondition
+    Private Function _CurrCondition() As DB.Actions.DBCondition
         If ListC.Items.Count < 1 Then Return Nothing
         If ListC.SelectedIndex < 0 Then Return Nothing
         Return _El.Page.DynConditions(ListC.SelectedIndex)
@@ -421,7 +421,7 @@ Public Class DBFormEditElement
         If ListSrc.Items.Count > 0 AndAlso ListSrc.SelectedIndex >= 0 AndAlso _
             ListDP.Items.Count > 0 AndAlso ListDP.SelectedIndex >= 0 Then
             ' Only the first value of the property is linked.
-            Dim v As DBValues.DBValue = _CurrProperty().Values(0)
+            Dim v As DB.DBValues.DBValue = _CurrProperty().Values(0)
             If v IsNot Nothing Then
                 _LinkValueWithSrcN(v, ListSrc.SelectedIndex)
             End If

@@ -73,7 +73,14 @@ Friend NotInheritable Class OEBug
 
     Private Overloads Shared Sub Show(ByVal ErrorMsg As String, ByVal CodeError As String, ByVal MethodeName As String, ByVal ClassName As String)
         ' ShowDialog blocks until the user closes the form, and the form is then disposed.
-        With New FrmSendError(ErrorMsg, CodeError, MethodeName, ClassName)
+        ' The report sent by the dialog carries the code, the method and source of the last
+        ' exception, and the application frames of the last capture's stack.
+        Dim oeex As New OEException
+        oeex.CodeError = CodeError
+        oeex.MethodeName = MethodeName
+        oeex.ClassName = ClassName
+        oeex.LastTrace = MinimizeStackTrace(_LastEnvStack)
+        With New FrmSendError(ErrorMsg, oeex)
             .ShowDialog()
             .Dispose()
         End With
@@ -161,6 +168,15 @@ Friend NotInheritable Class OEBug
         Private _OETrace As String
         Private _InfosParams As String
 
+        ''' <summary>
+        ''' A report made without an exception (the user's bug report, a script error); the caller
+        ''' fills LastTrace and CodeError.
+        ''' </summary>
+        Public Sub New()
+            _Stamp = Now
+            _OETrace = Environment.StackTrace
+        End Sub
+
         Public Sub New(ByVal Exception As Exception)
             _Exception = Exception
             _Stamp = Now
@@ -199,6 +215,14 @@ Friend NotInheritable Class OEBug
                 Return _Stamp
             End Get
         End Property
+
+        ''' <summary>
+        ''' The fields of the report sent by FrmSendError.
+        ''' </summary>
+        Friend Property LastTrace As String
+        Friend Property CodeError As String
+        Friend Property MethodeName As String
+        Friend Property ClassName As String
 
 #End Region
 

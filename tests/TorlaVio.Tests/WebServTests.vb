@@ -55,6 +55,19 @@ Public Class WebServTests
     End Sub
 
     <Fact>
+    Public Sub TheTrayWindowShowsPathPortAndUrl()
+        ServerConfig.RootDir = "/srv/site"
+        ServerConfig.Port = 8091
+        Using frm As New FrmMain()
+            frm.UpdateInfo()
+            Assert.Equal("/srv/site", frm.TextEditPath.Text)
+            Assert.Equal("8091", frm.TextEditPort.Text)
+            Assert.Equal("http://localhost:8091", frm.LabelUrl.Text)
+            Assert.Equal("torlaVio", frm.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheProgramServesTheRootDirGivenOnItsCommandLine()
         Dim root As String = MakeSite()
         Dim port As Integer = FreePort()

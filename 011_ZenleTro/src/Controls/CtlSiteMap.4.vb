@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class CtlSiteMap
     ''' <summary>
     ''' Appends a children nodes of the destination node
     ''' </summary>
-    Private Sub CloneChildrenNode(sourceNode As TreeListNode, ByRef destinationNode As TreeListNode, linkMaps As LinksMap)
+    Private Sub CloneChildrenNode(sourceNode As TreeListNode, ByRef destinationNode As TreeListNode, linkMaps As WebElement.LinksManager.LinksMap)
         For Each Node As TreeListNode In sourceNode.Nodes
 
             ' Variable

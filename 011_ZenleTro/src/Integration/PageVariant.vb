@@ -1,6 +1,6 @@
 Imports System.Text
 Imports System.Text.RegularExpressions
-Imports OEIO
+Imports zenleTro.OEIO
 Imports System.Web
 
 Namespace Integration

@@ -202,7 +202,22 @@ namespace DevExpress.XtraBars
         }
 
         protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Fit(); }
+        protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); if (!(this is StandaloneBarDockControl)) OuterControls.Arrange(Parent); }
         protected override void OnControlRemoved(ControlEventArgs e) { base.OnControlRemoved(e); Fit(); }
+    }
+
+    /// <summary>Keeps the ribbon and the bar dock controls outermost in their form (docked before dock panels and content).</summary>
+    internal static class OuterControls
+    {
+        public static void Arrange(Control parent)
+        {
+            if (parent == null) return;
+            var outer = new List<Control>();
+            foreach (Control c in parent.Controls)
+                if ((c is BarDockControl && !(c is StandaloneBarDockControl)) || c is Ribbon.RibbonControl) outer.Add(c);
+            outer.Sort((a, b) => (a is Ribbon.RibbonControl ? 1 : 0).CompareTo(b is Ribbon.RibbonControl ? 1 : 0));
+            foreach (var c in outer) c.SendToBack();
+        }
     }
 
     /// <summary>A place in a form where standalone bars show.</summary>

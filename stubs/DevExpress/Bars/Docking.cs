@@ -574,6 +574,11 @@ namespace DevExpress.XtraBars.Docking
         {
             base.OnParentChanged(e);
             UpdateGripPadding();
+            if (Parent != null && !(Parent is DockPanel) && !(Parent is TabPage) && ParentPanel == null)
+            {
+                SendToBack();
+                OuterControls.Arrange(Parent);
+            }
         }
 
         /// <summary>Lays out child panels: as tabs when Tabbed, else stacked along the container.</summary>

@@ -280,7 +280,7 @@ namespace DevExpress.XtraNavBar
 
         public NavBarControl()
         {
-            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.UserPaint, true);
+            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.ResizeRedraw | ControlStyles.UserPaint, true);
             Groups = new NavBarGroupCollection(this);
             Items = new NavItemCollection(this);
             Appearance = new NavBarAppearances();

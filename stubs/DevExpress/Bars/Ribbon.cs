@@ -147,6 +147,8 @@ namespace DevExpress.XtraBars.Ribbon
 
         public event EventHandler SelectedPageChanged;
 
+        protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); OuterControls.Arrange(Parent); }
+
         public RibbonBarManager Manager { get { return manager; } }
         public RibbonBarItems Items { get { return manager.Items; } }
         public RibbonPageCollection Pages { get { return pages; } }

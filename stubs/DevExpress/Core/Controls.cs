@@ -38,7 +38,7 @@ namespace DevExpress.XtraEditors
             get { return _imageLocation; }
             set { _imageLocation = value; ImageAlign = DX.ToContent(value, ContentAlignment.MiddleLeft); TextImageRelation = DX.ToRelation(value); }
         }
-        public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController = value; if (_superTip != null) ToolTipController.SetSuperTip(this, _superTip); } }
+        public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController?.RemoveClientControl(this); _toolTipController = value; value?.AddClientControl(this); if (_superTip != null) ToolTipController.SetSuperTip(this, _superTip); } }
         public SuperToolTip SuperTip { get { return _superTip; } set { _superTip = value; ToolTipController.SetSuperTip(this, value); } }
         public string ToolTip { get { return ToolTipController.GetToolTip(this); } set { ToolTipController.SetToolTip(this, value); } }
     }
@@ -84,7 +84,7 @@ namespace DevExpress.XtraEditors
             get { return _imageAlignToText; }
             set { _imageAlignToText = value; if (value == ImageAlignToText.LeftCenter || value == ImageAlignToText.LeftTop || value == ImageAlignToText.LeftBottom) ImageAlign = ContentAlignment.MiddleLeft; }
         }
-        public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController = value; } }
+        public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController?.RemoveClientControl(this); _toolTipController = value; value?.AddClientControl(this); } }
         public SuperToolTip SuperTip { get { return ToolTipController.GetSuperTip(this); } set { ToolTipController.SetSuperTip(this, value); } }
         public string ToolTip { get { return ToolTipController.GetToolTip(this); } set { ToolTipController.SetToolTip(this, value); } }
         protected override void OnPaint(PaintEventArgs e)

@@ -15,6 +15,15 @@ using DevExpress.XtraEditors.Repository;
 
 namespace DevExpress.XtraEditors
 {
+    /// <summary>What hosts (bars, grids) use of any editor: its value and the event telling it changed.
+    /// The editors derive from different WinForms controls, so this is an interface.</summary>
+    public interface BaseEdit
+    {
+        object EditValue { get; set; }
+        event EventHandler EditValueChanged;
+        string EditorTypeName { get; }
+    }
+
     /// <summary>What every editor shares: settings (Properties), value and look.</summary>
     internal class EditCore
     {
@@ -29,7 +38,9 @@ namespace DevExpress.XtraEditors
 
         public void SetTips(ToolTipController c)
         {
+            if (ToolTipController != null && ToolTipController != c) ToolTipController.RemoveClientControl(_owner);
             ToolTipController = c;
+            c?.AddClientControl(_owner);
             var ctl = c ?? ToolTipController.DefaultController;
             if (SuperTip != null) ctl.SetSuperTip(_owner, SuperTip);
             else if (!string.IsNullOrEmpty(ToolTip)) ctl.SetToolTip(_owner, ToolTip);
@@ -39,7 +50,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- TextEdit family
 
     /// <summary>A one-line text editor (TextBox). EditValue follows the text.</summary>
-    public class TextEdit : TextBox, ISupportInitialize
+    public class TextEdit : TextBox, ISupportInitialize, BaseEdit
     {
         private RepositoryItemTextEdit _properties;
         internal readonly EditCore Core;
@@ -86,6 +97,8 @@ namespace DevExpress.XtraEditors
         }
 
         public new bool ReadOnly { get { return _properties.ReadOnly; } set { _properties.ReadOnly = value; } }
+        /// <summary>Whether the text box itself takes typing (set by the editor's style, not by Properties.ReadOnly).</summary>
+        protected void SetTextReadOnly(bool value) { base.ReadOnly = value; }
         public object StyleController { get { return Core.StyleController; } set { Core.StyleController = value; } }
         public object MenuManager { get { return Core.MenuManager; } set { Core.MenuManager = value; } }
         public UserLookAndFeel LookAndFeel { get { return Core.LookAndFeel; } }
@@ -206,7 +219,7 @@ namespace DevExpress.XtraEditors
             base.ApplyProperties();
             var p = base.Properties as RepositoryItemButtonEdit;
             if (p == null) return;
-            if (p.TextEditStyle != TextEditStyles.Standard) base.ReadOnly = true;
+            if (p.TextEditStyle != TextEditStyles.Standard) SetTextReadOnly(true);
             foreach (var b in _buttons) { Controls.Remove(b); b.Dispose(); }
             _buttons.Clear();
             foreach (EditorButton eb in p.Buttons)
@@ -353,7 +366,7 @@ namespace DevExpress.XtraEditors
         protected override void ApplyProperties()
         {
             base.ApplyProperties();
-            base.ReadOnly = true;
+            SetTextReadOnly(true);
             RefreshEditValue();
         }
 
@@ -440,11 +453,12 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>A date picker.</summary>
-    public class DateEdit : DateTimePicker
+    public class DateEdit : DateTimePicker, BaseEdit
     {
         private RepositoryItemDateEdit _properties = new RepositoryItemDateEdit();
         internal void UseProperties(RepositoryItem item) { _properties = item as RepositoryItemDateEdit ?? _properties; _properties.OwnerEdit = this; }
         public RepositoryItemDateEdit Properties { get { return _properties; } }
+        public string EditorTypeName { get { return "DateEdit"; } }
         public event EventHandler EditValueChanged;
         public object EditValue { get { return Value; } set { if (value is DateTime) Value = (DateTime)value; } }
         public DateTime DateTime { get { return Value; } set { Value = value; } }
@@ -459,7 +473,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- ComboBox family
 
     /// <summary>A combo box whose items are Properties.Items; EditValue is the selected item (or the typed text).</summary>
-    public class ComboBoxEdit : ComboBox, ISupportInitialize
+    public class ComboBoxEdit : ComboBox, ISupportInitialize, BaseEdit
     {
         private RepositoryItemComboBox _properties;
         internal readonly EditCore Core;
@@ -497,7 +511,6 @@ namespace DevExpress.XtraEditors
         {
             var p = _properties;
             DropDownStyle = p.TextEditStyle == TextEditStyles.Standard && !p.ReadOnly ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
-            Enabled = Enabled;
             if (p.DropDownRows > 0) MaxDropDownItems = Math.Max(1, Math.Min(100, p.DropDownRows));
             if (p.DropDownItemHeight > 0) ItemHeight = p.DropDownItemHeight;
             p.Appearance.ApplyTo(this);
@@ -683,7 +696,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- Spin
 
     /// <summary>A numeric editor (NumericUpDown). MinValue = MaxValue = 0 means no limits.</summary>
-    public class SpinEdit : NumericUpDown, ISupportInitialize
+    public class SpinEdit : NumericUpDown, ISupportInitialize, BaseEdit
     {
         private RepositoryItemSpinEdit _properties;
         internal readonly EditCore Core;
@@ -802,7 +815,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- Check
 
     /// <summary>A check box whose caption is Properties.Caption; EditValue is True/False (Nothing when grayed).</summary>
-    public class CheckEdit : CheckBox, ISupportInitialize
+    public class CheckEdit : CheckBox, ISupportInitialize, BaseEdit
     {
         private RepositoryItemCheckEdit _properties;
         internal readonly EditCore Core;
@@ -945,7 +958,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- Radio group
 
     /// <summary>A panel of radio buttons made from Properties.Items; EditValue is the chosen item's Value.</summary>
-    public class RadioGroup : Panel, ISupportInitialize
+    public class RadioGroup : Panel, ISupportInitialize, BaseEdit
     {
         private RepositoryItemRadioGroup _properties;
         internal readonly EditCore Core;
@@ -1081,7 +1094,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- Pictures
 
     /// <summary>A picture box; EditValue is the Image, or its PNG bytes when PictureStoreMode is ByteArray.</summary>
-    public class PictureEdit : PictureBox, ISupportInitialize
+    public class PictureEdit : PictureBox, ISupportInitialize, BaseEdit
     {
         private RepositoryItemPictureEdit _properties;
         internal readonly EditCore Core;
@@ -1121,7 +1134,7 @@ namespace DevExpress.XtraEditors
             if (!p.Appearance.BackColor.IsEmpty) { try { BackColor = p.Appearance.BackColor; } catch (ArgumentException) { } }
             if (p.ErrorImage != null) ErrorImage = p.ErrorImage;
             if (p.InitialImage != null) InitialImage = p.InitialImage;
-            if (p.ShowMenu != DefaultBoolean.False && !p.ReadOnly) EnsureMenu(); else if (ContextMenuStrip == _menu) ContextMenuStrip = null;
+            if (p.ShowMenu && !p.ReadOnly) EnsureMenu(); else if (ContextMenuStrip == _menu) ContextMenuStrip = null;
         }
 
         private void EnsureMenu()
@@ -1212,12 +1225,13 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>A picture editor (PictureBox) with its settings.</summary>
-    public class ImageEdit : PictureBox, ISupportInitialize
+    public class ImageEdit : PictureBox, ISupportInitialize, BaseEdit
     {
         private RepositoryItemImageEdit _properties = new RepositoryItemImageEdit();
         internal void UseProperties(RepositoryItem item) { _properties = item as RepositoryItemImageEdit ?? _properties; _properties.OwnerEdit = this; }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public RepositoryItemImageEdit Properties { get { return _properties; } }
+        public string EditorTypeName { get { return "ImageEdit"; } }
         public object StyleController { get; set; }
         public event EventHandler EditValueChanged;
         public object EditValue { get { return Image; } set { Image = value as Image; EditValueChanged?.Invoke(this, EventArgs.Empty); } }
@@ -1228,7 +1242,7 @@ namespace DevExpress.XtraEditors
     // ---------------------------------------------------------------- Progress / track bars
 
     /// <summary>A progress bar; EditValue / Position is its value.</summary>
-    public class ProgressBarControl : ProgressBar, ISupportInitialize
+    public class ProgressBarControl : ProgressBar, ISupportInitialize, BaseEdit
     {
         private RepositoryItemProgressBar _properties;
         public ProgressBarControl() { UseProperties(new RepositoryItemProgressBar()); }
@@ -1243,6 +1257,7 @@ namespace DevExpress.XtraEditors
         private void Changed(object s, EventArgs e) { Minimum = _properties.Minimum; Maximum = Math.Max(_properties.Minimum, _properties.Maximum); Step = _properties.Step; }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public RepositoryItemProgressBar Properties { get { return _properties; } }
+        public string EditorTypeName { get { return "ProgressBarControl"; } }
         public object StyleController { get; set; }
         public event EventHandler EditValueChanged;
         public int Position { get { return Value; } set { Value = Math.Max(Minimum, Math.Min(Maximum, value)); EditValueChanged?.Invoke(this, EventArgs.Empty); } }
@@ -1254,7 +1269,7 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>A progress bar that runs continuously (marquee).</summary>
-    public class MarqueeProgressBarControl : ProgressBar, ISupportInitialize
+    public class MarqueeProgressBarControl : ProgressBar, ISupportInitialize, BaseEdit
     {
         private RepositoryItemMarqueeProgressBar _properties;
         public MarqueeProgressBarControl() { Style = ProgressBarStyle.Marquee; UseProperties(new RepositoryItemMarqueeProgressBar()); }
@@ -1270,14 +1285,17 @@ namespace DevExpress.XtraEditors
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public RepositoryItemMarqueeProgressBar Properties { get { return _properties; } }
         public object StyleController { get; set; }
-        /// <summary>The caption (shown as the tool tip text).</summary>
-        public object EditValue { get; set; }
+        public event EventHandler EditValueChanged;
+        private object _value;
+        /// <summary>The caption (kept; the bar runs whatever it holds).</summary>
+        public object EditValue { get { return _value; } set { _value = value; EditValueChanged?.Invoke(this, EventArgs.Empty); } }
+        public string EditorTypeName { get { return "MarqueeProgressBarControl"; } }
         public void BeginInit() { _properties.BeginInit(); }
         public void EndInit() { _properties.EndInit(); }
     }
 
     /// <summary>A track bar; EditValue is its value.</summary>
-    public class TrackBarControl : TrackBar, ISupportInitialize
+    public class TrackBarControl : TrackBar, ISupportInitialize, BaseEdit
     {
         private RepositoryItemTrackBar _properties;
         private int _last;
@@ -1293,6 +1311,7 @@ namespace DevExpress.XtraEditors
         private void Changed(object s, EventArgs e) { Minimum = _properties.Minimum; Maximum = Math.Max(_properties.Minimum, _properties.Maximum); TickFrequency = Math.Max(1, _properties.TickFrequency); _last = Value; }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public RepositoryItemTrackBar Properties { get { return _properties; } }
+        public string EditorTypeName { get { return "TrackBarControl"; } }
         public event EventHandler EditValueChanged;
         public object EditValue { get { return Value; } set { Value = Math.Max(Minimum, Math.Min(Maximum, Convert.ToInt32(value ?? 0))); } }
         protected override void OnValueChanged(EventArgs e)

@@ -140,6 +140,7 @@ namespace DevExpress.XtraEditors.Controls
     {
         public EditorButton() : this(ButtonPredefines.Ellipsis) { }
         public EditorButton(ButtonPredefines kind) { Kind = kind; Visible = true; Enabled = true; Width = -1; Appearance = new AppearanceObject(); Caption = string.Empty; }
+        public EditorButton(object tag, ButtonPredefines kind) : this(kind) { Tag = tag; }
         public EditorButton(ButtonPredefines kind, string caption, int width, bool enabled, bool visible, bool isLeft, DevExpress.XtraEditors.ImageLocation imageLocation, Image image)
             : this(kind)
         {

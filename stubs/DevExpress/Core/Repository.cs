@@ -41,7 +41,7 @@ namespace DevExpress.XtraEditors.Repository
         public event EventHandler DoubleClick;
         public event KeyEventHandler KeyDown;
 
-        protected void Set<T>(ref T field, T value) { field = value; OnPropertiesChanged(); }
+        protected void Set<T>(ref T field, T value) { if (EqualityComparer<T>.Default.Equals(field, value)) return; field = value; OnPropertiesChanged(); }
         protected internal void OnPropertiesChanged()
         {
             if (_lock > 0) { _pending = true; return; }
@@ -323,8 +323,9 @@ namespace DevExpress.XtraEditors.Repository
         private ContentAlignment _alignment = ContentAlignment.MiddleCenter;
         public PictureSizeMode SizeMode { get { return _sizeMode; } set { Set(ref _sizeMode, value); } }
         public PictureStoreMode PictureStoreMode { get; set; }
-        public DefaultBoolean ShowMenu { get; set; }
-        public int ZoomAccelerationFactor { get; set; }
+        public bool ShowMenu { get { return _showMenu; } set { Set(ref _showMenu, value); } }
+        private bool _showMenu = true;
+        public double ZoomAccelerationFactor { get; set; }
         public Image ErrorImage { get; set; }
         public Image InitialImage { get; set; }
         public ContentAlignment PictureAlignment { get { return _alignment; } set { Set(ref _alignment, value); } }

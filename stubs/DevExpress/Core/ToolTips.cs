@@ -66,7 +66,6 @@ namespace DevExpress.Utils
     }
 
     /// <summary>A tool tip made of items; shown as their text.</summary>
-    [Serializable]
     public class SuperToolTip
     {
         public SuperToolTip() { Items = new ToolTipItemCollection(); }

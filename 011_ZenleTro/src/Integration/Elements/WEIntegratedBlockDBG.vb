@@ -190,26 +190,26 @@ Public Class WEIntegratedBlockDBG
     ''' succeeds. Style only needs the element refreshed. Every other action, SwitchSubs included,
     ''' refreshes the whole page.
     ''' </summary>
-    Protected Friend Overrides Function OnShortActionUpdateMode(actionName As String) As Common.Attributes.PageUpdateMode.EnuUpdateMode
+    Protected Friend Overrides Function OnShortActionUpdateMode(actionName As String) As PageUpdateMode.EnuUpdateMode
         If (String.IsNullOrEmpty(actionName)) Then Return MyBase.OnShortActionUpdateMode(actionName)
 
         Dim action As String = DBTools.FirstInSplit(actionName, ":")
         Select Case (action)
             Case "OEIntTBIcon_CutAsElement"
-                Return Common.Attributes.PageUpdateMode.EnuUpdateMode.None
+                Return PageUpdateMode.EnuUpdateMode.None
 
             Case "OEIntTBIcon_CopyAsElement"
-                Return Common.Attributes.PageUpdateMode.EnuUpdateMode.None
+                Return PageUpdateMode.EnuUpdateMode.None
 
             Case "OEIntTBIcon_Off"
-                Return Common.Attributes.PageUpdateMode.EnuUpdateMode.None
+                Return PageUpdateMode.EnuUpdateMode.None
 
             Case "OEIntTBIcon_Style"
                 ' show styleZone
-                Return Common.Attributes.PageUpdateMode.EnuUpdateMode.Element
+                Return PageUpdateMode.EnuUpdateMode.Element
 
             Case Else
-                Return Common.Attributes.PageUpdateMode.EnuUpdateMode.Page
+                Return PageUpdateMode.EnuUpdateMode.Page
 
         End Select
     End Function

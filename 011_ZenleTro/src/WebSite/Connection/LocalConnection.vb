@@ -1,4 +1,4 @@
-Imports OEIO
+Imports zenleTro.OEIO
 Imports ZenleTro.Modules
 
 Namespace WebSite.Connection
