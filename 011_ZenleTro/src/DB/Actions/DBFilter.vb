@@ -169,7 +169,7 @@ Namespace DB.Actions
 
         Protected Overrides Function PrintRight() As String
             ' If there is no right value, the base text is used.
-            Return If(ValueRight Is Nothing OrElse ValueRight(-1) Is Nothing, MyBase.PrintRight, CStr(ValueRight(-1).Print(False)))
+            Return If(ValueRight Is Nothing OrElse ValueRight.Value(-1) Is Nothing, MyBase.PrintRight, CStr(ValueRight.Value(-1).Print(False)))
         End Function
 
 
@@ -200,7 +200,7 @@ Namespace DB.Actions
             ' so a missing right value does not make the filter incomplete.
             Dim bNoVal As Boolean = ComparisonType >= EnuDBCompareOperator.ftNULL
             If IsSimple() Then
-                If ValueLeft Is Nothing OrElse ((ValueRight Is Nothing OrElse ValueRight(-1) Is Nothing) AndAlso Not bNoVal) Then Return cHappyCondition
+                If ValueLeft Is Nothing OrElse ((ValueRight Is Nothing OrElse ValueRight.Value(-1) Is Nothing) AndAlso Not bNoVal) Then Return cHappyCondition
                 ' A condition on a column from an excluded table collapses to the neutral text,
                 ' and so does not restrict the query.
                 If ValueLeft.IsAnyUsedTableInTheList(excludedTables) Then Return cHappyCondition
@@ -216,7 +216,7 @@ Namespace DB.Actions
                         ' generating twice with the same pack adds parameters twice.
                         FRight = ValueRight.InsertAsSQLPlaceholder(requestPack.CurrRequest(), mode, FType)
                     Else
-                        If Not ValueRight(-1) Is Nothing Then FRight = ValueRight(-1).GetFullSrcID()
+                        If Not ValueRight.Value(-1) Is Nothing Then FRight = ValueRight.Value(-1).GetFullSrcID()
                     End If
                     If DBTools.S0(FRight) Then Return cHappyCondition
                 End If
@@ -308,7 +308,7 @@ Namespace DB.Actions
             If accList Is Nothing Then accList = New List(Of DBValue)
             If IsSimple Then
                 ' Only the right values are collected; left columns are not included.
-                If Not ValueRight Is Nothing AndAlso Not ValueRight(-1) Is Nothing Then accList.Add(ValueRight(-1))
+                If Not ValueRight Is Nothing AndAlso Not ValueRight.Value(-1) Is Nothing Then accList.Add(ValueRight.Value(-1))
             Else
                 For i = 0 To Children.Count - 1
                     DirectCast(Children(i), DBFilter).AllUsedValues(accList)
@@ -366,9 +366,9 @@ removeSmpParams:
             MyBase.DSIAllUsedItems(accList)
             ' The right value is added only if it is not already in the list. AllUsedValues, by
             ' contrast, adds it without checking.
-            If IsSimple AndAlso Not ValueRight Is Nothing AndAlso Not ValueRight(-1) Is Nothing Then
+            If IsSimple AndAlso Not ValueRight Is Nothing AndAlso Not ValueRight.Value(-1) Is Nothing Then
                 If accList Is Nothing Then accList = New List(Of Packs.IDynStructItem)
-                If Not accList.Contains(ValueRight(-1)) Then accList.Add(ValueRight(-1))
+                If Not accList.Contains(ValueRight.Value(-1)) Then accList.Add(ValueRight.Value(-1))
             End If
             Return accList
         End Function

@@ -1,5 +1,7 @@
 Imports System.ComponentModel
 Imports DevExpress.XtraBars
+Imports zenleTro.Tools
+Imports zenleTro.Tools.Common
 
 Namespace Forms.RibbonCore.App
     ''' <summary>
