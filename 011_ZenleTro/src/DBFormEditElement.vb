@@ -74,7 +74,7 @@ Public Class DBFormEditElement
                 For Each prop In _El.Properties
                     For i1 = 0 To prop.Values.Count - 1
                         If fi.Equals(prop.Values(i1)) Then
-                            ListP.Items.Add("{P" + ListP.Items.Count.ToString + "}<=" + prop(i1) + "<=" + prop.Values(i1).PrintSrcID)
+                            ListP.Items.Add("{P" + ListP.Items.Count.ToString + "}<=" + prop.Name(i1) + "<=" + prop.Values(i1).PrintSrcID)
                         End If
                     Next
                 Next
@@ -116,7 +116,7 @@ Public Class DBFormEditElement
         ListDP.Items.Clear()
         For Each prop In _El.Properties
             For i1 = 0 To prop.TypeFields.Count - 1
-                ListDP.Items.Add(prop(i1) + "<=" + prop.Values(i1).PrintSrcID)
+                ListDP.Items.Add(prop.Name(i1) + "<=" + prop.Values(i1).PrintSrcID)
             Next
         Next
         If ListDP.Items.Count > 0 Then
@@ -307,7 +307,7 @@ Public Class DBFormEditElement
             For Each prop In _El.Properties
                 For i1 = 0 To prop.Values.Count - 1
                     If i = ListDP.SelectedIndex Then
-                        valFirst = prop(i1)
+                        valFirst = prop.Name(i1)
                     End If
                     i += 1
                 Next
@@ -318,7 +318,7 @@ Public Class DBFormEditElement
         If DB.DBTools.S0(valFirst) Then
             BAddDP_Click(sender, e)
             If _CurrProperty() IsNot Nothing Then
-                valFirst = _CurrProperty()(-1)
+                valFirst = _CurrProperty().Name(-1)
             End If
         End If
         Dim prop1 = _CurrProperty()

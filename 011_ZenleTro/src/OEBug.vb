@@ -31,7 +31,7 @@ Friend NotInheritable Class OEBug
     ''' <summary>
     ''' Le Capture permet d'enregistrer dans une liste l'exception survenu afin
     ''' </summary>
-    Friend Shared Sub Capture(ByVal Ex As Exception, ByVal IsShowError As Boolean, ByVal IsLogError As Boolean, _
+    Friend Shared Sub Capture(ByVal Ex As Exception, Optional ByVal IsShowError As Boolean = True, Optional ByVal IsLogError As Boolean = True, _
                               Optional ByVal InfosParams As String = "")
         ' Only ever set to True here. A capture with IsShowError False leaves an earlier show
         ' request in place.

@@ -68,8 +68,8 @@ Partial Friend NotInheritable Class CtlSiteMap
     ''' site map is returned. The old tree stays in place in those cases.
     ''' </summary>
     Public Function Refresh() As Boolean
-        If Tools.GlobalConfiguration Is Nothing OrElse Tools.GlobalConfiguration.WorkingSystem Is Nothing Then Return False
-        Dim w = Tools.GlobalConfiguration.WorkingSystem
+        If Tools.Common.GlobalConfiguration Is Nothing OrElse Tools.Common.GlobalConfiguration.WorkingSystem Is Nothing Then Return False
+        Dim w = Tools.Common.GlobalConfiguration.WorkingSystem
         'Charge template
         Dim sMap As SiteMap.FilesMap
         Dim LinkMap As WebElement.LinksManager.LinksMap = Nothing
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class CtlSiteMap
             OError.ShowUserError("01 2 0 30", "", "", "")
             Return False
         End If
-        sMap = Tools.GlobalConfiguration.WorkingSystem.GetSiteMaps()
+        sMap = Tools.Common.GlobalConfiguration.WorkingSystem.GetSiteMaps()
 
         If sMap Is Nothing Then
             OError.ShowUserError("00 0 0 02", "", "", "")
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
         ' The current expanded nodes must be saved before ClearNodes. CreateTreeView reads this
         ' list back to restore expansion, and clearing first would store an empty list.
-        Tools.ApplicationConfig.AddExpandNodeList(Tools.GlobalConfiguration.LocalRootPath, BaseForm.CurrentFrmMain.CtldXSiteMap.listOfExpandNode())
+        Tools.Common.ApplicationConfig.AddExpandNodeList(Tools.Common.GlobalConfiguration.LocalRootPath, BaseForm.CurrentFrmMain.CtldXSiteMap.listOfExpandNode())
 
         TreeListSiteMap.ClearNodes()
         Dim result As Boolean = CreateTreeView(sMap)
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class CtlSiteMap
     Friend Function CreateTreeView(rootMap As SiteMap.FilesMap) As Boolean
         Frm.Wait.SetText2(My.Resources.Text.Wait._0169, True)
         ' Reset here so the count reflects only this build.
-        Tools.GlobalConfiguration.PageCount = 0
+        Tools.Common.GlobalConfiguration.PageCount = 0
         '-------------------------
         'Importe le schéma chargé
         '-------------------------
@@ -121,7 +121,7 @@ Partial Friend NotInheritable Class CtlSiteMap
         End If
 
         'search last expanded nodes ;
-        Dim sList As List(Of String) = Tools.ApplicationConfig.ListExpandNode(Tools.GlobalConfiguration.LocalRootPath)
+        Dim sList As List(Of String) = Tools.Common.ApplicationConfig.ListExpandNode(Tools.Common.GlobalConfiguration.LocalRootPath)
 
         '----------------------------
         'Initialisation de l'arboresence
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
         ' Without view rights on the root, the whole project is refused with a fatal exception
         ' instead of being shown empty.
-        If Not Tools.GlobalConfiguration.CurrentUser.GetRight(Rootnode, Users.Right.SiteMap_View) Then
+        If Not Tools.Common.GlobalConfiguration.CurrentUser.GetRight(Rootnode, Users.Right.SiteMap_View) Then
             OEMsgBox(My.Resources.Text.MsgBox._0147, MsgBoxType.Critique, "")
             Throw New OException.FatalProject
         End If
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
                 ' A folder the user cannot view is hidden and its children are never added. Its
                 ' subtree is therefore absent, not just invisible.
-                If Not Tools.GlobalConfiguration.CurrentUser.GetRight(oNode, Users.Right.SiteMap_View) Then
+                If Not Tools.Common.GlobalConfiguration.CurrentUser.GetRight(oNode, Users.Right.SiteMap_View) Then
                     oNode.Visible = False
                 Else
                     AddChildrenSiteMap(oNode, rootMap.CollFolder(ii), TreeListSiteMap, sList)
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class CtlSiteMap
             Else
                 ' The linked favicon and all .tdat files are left out of the tree. The extension
                 ' checks are case-sensitive, so ".ICO" or ".TDAT" files still appear.
-                If ((rootMap.CollFile(ii).Extension.Equals(".ico")) AndAlso (Tools.GlobalConfiguration.FavIcon.LinkExist(rootMap.CollFile(ii).FilePath))) OrElse rootMap.CollFile(ii).Extension = ".tdat" Then Continue For
+                If ((rootMap.CollFile(ii).Extension.Equals(".ico")) AndAlso (Tools.Common.GlobalConfiguration.FavIcon.LinkExist(rootMap.CollFile(ii).FilePath))) OrElse rootMap.CollFile(ii).Extension = ".tdat" Then Continue For
                 SubNode = TreeListSiteMap.AppendNode(FillNode(rootMap.CollFile(ii)), Rootnode)
             End If
             GetLockedImageIndex(rootMap.CollFile(ii).LockInfo.IsLock, rootMap.CollFile(ii).LockInfo.LockerLogin, SubNode)
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
             ' Unlike folders, files are always added and only hidden, so they stay in the node
             ' collection.
-            SubNode.Visible = Tools.GlobalConfiguration.CurrentUser.GetRight(SubNode, Users.Right.SiteMap_View)
+            SubNode.Visible = Tools.Common.GlobalConfiguration.CurrentUser.GetRight(SubNode, Users.Right.SiteMap_View)
         Next
 
         'noeud sitemap "virtuel"
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class CtlSiteMap
         TreeListSiteMap.EndUnboundLoad()
         ' The upload right is taken from the root node only and stored on the user for later
         ' checks.
-        Tools.GlobalConfiguration.CurrentUser.SiteUploadRight = Tools.GlobalConfiguration.CurrentUser.GetRight(Rootnode, Users.Right.UploadFile)
+        Tools.Common.GlobalConfiguration.CurrentUser.SiteUploadRight = Tools.Common.GlobalConfiguration.CurrentUser.GetRight(Rootnode, Users.Right.UploadFile)
 
         _FirstLoad = False
 

@@ -519,15 +519,15 @@ Partial Friend NotInheritable Class CtlSiteMap
     End Sub
 
     Private Sub PM_Clone_ItemClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles PMClone.ItemClick
-        CloneElement(TypeDuplicate.Duplicate)
+        CloneElement(TypeDuplicate.PageToPage)
     End Sub
 
     Private Sub PM_DuplicateToTemplate_ItemClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles PMDuplicateToTemplate.ItemClick
-        CloneElement(TypeDuplicate.DuplicateToTemplate)
+        CloneElement(TypeDuplicate.PageToTemplate)
     End Sub
 
     Private Sub PM_DuplicateToPage_ItemClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles PMDuplicateToPage.ItemClick
-        CloneElement(TypeDuplicate.DuplicateToPage)
+        CloneElement(TypeDuplicate.TemplateToPage)
     End Sub
 
     Private Sub PM_SwapWithHomePage_ItemClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles PMSwapWithHomePage.ItemClick
@@ -716,11 +716,11 @@ Partial Friend NotInheritable Class CtlSiteMap
     End Sub
 
     Private Sub BBIDuplicate_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BBIDuplicate.ItemClick
-        CloneElement(TypeDuplicate.Duplicate)
+        CloneElement(TypeDuplicate.PageToPage)
     End Sub
 
     Private Sub BBIDuplicateToTemplate_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BBIDuplicateToTemplate.ItemClick
-        CloneElement(TypeDuplicate.DuplicateToTemplate)
+        CloneElement(TypeDuplicate.PageToTemplate)
     End Sub
 
 End Class

@@ -71,7 +71,7 @@ Namespace Forms
         ''' </summary>
         Public Sub IniThreadCulture()
             If Threading.Thread.CurrentThread.CurrentUICulture.Name.Equals(ApplicationConfig.Culture) = False Then
-                Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(ApplicationConfig.Culture)
+                Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(ApplicationConfig.Culture)
             End If
         End Sub
 
@@ -237,7 +237,7 @@ Namespace Forms
 
         Public Function RenderSource(ByVal typeRenderMode As Int16) As String
             If FrmPageEditIsReady() = False Then Return String.Empty
-            Dim valueString As New Text.StringBuilder()
+            Dim valueString As New System.Text.StringBuilder()
             ' typeRenderMode is cast to EnuTypeRenderMode without a range check. There is no Try
             ' here, so render errors go back to the script.
             Dim renderText As String = _FrmPageEdit.PageConnection.Page.Render(CType(typeRenderMode, WebElement.Page.EnuTypeRenderMode), WebElement.Page.EnuIncludeCssType.ExternalFiles, 1)
@@ -516,7 +516,7 @@ Namespace Forms
             Try
                 ' The style is read for the current MediaKey only, so other media keep their own
                 ' sizes.
-                Dim [style] = _FrmPageEdit.PageConnection.Page.XBody.StylesSkin.GetZone(zoneName).Item(_FrmPageEdit.MediaKey)
+                Dim [style] = _FrmPageEdit.PageConnection.Page.XBody.StylesSkin.GetZone(zoneName).BaseStyles(_FrmPageEdit.MediaKey)
                 Dim modify As Boolean = False
                 Select Case type
                     Case "height"
@@ -570,7 +570,7 @@ Namespace Forms
                         End If
                         ' The page snapshots bracket only the size assignment, for undo.
                         _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
-                        sectionData(False) = cssUnit
+                        sectionData.CssSize(False) = cssUnit
                         _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
                     End If
                     sectionsData = Nothing
@@ -821,7 +821,7 @@ Namespace Forms
                 _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
 
                 Dim element As WebElement.Elements.ElementBase = _FrmPageEdit.PageConnection.Page.FindElementByID(elID)
-                If element.ElementType = Elements.ElementBase.EnuElementType.HiddenEdit Then
+                If element.ElementType = WebElement.Elements.ElementBase.EnuElementType.HiddenEdit Then
                     _FrmPageEdit.HiddenElementLoad()
                 End If
                 ' This is called before ExternalScripts and SharedScripts are read below.
@@ -918,7 +918,7 @@ Namespace Forms
         Private Sub _RaiseError(errorMessage As String, fileName As String, lineNumber As Integer)
             Try
                 fileName = Path.GetFileName(fileName)
-                Dim sbMsg As New Text.StringBuilder()
+                Dim sbMsg As New System.Text.StringBuilder()
                 sbMsg.Append(My.Resources.Text.Control._0216) : sbMsg.Append(vbNewLine)
                 sbMsg.Append(My.Resources.Text.Control._0217) : sbMsg.Append(fileName) : sbMsg.Append(vbNewLine)
                 sbMsg.Append(My.Resources.Text.Control._0218) : sbMsg.Append(lineNumber.ToString) : sbMsg.Append(vbNewLine)
@@ -973,7 +973,7 @@ Namespace Forms
                 _FrmPageEdit.ToJS.LiveUpdateMoveElement(idjsArray, parentID, templateName)
                 ' lstPageElement starts empty and is given to MoveElementToTemplate before it is
                 ' used for the element map update.
-                _FrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Move, lstPageElement)
+                _FrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.UpdateTemplate, lstPageElement)
             Catch ex As Exception
                 TrapError(ex)
             End Try
@@ -1007,7 +1007,7 @@ Namespace Forms
                 ' The script is given the destination's parent and template, since the moved
                 ' elements are placed beside destID, not inside it.
                 _FrmPageEdit.ToJS.LiveUpdateMoveElement(idjsArray, destElement.ParentID, destElement.TemplateName, destID, sideName)
-                _FrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Move, lstPageElement)
+                _FrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.UpdateTemplate, lstPageElement)
             Catch ex As Exception
                 TrapError(ex)
             End Try
@@ -1022,7 +1022,7 @@ Namespace Forms
             Try
                 ' The element for id is assumed to exist. If it is missing, reading ParentID
                 ' throws, which ends in TrapError.
-                Dim destElement As Elements.ElementBase = _FrmPageEdit.PageConnection.Page.FindElementByID(
+                Dim destElement As WebElement.Elements.ElementBase = _FrmPageEdit.PageConnection.Page.FindElementByID(
                     _FrmPageEdit.PageConnection.Page.FindElementByID(id).ParentID)
                 If destElement Is Nothing Then Exit Sub
                 ' For a parent inside the page, only that parent is snapshotted and re-rendered.
@@ -1053,7 +1053,7 @@ Namespace Forms
 
         Private Sub _MoveControlToBackLine(ByVal id As String)
             Try
-                Dim destElement As Elements.ElementBase = _FrmPageEdit.PageConnection.Page.FindElementByID(
+                Dim destElement As WebElement.Elements.ElementBase = _FrmPageEdit.PageConnection.Page.FindElementByID(
                     _FrmPageEdit.PageConnection.Page.FindElementByID(id).ParentID)
                 If destElement Is Nothing Then Exit Sub
                 If destElement.IsXBody = False Then

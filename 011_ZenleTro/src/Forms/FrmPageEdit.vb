@@ -3,6 +3,7 @@ Imports HtmlAgilityPack
 Imports zenleTro.Controls
 Imports zenleTro.Modules
 Imports zenleTro.Tools
+Imports zenleTro.Tools.Common
 Imports zenleTro.Tools.Enu
 Imports zenleTro.WebElement
 Imports zenleTro.WebElement.Common
@@ -569,7 +570,7 @@ Quit:
                                 Dim parentElt As ElementBase = PageConnection.Page.FindElementByID(eltopOrig.ParentID)
                                 If parentElt IsNot Nothing Then
 
-                                    Dim parentTemplate As Template = parentElt.Templates.Item(eltopOrig.TemplateName)
+                                    Dim parentTemplate As Template = parentElt.Templates.Template(eltopOrig.TemplateName)
                                     If parentTemplate IsNot Nothing Then
 
                                         element.ParentID = eltopOrig.ParentID
@@ -1386,7 +1387,7 @@ Quit:
 
             Dim elementsSerialize As PageObj.SnapShootItem.Elements = actionArg.Argument1
             Dim elmentDeserialized As New List(Of ElementBase)
-            For Each element As ElementBase In elementsSerialize.Elements
+            For Each element As ElementBase In elementsSerialize.ElementList
 
                 ' The instance is read back from the page after ReplaceElement. HTML for all
                 ' replaced elements is sent in one batch after the loop.
@@ -1491,7 +1492,7 @@ Quit:
             ' A page snapshot replaces the page object. The page is reinitialized, reattached to
             ' this form, and the saved selection is reselected without script activation, since
             ' the reload that follows redraws the page.
-            _PageConnection.Page = CType(snpItem, PageObj.SnapShootItem.Page).SavedPage
+            _PageConnection.Page = CType(snpItem, PageObj.SnapShootItem.Page).WebPage
 
             _PageConnection.Page.ReInitialize()
             _PageConnection.Page.ParentFrmPageEdit = Me
@@ -1660,7 +1661,7 @@ Quit:
         Friend LineIndex As Integer
         Friend ElIndex As Integer
 
-        Friend Sub New(ByVal _element As ElementBase, ByVal _template As Common.Template, ByVal _templateName As String)
+        Friend Sub New(ByVal _element As ElementBase, ByVal _template As WebElement.Common.Template, ByVal _templateName As String)
             Element = _element
             TemplateName = _templateName
             LineIndex = _template.FindElementLineIndex(_element.ID)
@@ -1706,7 +1707,7 @@ Quit:
                     Dim eltTemplate As Template = Nothing
                     Dim templateName As String = parentElt.Templates.FindElementTemplateName(el.ID)
                     If Not String.IsNullOrEmpty(templateName) AndAlso
-                       parentElt.Templates.TemplateDic.TryGetValue(templateName, eltTemplate) AndAlso Not eltTemplate Is Nothing AndAlso
+                       parentElt.Templates.Templates.TryGetValue(templateName, eltTemplate) AndAlso Not eltTemplate Is Nothing AndAlso
                        eltTemplate.PositionMode = StylesManager.CssItems.CssEnum.PositionMode.relative Then
 
                         rlElements.Add(New RelElementInfo(el, eltTemplate, templateName))
@@ -1766,7 +1767,7 @@ Quit:
             eltMapLst.Add(New WebSite.SiteMap.ElementMap(e, Nothing, Nothing, Nothing))
         Next
 
-        _ElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Select, eltMapLst)
+        _ElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Selection, eltMapLst)
     End Sub
 
     Friend Sub RefreshElementMap()
@@ -2256,7 +2257,7 @@ Quit:
     End Sub
 
     Private Sub ShowLoading()
-        BrowserEditor.WaitOpen(My.Resources.Text.Wait._0172, "", WaitIconType.Loading)
+        BrowserEditor.WaitOpen(My.Resources.Text.Wait._0172, "", Frm.WaitIconType.Loading)
     End Sub
 
     Private Sub HideLoading()

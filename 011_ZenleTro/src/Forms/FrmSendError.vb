@@ -34,7 +34,7 @@ Friend NotInheritable Class FrmSendError
 
         ' The upload zips GlobalConfiguration.LocalRootPath, so it cannot be offered without a
         ' configuration.
-        If Tools.GlobalConfiguration Is Nothing Then
+        If Tools.Common.GlobalConfiguration Is Nothing Then
             Me.CheckUploadSite.Enabled = False
         End If
     End Sub
@@ -49,7 +49,7 @@ Friend NotInheritable Class FrmSendError
     ''' </summary>
     Private Function UploadWebSite() As String
         Try
-            Tools.SystemConfigConn.UnLockFile()
+            Tools.Common.SystemConfigConn.UnLockFile()
 
             'rempli nos info de connection FTP
             Dim fc As New WebSite.Connection.FTPConnection(WebSite.Config.ConnectionUsage.Online)
@@ -70,9 +70,9 @@ Friend NotInheritable Class FrmSendError
             Dim sFilePath = OEIO.Path.Combine(di.FullName(True, True), fileName, True, True)
             ' The comment and error text are written into the project before zipping so they
             ' travel inside the archive.
-            OEIO.StreamWriter.WriteText(OEIO.Path.Combine(Tools.GlobalConfiguration.LocalRootPath, "Common\DebugMessage.txt", True, True), Me.Memo_UserMsg.Text & ControlChars.NewLine & ControlChars.NewLine & Me.TextError.Text, False, True, True)
+            OEIO.StreamWriter.WriteText(OEIO.Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, "Common\DebugMessage.txt", True, True), Me.Memo_UserMsg.Text & ControlChars.NewLine & ControlChars.NewLine & Me.TextError.Text, False, True, True)
             'cree le zip
-            If Not Tools.File.ZipFolder(sFilePath, Tools.GlobalConfiguration.LocalRootPath, 3, False, Nothing) Then
+            If Not Tools.File.ZipFolder(sFilePath, Tools.Common.GlobalConfiguration.LocalRootPath, 3, False, Nothing) Then
                 Modules.ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0246, Modules.ModMsgBox.MsgBoxType.Critique, "")
                 Return "Err de zip"
             End If
@@ -101,7 +101,7 @@ Friend NotInheritable Class FrmSendError
         Finally
             ' This runs on every exit, including the early error returns, so the config file
             ' unlocked above is always locked again.
-            Tools.SystemConfigConn.LockFile()
+            Tools.Common.SystemConfigConn.LockFile()
         End Try
     End Function
 
@@ -131,7 +131,7 @@ Friend NotInheritable Class FrmSendError
 
             Dim webClientObject As WebClient = New WebClient
             Dim postData As NameValueCollection = New NameValueCollection
-            postData.Add("Serial", Tools.ApplicationConfig.AppSerial)
+            postData.Add("Serial", Tools.Common.ApplicationConfig.AppSerial)
             postData.Add("NetVersion", Environment.Version.ToString)
             postData.Add("WinVersion", Environment.OSVersion.ToString)
             postData.Add("UserMsg", message)

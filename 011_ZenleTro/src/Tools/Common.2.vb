@@ -50,7 +50,6 @@ Namespace Tools
         Public Shared Upload_CurrentType As Enu.TypeUpload
         Friend Shared Upload_TempDirectoryPath As String
         Public Shared Upload_CleanDistantFolder As Boolean
-        Public Shared Upload_Save As Boolean
 
 #End Region
 

@@ -56,6 +56,8 @@ Namespace Tools
 		Friend Shared Upload_CurrentType As Enu.TypeUpload
 		Friend Shared Upload_CleanDistantFolder As Boolean
 		Friend Shared Upload_TempDirectoryPath As String
+		' Set by FrmUpload: the upload also keeps a copy of the project files online (Backup folder).
+		Friend Shared Upload_Save As Boolean
 		Friend Shared Upload_TempDirectoryBackupPath As String
 
 		'RECENT

@@ -611,6 +611,25 @@ Namespace Tools
             Return newFolderName
         End Function
 
+        ''' <summary>
+        ''' Uses the first 8 characters of a new GUID as the folder name under TEMP, and retries
+        ''' with a new one if that folder already exists.
+        ''' </summary>
+        Friend Shared Function CreateTemporyFolder() As String
+            Dim CanCreateTemporyFolder As Boolean = True
+            While CanCreateTemporyFolder
+                Dim t As String = Various.CreateGUID.Substring(0, 8)
+                Dim tmpDirectory As New OEIO.DirectoryInfo(CombinePath(GetStructurePath(Enu.StructureType.Temp), t, "/"), True, True)
+                If tmpDirectory.Exists(True, True) Then
+                Else
+                    tmpDirectory.Create(True, True)
+                    CanCreateTemporyFolder = False
+                    Return tmpDirectory.FullName(True, True)
+                End If
+            End While
+            Return Nothing
+        End Function
+
 #Region "Name"
         ''' <summary>
         ''' Decides from the text alone, without touching the disk. Empty or dot-free paths are

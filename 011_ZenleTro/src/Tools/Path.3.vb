@@ -313,25 +313,6 @@ Namespace Tools
         End Function
 
         ''' <summary>
-        ''' Uses the first 8 characters of a new GUID as the folder name under TEMP, and retries
-        ''' with a new one if that folder already exists.
-        ''' </summary>
-        Friend Shared Function CreateTemporyFolder() As String
-            Dim CanCreateTemporyFolder As Boolean = True
-            While CanCreateTemporyFolder
-                Dim t As String = Various.CreateGUID.Substring(0, 8)
-                Dim tmpDirectory As New OEIO.DirectoryInfo(CombinePath(GetStructurePath(Enu.StructureType.Temp), t, "/"), True, True)
-                If tmpDirectory.Exists(True, True) Then
-                Else
-                    tmpDirectory.Create(True, True)
-                    CanCreateTemporyFolder = False
-                    Return tmpDirectory.FullName(True, True)
-                End If
-            End While
-            Return Nothing
-        End Function
-
-        ''' <summary>
         ''' Indique si le chemin saisie dans est un fichier ou un dossier
         ''' </summary>
         Friend Shared Function IsDirectory(ByVal Path As String) As Boolean

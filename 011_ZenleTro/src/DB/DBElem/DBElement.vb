@@ -99,7 +99,7 @@ Namespace DB.DBElem
 
         Public Function GetProperty(name As String) As DBElementProperty
             For Each x In Properties
-                If x(-1) = name Then Return x
+                If x.Name(-1) = name Then Return x
             Next
             Return Nothing
         End Function
@@ -110,7 +110,7 @@ Namespace DB.DBElem
             ' the first dot. The full name is then passed to that property.
             Dim propName = FirstInSplit(propertyFieldName, ".")
             For Each x In Properties
-                If x(-1) = propName Then Return x.Value(propertyFieldName)
+                If x.Name(-1) = propName Then Return x.Value(propertyFieldName)
             Next
             Return Nothing
         End Function

@@ -202,7 +202,7 @@ Namespace DB.DBElem
             If _DBEl.IterationZones.Count > 0 Then Return True
             If _DBEl.HtmlModifiers.Count < 1 Then Return False
             For Each hm In _DBEl.HtmlModifiers
-                If hm(False, False) IsNot Nothing Then Return True
+                If hm.FormattedItem(False, False) IsNot Nothing Then Return True
             Next
             Return False
         End Get
@@ -219,9 +219,9 @@ Namespace DB.DBElem
     End Property
     <ComponentModel.Browsable(False)> Protected ReadOnly Property NoRenderDynamicCode As Boolean
         Get
-            ' Dynamic code is emitted only when Me(False) is set, the page uses PHP and the page
+            ' Dynamic code is emitted only when IsDynamic(False) is set, the page uses PHP and the page
             ' renders for export.
-            Return Not Me(False) OrElse Not PageIsPHP() OrElse Not IsExportMode()
+            Return Not IsDynamic(False) OrElse Not PageIsPHP() OrElse Not IsExportMode()
         End Get
     End Property
 
@@ -295,12 +295,12 @@ Namespace DB.DBElem
     #Region "############### [CODE GENERATION] ###############"
 
     Protected Sub DynResetBeforeRender()
-        If Not Me(False) Then Exit Sub
+        If Not IsDynamic(False) Then Exit Sub
         DynResetCounters()
         DBEl.IterationZones.Clear()
     End Sub
     Private Sub DynResetCounters()
-        If Not Me(False) Then Exit Sub
+        If Not IsDynamic(False) Then Exit Sub
         _TagCounter = 0
         _CounterDynHtml = 0
         ' Clearing the counters restarts tag numbering at 0, so each render hands out the same
@@ -392,12 +392,12 @@ Namespace DB.DBElem
             If S1(format) Then htmlMod.Format = format
             ' On an existing modifier, the default is replaced only if it was not set manually in
             ' the editor.
-            If htmlMod(False, False) IsNot Nothing AndAlso Not htmlMod.DefValueSetManually AndAlso (S1(defaultVal) OrElse S1(htmlMod.DefaultValue)) Then htmlMod.DefaultValue = defaultVal
+            If htmlMod.FormattedItem(False, False) IsNot Nothing AndAlso Not htmlMod.DefValueSetManually AndAlso (S1(defaultVal) OrElse S1(htmlMod.DefaultValue)) Then htmlMod.DefaultValue = defaultVal
         Else
             If S1(format) Then htmlMod.Format = format
-            If S1(defaultVal) AndAlso htmlMod(False, False) IsNot Nothing Then htmlMod.DefaultValue = defaultVal
+            If S1(defaultVal) AndAlso htmlMod.FormattedItem(False, False) IsNot Nothing Then htmlMod.DefaultValue = defaultVal
         End If
-        If NoRenderDynamicCode OrElse htmlMod(False, False) Is Nothing Then Return defaultVal
+        If NoRenderDynamicCode OrElse htmlMod.FormattedItem(False, False) Is Nothing Then Return defaultVal
         ' Inside an open iteration zone (level 2 or more), the modifier produces the code variant
         ' used within the heredoc.
         Return htmlMod.PHPInlineCode(Page.DB.DynCurrentIterZoneLevel >= 2)

@@ -93,7 +93,7 @@ Public Class CtlDBConn
     ''' </summary>
     Private Sub LayoutVisibility()
         Select Case _ConnItem.Type
-            Case DBConnItem.EnuType.Sqlite
+            Case DBConnItem.EnuType.SqlLite
                 LayoutSqlLite.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
                 LayoutMySql.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
 

@@ -52,7 +52,7 @@ Public Class CtlDBTreeSrc
 
     Friend Sub I_UpdateUI(Optional ByVal fullSrcID As String = Nothing)
         ' Fill the TreeViews and TLStructure with the complete list of all current sources.
-        FillTreeSources(TLMain, DynS, True)
+        DBFillLists.FillTreeSources(TLMain, DynS, True)
 
         ' Runs after FillTreeSources, which rebuilds every node. The parent item is dropped so it
         ' cannot be picked as one of its own sources.
@@ -87,9 +87,9 @@ Public Class CtlDBTreeSrc
 
             ' Source nodes are tagged with the ID string, except formatted items, whose nodes
             ' carry the item object itself; hence the second lookup.
-            Dim src As DevExpress.XtraTreeList.Nodes.TreeListNode = FindNodeWithObject(TLMain, srcID, parentNode)
+            Dim src As DevExpress.XtraTreeList.Nodes.TreeListNode = DBFillLists.FindNodeWithObject(TLMain, srcID, parentNode)
             If src Is Nothing AndAlso TypeOf (cont) Is FormattedItemContainer Then
-                src = FindNodeWithObject(TLMain, DirectCast(cont, FormattedItemContainer).GetItem(srcID), parentNode)
+                src = DBFillLists.FindNodeWithObject(TLMain, DirectCast(cont, FormattedItemContainer).GetItem(srcID), parentNode)
             End If
             If src Is Nothing Then Return
 
@@ -541,7 +541,7 @@ Public Class CtlDBTreeSrc
         ' The placeholder node for adding is recognised by its display text. Under constants, the
         ' Tag of its parent group picks the constant type. An unknown string tag lets the user
         ' choose, and a non-string tag adds nothing.
-        If n.GetDisplayText(0) = AddNodeName Then
+        If n.GetDisplayText(0) = DBFillLists.AddNodeName Then
             If Not TypeOf (container) Is ConstSrcContainer Then ' Type inconnu
                 AddNewSrc(container)
             Else    ' On a besoin de savoir quel type de constante veut être créé. On va entrer dans le parent et rechercher son type.

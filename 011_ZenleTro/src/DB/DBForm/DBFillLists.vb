@@ -250,7 +250,7 @@ Public Class DBFillLists
 
     Private Shared Function _GetColumnCaption(c As DBColumn) As String
         If c Is Nothing Then Return ""
-        Dim s As String = c(True)
+        Dim s As String = c.ColumnName(True)
         s &= "  [" & DBTypes.PrintType(c.SType).ToLower & "]"
         ' Primary ID columns show only the name and type. For example, a non-ID indexed column
         ' becomes "name  [type] IND NOT NULL".

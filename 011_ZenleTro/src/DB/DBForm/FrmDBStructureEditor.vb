@@ -73,9 +73,8 @@ Public Class FrmDBStructureEditor
                     If TypeOf tagObj Is DBTable Then
                         at = tagObj
                     ElseIf TypeOf tagObj Is DBSource Then
-                        ' For a source, the active table is the DBTable returned by the source's
-                        ' default member called with False.
-                        at = DirectCast(tagObj, DBSource)(False)
+                        ' For a source, the active table is the source's ParentTable.
+                        at = DirectCast(tagObj, DBSource).ParentTable(False)
                         _ActiveSource = DirectCast(tagObj, DBSource)
                     ElseIf TypeOf tagObj Is DBColumn Then
                         at = DirectCast(tagObj, DBColumn).ParentTable()
@@ -453,7 +452,7 @@ Public Class FrmDBStructureEditor
         ' creating an object.
         If TypeOf objAbove Is DBABase Then
             If objAbove.InheritedReadOnly Then
-                OEMsgBox(My.Resources.Text.Other._0114)
+                OEMsgBox(My.Resources.Text.Other._0114, MsgBoxType.Info)
                 Exit Sub
             End If
             If TypeOf objAbove Is DBActionPack Then
@@ -479,7 +478,7 @@ Public Class FrmDBStructureEditor
         ' Inherited read-only actions are refused before any edit or rename.
         If TypeOf node.Tag Is DBTable OrElse TypeOf node.Tag Is DBSource OrElse TypeOf node.Tag Is DBABase OrElse TypeOf node.Tag Is DBFormattedItem Then
             If TypeOf node.Tag Is DBABase AndAlso DirectCast(node.Tag, DBABase).InheritedReadOnly Then
-                OEMsgBox(My.Resources.Text.Other._0114)
+                OEMsgBox(My.Resources.Text.Other._0114, MsgBoxType.Info)
                 Exit Sub
             End If
             ' BEditItem_Click checks _ActiveDBA before _ActiveFItem, so the field it needs is set
@@ -554,7 +553,7 @@ Public Class FrmDBStructureEditor
     Private Sub BEditItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BEditItem.Click
         If _ActiveDBA IsNot Nothing Then
             If _ActiveDBA.InheritedReadOnly Then
-                OEMsgBox(My.Resources.Text.Other._0114)
+                OEMsgBox(My.Resources.Text.Other._0114, MsgBoxType.Info)
                 Exit Sub
             End If
             If TypeOf _ActiveDBA Is DBActionPack Then
@@ -599,7 +598,7 @@ Public Class FrmDBStructureEditor
             DirectCast(o, DBFilter).Dispose()
         ElseIf TypeOf o Is DBABase Then
             If DirectCast(o, DBABase).InheritedReadOnly Then
-                OEMsgBox(My.Resources.Text.Other._0114)
+                OEMsgBox(My.Resources.Text.Other._0114, MsgBoxType.Info)
                 Exit Sub
             End If
             Dim disposeItem As Boolean = True

@@ -141,7 +141,7 @@ Namespace DB.DBSrc
             If ParentSource Is Nothing Then
                 Return Nothing
             Else
-                Return ParentSource.Item(False)
+                Return ParentSource.ParentTable(False)
             End If
 
         End Function

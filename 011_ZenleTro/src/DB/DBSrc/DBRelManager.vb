@@ -52,7 +52,7 @@ Namespace DB.DBSrc
 
         Public Sub AddParticipatingSource(Source As DBSource)
             If Source Is Nothing Then Exit Sub
-            AddParticipatingTable(Source.Item(False))
+            AddParticipatingTable(Source.ParentTable(False))
         End Sub
 
         Public Sub AddParticipatingColumn(column As DBColumn)

@@ -59,9 +59,9 @@ Namespace DB.Exchange
                     Dim Index As Int32 = (-1)
                     For Each tpField In Prop.TypeFields
                         Index += 1
-                        ' One entry per type field: the element ID, a dot, and Prop(Index). Index
+                        ' One entry per type field: the element ID, a dot, and Prop.Name(Index). Index
                         ' starts at -1, so the first field uses 0.
-                        Result.Add(el.ID & "." & Prop(Index))
+                        Result.Add(el.ID & "." & Prop.Name(Index))
                     Next
                 Next
             Next

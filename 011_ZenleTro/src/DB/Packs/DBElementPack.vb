@@ -369,7 +369,7 @@ Namespace DB.Packs
                         newSource.Columns(0).SetByJSONParams(params)
                     End If
                 Else
-                    currentTab.GetPKeyColumn()(True) = col
+                    currentTab.GetPKeyColumn().ColumnName(True) = col
                 End If
 
             Next

@@ -25,8 +25,8 @@ Namespace WebElement.HtAccess
         Private _RootPath As String
         Friend Property RootPath() As String
             Get
-                If String.IsNullOrEmpty(_RootPath) AndAlso Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") Then
-                    _RootPath = Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")
+                If String.IsNullOrEmpty(_RootPath) AndAlso Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") Then
+                    _RootPath = Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")
                 End If
                 Return _RootPath
             End Get
@@ -145,14 +145,14 @@ Namespace WebElement.HtAccess
 
 
         Friend Shared Function IsPossible() As Boolean
-            If Common.GlobalConfiguration.WorkingSystem.OnlineConnection Is Nothing OrElse Common.GlobalConfiguration.WorkingSystem.OnlineConnection.Activated = False Then
+            If Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection Is Nothing OrElse Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.Activated = False Then
                 Return False
             End If
-            If Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.Count = 0 OrElse Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") = False OrElse String.IsNullOrEmpty(Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")) Then
+            If Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.Count = 0 OrElse Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") = False OrElse String.IsNullOrEmpty(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")) Then
                 If Not Various.GetPhpInfo Then
                     ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0283, ModMsgBox.MsgBoxType.Info, "")
                     My.Forms.FrmAdmin.ShowDialog(Forms.FrmAdmin.FrmDXAdministrationTabs.Advanced)
-                    If Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.Count = 0 OrElse Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") = False OrElse String.IsNullOrEmpty(Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")) Then
+                    If Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.Count = 0 OrElse Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam.ContainsKey("RootPath") = False OrElse String.IsNullOrEmpty(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")) Then
                         Return False
                     End If
                 End If
@@ -191,7 +191,7 @@ Namespace WebElement.HtAccess
                         _FreeScript = vbNewLine & _FreeScript & "Allow from " & _IP
                     Next
                 Else
-                    For Each _Lang As WebSite.Config.Language In Common.GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
+                    For Each _Lang As WebSite.Config.Language In Tools.Common.GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
                         Dim _FileName As String = Tools.Path.GetFileOrFolderName(Path.GetLink(_Lang.Code), True)
                         If _FileName.StartsWith("/") Then
                             _FileName = _FileName.Substring(1, _FileName.Length - 1)
@@ -218,7 +218,7 @@ Namespace WebElement.HtAccess
                     Return ""
                 End If
 
-                Dim _P As String = Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")
+                Dim _P As String = Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection.ListParam("RootPath")
                 If Not _P.EndsWith("/") Then
                     _P &= "/"
                 End If
@@ -238,7 +238,7 @@ Namespace WebElement.HtAccess
                 End If
 
                 Dim _Script As String = String.Empty
-                For Each _Lang As WebSite.Config.Language In Common.GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
+                For Each _Lang As WebSite.Config.Language In Tools.Common.GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
                     Dim _FileName As String = Tools.Path.GetFileOrFolderName(Path.GetLink(_Lang.Code), True)
                     If Not String.IsNullOrEmpty(_FileName) Then
                         If _FileName.StartsWith("/") Then
@@ -321,7 +321,7 @@ Namespace WebElement.HtAccess
 
         Friend Sub UpdateAuto(Optional linksMap As LinksMap = Nothing)
             If linksMap Is Nothing Then
-                linksMap = Common.LastLinksMap
+                linksMap = Tools.Common.LastLinksMap
             End If
             If linksMap Is Nothing Then
                 Dim connection As New LinksMapConnection(False)
@@ -395,7 +395,7 @@ Namespace WebElement.HtAccess
                 Return ""
             End If
 
-            Dim rewriteBase As String = TryCast(Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).WebSiteUrl
+            Dim rewriteBase As String = TryCast(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).WebSiteUrl
             If rewriteBase IsNot Nothing AndAlso (rewriteBase.StartsWith("http://") OrElse rewriteBase.StartsWith("https://")) Then
                 Dim curs As Integer = rewriteBase.IndexOf("/", 8)
                 If curs > 0 Then

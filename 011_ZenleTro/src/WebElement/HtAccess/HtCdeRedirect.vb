@@ -86,8 +86,8 @@ Namespace WebElement.HtAccess
 
 
         Friend Overrides Function Render() As String
-            Dim _Folder As String = CType(Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).DefaultFolder
-            Dim _WebSiteUrl As String = CType(Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).WebSiteUrl
+            Dim _Folder As String = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).DefaultFolder
+            Dim _WebSiteUrl As String = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).WebSiteUrl
             If _WebSiteUrl.EndsWith("/") = False Then
                 _WebSiteUrl &= "/"
             End If

@@ -65,7 +65,7 @@ Namespace WebElement.HtAccess
         ''' <returns></returns>
         ''' <remarks></remarks>
         Friend Function SaveRender() As Boolean
-            Dim _Path As String = Tools.Path.CombinePath(Common.GlobalConfiguration.LocalRootPath, ".htpasswd" & "_" & Id, "/"c)
+            Dim _Path As String = Tools.Path.CombinePath(Tools.Common.GlobalConfiguration.LocalRootPath, ".htpasswd" & "_" & Id, "/"c)
             Using sw As New IO.StringWriter()
                 For Each _User As HtUser In ListUser
                     sw.WriteLine(_User.Login & ":" & HashPwd(_User.Pwd))

@@ -39,6 +39,7 @@ Namespace WebSite.Connection
         Private _EncryptPassword As String
         Private _AuthMethod As Integer
         Private _AlreadyConnect As Boolean
+        Private _IsOnlineConn As Boolean
 #End Region
 
 #Region "Transfert"
@@ -96,6 +97,7 @@ Namespace WebSite.Connection
             Activated = False
             TypeConnection = Config.BrilavikConnectionType.Ftp
             _FTPError = False
+            _IsOnlineConn = True
         End Sub
 #End Region
 
@@ -218,6 +220,19 @@ Namespace WebSite.Connection
             End Set
         End Property
 
+        ''' <summary>
+        ''' True when the site is published on the online host, False when the user's own FTP
+        ''' host is used.
+        ''' </summary>
+        Friend Property IsOnlineConn() As Boolean
+            Get
+                Return _IsOnlineConn
+            End Get
+            Set(ByVal value As Boolean)
+                _IsOnlineConn = value
+            End Set
+        End Property
+
         Friend ReadOnly Property IsConnecting() As Boolean
             Get
                 Return _IsConnecting
@@ -330,6 +345,7 @@ Namespace WebSite.Connection
             _WebSiteUrl = Nothing
             _TotalSizeToTransfert = Nothing
             _OnlineConnSync = Nothing
+            _IsOnlineConn = False
             _WebSiteUrl = Nothing
             _UploadDirectory = Nothing
             _Serial = Nothing

@@ -158,6 +158,16 @@ Friend NotInheritable Class Library
 		Return listCancelExtention
 	End Function
 
+	''' <summary>
+	''' Asks for the new folder's name under parentPath and creates it; returns its name, or Nothing
+	''' when nothing was created.
+	''' </summary>
+	Friend Function FolderCreate(ByVal parentPath As String) As String
+		Dim result As Various.NewFolderReturn = Various.FolderCreate(parentPath, String.Empty)
+		If result Is Nothing Then Return Nothing
+		Return result.FolderName
+	End Function
+
 	Friend Function Delete(ByVal elementPath As String) As Boolean
 		If Common.GlobalConfiguration.WorkingSystem.RessourceDelete(elementPath) <> True Then Return False
 
