@@ -172,7 +172,7 @@ Public Class CtlBrowser
         _BrowserControl = Nothing
     End Sub
     ''' <summary>
-    ''' A failed load goes to the handler set by CustomLoadErrorHandler, else to the JavaScript log.
+    ''' A failed load goes to the handler set by CustomLoadErrorHandler, else to the error log.
     ''' </summary>
     Private Sub HandleLoadError(sender As Object, e As LoadErrorEventArgs)
         If Me.InvokeRequired Then
@@ -182,7 +182,7 @@ Public Class CtlBrowser
         If _LoadErrorHandler IsNot Nothing Then
             _LoadErrorHandler(Me, e)
         Else
-            Tools.Various.AddJsLog("Load error : " & e.FailedUrl & " - " & e.ErrorText)
+            OELog.Write("Load error : " & e.FailedUrl & " - " & e.ErrorText, OELog.EnuLogType.Err)
         End If
     End Sub
     Public Sub CustomLoadErrorHandler(ByVal handler As EventHandler(Of LoadErrorEventArgs))

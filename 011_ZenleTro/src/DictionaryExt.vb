@@ -1,6 +1,6 @@
 Imports System.Collections.Generic
 
-Friend NotInheritable Class DictionaryExt
+Friend Module DictionaryExt
 
     ''' <summary>
     ''' Dictionary key to List
@@ -10,7 +10,8 @@ Friend NotInheritable Class DictionaryExt
     ''' <param name="dictionary"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend Shared Function KeysToList(Of Tkey, Tvalue)(dictionary As Dictionary(Of Tkey, Tvalue)) As List(Of Tkey)
+    <System.Runtime.CompilerServices.Extension()>
+    Friend Function KeysToList(Of Tkey, Tvalue)(dictionary As Dictionary(Of Tkey, Tvalue)) As List(Of Tkey)
         Dim list As New List(Of Tkey)
 
         ' Order follows the dictionary's enumeration order. A Nothing dictionary throws here,
@@ -30,7 +31,8 @@ Friend NotInheritable Class DictionaryExt
     ''' <param name="dictionary"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend Shared Function ValuesToList(Of Tkey, Tvalue)(dictionary As Dictionary(Of Tkey, Tvalue)) As List(Of Tvalue)
+    <System.Runtime.CompilerServices.Extension()>
+    Friend Function ValuesToList(Of Tkey, Tvalue)(dictionary As Dictionary(Of Tkey, Tvalue)) As List(Of Tvalue)
         ' A Nothing dictionary gives Nothing, not an empty list, so callers must check for it.
         If dictionary Is Nothing Then Return Nothing
         Dim list As New List(Of Tvalue)
@@ -41,4 +43,4 @@ Friend NotInheritable Class DictionaryExt
 
         Return list
     End Function
-End Class
+End Module

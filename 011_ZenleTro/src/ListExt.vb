@@ -4,7 +4,7 @@ Imports System.Collections.Generic
 ''' System.Collections.Generic.List Extention
 ''' </summary>
 ''' <remarks></remarks>
-Friend NotInheritable Class ListExt
+Friend Module ListExt
 
     ''' <summary>
     ''' 리스트 값이 같은지 확인한다.
@@ -16,7 +16,8 @@ Friend NotInheritable Class ListExt
     ''' <param name="list2"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend Shared Function IsEqual(Of T)(list1 As List(Of T), list2 As List(Of T)) As Boolean
+    <System.Runtime.CompilerServices.Extension()>
+    Friend Function IsEqual(Of T)(list1 As List(Of T), list2 As List(Of T)) As Boolean
         ' The comparison depends on order. The same items in a different order are not equal.
         ' Elements of list1 must not be Nothing.
         If list1.Count <> list2.Count Then Return False
@@ -43,7 +44,7 @@ Friend NotInheritable Class ListExt
     ''' <param name="list1"></param>
     ''' <param name="list2"></param>
     ''' <remarks></remarks>
-    Friend Shared Sub Union(Of T)(list1 As List(Of T), list2 As List(Of T))
+    Friend Sub Union(Of T)(list1 As List(Of T), list2 As List(Of T))
         ' list1 grows while the loop runs, so a value repeated in list2 is added only once.
         ' Duplicates already in list1 stay.
         For Each item As T In list2
@@ -63,7 +64,7 @@ Friend NotInheritable Class ListExt
     ''' <param name="value"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Friend Shared Function Containt(Of T)(compareList As List(Of T), value As T) As Boolean
+    Friend Function Containt(Of T)(compareList As List(Of T), value As T) As Boolean
         ' Reference types without an overridden Equals match only the same instance. A Nothing
         ' item throws when Equals is called.
         For Each item As T In compareList
@@ -73,4 +74,4 @@ Friend NotInheritable Class ListExt
         Return False
     End Function
 
-End Class
+End Module

@@ -246,7 +246,7 @@ Friend NotInheritable Class OELog : Implements IDisposable
     Private Shared _StreamWriter As IO.StreamWriter
     Private Shared _LastPath As String
 
-    Public Enum EnuLogType As Short : Err : Ftp : Test : Upload : End Enum
+    Public Enum EnuLogType As Short : Err : Ftp : Test : Upload : Export : End Enum
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _FilePath = Nothing
@@ -320,7 +320,7 @@ Friend NotInheritable Class OELog : Implements IDisposable
         'supp fichier log de + de 3 mois :
         Dim d As New OEIO.DirectoryInfo(BaseFolder, True, True)
         If d.IsValide() <> OESuccess.Yes Then Exit Sub
-        For Each f As OEIO.FileInfo In d.GetFiles("*.log", IO.SearchOption.TopDirectoryOnly, True, True, True)
+        For Each f As OEIO.FileInfo In d.GetFiles("*.log", IO.SearchOption.TopDirectoryOnly, True, True)
             ' DateDiff counts month boundaries crossed. A file last written in January is kept
             ' through April and deleted from May, since 4 is greater than 3.
             If DateDiff(DateInterval.Month, f.LastWriteTime(True, True), Now) > _MaxHistorique Then

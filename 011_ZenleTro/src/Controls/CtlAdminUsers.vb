@@ -84,17 +84,17 @@ Friend NotInheritable Class CtlAdminUsers
 
         If _TableUsers.Columns.Count <= 0 Then
             If withInitialize Then
-                _TableUsers.Columns.Add(New DataColumn("Select", Type.GetType("System.Boolean", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("UserGroup", Type.GetType("System.object", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("ID", Type.GetType("System.Int32", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Login", Type.GetType("System.String", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("PassWord", Type.GetType("System.String", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Email", Type.GetType("System.String", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Question", Type.GetType("System.String", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Answer", Type.GetType("System.String", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Edit", Type.GetType("System.Byte[]", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Delete", Type.GetType("System.Byte[]", False, True)))
-                _TableUsers.Columns.Add(New DataColumn("Rights", Type.GetType("System.object", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Select", System.Type.GetType("System.Boolean", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("UserGroup", System.Type.GetType("System.object", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("ID", System.Type.GetType("System.Int32", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Login", System.Type.GetType("System.String", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("PassWord", System.Type.GetType("System.String", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Email", System.Type.GetType("System.String", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Question", System.Type.GetType("System.String", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Answer", System.Type.GetType("System.String", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Edit", System.Type.GetType("System.Byte[]", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Delete", System.Type.GetType("System.Byte[]", False, True)))
+                _TableUsers.Columns.Add(New DataColumn("Rights", System.Type.GetType("System.object", False, True)))
             End If
 
             ByteImageListEdit = Picture.ImageToByteArray(IconCollection.Images(2))

@@ -3,7 +3,7 @@ Imports System.Runtime.CompilerServices
 Namespace DB
 
     ''' <summary>
-    ''' The DBTools empty-string tests, callable on a string: st.S0 / st.S1.
+    ''' The DBTools string helpers, callable on a string: st.S0, st.S1, st.FirstInSplit(".").
     ''' </summary>
     Public Module DBStringExtensions
 
@@ -15,6 +15,16 @@ Namespace DB
         <Extension()>
         Public Function S1(ByVal st As String) As Boolean
             Return DBTools.S1(st)
+        End Function
+
+        <Extension()>
+        Public Function FirstInSplit(ByVal st As String, Optional separator As String = ".") As String
+            Return DBTools.FirstInSplit(st, separator)
+        End Function
+
+        <Extension()>
+        Public Function AllExceptFirstInSplit(ByVal st As String, Optional separator As String = ".") As String
+            Return DBTools.AllExceptFirstInSplit(st, separator)
         End Function
 
     End Module

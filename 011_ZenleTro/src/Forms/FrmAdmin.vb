@@ -109,7 +109,7 @@ Namespace Forms
             _SiteConfigBlocked = False
             Dim Success As Boolean = True
 
-            Frm.WaitOpen(My.Resources.Text.Wait._0064, Frm.WaitIconType.Loading, True)
+            Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0064)
             'Sauvegarde application Config
             Dim AppConfFile As New ApplicationConfigConn(Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", ""), Tools.Common.ApplicationConfig)
             ' The application config is written on every save, before any step that can abort, so
@@ -121,7 +121,7 @@ Namespace Forms
                 ' A failure here returns before the site configuration is locked, so there is no
                 ' lock to release.
                 If Not CtlAdminLockFiles1.SaveTabModeExclusive Then
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
             End If
@@ -136,7 +136,7 @@ Namespace Forms
                 ' config and exclusive rights above are already written.
                 _SiteConfigBlocked = GlobalConfiguration.WorkingSystem.BeginBlockFileConfig(Enu.StructureType.ConfigSite, False, True)
                 If Not _SiteConfigBlocked Then
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
             End If
@@ -156,31 +156,31 @@ Namespace Forms
 
             'Sauvegarde fichier user
             If CtlAdminUsers1.TabUserChange Then
-                Frm.WaitSetText2(My.Resources.Text.Wait._0065)
+                Frm.Wait.SetText2(My.Resources.Text.Wait._0065)
                 Dim Users As New Dictionary(Of String, UserRights)
                 Users = CtlAdminUsers1.FileUserSave()
                 If Users Is Nothing Then
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
                 ' The site configuration is saved even when no tab changed it, with False in place
                 ' of a user list.
-                If Not GlobalConfiguration.SaveSiteConfig(Users) Then
+                If Not GlobalConfiguration.SaveSiteConfig1(Users) Then
                     OError.ShowUserError("01 5 4 05", "", "", "")
                     GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, False, False)
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
             Else
-                If Not GlobalConfiguration.SaveSiteConfig(False) Then
+                If Not GlobalConfiguration.SaveSiteConfig1(False) Then
                     OError.ShowUserError("01 5 4 05", "", "", "")
                     GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, False, False)
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
             End If
 
-            Frm.WaitSetText2(My.Resources.Text.Wait._0066)
+            Frm.Wait.SetText2(My.Resources.Text.Wait._0066)
             'Sauvegarde connection online
             If Not CtlBrilavikConFTPOnline.SaveOnline() Then OError.ShowUserError("01 5 0 11", "", "", "")
             ' Read the stored connection before SetOnlineConnection replaces it, so the comparison
@@ -194,32 +194,32 @@ Namespace Forms
                 If Not TmpConn.IsOnlineConn And Not TmpConn.Activated Then
                     ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0117, ModMsgBox.MsgBoxType.Err, "")
                     GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, False, False)
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
 
                 If Not TmpConn.IsOnlineConn AndAlso TmpConn.Activated AndAlso Not GetPhpInfo(TmpConn) Then
                     GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, False, False)
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
 
                 'Sauvegarde online et systeme local
                 GlobalConfiguration.WorkingSystem.SetOnlineConnection(TmpConn)
 
-                ' Set to True whenever the online connection changes.
-                GlobalConfiguration.FirstUpload = True
+                ' A changed online connection makes the next upload a complete one.
+                GlobalConfiguration.AutoUploadType = Enu.TypeUpload.CompleteSite
                 ' A connection change alone does not take the lock earlier, so take it here if
                 ' this save does not hold it yet.
                 If Not _SiteConfigBlocked AndAlso Not GlobalConfiguration.WorkingSystem.BeginBlockFileConfig(Enu.StructureType.ConfigSite, False, True) Then
                     OError.ShowUserError("01 5 0 25", "", "", "")
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
                 If Not GlobalConfiguration.SaveSystemConfig(True) Then
                     OError.ShowUserError("01 5 4 19", "", "", "")
                     GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, False, False)
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
                 ' In team work, after a connection change, offer to switch to the users tab.
@@ -229,16 +229,16 @@ Namespace Forms
                 End If
                 ' The wait box is reopened because the question box may have been shown in
                 ' between.
-                Frm.WaitOpen(My.Resources.Text.Wait._0064, Frm.WaitIconType.Loading, False)
+                Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0064)
                 ' On success the lock is ended with both flags True. The error paths pass False,
                 ' False.
                 If Not GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, True, True) Then
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
             ElseIf _SiteConfigBlocked Then
                 If Not GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, True, True) Then
-                    Frm.WaitClose()
+                    Frm.Wait.Terminate()
                     Exit Sub
                 End If
             End If
@@ -248,7 +248,7 @@ Namespace Forms
             End If
             ' Only the users flag is cleared here.
             CtlAdminUsers1.TabUserChange = False
-            Frm.WaitClose()
+            Frm.Wait.Terminate()
             ' Save closes the dialog with OK, while Apply keeps it open. Any early return above
             ' also leaves it open.
             If _CloseForm Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -263,7 +263,7 @@ Namespace Forms
             If Not connection.GetParam Then
                 ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0152, ModMsgBox.MsgBoxType.Err, "")
             Else
-                My.Forms.FrmHostParam.ShowDialog(connection)
+                My.Forms.FrmHostParam.ShowDialog(connection, Me)
             End If
             Return True
         End Function
@@ -342,8 +342,10 @@ Namespace Forms
             If ModMsgBox.OEMsgBox(My.Resources.Text.Question._0017, ModMsgBox.MsgBoxType.Question_YesNo, "") <> ModMsgBox.MsgBoxReturn.Yes Then
                 Exit Sub
             End If
-            Frm.WaitOpen(My.Resources.Text.Wait._0063, Frm.WaitIconType.Loading, False)
-            If GlobalConfiguration.UnLockAll Then
+            Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0063)
+            Dim unlocked As Boolean = GlobalConfiguration.UnLockAll
+            Frm.Wait.Terminate()
+            If unlocked Then
                 ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0030, ModMsgBox.MsgBoxType.Info, "")
             Else
                 OError.ShowUserError("01 5 3 04", "", "", "")

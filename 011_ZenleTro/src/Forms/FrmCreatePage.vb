@@ -154,7 +154,7 @@ Friend NotInheritable Class FrmCreatePage
         LoadCBEXbodySize()
         If Not String.IsNullOrEmpty(templatePath) Then
             ' The sections of the chosen template are the starting point of the new page.
-            Dim pge As PageConn = Tools.Common.GlobalConfiguration.WorkingSystem.PageNew("tmp.dat", "tmp", templatePath)
+            Dim pge As WebElement.PageConn = Tools.Common.GlobalConfiguration.WorkingSystem.PageNew("tmp.dat", "tmp", templatePath)
             _SectionsMedia = pge.Page.XBody.SectionsMedia
         Else
             _SectionsMedia = New SectionsMedia

@@ -89,7 +89,7 @@ Friend NotInheritable Class FrmGarbage
     Private Sub FrmDXGarbage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If Not _NonOuvert Then
             Tools.Frm.Wait.RunAction(AddressOf ClosingTask,
-                       My.Resources.Text.Wait._0076, "", Forms.Wait.WaitIconType.Loading)
+                       My.Resources.Text.Wait._0076, "", Wait.WaitIconType.Loading)
         End If
     End Sub
 
@@ -292,7 +292,7 @@ Friend NotInheritable Class FrmGarbage
         Dim ErrorList As New List(Of WebSite.Config.Garbage.GarbageElement)
         For Each selectedElement As WebSite.Config.Garbage.GarbageElement In garbageCollection
 
-            Tools.Frm.Wait.SetText1(My.Resources.Text.Wait._0177 & selectedElement.OldPath, Forms.Wait.WaitIconType.Loading, True)
+            Tools.Frm.Wait.SetText1(My.Resources.Text.Wait._0177 & selectedElement.OldPath, Wait.WaitIconType.Loading, True)
 
             Dim FrmLIst As New List(Of Windows.Forms.Form)
             FrmLIst.Add(Me)
@@ -433,7 +433,7 @@ Friend NotInheritable Class FrmGarbage
     End Sub
 
     Private Sub BarButtonItemRestoreAll_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemRestoreAll.ItemClick
-        Tools.Frm.Wait.RunAction(AddressOf RestoreAll, My.Resources.Text.Wait._0179, "", Forms.Wait.WaitIconType.Loading)
+        Tools.Frm.Wait.RunAction(AddressOf RestoreAll, My.Resources.Text.Wait._0179, "", Wait.WaitIconType.Loading)
     End Sub
 
     ''' <summary>
@@ -474,7 +474,7 @@ Friend NotInheritable Class FrmGarbage
     End Sub
 
     Private Sub BarButtonItemRestore_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemRestore.ItemClick
-        Tools.Frm.Wait.RunAction(AddressOf Restore, My.Resources.Text.Wait._0180, "", Forms.Wait.WaitIconType.Loading)
+        Tools.Frm.Wait.RunAction(AddressOf Restore, My.Resources.Text.Wait._0180, "", Wait.WaitIconType.Loading)
     End Sub
 
     Private Sub TreeListGarbage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TreeListGarbage.Click

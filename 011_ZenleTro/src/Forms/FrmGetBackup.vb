@@ -18,7 +18,7 @@ Public Class FrmGetBackup
         Dim SelectedPath As String = Tools.Path.CombinePath(LocalConn.ConnectionPath, Tools.Path.SearchFolderName("", LocalConn, "BackupSite {0}"), "/"c)
         CtlBrilavikConLocal1.DefaultPath = SelectedPath
         _FtpConn = New WebSite.Connection.FTPConnection(WebSite.Config.ConnectionUsage.Work)
-        CtlBrilavikConFTP1.LoadConnection(_FtpConn)
+        CtlBrilavikConFTP1.LoadConnection(Tools.Common.GlobalConfiguration, _FtpConn)
         MyBase.ShowDialog()
     End Sub
 

@@ -348,9 +348,9 @@ Friend NotInheritable Class FrmLicence
         conn.Save()
 
         Dim tableauGenerationClef As New DataTable
-        tableauGenerationClef.Columns.Add(New DataColumn("Login", Type.GetType("System.String", False, True)))
-        tableauGenerationClef.Columns.Add(New DataColumn("PassWord", Type.GetType("System.String", False, True)))
-        tableauGenerationClef.Columns.Add(New DataColumn("Email", Type.GetType("System.String", False, True)))
+        tableauGenerationClef.Columns.Add(New DataColumn("Login", System.Type.GetType("System.String", False, True)))
+        tableauGenerationClef.Columns.Add(New DataColumn("PassWord", System.Type.GetType("System.String", False, True)))
+        tableauGenerationClef.Columns.Add(New DataColumn("Email", System.Type.GetType("System.String", False, True)))
         Dim msg As String = My.Resources.Text.Question._0012 & vbNewLine
         For Each Node As TreeListNode In TreeListUsers.Nodes(0).Nodes
             If Node.CheckState = CheckState.Checked Then

@@ -12,7 +12,7 @@ Namespace Forms
 
             ' The name must be filled in before the default path is built, because
             ' CreateDefaultPath reads it and yields an empty path while it is blank.
-            TxtProjectName.Text = Tools.Path.SearchFolderName(, Loc, My.Resources.Text.Control._0001)
+            TxtProjectName.Text = Tools.Path.SearchFolderName("", Loc, My.Resources.Text.Control._0001)
             CtliziConLocal1.DefaultPath = CreateDefaultPath()
             CtliziConLocal1.FirstButton = FrmSimpleFolderDialog.EnuTypeFirstButton.ZenleTro
             LoadListLanguage()

@@ -362,8 +362,8 @@ Partial Friend NotInheritable Class FrmNewProject
             _tempCreate = True
         End If
         Me.Visible = False
-        Tools.Frm.WaitOpen(My.Resources.Text.Wait._0077, Tools.Frm.WaitIconType.Loading, True)
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0079)
+        Tools.Frm.Wait.Init(BaseForm.CurrentFrmMain, True, My.Resources.Text.Wait._0077)
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0079)
 
         ' The system config is saved before the model is fetched. If it fails, CancelCreateProject
         ' runs before any site files have been imported.
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class FrmNewProject
 
         Dim MasterUser As ZenleTro.WebSite.Users.User
         Dim ParentTempModelFolderPath = Tools.Path.GetParentDirectory(Me._TempModelPath)
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0084)
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0084)
 
         If ZenleTro.WebSite.Connection.LocalConnection.ImportFolder(Me._TempModelPath, Me._TempGlobalConf.LocalRootPath) <> OESuccess.Yes Then
             CancelCreateProject()
@@ -404,16 +404,16 @@ Partial Friend NotInheritable Class FrmNewProject
         End If
 
 
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0080)
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0081)
-        ' Set before SaveSiteConfig so that the flag is part of the saved site config.
-        Me._TempGlobalConf.FirstUpload = True
-        If Not Me._TempGlobalConf.SaveSiteConfig(True) Then
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0080)
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0081)
+        ' Set before SaveSiteConfig1 so that the first upload, a complete one, is part of the saved site config.
+        Me._TempGlobalConf.AutoUploadType = ZenleTro.Tools.Enu.TypeUpload.CompleteSite
+        If Not Me._TempGlobalConf.SaveSiteConfig1(True) Then
             CancelCreateProject()
             OError.ShowUserError("01 5 4 16", "", "", "")
             Exit Sub
         End If
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0082)
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0082)
 
         ' The question and answer exist only when the password page was shown. Otherwise the ADMIN
         ' user gets empty question and answer, and the password is whatever the hidden field
@@ -432,9 +432,9 @@ Partial Friend NotInheritable Class FrmNewProject
 
         If Me._TempGlobalConf.WorkType = WorkType.TeamWork Then
             ' 1 install le site sync 
-            ZenleTro.WebSite.WebSite.InstallSiteSync(Me._TempGlobalConf, True)
+            ZenleTro.WebSite.WebSite.InstallSiteSync(Me._TempGlobalConf, True, False)
             '2 upload le site ont prend tout cad tout les files excepter le fichier sync_config
-            Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0085)
+            Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0085)
             If Not Me.ExportTeamWorkProject Then
                 CancelCreateProject()
                 Exit Sub
@@ -476,10 +476,10 @@ Partial Friend NotInheritable Class FrmNewProject
     End Sub
     Private Sub InstallModel()
         If String.IsNullOrEmpty(Me._TempModelPath) Then
-            ZenleTro.Tools.Frm.WaitClose()
+            ZenleTro.Tools.Frm.Wait.Terminate()
             Exit Sub
         End If
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0182)
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0182)
         ' Converted to backslashes so that the extraction folder built next, beside the archive,
         ' uses Windows separators.
         Me._TempModelPath = ZenleTro.Tools.Path.SlashConverter(Me._TempModelPath, "\"c)
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class FrmNewProject
 
         If Not OEIO.Directory.Exists(TempExtractFolder, True, True) Then OEIO.Directory.CreateDirectory(TempExtractFolder, True, True)
 
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0183)
+        Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0183)
         If ZenleTro.Tools.File.UnZip(Me._TempModelPath, TempExtractFolder) Then
             Me._TempModelPath = TempExtractFolder
         Else
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class FrmNewProject
                 EndCreate()
                 Exit Sub
             End If
-            For Each file As OEIO.FileInfo In Folder.GetFiles("*", System.IO.SearchOption.TopDirectoryOnly, True, True, True)
+            For Each file As OEIO.FileInfo In Folder.GetFiles("*", System.IO.SearchOption.TopDirectoryOnly, True, True)
                 If String.Equals(file.Extension(True, True), ".ope") Then
                     Me._TempModelPath = Folder.FullName(True, True)
                     file.Delete(True, True)

@@ -61,17 +61,17 @@ Friend Class FrmTranslationList
         ' Columns are created only on the first call; later calls clear the rows and refill them
         ' from the list.
         If TableList.Columns.Count = 0 Then
-            TableList.Columns.Add(New DataColumn("ID", Type.GetType("System.String", False, True)))
-            TableList.Columns.Add(New DataColumn("Action", Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("ID", System.Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("Action", System.Type.GetType("System.String", False, True)))
             ' Project and Competence are stored in the table, but no grid column is bound to them.
-            TableList.Columns.Add(New DataColumn("Project", Type.GetType("System.String", False, True)))
-            TableList.Columns.Add(New DataColumn("Competence", Type.GetType("System.String", False, True)))
-            TableList.Columns.Add(New DataColumn("DatCreate", Type.GetType("System.String", False, True)))
-            TableList.Columns.Add(New DataColumn("FlagSource", Type.GetType("System.Byte[]", False, True)))
-            TableList.Columns.Add(New DataColumn("FlagTarget", Type.GetType("System.Byte[]", False, True)))
-            TableList.Columns.Add(New DataColumn("PreviewDat", Type.GetType("System.String", False, True)))
-            TableList.Columns.Add(New DataColumn("State", Type.GetType("System.String", False, True)))
-            TableList.Columns.Add(New DataColumn("Method", Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("Project", System.Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("Competence", System.Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("DatCreate", System.Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("FlagSource", System.Type.GetType("System.Byte[]", False, True)))
+            TableList.Columns.Add(New DataColumn("FlagTarget", System.Type.GetType("System.Byte[]", False, True)))
+            TableList.Columns.Add(New DataColumn("PreviewDat", System.Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("State", System.Type.GetType("System.String", False, True)))
+            TableList.Columns.Add(New DataColumn("Method", System.Type.GetType("System.String", False, True)))
         End If
 
         TableList.Clear()

@@ -187,7 +187,7 @@ Namespace WebSite
             BaseForm.CurrentFrmMain.CtldXSiteMap.Clear()
 
             'Close log file
-            OELog.Clear(OELog.EnuLogPath.Project)
+            OELog.Close()
 
             'Close all page View
             For Each frm As Form In BaseForm.CurrentFrmMain.MdiChildren

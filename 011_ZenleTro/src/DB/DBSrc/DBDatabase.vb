@@ -539,7 +539,7 @@ Namespace DB.DBSrc
         Protected Function AddColumn(name As String, type As EnuDBType, Optional mustHaveValue As Boolean = True) As DBColumn
             Dim res As New DBColumn
             res.ParentSource = Me
-            res.SourceName = name
+            res.ColumnName = name
             res.SType = type
             res.MustHaveValue = mustHaveValue
             Columns.Add(res)
@@ -614,7 +614,7 @@ Namespace DB.DBSrc
                 ' Keeps the single column's name equal to the source name.
                 MyBase.SourceName = value
                 If Columns.Count = 1 Then
-                    Columns.Item(0).SourceName = value
+                    Columns.Item(0).ColumnName = value
                 End If
             End Set
         End Property

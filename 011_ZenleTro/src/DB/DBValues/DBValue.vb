@@ -32,8 +32,8 @@ Namespace DB.DBValues
             ' with the same ID collide, and the first in list order wins. An empty ID never
             ' matches.
             If S0(id) OrElse list Is Nothing Then Return Nothing
-            For Each val In list
-                If id.Equals(val.SrcID) Then Return val
+            For Each v In list
+                If id.Equals(v.SrcID) Then Return v
             Next
             Return Nothing
         End Function
@@ -47,8 +47,8 @@ Namespace DB.DBValues
         Public Shared Function FindByFullID(id As String, list As List(Of DBValue)) As DBValue
             ' Values without a container have no full ID and are never found here.
             If S0(id) OrElse list Is Nothing Then Return Nothing
-            For Each val In list
-                If id.Equals(val.GetFullSrcID()) Then Return val
+            For Each v In list
+                If id.Equals(v.GetFullSrcID()) Then Return v
             Next
             Return Nothing
         End Function

@@ -165,7 +165,7 @@ Namespace DB.Exchange
             End If
 
             Dim rq As String = RequestPack.JSONSerialise
-            LastStringResult = DBRequest(DB, rq)
+            LastStringResult = DBTools.DBRequest(DB, rq)
             If S0(LastStringResult) Then
                 Return ""
             Else

@@ -712,7 +712,7 @@ Namespace DB.Exchange
             If Tables Is Nothing OrElse Tables.Count <> 1 Then Return False
             Dim Table = Tables(0)
             If S0(Table.DBName) Then Return False
-            Dim RQ = RequestPack.AddSQL()
+            Dim RQ = RequestPack.AddSQL("")
             _InitSqlParts()
             SqlParts("Table") = DBTools.SQLName(Table.DBName)
             SqlParts("WHERE") = Filter.Generate(GenerationMode, RequestPack)

@@ -312,10 +312,10 @@ L1:
             Dim nColsL = tr.NCols()
             Dim i As Integer = 0
 
-            For Each str In tr.Data
+            For Each cell In tr.Data
               ' Keeps every cell whose position modulo the column count equals this column's
               ' index.
-              If i Mod nColsL = ind Then l.Add(str)
+              If i Mod nColsL = ind Then l.Add(cell)
               i += 1
             Next
 
@@ -580,8 +580,8 @@ L1:
 
       If l IsNot Nothing AndAlso l.Count > 0 Then
         s &= My.Resources.Text.Other._0129 & ":" & Environment.NewLine
-        For Each s0 In l
-          s &= "  " & s0 & Environment.NewLine
+        For Each u In l
+          s &= "  " & u & Environment.NewLine
         Next
       End If
 
@@ -768,14 +768,14 @@ L1:
       Dim fItem As DBFormattedItem = GetItem(srcID)
       If fItem Is Nothing Then Return srcID
 
-      Dim s As String = " : format = " & fItem.FormatString()
+      Dim s As String = " : format = " & fItem.Format(Nothing)
 
       ' With no format string, the first used value's source is shown, else the default value,
       ' else "(--)".
-      If DBTools.S0(fItem.FormatString()) Then
+      If DBTools.S0(fItem.Format(Nothing)) Then
         If fItem.UsedValues.Count > 0 AndAlso DBTools.S1(fItem.UsedValues(0).GetFullSrcID()) Then
           s = " <= " & fItem.UsedValues(0).GetFullSrcID()
-        ElseIf DBTools.S1(fItem.DefaultValue()) Then : s = " : default = " & fItem.DefaultValue()
+        ElseIf DBTools.S1(fItem.DefaultValue(Nothing)) Then : s = " : default = " & fItem.DefaultValue(Nothing)
         Else : s = " (--)"
         End If
       End If
@@ -788,12 +788,12 @@ L1:
 
       Dim s As String = ""
       Dim s0 As String = ""
-      Dim ff = fItem.FormatString()
+      Dim ff = fItem.Format(Nothing)
 
       If DBTools.S0(ff) Then
         If fItem.UsedValues.Count > 0 AndAlso DBTools.S1(fItem.UsedValues(0).GetFullSrcID()) Then
           s0 = "Simple <= " & fItem.UsedValues(0).GetFullSrcID()
-        ElseIf DBTools.S1(fItem.DefaultValue()) Then : s0 = " : default = " & fItem.DefaultValue()
+        ElseIf DBTools.S1(fItem.DefaultValue(Nothing)) Then : s0 = " : default = " & fItem.DefaultValue(Nothing)
         Else : s0 = " (--)"
         End If
 

@@ -244,7 +244,7 @@ Namespace WebElement.Elements
         Protected Friend ReadOnly Property ElementInfo As ElementInfo
             Get
                 If _ElementInfo Is Nothing Then
-                    _ElementInfo = New ElementInfo
+                    _ElementInfo = OnGetInfo()
                 End If
                 Return _ElementInfo
             End Get
@@ -305,6 +305,17 @@ Namespace WebElement.Elements
         ''' </summary>
         <ComponentModel.ReadOnly(True)> Public ReadOnly Property ID As String
             Get
+                Return ID(True)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' An element of a template page whose ID is already used on the page gets the conflict
+        ''' number appended (ConflictsIDNumber); withConflictSuffix False gives the stored ID.
+        ''' </summary>
+        Friend ReadOnly Property ID(ByVal withConflictSuffix As Boolean) As String
+            Get
+                If withConflictSuffix AndAlso ConflictsIDNumber > 0 Then Return _ID & "_" & ConflictsIDNumber
                 Return _ID
             End Get
         End Property
@@ -351,10 +362,10 @@ Namespace WebElement.Elements
             Get
                 ' Stored in the BaseDiv base styles, not in this class; reading it creates
                 ' StylesSkin if needed.
-                Return StylesSkin.BaseDiv.BaseStyles.PositionType
+                Return StylesSkin.BaseDiv.BaseStylesDefault.PositionType
             End Get
             Set(ByVal value As StylesManager.CssItems.CssEnum.PositionMode)
-                StylesSkin.BaseDiv.BaseStyles.PositionType = value
+                StylesSkin.BaseDiv.BaseStylesDefault.PositionType = value
             End Set
         End Property
 
@@ -469,9 +480,10 @@ Namespace WebElement.Elements
 
         ''' <summary>
         ''' Returns True only when LockDelete is False; otherwise the function falls through and
-        ''' returns False.
+        ''' returns False. actualDeleteAction is False when the editor only asks whether the
+        ''' element may be deleted, True when it is being deleted.
         ''' </summary>
-        Protected Friend Overridable Function OnDelete() As Boolean
+        Protected Friend Overridable Function OnDelete(ByVal actualDeleteAction As Boolean) As Boolean
             If LockDelete = False Then
                 Return True
             End If
@@ -490,7 +502,7 @@ Namespace WebElement.Elements
             ' The flag is reset first so a previous page's result never carries over. The first
             ' active link whose base link equals the page data path sets it and ends the loop.
             For Each Link As LinksManager.Link In StylesSkin.ActiveLinks
-                Dim lnk = Link.GetBaseLink(Nothing)
+                Dim lnk = Link.GetSitePath(Nothing)
                 If Not String.IsNullOrEmpty(lnk) AndAlso lnk.Equals(Page.DataPagePath) Then _ActiveLinkEventState = True : Exit For
             Next
 
@@ -503,13 +515,13 @@ Namespace WebElement.Elements
             For Each Link As LinksManager.Link In ExternalScripts
                 Select Case Link.GetLinkType(Nothing)
                     Case LinksManager.Link.EnuLinkType.ElementJs
-                        Page.ScriptManager.AddScriptFile(Link.GetRelativeLink(Page, Page.Culture), EnuScriptType.Javascript, Link.DebugPath)
+                        Page.ScriptManager.AddScriptFile(Link.GetRelativeLink(Page, Page.Culture), Link.GetRelativeLink(Page, Page.Culture), EnuScriptType.Javascript, Link.Version, Link.DebugPath)
 
                     Case LinksManager.Link.EnuLinkType.ElementCss
-                        Page.ScriptManager.AddScriptFile(Link.GetRelativeLink(Page, Page.Culture), EnuScriptType.Css, Link.DebugPath)
+                        Page.ScriptManager.AddScriptFile(Link.GetRelativeLink(Page, Page.Culture), Link.GetRelativeLink(Page, Page.Culture), EnuScriptType.Css, Link.Version, Link.DebugPath)
 
                     Case LinksManager.Link.EnuLinkType.ElementPhp
-                        Page.ScriptManager.AddScriptFile(Link.GetRelativeLink(Page, Page.Culture), EnuScriptType.Php, Link.DebugPath)
+                        Page.ScriptManager.AddScriptFile(Link.GetRelativeLink(Page, Page.Culture), Link.GetRelativeLink(Page, Page.Culture), EnuScriptType.Php, Link.Version, Link.DebugPath)
                 End Select
             Next
 
@@ -553,8 +565,8 @@ Namespace WebElement.Elements
         <System.Runtime.Serialization.OnDeserialized()>
         Private Sub OnDeserialized(context As System.Runtime.Serialization.StreamingContext)
             Try
-                StylesSkin.StylesZones.OnDeserialization(Nothing)
-                Templates.Items.OnDeserialization(Nothing)
+                StylesSkin.Zones.OnDeserialization(Nothing)
+                Templates.Templates.OnDeserialization(Nothing)
             Catch ex As Exception
                 OError.ShowUserError("03 3 0 02", Name, ID, "")
                 Exit Sub
@@ -591,13 +603,13 @@ Namespace WebElement.Elements
 
             Select Case ScriptType
                 Case EnuScriptType.Css
-                    mLink.CreateLinkByFile(LinksManager.Link.EnuLinkType.ElementCss, SourcePath, LinkPath, Nothing)
+                    mLink.CreateAutoRessourceByFile(LinksManager.Link.EnuLinkType.ElementCss, SourcePath, LinkPath, 0, Nothing)
 
                 Case EnuScriptType.Javascript
-                    mLink.CreateLinkByFile(LinksManager.Link.EnuLinkType.ElementJs, SourcePath, LinkPath, Nothing)
+                    mLink.CreateAutoRessourceByFile(LinksManager.Link.EnuLinkType.ElementJs, SourcePath, LinkPath, 0, Nothing)
 
                 Case EnuScriptType.Php
-                    mLink.CreateLinkByFile(LinksManager.Link.EnuLinkType.ElementPhp, SourcePath, LinkPath, Nothing)
+                    mLink.CreateAutoRessourceByFile(LinksManager.Link.EnuLinkType.ElementPhp, SourcePath, LinkPath, 0, Nothing)
             End Select
 
             ' Every call appends a new link, so repeated calls add duplicates.
@@ -605,7 +617,7 @@ Namespace WebElement.Elements
         End Sub
 
         Public Sub AddBlockScripts(ByVal ScriptBlock As ScriptBlock)
-            Me.Page.ScriptManager.AddScriptBlock(ScriptBlock)
+            Me.Page.ScriptManager.AddScriptBlock(Me, ScriptBlock)
         End Sub
 
         Protected Friend Sub AddSharedScripts(ByVal SharedScript As EnuSharedScript)
@@ -626,9 +638,9 @@ Namespace WebElement.Elements
             ' only when the element or its model produces CSS for it.
             If String.Equals(ID, "XBody") Or (Page.RenderMode = Page.EnuTypeRenderMode.Editor And InTemplate() = False) Then Return True
             'Sprawdz style w elemencie
-            If Not String.IsNullOrEmpty(StylesSkin.FindStylesZone(ZoneName).BaseStyles.ToCss(Page)) Then Return True
+            If Not String.IsNullOrEmpty(StylesSkin.GetZone(ZoneName).BaseStylesDefault.ToCss(Page)) Then Return True
             'Sprawdz style w modelu
-            If Not String.IsNullOrEmpty(StylesSkin.StylesSkinModel.FindStylesZone(ZoneName).BaseStyles.ToCss(Page)) Then Return True
+            If Not String.IsNullOrEmpty(StylesSkin.StylesSkinModel.GetZone(ZoneName).BaseStylesDefault.ToCss(Page)) Then Return True
 
             Return False
         End Function
@@ -641,7 +653,7 @@ Namespace WebElement.Elements
         ''' "XBody"), a name unique on NewPage and updated links, and children are re-parented to
         ''' the new ID. Without WithID children are re-parented to the unchanged ID.
         ''' </summary>
-        Friend Sub UpdatePage(ByVal NewPage As Page, ByVal WithID As Boolean)
+        Friend Overridable Sub UpdatePage(ByVal NewPage As Page, ByVal WithID As Boolean)
             Dim NewParentID As String = ID
 
             ' Page must be assigned before Name below, because the Name setter checks for
@@ -680,7 +692,7 @@ Namespace WebElement.Elements
         End Function
 
         Protected Friend Function GetTemplateClass(ByVal Name As String) As String
-            For Each T As String In Templates.Items.Keys
+            For Each T As String In Templates.Templates.Keys
                 ' Returns "OECT_<name> OECT" when the template exists, and an empty string
                 ' otherwise.
                 If T = Name Then Return "OECT_" & T & " OECT"
@@ -695,9 +707,9 @@ Namespace WebElement.Elements
             ' OESZG_WE3f2a9c1b7d" followed by any event classes.
             Dim mReturn = "OESZ OESZ_" & Name & " OESZG_" & ID & GetEventClass(Name)
             If Page.RenderMode = Page.EnuTypeRenderMode.Editor And InTemplate() = False Then
-                Dim mStyleZone = StylesSkin.FindStylesZone(Name)
+                Dim mStyleZone = StylesSkin.GetZone(Name)
                 ' The advanced-level marker appears only in the editor on the current layer.
-                If mStyleZone IsNot Nothing AndAlso mStyleZone.Level = StylesManager.StylesZone.EnuLevel.Advenced Then
+                If mStyleZone IsNot Nothing AndAlso mStyleZone.Level = StylesManager.StylesZone.EnuLevel.Advanced Then
                     mReturn &= " OESZ_Adv"
                 End If
             End If
@@ -732,7 +744,7 @@ Namespace WebElement.Elements
         ''' </summary>
         Friend Function GetEventClass(ByVal Name As String) As String
             'Pobierz wszystkie style strefy dla wszystkich stanów
-            Dim mZone = StylesSkin.FindStylesZone(Name)
+            Dim mZone = StylesSkin.GetZone(Name)
             If mZone Is Nothing Then Return String.Empty
             Dim mClass As String = String.Empty
             Dim StyleON1 = mZone.FindStyles(StylesManager.StylesZone.EnuStyleState.Down).ToCss(Page)
@@ -741,7 +753,7 @@ Namespace WebElement.Elements
             Dim StyleModelON2 As String = String.Empty
             Dim mModelZone = StylesSkin.StylesSkinModel
             If mModelZone IsNot Nothing Then
-                Dim mEModelZoneST = mModelZone.FindStylesZone(Name)
+                Dim mEModelZoneST = mModelZone.GetZone(Name)
                 If mEModelZoneST IsNot Nothing Then
                     StyleModelON1 = mEModelZoneST.FindStyles(StylesManager.StylesZone.EnuStyleState.Down).ToCss(Page)
                     StyleModelON2 = mEModelZoneST.FindStyles(StylesManager.StylesZone.EnuStyleState.Over).ToCss(Page)
@@ -811,6 +823,7 @@ Namespace WebElement.Elements
             If Not String.IsNullOrEmpty(ClassSkin) Then _res &= " " & GetSkinClass()
 
             _res &= GetEventClass(StylesManager.StylesSkinBase.EnuBaseZoneName.BaseDiv.ToString)
+            If RenderInlineBlockBreak Then _res &= " OEInlineBlockBreak"
             Return _res
         End Function
 
@@ -895,17 +908,25 @@ Namespace WebElement.Elements
 
         ''' <summary>
         ''' A separator div precedes each template line and one follows the last. So n lines give n
-        ''' + 1 separators, and an empty template gives one.
+        ''' + 1 separators, and an empty template gives one. With activateWrapperInsideLines the
+        ''' elements of each line are put in a div carrying the line's class.
         ''' </summary>
-        Protected Friend Sub RenderTemplate(ByVal writer As HtmlWriter, ByVal TemplateName As String)
+        Public Overridable Sub RenderTemplate(ByVal writer As HtmlWriter, ByVal TemplateName As String, Optional ByVal activateWrapperInsideLines As Boolean = False)
             For Each mLine As TemplateLine In Templates(TemplateName).TemplateLines
                 writer.WriteBeginTag("div")
                 writer.WriteAttribute("class", "XBodyLineSeparator")
                 writer.Write(HtmlTextWriter.TagRightChar)
                 writer.WriteEndTag("div")
+                If activateWrapperInsideLines Then
+                    writer.WriteOpenTag("div")
+                    writer.WriteAttribute("class", GetClassTemplateLine(mLine))
+                    writer.WriteCloseTag()
+                End If
                 For Each mElement As ElementBase In mLine.Elements
+                    mElement.TemplateLine = mLine
                     mElement.Render(writer)
                 Next
+                If activateWrapperInsideLines Then writer.WriteEndTag("div", False)
             Next
             writer.WriteBeginTag("div")
             writer.WriteAttribute("class", "XBodyLineSeparator")
@@ -925,14 +946,30 @@ Namespace WebElement.Elements
         ''' two, before the content.
         ''' </summary>
         Protected Friend Sub RenderBeginTag(ByVal writer As HtmlWriter, ByVal LinkClick As LinksManager.Link)
+            RenderBeginTag(writer, LinkClick, "", "")
+        End Sub
+
+        ''' <summary>
+        ''' Same with extra inline style for the element div and extra classes after its own.
+        ''' </summary>
+        Protected Friend Sub RenderBeginTag(ByVal writer As HtmlWriter, ByVal style As String, ByVal cssClass As String)
+            RenderBeginTag(writer, Nothing, style, cssClass)
+        End Sub
+
+        Protected Friend Sub RenderBeginTag(ByVal writer As HtmlWriter, ByVal LinkClick As LinksManager.Link, ByVal style As String, ByVal cssClass As String)
             writer.WriteLine()
             ' The debug comment with name, ID and layer is left out of exported sites.
             If Page.RenderMode <> Page.EnuTypeRenderMode.Export Then writer.WriteLine("<!-- Element : [" & Name & " (" & ID & ")], LayerLevel : [" & Me.PageTemplateLevel & "] -->")
             writer.WriteBeginTag("div")
             writer.WriteAttribute("id", ID)
-            writer.WriteAttribute("class", GetAllClass)
+            If String.IsNullOrEmpty(cssClass) Then
+                writer.WriteAttribute("class", GetAllClass)
+            Else
+                writer.WriteAttribute("class", GetAllClass() & " " & cssClass)
+            End If
             ' z-index is written only for a positive Zindex; see ZindexRender.
-            If Zindex > 0 Then writer.WriteAttribute("style", "z-index:" & ZindexRender)
+            If Zindex > 0 Then style = "z-index:" & ZindexRender() & If(String.IsNullOrEmpty(style), "", ";" & style)
+            If Not String.IsNullOrEmpty(style) Then writer.WriteAttribute("style", style)
 
             If ElmBaseTitle.IsEmpty = False Then writer.WriteAttribute("title", ElmBaseTitle.GetValue(Page.Culture))
             If LinkClick IsNot Nothing Then writer.WriteOnClickLinkAttribute(Me, LinkClick, True, "Current")
@@ -1074,6 +1111,9 @@ Namespace WebElement.Elements
             writer.WriteEndTag("div")
             writer.WriteLine()
 
+            ' The flag is for this render only (GetAllClass read it for the element div).
+            RenderInlineBlockBreak = False
+            OnAfterEndRender()
         End Sub
 
 #End Region

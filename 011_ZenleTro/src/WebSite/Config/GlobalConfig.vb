@@ -548,7 +548,7 @@ Namespace WebSite.Config
         ''' Compare l'heure de création du site, et si elle ne correspond pas, alors remet en lecture seul pour l'utilisateur
         ''' </summary>
         Private Function CompareVersionProject(ByVal compareVersion As Date) As Boolean
-            If Various.CompareTwoDates(_VersionProject, compareVersion) <> Enu.Compare.Equal Then Return False
+            If Various.CompareTwoDates(_VersionProject, compareVersion) <> Enu.DateCompare.Idem Then Return False
 
             Return True
         End Function

@@ -179,7 +179,7 @@ Friend NotInheritable Class UploadAllFileList
         If uploadAllFileList Is Nothing Then Return False
         Dim psFile As String
         psFile = Tools.Path.GetStructurePath(Tools.Enu.StructureType.ConfigSiteUploadAllFileList, localRootPath)
-        Return ConfigSite.Serialization.SerializeFile(uploadAllFileList, psFile)
+        Return Serialization.SerializeFile(uploadAllFileList, psFile)
     End Function
 
     Friend Shared Function Open(localRootPath As String) As UploadAllFileList
@@ -188,7 +188,7 @@ Friend NotInheritable Class UploadAllFileList
         ' Returns Nothing when no saved list exists, so callers must handle Nothing as well as a
         ' loaded list.
         If Not OEIO.File.Exists(psFile, True, True) Then Return Nothing
-        Return ConfigSite.Serialization.DeserializeFile(psFile, ConfigSite.Serialization.EnuFileType.ConfigSiteUploadAllFileList)
+        Return Serialization.DeserializeFile(psFile, Serialization.EnuFileType.ConfigSiteUploadAllFileList)
     End Function
 
     ''' <summary>

@@ -67,14 +67,14 @@ Namespace WebSite.Connection
         ''' Copies a whole folder to a new absolute location.
         ''' </summary>
         Friend Shared Function ImportFolder(ByVal AbsoluteSourcePath As String, ByVal AbsoluteDestinationPath As String) As OESuccess
-            Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0102)
+            Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0102)
             ' Only the source must exist. CopyDirectory creates the destination when it is
             ' missing.
             If Directory.Exists(AbsoluteSourcePath) <> OESuccess.Yes Then
                 OError.ShowUserError("01 2 0 20")
                 Return OESuccess.Err
             End If
-            Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0103)
+            Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0103)
             Return CopyDirectory(New DirectoryInfo(AbsoluteSourcePath), New DirectoryInfo(AbsoluteDestinationPath), True)
         End Function
 
@@ -104,7 +104,7 @@ Namespace WebSite.Connection
         End Function
 
         Friend Shared Function CopyFile(ByVal FileSource As FileInfo, ByVal DestinationPath As String, ByVal ShowError As Boolean) As OESuccess
-            Tools.Frm.WaitSetText2(String.Format(My.Resources.Text.Wait._0018, FileSource.Name))
+            Tools.Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0018, FileSource.Name))
             ' Success is judged only by CopyTo returning a non-Nothing value.
             If FileSource.CopyTo(True, DestinationPath, ShowError, True) IsNot Nothing Then
                 Return OESuccess.Yes
@@ -340,7 +340,7 @@ Namespace WebSite.Connection
                 OError.ShowUserError("01 2 0 21")
                 Return OESuccess.No
             End If
-            Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0104)
+            Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0104)
             If FileSource.CopyTo(Tools.Path.CombinePath(ConnectionPath, DestinationPath)) IsNot Nothing Then
                 Return OESuccess.Yes
             End If
