@@ -45,7 +45,7 @@ Public Class CtlHome
             End If
             IO.File.Move(tempFile, frmSave.FileName)
             ' Posted with BeginInvoke so the open prompt runs after this handler has returned.
-            Me.BeginInvoke(New zenleTro.Action(Of String)(AddressOf DownloadCompletedOpenDll), frmSave.FileName)
+            Me.BeginInvoke(New System.Action(Of String)(AddressOf DownloadCompletedOpenDll), frmSave.FileName)
         End If
     End Sub
 

@@ -30,7 +30,7 @@ Public Class CtlInfos
     ''' Event Load de la zone de propriétés
     ''' </summary>
     Private Sub CtlProperty_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Common.ResizeDescriptionArea(PropertyGrid, 5)
+        ElementGeneric.Common.ResizeDescriptionArea(PropertyGrid, 5)
     End Sub
 
     ''' <summary>

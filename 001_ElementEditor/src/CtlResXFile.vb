@@ -37,7 +37,7 @@ Public Class CtlResXFile
                         key = StrConv(key, VbStrConv.ProperCase, 0)
                         key = key.Replace(" ", "")
 
-                        If Not Common.IsValidIdentifier(key) Then
+                        If Not ElementGeneric.Common.IsValidIdentifier(key) Then
                             key = FindNewName(_FileType)
                         End If
 
@@ -135,7 +135,7 @@ Public Class CtlResXFile
         new1 = StrConv(new1, VbStrConv.ProperCase, 0)
         new1 = new1.Replace(" ", "")
 
-        If Not Common.IsValidIdentifier(new1) Then
+        If Not ElementGeneric.Common.IsValidIdentifier(new1) Then
             MsgBox(My.Resources.MsgBox._0006, MsgBoxStyle.Critical)
             Exit Sub
         End If

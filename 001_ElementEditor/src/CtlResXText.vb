@@ -90,7 +90,7 @@ Public Class CtlResXText
                     e.ProposedValue = e.ProposedValue.Replace(" ", "")
                 End If
                 'Si le nom n'est pas valide
-                If Not Common.IsValidIdentifier(e.ProposedValue) Then
+                If Not ElementGeneric.Common.IsValidIdentifier(e.ProposedValue) Then
                     ' On an invalid name the cell keeps its previous value rather than rejecting
                     ' the edit.
                     e.ProposedValue = oldValue

@@ -31,7 +31,7 @@ Public Class CtlShare
             If DesignMode Then Return True
             ' DesignMode is still False inside the constructor, before Site is set, so the license
             ' mode catches design time there.
-            If ComponentModel.LicenseManager.UsageMode = ComponentModel.LicenseUsageMode.Designtime Then
+            If System.ComponentModel.LicenseManager.UsageMode = System.ComponentModel.LicenseUsageMode.Designtime Then
                 Return True
             Else
                 Dim c As Control = Me

@@ -4,7 +4,7 @@ Public Class FrmEditObject
 
     Friend Sub LoadData(data As GData, gPropertyList As List(Of GPropertyBase), className As String)
         _GPropertyList = gPropertyList
-        CtlProperty.LoadData(data, gPropertyList, GetType(GPropertyObject), NameOf(GData.Property), className)
+        CtlProperty.LoadData(data, gPropertyList, GetType(GPropertyObject), "Property", className)
 
     End Sub
 

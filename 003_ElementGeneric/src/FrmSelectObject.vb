@@ -218,7 +218,7 @@ Public Class FrmSelectObject
 
         Dim test As String = "Object" & startIndex
 
-        For Each objectName In _ParentGProperty.ParentGData.ChildObjects.Keys
+        For Each objectName As String In _ParentGProperty.ParentGData.ChildObjects.Keys
 
             If objectName.Equals(test) Then
                 Return FindNewName(startIndex + 1)

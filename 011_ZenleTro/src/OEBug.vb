@@ -71,6 +71,20 @@ Friend NotInheritable Class OEBug
 
     End Sub
 
+    ''' <summary>
+    ''' Called by the main window's error timer: the timer stops while the errors are shown, so no
+    ''' tick comes in during the dialog, and starts again afterwards.
+    ''' </summary>
+    Friend Shared Sub ShowLastTimer(ByVal timer As Timer)
+        If _LastException.Count = 0 Or Not _ShowLastCapture Then Exit Sub
+        timer.Enabled = False
+        Try
+            ShowLast()
+        Finally
+            timer.Enabled = True
+        End Try
+    End Sub
+
     Private Overloads Shared Sub Show(ByVal ErrorMsg As String, ByVal CodeError As String, ByVal MethodeName As String, ByVal ClassName As String)
         ' ShowDialog blocks until the user closes the form, and the form is then disposed.
         ' The report sent by the dialog carries the code, the method and source of the last

@@ -65,7 +65,7 @@ Namespace Elements
             Return eInfo
         End Function
 
-        Protected Overrides Sub OnOpen()
+        Protected Friend Overrides Sub OnOpen()
             StylesZonePrefix = "XBody"
             Dim zones As New List(Of ConfigStylesZone)()
 
@@ -123,7 +123,7 @@ Namespace Elements
 
             ' Line IDs of every template are refreshed only when IDs are updated.
             If withID = True Then
-                For Each item In Templates.ha
+                For Each item In Templates.Templates
                     item.Value.UpdateLineIDs()
                 Next
             End If

@@ -22,7 +22,7 @@ Friend NotInheritable Class FrmHtMain
     Overloads Sub ShowDialog()
         ' Edits go to a serialized clone of the global rules, so closing without saving leaves the
         ' global configuration untouched.
-        HtAccess = Tools.Serialization.Clone(Tools.Common.GlobalConfiguration.HtAccess)
+        HtAccess = Serialization.Clone(Tools.Common.GlobalConfiguration.HtAccess)
         fillGridView()
 
         ' Set through the backing field after the grid is filled, so the initial load never counts
@@ -182,7 +182,7 @@ Friend NotInheritable Class FrmHtMain
     Private Sub Save()
         ' The list is cloned back so later edits here don't alias the global configuration. The
         ' form stays open if SaveHtAccess fails.
-        Tools.Common.GlobalConfiguration.HtAccess = Tools.Serialization.Clone(HtAccess)
+        Tools.Common.GlobalConfiguration.HtAccess = Serialization.Clone(HtAccess)
         If UIAction.Various.SaveHtAccess() Then Dispose()
     End Sub
 

@@ -804,7 +804,7 @@ Friend NotInheritable Class FrmLibrary
         End If
 
         ' Only a No answer aborts; any other return value goes ahead with the deletion.
-        If ModMsgBoxRich.OEMsgBoxRich(ModMsgBoxRich.MsgBoxRichType.ConfirmPlus_YesNo, My.Resources.Text.MsgBox._0074, Message, My.Resources.Text.MsgBox._0075, FrmRichMsgBox.EnuRichMsgBoxImageType.Question, "", "", "") = ModMsgBoxRich.MsgBoxRichReturn.No Then Exit Sub
+        If ModMsgBoxRich.OEMsgBoxRich(ModMsgBoxRich.MsgBoxRichType.ConfirmPlusYesNo, My.Resources.Text.MsgBox._0074, Message, My.Resources.Text.MsgBox._0075, FrmRichMsgBox.EnuRichMsgBoxImageType.Question, "", "", "") = ModMsgBoxRich.MsgBoxRichReturn.No Then Exit Sub
 
         'Déclare la liste d'erreur
         Dim ListErrors As New List(Of String)

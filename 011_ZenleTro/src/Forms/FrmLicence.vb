@@ -35,12 +35,12 @@ Friend NotInheritable Class FrmLicence
             Exit Sub
         End If
         If String.IsNullOrEmpty(_TableUsers.Rows(0)("Email").ToString) Then
-            TextEditExpediteurEmail.Text = ApplicationConfig.DefaultEmail
+            TextEditExpediteurEmail.Text = Tools.Common.ApplicationConfig.DefaultEmail
         Else
             TextEditExpediteurEmail.Text = _TableUsers.Rows(0)("Email").ToString
         End If
-        If ApplicationConfig.SMTPEmailAdress <> String.Empty Then
-            TextSMTP.Text = ApplicationConfig.SMTPEmailAdress
+        If Tools.Common.ApplicationConfig.SMTPEmailAdress <> String.Empty Then
+            TextSMTP.Text = Tools.Common.ApplicationConfig.SMTPEmailAdress
             _SMTPOk = True
         End If
 
@@ -341,10 +341,10 @@ Friend NotInheritable Class FrmLicence
             Exit Sub
         End If
 
-        ApplicationConfig.DefaultEmail = TextEditExpediteurEmail.Text
-        ApplicationConfig.SMTPEmailAdress = TextSMTP.Text
-        Dim conn As New ApplicationConfigConn(Tools.Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", ""), ApplicationConfig)
-        conn.ApplicationConfig = ApplicationConfig
+        Tools.Common.ApplicationConfig.DefaultEmail = TextEditExpediteurEmail.Text
+        Tools.Common.ApplicationConfig.SMTPEmailAdress = TextSMTP.Text
+        Dim conn As New ApplicationConfigConn(Tools.Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", ""), Tools.Common.ApplicationConfig)
+        conn.ApplicationConfig = Tools.Common.ApplicationConfig
         conn.Save()
 
         Dim tableauGenerationClef As New DataTable
@@ -368,8 +368,8 @@ Friend NotInheritable Class FrmLicence
 
         Dim FileUserKeyPath As String = Tools.Path.CombinePath(Tools.Path.GetStructurePath(Enu.StructureType.Temp, "", ""), GlobalConfiguration.SiteName & ".kope", "\"c)
 
-        If File.Exists(FileUserKeyPath) = True Then
-            File.Delete(FileUserKeyPath)
+        If System.IO.File.Exists(FileUserKeyPath) = True Then
+            System.IO.File.Delete(FileUserKeyPath)
         End If
 
         UserKeyCreate(FileUserKeyPath)

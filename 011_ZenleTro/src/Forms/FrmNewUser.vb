@@ -869,9 +869,9 @@ Friend NotInheritable Class FrmNewUser
         EnabledBtnSage()
     End Sub
     Private Sub EnabledBtnSage()
-        ' In Embedded mode Save is enabled even with an empty login or password. Otherwise both
+        ' In solo work Save is enabled even with an empty login or password. Otherwise both
         ' are required. The e-mail never affects it.
-        If Common.GlobalConfiguration.WorkType = Modules.DataServices.DataBaseManagment.TypeServer.Embedded Then
+        If Common.GlobalConfiguration.WorkType = WebSite.Config.WorkType.SoloWork Then
             BtnSave.Enabled = True
         Else
             If String.IsNullOrEmpty(TxtLogin.Text) Or String.IsNullOrEmpty(TxtPwd.Text) Then

@@ -81,7 +81,7 @@ Friend NotInheritable Class FrmOpenProject
     End Sub
 
     Private Sub CtlFilesSystem_BrilavikNodeDoubleClick(sender As Object, e As EventArgs) Handles CtlFilesSystem.NodeDoubleClick
-        If CtlFilesSystem.SelectedNodeType = Enu.ElementType.File Then
+        If CtlFilesSystem.SelectedNodeType = Controls.CtlFileSystem.TypeNode.File Then
             ' A double-click opens only files whose selected path ends in ".ope", compared
             ' case-sensitively.
             If _SelectedPath.EndsWith(".ope") Then
@@ -113,7 +113,7 @@ Friend NotInheritable Class FrmOpenProject
             sitePath = Common.OpenRecentProjet.RecentProjectsList(i).AbsoluteFullPath
             ' Paths outside C: are kept without an existence check. Only C: entries whose file is
             ' missing are dropped.
-            If File.Exists(sitePath) OrElse Not sitePath.StartsWith("C:") Then
+            If System.IO.File.Exists(sitePath) OrElse Not sitePath.StartsWith("C:") Then
                 validSite.Add(Common.OpenRecentProjet.RecentProjectsList(i))
                 ' The scan stops once the entry at index 9 is kept. Entries after it are then lost
                 ' when the list is replaced below.
@@ -149,7 +149,7 @@ Friend NotInheritable Class FrmOpenProject
                 dr("Col_projectName") = site.Name
                 dr("Col_path") = site.AbsoluteFullPath
                 dr("col_accesDate") = site.LastAccessDate
-                If Not String.IsNullOrEmpty(site.VignettePath) AndAlso File.Exists(site.VignettePath) Then
+                If Not String.IsNullOrEmpty(site.VignettePath) AndAlso System.IO.File.Exists(site.VignettePath) Then
                     Try
                         Dim _bitmap As OBitmap = Nothing
                         _bitmap = Picture.OpenBitmap2(site.VignettePath, New Picture.PictureResizeConfig(New Size(230, 296), True, False), "DEFAULT", "ALL", True)
@@ -252,7 +252,7 @@ Friend NotInheritable Class FrmOpenProject
 #Region "Methods"
 
     Protected Sub OpenRecentProject(selectedPath As String)
-        If Not File.Exists(selectedPath) Then
+        If Not System.IO.File.Exists(selectedPath) Then
             ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0060, ModMsgBox.MsgBoxType.Info, "")
             ' Only C: entries are removed, matching the rule in LoadRecentSite. Other missing
             ' entries stay listed after the reload.
@@ -270,7 +270,7 @@ Friend NotInheritable Class FrmOpenProject
     Protected Sub OpenProject()
         ' Text equal to the path chosen in CtlFilesSystem is accepted without a file check. Typed
         ' or browsed text must name an existing file.
-        If ButtonEdit_ProjectName.Text <> _SelectedPath AndAlso Not File.Exists(ButtonEdit_ProjectName.Text) Then
+        If ButtonEdit_ProjectName.Text <> _SelectedPath AndAlso Not System.IO.File.Exists(ButtonEdit_ProjectName.Text) Then
             ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0061, ModMsgBox.MsgBoxType.Info, "")
             SetGlobalInfo(TabType.OpenNone)
         Else

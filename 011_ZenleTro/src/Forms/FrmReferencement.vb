@@ -1,6 +1,7 @@
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraEditors.Controls
 Imports ZenleTro.TOOLS
+Imports ZenleTro.Tools.Common
 Imports ZenleTro.WebElement.DataType
 
 
@@ -108,7 +109,7 @@ Friend NotInheritable Class FrmReferencement
     End Sub
 
     Private Sub Save()
-        Frm.WaitOpen(My.Resources.Text.Wait._0184, Frm.WaitIconType.Loading, True)
+        Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0184)
         ' Double quotes are removed because each value ends up inside a double-quoted attribute,
         ' as the preview shows.
         Dim Title As String = Txt_title.Text.Replace("""", "")
@@ -147,7 +148,7 @@ Friend NotInheritable Class FrmReferencement
 
         BaseForm.CurrentFrmPageEdit.PageConnection.Page.Title = _Title
 
-        Frm.WaitClose()
+        Frm.Wait.Terminate()
     End Sub
 
     Private Sub Btn_Cancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
@@ -282,7 +283,7 @@ Friend NotInheritable Class FrmReferencement
     End Sub
 
     Private Sub Refresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnDelete.Click
-        If Modules.ModMsgBoxRich.OEMsgBoxRich(Modules.ModMsgBoxRich.MsgBoxRichType.Confirm_OkCancel, My.Resources.Text.Question._0046, My.Resources.Text.Question._0045, "", FrmRichMsgBox.EnuRichMsgBoxImageType.Question, My.Resources.Text.MsgBox._0089, My.Resources.Text.Question._0047, "") = Modules.ModMsgBoxRich.MsgBoxRichReturn.Cancel Then
+        If Modules.ModMsgBoxRich.OEMsgBoxRich(Modules.ModMsgBoxRich.MsgBoxRichType.ConfirmOkCancel, My.Resources.Text.Question._0046, My.Resources.Text.Question._0045, "", FrmRichMsgBox.EnuRichMsgBoxImageType.Question, My.Resources.Text.MsgBox._0089, My.Resources.Text.Question._0047, "") = Modules.ModMsgBoxRich.MsgBoxRichReturn.Cancel Then
             Exit Sub
         End If
 

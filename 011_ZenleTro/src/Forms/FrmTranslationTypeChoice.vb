@@ -26,7 +26,7 @@ Friend Class FrmTranslationTypeChoice
     Overloads Function ShowDialog(ByRef Config As Config.TranslationConfig) As DialogResult
         _TranslationConfig = Config
         DialogResult = Windows.Forms.DialogResult.Cancel
-        If TranslationConfig.Action = zenleTro.WebSite.Config.TranslationConfig.TranslationAction.MassTranslate Then
+        If TranslationConfig.Action = zenleTro.WebSite.Config.TranslationConfig.EnuTranslationAction.Translate Then
             Dim API As New Translation.OHTAPI
             Dim LpOHT As Boolean = API.TestLanguagePair(TranslationConfig.Source, TranslationConfig.Target)
             ' The quote text and button show only when both languages are set and the pair passes

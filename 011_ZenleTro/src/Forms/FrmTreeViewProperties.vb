@@ -96,7 +96,7 @@ Friend NotInheritable Class FrmTreeViewProperties
             If _PageList Is Nothing Then
                 ' On this failure the dialog stays open, and the size, date and count labels show
                 ' the error text in red italics.
-                ZenleTro.Tools.OError.ShowUserError("01 1 0 01", "", "", "")
+                OError.ShowUserError("01 1 0 01", "", "", "")
                 DisplayErrorInfo(LabelDiskSize)
                 DisplayErrorInfo(LabelModifyDate)
                 DisplayErrorInfo(LabelHtmcount)
@@ -143,7 +143,7 @@ Friend NotInheritable Class FrmTreeViewProperties
 
         Catch ex As Exception
             ' Exit Sub skips the rights grid and the type, title and image setup.
-            ZenleTro.Tools.OError.ShowUserError("01 1 0 02", "", "", "")
+            OError.ShowUserError("01 1 0 02", "", "", "")
             Me.Close()
             ZenleTro.WebSite.UIAction.Various.Refresch()
             Exit Sub
@@ -361,7 +361,7 @@ Friend NotInheritable Class FrmTreeViewProperties
                 _uploadDate = My.Resources.Text.Control._0112
             Else
 
-                WaitOpen(My.Resources.Text.Wait._0127, WaitIconType.Loading, True)
+                Wait.Init(Me, True, My.Resources.Text.Wait._0127)
 
                 Try
                     'recup la date de dernier upload
@@ -396,7 +396,7 @@ Friend NotInheritable Class FrmTreeViewProperties
 
                 ' Reached on both the success path and the caught-error path, so the wait window
                 ' is always closed.
-                WaitClose()
+                Wait.Terminate()
 
             End If
 

@@ -6,14 +6,23 @@ Imports ZenleTro.Modules.ModMsgBox
 Namespace Forms
 ''' <summary>
 ''' Upload dialog. The caller either passes a path from the site tree, or leaves the user to choose
-''' what to upload. It stores the choices in ApplicationConfig and the Upload_ values, then starts
-''' the upload in WebSite.UIAction.Upload.
+''' what to upload. It stores the choices in ApplicationConfig and the Upload_ values, and hands
+''' TypeFile, ModeComplet and ListToUpload back to WebSite.UIAction.Upload, which runs the upload.
 ''' </summary>
 Friend NotInheritable Class FrmUpload
 
 #Region " Declaration "
     Private _ListUpload As String
     Private _FromCtlSiteMap As Boolean
+
+    ''' <summary>
+    ''' What the upload covers: the whole project, the SiteSync configuration, or ListToUpload.
+    ''' </summary>
+    Friend Enum UploadTypeFile
+        Project
+        ConfigFile
+        List
+    End Enum
 #End Region
 
 #Region " Properties "
@@ -46,6 +55,15 @@ Friend NotInheritable Class FrmUpload
             _FromCtlSiteMap = value
         End Set
     End Property
+
+    ''' <summary>Set when the dialog closes with OK.</summary>
+    Friend Property TypeFile As UploadTypeFile
+
+    ''' <summary>True for a complete upload, False for a light one.</summary>
+    Friend Property ModeComplet As Boolean
+
+    ''' <summary>The files and folders to upload when TypeFile is List.</summary>
+    Friend Property ListToUpload As List(Of String)
 
 #End Region
 
@@ -242,13 +260,12 @@ Friend NotInheritable Class FrmUpload
                     Me.Visible = False
                     If RG_Mode.EditValue = "Complete" Then
                         Upload_CurrentType = Tools.Enu.TypeUpload.CompleteSiteSync
-                        WebSite.UIAction.Upload.CompleteUploadSiteSync()
                     Else
                         Upload_CurrentType = Tools.Enu.TypeUpload.LightsiteSync
-                        WebSite.UIAction.Upload.LightUploadSiteSync()
                     End If
+                    TypeFile = UploadTypeFile.ConfigFile
+                    ModeComplet = (RG_Mode.EditValue = "Complete")
                     Me.DialogResult = Windows.Forms.DialogResult.OK
-                    Me.Dispose()
                     Return
                 Case Else
                     'Cette erreur ne poura apparaitre que si l'utilisateur a 
@@ -277,24 +294,17 @@ Friend NotInheritable Class FrmUpload
 
         'Je masque la fenetre et je lance l'operation
         Me.Visible = False
+        ModeComplet = (RG_Mode.EditValue = "Complete")
         If MonoSelection Then
             'C'est une monoSelection c'est à dire un fichier, un dossier ou un projet
-            If RG_Mode.EditValue = "Complete" Then
-                WebSite.UIAction.Upload.CompleteUpload()
-            Else
-                WebSite.UIAction.Upload.LightUpload()
-            End If
+            TypeFile = UploadTypeFile.Project
         Else
             'C'est une multiSelection
-            If RG_Mode.EditValue = "Complete" Then
-                WebSite.UIAction.Upload.CompleteUpload(ListFileToUpload)
-            Else
-                WebSite.UIAction.Upload.LightUpload(ListFileToUpload)
-            End If
+            TypeFile = UploadTypeFile.List
+            ListToUpload = ListFileToUpload
         End If
+        ' The caller reads the choices, then disposes the dialog.
         Me.DialogResult = Windows.Forms.DialogResult.OK
-
-        Me.Dispose()
     End Sub
 
     ''' <summary>
@@ -322,6 +332,8 @@ Friend NotInheritable Class FrmUpload
     End Function
 
     Private Sub FrmUpload_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' An OK close keeps the form so the caller can read the choices.
+        If Me.DialogResult = Windows.Forms.DialogResult.OK Then Exit Sub
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Dispose()
     End Sub

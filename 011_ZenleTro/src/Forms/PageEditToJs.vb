@@ -374,7 +374,7 @@ Friend NotInheritable Class PageEditToJs
             ' When no answer is stored, the user is asked. Ticking the checkbox stores the answer,
             ' and later pastes skip the question. The stored value is cast back to MsgBoxReturn,
             ' so the two enums are matched by their numeric values.
-            If zenleTro.Tools.Common.ApplicationConfig.AutoMsgboxFormatHtml = Modules.ModMsgBoxRich.EnuAutoMsgBoxYesNo.None Then
+            If zenleTro.Tools.Common.ApplicationConfig.AutoMsgboxFormatHtml = Modules.ModMsgBoxRich.EnuAutoMsgBoxYesNo.Manual Then
                 Dim frmMsg As New FrmRichMsgBox(Modules.ModMsgBoxRich.MsgBoxRichType.CheckYesNo, "", My.Resources.Text.MsgBox._0267, "Ne plus me poser la question.", FrmRichMsgBox.EnuRichMsgBoxImageType.Question, "", "", "")
                 msgReturn = CType(frmMsg.ReponseReturn, Modules.ModMsgBox.MsgBoxReturn)
 

@@ -162,6 +162,94 @@ Public NotInheritable Class File
 
 #Region "Is"
 
+    ''' <summary>
+    ''' Teste si un fichier est un fichier utilisé par le system.
+    ''' Ou si c'est un contenu HTML (ou autre) du site.
+    ''' </summary>
+    ''' <param name="RelativFileName">Nom relatif au site feuille (default.htm)</param>
+    ''' <param name="AbsolutFileName">Nom absolut (CCF_4005A2_2300.lock ou Files/Garbage/CCF_4005A2_5400.lock)</param>
+    ''' <returns>True OU False</returns>
+    ''' <remarks></remarks>
+    Friend Shared Function IsBrilavikFile(ByVal RelativFileName As String, ByVal AbsolutFileName As String, ByVal FilesList As String()) As Boolean
+        ' The extension is read from the relative name, but the association lookups below
+        ' strip it from the absolute name, so both must end with the same file name.
+        Dim Extension As String
+        Extension = Path.GetFileExtention(RelativFileName)
+
+        ' System extensions are tested first, so a file such as "default.dat.upd" is classed
+        ' as a system file even though it names a page.
+        If Extension = ".kope" Then Return True
+        If Extension = ".ope" Then Return True
+        If Extension = ".tmp" Then Return True
+        If Extension = ".lock" Then Return True
+        If Extension = ".upd" Then Return True
+
+        ' Page sheets are always site content and never need an association check.
+        If Extension = ".dat" OrElse Extension = ".tdat" Then Return False
+
+        If Extension = ".php" Then
+            ' A PHP file counts as a system file only when it belongs to a page, e.g.
+            ' "Files/page.php" becomes "Files/page", which is looked up as "Files/page.dat" or
+            ' "Files/page.tdat".
+            Return IsAssociatFile(AbsolutFileName.Remove(AbsolutFileName.LastIndexOf(".")), FilesList)
+        End If
+
+        If Extension = ".js" Then
+            'en attente de connaitre les ".js" qui ont besoin d'un parralélisme.
+            Return IsAssociatFile(AbsolutFileName.Remove(AbsolutFileName.LastIndexOf(".")), FilesList)
+        End If
+
+        'cas spécifique des fichiers htaccess
+        If Extension = ".htaccess" Then
+            ' Every .htaccess file is classed as a system file, with no association check.
+            Return True
+        End If
+
+        'cas spécifique pour les fichiers robots.txt
+        If Extension = ".txt" Then
+            ' This is an exact, case-sensitive match on the whole relative name, so only a
+            ' root-level "robots.txt" matches; any other .txt file yields False.
+            If String.Equals(RelativFileName, "robots.txt") Then
+                Return True
+            End If
+        Else
+            'cas d'espèce pour certains modules tiers, vu qu'on ne peut pas intervenir sur le code tiers
+            'la méthode normale ne peut pas fonctionner car ces page sont constituer de fichier htaccess avec code et rien d'autres
+            If AbsolutFileName.Contains(".") = False Then Return False
+            ' Any extension beginning with ".htpasswd" is classed as a system file before the
+            ' association check runs.
+            If Path.GetFileExtention(RelativFileName).StartsWith(".htpasswd") Then Return True
+            ' Every remaining extension uses the same page-association rule as .php and .js.
+            Return IsAssociatFile(AbsolutFileName.Remove(AbsolutFileName.LastIndexOf(".")), FilesList)
+        End If
+
+
+    End Function
+
+    ''' <summary>Détermine si un fichier est un fichier associé à une page.</summary>
+    ''' <param name="FileNameWhitoutExt">Nom du fichier sans les extension</param>
+    ''' <param name="filesList">La liste des fichiers Dat/Tdat à seatchIn</param>
+    ''' <returns>True Si c'est un fichier associé, sinon False</returns>
+    ''' <remarks></remarks>
+    Private Shared Function IsAssociatFile(ByVal FileNameWhitoutExt As String, ByVal filesList As String()) As Boolean
+
+        ' A name that still holds a dot after one extension was removed, e.g. "page.inc" from
+        ' "page.inc.php", is treated as associated without looking anything up.
+        If FileNameWhitoutExt.Contains(".") Then Return True
+
+        ' A "(var)" suffix (5 characters) is dropped, so "page(var).php" is matched against
+        ' "page.dat" or "page.tdat".
+        If FileNameWhitoutExt.EndsWith("(var)") Then FileNameWhitoutExt = FileNameWhitoutExt.Substring(0, FileNameWhitoutExt.Length - 5)
+        Dim FNameD As String = FileNameWhitoutExt & ".dat"
+        Dim FNameT As String = FileNameWhitoutExt & ".tdat"
+
+        If filesList.Contains(FNameD) Then Return True
+        If filesList.Contains(FNameT) Then Return True
+
+        Return False
+
+    End Function
+
     Friend Shared Function IsAssociatFile(relativeFilePath As String, workConnexion As BrilavikConnection) As Boolean
         If (relativeFilePath.Contains(".") = False) Then Return False
         Dim keyFilePath As String = relativeFilePath.Remove(relativeFilePath.LastIndexOf("."))

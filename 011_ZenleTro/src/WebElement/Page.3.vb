@@ -446,7 +446,7 @@ Partial Public NotInheritable Class Page
         ' line throws.
         Dim parentTemplate As Template = parentElement.Templates(element.TemplateName)
 
-        If parentTemplate.PositionMode = EnuPosition.Relative Then
+        If parentTemplate.PositionMode = StylesManager.CssItems.CssEnum.PositionMode.relative Then
             ' Clearing the coordinates makes the IsNumeric checks below false, so no left or top
             ' is written for relative templates.
             cssLeft = Nothing
@@ -563,7 +563,7 @@ Partial Public NotInheritable Class Page
             Dim element As ElementBase = FindElementByID(id)
             listElementMap.Add(New SiteMap.ElementMap(element, parentElement, element.TemplateName, Nothing))
 
-            If element.PositionType = Common.EnuPosition.Relative Then
+            If element.PositionType = StylesManager.CssItems.CssEnum.PositionMode.relative Then
                 Dim elementLine As Integer = element.FindLineIndex
                 Dim key As String = "a_" & element.ParentID & "_" & element.TemplateName & "_" & elementLine
                 If arrayElemList.ContainsKey(key) Then
@@ -639,9 +639,9 @@ Partial Public NotInheritable Class Page
 
         ' In a relative template the whole batch is moved together, line by line. In other
         ' templates each element is moved on its own with its coordinates.
-        Dim positionType As Common.EnuPosition = FindElementByID(parentID).Templates.ha(templateName).PositionMode
+        Dim positionType As StylesManager.CssItems.CssEnum.PositionMode = FindElementByID(parentID).Templates.Templates(templateName).PositionMode
 
-        If positionType = Common.EnuPosition.Relative Then
+        If positionType = StylesManager.CssItems.CssEnum.PositionMode.relative Then
 
             MoveElementRelToTemplate(idArray, parentID, templateName, listElementMap, -1, Nothing)
 

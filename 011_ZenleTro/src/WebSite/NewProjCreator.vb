@@ -37,7 +37,7 @@ Namespace WebSite
                         Return ret(0)
                     End If
                 Else
-                    Dim pv As New FrmPageView(GetExternalUrl("welcome"), Nothing, False, False)
+                    Dim pv As New FrmPageView(Path.GetExternalUrl("welcome"), Nothing, False, False)
                     pv.Tag = "welcome"
                     pv.MdiParent = CurrentFrmMain
                     pv.Show()
@@ -96,7 +96,7 @@ Namespace WebSite
                 End If
 
                 Dim bOnline As Boolean = My.Computer.Network.IsAvailable
-                Dim url As String = GetExternalUrl("NewProject")
+                Dim url As String = Path.GetExternalUrl("NewProject")
                 If Not _ProjectBuilder Is Nothing Then
                     ' The builder is told the network state before any offline HTML is generated.
                     _ProjectBuilder.XTSetOffline(Not bOnline)
@@ -122,7 +122,7 @@ Namespace WebSite
         End Sub
         Public Sub OpenModelLibrary()
             Try
-                Dim url As String = _LocalPageWait() & "?OpenPage=" & HttpUtility.UrlEncode(GetExternalUrl("WebsiteModels"))
+                Dim url As String = _LocalPageWait() & "?OpenPage=" & HttpUtility.UrlEncode(Path.GetExternalUrl("WebsiteModels"))
                 _RestoreDefaultLoadErrorHandler()
                 Dim ctlBr As CtlBrowser
                 If BrowsePageView Is Nothing Then Exit Sub
@@ -396,7 +396,7 @@ Namespace WebSite
         Private Sub _NavigatorOpenOESiteHomePage()
             If BrowsePageView Is Nothing Then Exit Sub
             If BrowsePageView.CtlBrowser Is Nothing Then Exit Sub
-            Dim s As String = GetExternalUrl("welcome")
+            Dim s As String = Path.GetExternalUrl("welcome")
             _NavigateSafe(BrowsePageView.CtlBrowser, s)
         End Sub
         Private Sub _ActivatePageView()

@@ -43,9 +43,9 @@ Friend Class NewProjectCreateActions
                 ' An invalid name is still stored, but the local path keeps its previous value.
                 If ValidName(v) Then
                     ' Must follow the assignment above, since _CreateDefaultPath("") falls back to
-                    ' ProjName. The old and new names are passed through the default member of the
+                    ' ProjName. The old and new names are passed to DefaultPath of the
                     ' PCAssistLocal instance.
-                    AssistantLocal(tempOldName, _ProjName) = _CreateDefaultPath("")
+                    AssistantLocal.DefaultPath(tempOldName, _ProjName) = _CreateDefaultPath("")
                 End If
             End If
         End Set
@@ -79,7 +79,7 @@ Friend Class NewProjectCreateActions
         ' from the chosen name.
         ProjName = Path.SearchFolderName("", tempLocalConn, My.Resources.Text.Control._0001)
 
-        AssistantLocal(Nothing, Nothing) = _CreateDefaultPath("")
+        AssistantLocal.DefaultPath(Nothing, Nothing) = _CreateDefaultPath("")
 
         'init langList
         If _LangList Is Nothing Then
@@ -655,7 +655,7 @@ Friend Class NewProjectCreateActions
 
             'check if file .ope is found
             Dim tempFileOpe As OEIO.FileInfo
-            For Each tempFileOpe In tempContentUnzip.GetFiles("*", IO.SearchOption.TopDirectoryOnly, True, True, True)
+            For Each tempFileOpe In tempContentUnzip.GetFiles("*", IO.SearchOption.TopDirectoryOnly, True, True)
                 If String.Equals(tempFileOpe.Extension(True, True), ".ope") = True Then
                     _TempModelPath = tempContentUnzip.FullName(True, True)
                     tempFileOpe.Delete(True, True)
@@ -715,13 +715,13 @@ SortSortieDeFonction:
 
         Dim tempConn As Connection.LocalConnection = CType(_TempGlobalConf.WorkingSystem, WorkingSystem.TeamWork).LocalConnection
 
-        Dim tempListFold As List(Of String) = tempConn.GetListFolder(tempConn.ConnectionPath)
+        Dim tempListFold As String() = tempConn.GetListFolder(tempConn.ConnectionPath)
         For Each nameF As String In tempListFold
             ' Folders are sent with size 0 and the True flag; files use the shorter constructor.
             tempFilelist.Add(New SiteMap.InfoFile(nameF, Path.CombinePath(tempConn.ConnectionPath, nameF, "/"c), 0L, True))
         Next
 
-        Dim tempListfile As List(Of String) = tempConn.GetListFile(tempConn.ConnectionPath, "")
+        Dim tempListfile As String() = tempConn.GetListFile(tempConn.ConnectionPath, "")
         For Each namef As String In tempListfile
             ' Files ending in .ope or .null are not sent to the server.
             If Path.GetFileExtention(namef) = ".ope" Or Path.GetFileExtention(namef) = ".null" Then
@@ -796,7 +796,7 @@ SortSortieDeFonction:
         End If
 
         'on utilise le programme qui calcule chemin local à partir du nom
-        AssistantLocal(Nothing, Nothing) = _CreateDefaultPath(name)
+        AssistantLocal.DefaultPath(Nothing, Nothing) = _CreateDefaultPath(name)
 
         Return name
     End Function

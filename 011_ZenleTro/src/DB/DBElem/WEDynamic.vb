@@ -103,13 +103,13 @@ Namespace DB.DBElem
             End If
             ' A snapshot is taken before the element gets a DBElement and is pre-rendered. The
             ' second snapshot after the dialog marks the saved state.
-            BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage()
+            BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.Before)
             CType(el, WEDynamic).ActivateDynamicMode()
             ' The element is pre-rendered so its modifiers and iteration zones exist before the
             ' dialog reads DBEl.
             CType(el, WEDynamic).PreRenderToInitialize()
             FrmDBEditElement.OpenDynEditDialog(DirectCast(el, WEDynamic).DBEl)
-            BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.afterSave)
+            BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.After)
             If parentForm IsNot Nothing AndAlso TypeOf parentForm Is FrmPageEdit Then
                 DirectCast(parentForm, FrmPageEdit).PageUpdated = True
             End If
@@ -118,9 +118,9 @@ Namespace DB.DBElem
     Friend Shared Sub DBStructureEditDialog(ds As PageDynStructure, Optional parentForm As Object = Nothing)
         If Not DBFunctionalityActivated Then Exit Sub
         If ds Is Nothing OrElse Not ds.Activated Then Exit Sub
-        BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage()
+        BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.Before)
         FrmDBStructureEditor.OpenEditDialog(ds, parentForm)
-        BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.afterSave)
+        BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.After)
         If parentForm IsNot Nothing AndAlso TypeOf parentForm Is FrmPageEdit Then
             DirectCast(parentForm, FrmPageEdit).PageUpdated = True
         End If
@@ -246,7 +246,7 @@ Namespace DB.DBElem
         MyBase.New(ElementType, UniqueName, Page, ParentID, TemplateName)
     End Sub
 
-    Protected Overrides Sub OnOpen(ByVal configStylesZones As List(Of WebElement.StylesManager.ConfigStylesZone), Optional ByVal deleteOldZones As Boolean = True)
+    Protected Friend Overrides Sub OnOpen(ByVal configStylesZones As List(Of WebElement.StylesManager.ConfigStylesZone), Optional ByVal deleteOldZones As Boolean = True)
         MyBase.OnOpen(configStylesZones, deleteOldZones)
     End Sub
     Protected Friend Overrides Sub OnInitExternalFiles()

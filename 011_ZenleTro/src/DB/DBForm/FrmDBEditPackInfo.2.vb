@@ -21,6 +21,7 @@ Partial Public Class FrmDBEditPackInfo
     Private _DynS As PageDynStructure
 
     Private _ModifyOnlyMode As Boolean
+    Private _Culture As String
 
     Private _AllParams As List(Of DBPackParamBase)
     Private _ParamPages As List(Of DBPackWizardPage)

@@ -53,7 +53,7 @@ Namespace DB.Packs
         Private _ParamValuesSpecified As Boolean
         Private _ParamDynItems As Dictionary(Of String, IDynStructItem)
 
-        Private _DefaultLangCode As String = ListLanguage.GetDefaultLanguage.TrueCode
+        Private _DefaultLangCode As String = GlobalConfiguration.ListLanguage.GetDefaultLanguage.TrueCode
 
         <NonSerialized()> Private _SrcIDsToRemove As List(Of String)
         <NonSerialized()> Private _PackElemID As Dictionary(Of ElementBase, String)
@@ -214,8 +214,8 @@ Namespace DB.Packs
 
         Friend Sub AddTablesAndRelations(tabList As List(Of DBTable), relList As List(Of DBTableRelation))
             If tabList Is Nothing Then Return
-            For Each tab In tabList
-                If Not tab Is Nothing Then AddAllTableColumns(tab.DBName())
+            For Each tbl In tabList
+                If Not tbl Is Nothing Then AddAllTableColumns(tbl.DBName())
             Next
 
             If relList Is Nothing Then Return
@@ -308,7 +308,7 @@ Namespace DB.Packs
         End Sub
 
         Friend Sub ApplyDefaultLangAfterUnpack(Optional newL As String = Nothing)
-            If S0(newL) Then newL = ListLanguage.GetDefaultLanguage.TrueCode
+            If S0(newL) Then newL = GlobalConfiguration.ListLanguage.GetDefaultLanguage.TrueCode
             If S0(newL) Then Return
             If S0(_DefaultLangCode) OrElse _DefaultLangCode = newL Then
 

@@ -189,7 +189,7 @@ Namespace DB.Packs
                 ' ".dat" as extension.
                 Dim PhysPP As String = Tools.Path.CombinePath(OEIO.Path.GetDirectoryName(PagePath), OEIO.Path.GetFileNameWithoutExtension(PagePath) & ".dat", "/")
 
-                Dim NewPageForm As Forms.FrmPageEdit = WebSite.UIAction.PageEdit.Open(PhysPP, New WebSite.Users.Rights(PhysPP, True, True, True, True, True))
+                Dim NewPageForm As Forms.FrmPageEdit = WebSite.UIAction.PageEdit.Open(PhysPP, New WebSite.Users.Rights(PhysPP, True, True, True, True, True), False)
                 If NewestPageForm Is Nothing Then NewestPageForm = NewPageForm
                 If onlyFirstPage Then Exit For
             Next
@@ -237,7 +237,7 @@ Namespace DB.Packs
             If S0(pagePath) Then Return Nothing
 
             Dim PhysPP As String = Tools.Path.CombinePath(OEIO.Path.GetDirectoryName(pagePath), OEIO.Path.GetFileNameWithoutExtension(pagePath) & ".dat", "/")
-            Return OEIO.File.Exists(Tools.Path.CombinePath(Tools.Path.IOSitePath, PhysPP, "/"), True) = OESuccess.Yes
+            Return OEIO.File.Exists(Tools.Path.CombinePath(Tools.Path.IOSitePath(""), PhysPP, "/"), True) = OESuccess.Yes
         End Function
 
 
@@ -693,7 +693,7 @@ Namespace DB.Packs
         ''' the page if the first save fails; Nothing means no page was created.
         ''' </summary>
         Private Function _CreatePage(pagePath As String) As WebElement.PageConn
-            Dim BasePath As String = Tools.Path.IOSitePath
+            Dim BasePath As String = Tools.Path.IOSitePath("")
             Dim ParentDir As String = Tools.Path.GetParentDirectory(pagePath)
 
             ' Create dir / refresh explorer?
@@ -709,7 +709,7 @@ Namespace DB.Packs
             End If
 
             Dim Page As WebElement.PageConn = Tools.Common.GlobalConfiguration.WorkingSystem.PageNew(ParentDir, Tools.Path.GetFileOrFolderName(pagePath) & ".dat")
-            If Not Tools.Common.GlobalConfiguration.WorkingSystem.PageSave(Page) Then
+            If Not Tools.Common.GlobalConfiguration.WorkingSystem.PageSave(Page, True, True, False) Then
                 Page.Dispose()
                 Modules.ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.Other._0272, pagePath), Modules.ModMsgBox.MsgBoxType.Err)
                 Return Nothing
@@ -904,7 +904,7 @@ Namespace DB.Packs
                 If Not DBPackManager.UnpackByWE(pack.Info.SourceFile, PackElement, , , pack, True) Then Return False
 
                 ' Save the newly made page
-                If Not Tools.Common.GlobalConfiguration.WorkingSystem.PageSave(PageConn) Then
+                If Not Tools.Common.GlobalConfiguration.WorkingSystem.PageSave(PageConn, True, True, False) Then
                     PageConn.Dispose()
                     Modules.ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.Other._0272, PagePath), Modules.ModMsgBox.MsgBoxType.Err)
                     Return False

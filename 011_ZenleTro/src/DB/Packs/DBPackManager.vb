@@ -837,8 +837,8 @@ SelectFileLabel:
                 If page IsNot Nothing AndAlso listElemID IsNot Nothing Then
                     For Each peID In listElemID
                         Dim packPageElem = page.FindElementByID(peID)
-                        If packPageElem IsNot Nothing AndAlso TypeOf packPageElem Is WEDynamic Then
-                            Dim el = DirectCast(packPageElem, WEDynamic).DBEl
+                        If packPageElem IsNot Nothing AndAlso TypeOf packPageElem Is DBElem.WEDynamic Then
+                            Dim el = DirectCast(packPageElem, DBElem.WEDynamic).DBEl
                             If el IsNot Nothing Then
 
                                 'dyn values
@@ -953,12 +953,12 @@ SelectFileLabel:
             'Remove unused @pack sources
             Dim csc = ds.DynConstContainer
             Dim l = csc.GetAllSrcIDs(True, Nothing)
-            For Each id In l
-                If id IsNot Nothing Then
+            For Each srcId In l
+                If srcId IsNot Nothing Then
                     ' Only sources of this pack are candidates, matched by the "prefix!" start.
                     ' accSrcList holds "Container.id", hence the joined name below.
-                    If id.StartsWith(packPref & "!") Then
-                        If Not accSrcList.Contains(csc.Name & "." & id) Then csc.Remove(id)
+                    If srcId.StartsWith(packPref & "!") Then
+                        If Not accSrcList.Contains(csc.Name & "." & srcId) Then csc.Remove(srcId)
                     End If
                 End If
             Next
@@ -978,8 +978,8 @@ SelectFileLabel:
             Dim page = BaseForm.CurrentFrmPageEdit.PageConnection.Page
             Dim a = BaseForm.CurrentFrmPageEdit.Selected.Elements
             BaseForm.CurrentFrmPageEdit.Selected.Elements = New List(Of WebElement.Elements.ElementBase)
-            For Each id In listElemID
-                Dim el = page.FindElementByID(id)
+            For Each elemId In listElemID
+                Dim el = page.FindElementByID(elemId)
                 If el IsNot Nothing Then
                     a.Remove(el)
                     BaseForm.CurrentFrmPageEdit.Selected.Elements.Add(el)
@@ -1144,14 +1144,14 @@ SelectFileLabel:
 
                     'check if event is needed for pack action
                     If internalUseMode Then Return True
-                    ' The RunScript-event question is skipped only after the user declined pack
+                    ' The OnRequest-event question is skipped only after the user declined pack
                     ' actions. ds must be set here, because DynActions is read.
                     If Not (askSelPack And Not selPack) AndAlso
                                 ds.DynActions.Count > 0 Then
                         If OEMsgBox(My.Resources.Text.Other._0177, ModMsgBox.MsgBoxType.Question_YesNo) = ModMsgBox.MsgBoxReturn.Yes Then
                             For Each ev In ds.DynEvents
                                 Dim e = DirectCast(ev, DBEvent)
-                                If e IsNot Nothing AndAlso e.EventType = DBEvent.EnuEventType.RunScript Then
+                                If e IsNot Nothing AndAlso e.EventType = DBEvent.EnuEventType.OnRequest Then
                                     If Not accList.Contains(e) Then
                                         foundNewEvent = True
                                         accList.Add(e)
@@ -1192,7 +1192,7 @@ SelectFileLabel:
                         'add all used events
                         For Each ev In ds.DynEvents
                             Dim e = DirectCast(ev, DBEvent)
-                            If e IsNot Nothing AndAlso e.EventType = DBEvent.EnuEventType.RunScript Then
+                            If e IsNot Nothing AndAlso e.EventType = DBEvent.EnuEventType.OnRequest Then
                                 If e.ActionPacks.Contains(DirectCast(el, DBActionPack)) AndAlso Not accList.Contains(e) Then
                                     accList.Add(e)
                                 End If
@@ -1325,8 +1325,8 @@ SelectFileLabel:
         Private Shared Sub AddElementDynStructure(element As WebElement.Elements.ElementBase, ds As WebElement.PageDynStructure, pack As DBElementPack, usedDynItems As List(Of IDynStructItem), usedDynSrc As List(Of String))
             'Dynamic element
             If DBFunctionalityActivated Then
-                If TypeOf element Is WEDynamic Then
-                    Dim el = DirectCast(element, WEDynamic).DBEl
+                If TypeOf element Is DBElem.WEDynamic Then
+                    Dim el = DirectCast(element, DBElem.WEDynamic).DBEl
                     If el Is Nothing Then Exit Sub
 
                     'DB values

@@ -12,6 +12,110 @@ Namespace WebElement.Common
         End Sub
 
         ''' <summary>
+        ''' Writes into its own buffer, read back with ReadHtml.
+        ''' </summary>
+        Public Sub New()
+            MyBase.New(New System.IO.StringWriter())
+        End Sub
+
+        ''' <summary>
+        ''' The HTML written so far (writers created without a TextWriter, or on a StringWriter).
+        ''' </summary>
+        Public Function ReadHtml() As String
+            Flush()
+            Return InnerWriter.ToString()
+        End Function
+
+        ''' <summary>
+        ''' "&lt;tag": attributes follow (WriteAttribute), then WriteCloseTag or WriteSelfCloseTag.
+        ''' </summary>
+        Public Sub WriteOpenTag(ByVal tagName As String)
+            WriteBeginTag(tagName)
+        End Sub
+
+        Public Sub WriteCloseTag()
+            Write(TagRightChar)
+        End Sub
+
+        Public Sub WriteSelfCloseTag()
+            Write(SelfClosingTagEnd)
+        End Sub
+
+        ''' <summary>
+        ''' "&lt;/tag&gt;", followed by a line break when lineBreak is True.
+        ''' </summary>
+        Public Overloads Sub WriteEndTag(ByVal tagName As String, ByVal lineBreak As Boolean)
+            WriteEndTag(tagName)
+            If lineBreak Then WriteLine()
+        End Sub
+
+        ''' <summary>
+        ''' Text written as it is, with no encoding and no line break.
+        ''' </summary>
+        Public Sub WriteInlineText(ByVal text As String)
+            Write(text)
+        End Sub
+
+        Public Sub WriteNonBreakingSpace()
+            Write("&nbsp;")
+        End Sub
+
+        Public Sub WriteComment(ByVal text As String)
+            WriteLine("<!-- " & text & " -->")
+        End Sub
+
+        Public Sub WriteDocType()
+            WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.0 Transitional//EN"" ""http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd"">")
+        End Sub
+
+        ''' <summary>
+        ''' A block of code (HTML, CSS...) written as it is. Each line takes the current indent when
+        ''' indentLines; the block ends with a line break unless noLineBreak (blocks written before
+        ''' the doctype must add nothing).
+        ''' </summary>
+        Public Sub WriteHtmlBlock(ByVal code As String, Optional ByVal indentLines As Boolean = True, Optional ByVal noLineBreak As Boolean = False)
+            If String.IsNullOrEmpty(code) Then Return
+            If indentLines AndAlso Indent > 0 Then
+                Dim lines As String() = code.Replace(vbCrLf, vbLf).Split(ChrW(10))
+                For i As Integer = 0 To lines.Length - 1
+                    If i > 0 Then WriteLine()
+                    Write(lines(i))
+                Next
+            Else
+                InnerWriter.Write(code)
+            End If
+            If Not noLineBreak Then WriteLine()
+        End Sub
+
+        Public Sub WriteJsBlock(ByVal code As String)
+            WriteHtmlBlock(code, False, False)
+        End Sub
+
+        ''' <summary>
+        ''' Code put in a PHP block.
+        ''' </summary>
+        Public Sub WritePhpBlock(ByVal code As String, Optional ByVal endWithLineBreak As Boolean = True)
+            InnerWriter.Write("<?php " & code & " ?>")
+            If endWithLineBreak Then WriteLine()
+        End Sub
+
+        Public Sub WriteBeginConditionalCss(ByVal condition As String)
+            WriteLine("<!--[" & condition & "]>")
+        End Sub
+
+        Public Sub WriteEndConditionalCss()
+            WriteLine("<![endif]-->")
+        End Sub
+
+        ''' <summary>
+        ''' In source render mode, the place where the code editor inserts new blocks of that
+        ''' position.
+        ''' </summary>
+        Public Sub WriteSourceEditBlock(ByVal scriptPosition As EnuScriptPosition)
+            WriteLine("<!--SourceEditBlock|" & Convert.ToInt32(scriptPosition) & "|-->")
+        End Sub
+
+        ''' <summary>
         ''' In editor render mode the href is a bare "#", and Culture, Param and the target are
         ''' ignored. Clicking in the designer therefore never navigates.
         ''' </summary>
@@ -69,7 +173,7 @@ Namespace WebElement.Common
             ' A preformatted JavaScript link becomes the onclick body unchanged, without "return
             ' false" and regardless of WithTarget.
             If Link.GetLinkType(Culture) = ZenleTro.WebElement.LinksManager.Link.EnuLinkType.JavascriptPreformat Then
-                WriteAttribute("onclick", Link.GetBaseLink(Nothing))
+                WriteAttribute("onclick", Link.GetLink(Nothing))
             Else
 
                 Dim HrefUrl As String = Link.GetRelativeLink(Element.Page, Culture)

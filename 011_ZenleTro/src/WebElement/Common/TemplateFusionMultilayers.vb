@@ -64,10 +64,10 @@ Namespace WebElement.Common
 
 		Friend Property InheritedLinesPositions As Dictionary(Of Integer, Integer)
 			Get
-				Return ParentElement.Templates.ha(_TemplateName).InheritedPositions.Positions
+				Return ParentElement.Templates.Templates(_TemplateName).InheritedPositions.Positions
 			End Get
 			Set(value As Dictionary(Of Integer, Integer))
-				ParentElement.Templates.ha(_TemplateName).InheritedPositions.Positions = value
+				ParentElement.Templates.Templates(_TemplateName).InheritedPositions.Positions = value
 			End Set
 		End Property
 
@@ -219,7 +219,7 @@ Namespace WebElement.Common
 				currentPage = currentPage.PageTemplate
 				level -= 1
 			End While
-			Return currentPage.XBody.Templates.ha(TemplateName).InheritedPositions.Positions
+			Return currentPage.XBody.Templates.Templates(TemplateName).InheritedPositions.Positions
 		End Function
 		Private Sub SyncFromTemplateRecursive(currentPageOrLayer As Page, Optional layerLevel As Integer = 0)
 			If currentPageOrLayer Is Nothing Then Return

@@ -160,7 +160,7 @@ Namespace WebElement.Elements
         <LocalizableCatAtt("_Att13")>
         <System.ComponentModel.DisplayName("VisiblePerLanguage")>
         <System.ComponentModel.Editor(GetType(Editors.UITypeVisiblePerLanguage), GetType(System.Drawing.Design.UITypeEditor))>
-        <System.ComponentModel.TypeConverter(GetType(Editors.TConvVisiblePerLanguage))>
+        <System.ComponentModel.TypeConverter(GetType(Editors.Converter.TConvVisiblePerLanguage))>
         Public Property VisiblePerLanguage As Dictionary(Of String, Boolean)
             Get
                 If _VisiblePerLanguage Is Nothing Then _VisiblePerLanguage = New Dictionary(Of String, Boolean)
@@ -212,7 +212,7 @@ Namespace WebElement.Elements
         ''' Nothing when the element has no such property.
         ''' </summary>
         <System.ComponentModel.Browsable(False)>
-        Default Friend ReadOnly Property Item(propertyName As String) As Object
+        Default Friend ReadOnly Property PropertyValue(propertyName As String) As Object
             Get
                 If String.IsNullOrEmpty(propertyName) Then Return Nothing
                 Return ReflectElementPropertyByName(propertyName)
@@ -220,11 +220,11 @@ Namespace WebElement.Elements
         End Property
 
         Friend Function ItemProperty(propertyName As String) As Object
-            Return Item(propertyName)
+            Return PropertyValue(propertyName)
         End Function
 
         Friend Function Properties(propertyName As String) As Object
-            Return Item(propertyName)
+            Return PropertyValue(propertyName)
         End Function
 
 #End Region
@@ -377,6 +377,16 @@ Namespace WebElement.Elements
         End Function
 
         ''' <summary>
+        ''' Classes of a style zone div of the element (zone, element, events, level, centring,
+        ''' user class).
+        ''' </summary>
+        Friend Function GetClassStyleZone(zoneName As String, Optional spaceBefore As Boolean = False) As String
+            Dim zone As StylesZone = StylesSkin.GetZone(zoneName)
+            If zone Is Nothing Then Return If(spaceBefore, " ", "") & GetStyleZoneClass(zoneName)
+            Return zone.GetAllClass(Me, spaceBefore)
+        End Function
+
+        ''' <summary>
         ''' HTML of one template of the element.
         ''' </summary>
         Friend Function TemplateToHtml(mode As Page.EnuTypeRenderMode, templateName As String) As String
@@ -434,14 +444,14 @@ Namespace WebElement.Elements
         End Function
 
         ''' <summary>
-        ''' Readable properties of the element that hold database values (DB namespace types), for
-        ''' the find-element window.
+        ''' Properties and fields of the element (at any access level) marked ConnectableData: the
+        ''' dynamic data it offers to other elements, for the find-element window.
         ''' </summary>
-        Friend Function ReflectFindAllDDynamique() As List(Of PropertyInfo)
-            Dim result As New List(Of PropertyInfo)
-            For Each p As PropertyInfo In Me.GetType().GetProperties(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-                If p.GetIndexParameters().Length > 0 OrElse p.PropertyType.Namespace Is Nothing Then Continue For
-                If p.PropertyType.Namespace.StartsWith(GetType(DB.Exchange.IDBSerializable).Namespace.Split("."c)(0) & ".DB") Then result.Add(p)
+        Friend Function ReflectFindAllDDynamique() As List(Of MemberInfo)
+            Dim result As New List(Of MemberInfo)
+            Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+            For Each m As MemberInfo In Me.GetType().GetMembers(flags)
+                If (m.MemberType = MemberTypes.Property OrElse m.MemberType = MemberTypes.Field) AndAlso m.IsDefined(GetType(ConnectableData), True) Then result.Add(m)
             Next
             Return result
         End Function

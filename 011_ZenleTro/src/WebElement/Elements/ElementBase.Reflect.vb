@@ -44,8 +44,8 @@ Namespace WebElement.Elements
                     If value Is Nothing Then Continue For
                     If TypeOf value Is DataType.LocalizableHtml OrElse field.IsDefined(GetType(Common.Attributes.ContainsLinks), True) Then
                         If TypeOf value Is IEnumerable AndAlso Not TypeOf value Is String Then
-                            For Each item In CType(value, IEnumerable)
-                                ReflectCollectLinks(item, result, visited)
+                            For Each entry As Object In CType(value, IEnumerable)
+                                ReflectCollectLinks(entry, result, visited)
                             Next
                         Else
                             ReflectCollectLinks(value, result, visited)

@@ -709,7 +709,7 @@ Namespace WebElement.Elements
             If Page.RenderMode = Page.EnuTypeRenderMode.Editor And InTemplate() = False Then
                 Dim mStyleZone = StylesSkin.GetZone(Name)
                 ' The advanced-level marker appears only in the editor on the current layer.
-                If mStyleZone IsNot Nothing AndAlso mStyleZone.Level = StylesManager.StylesZone.EnuLevel.Advanced Then
+                If mStyleZone IsNot Nothing AndAlso mStyleZone.Config.Level = StylesManager.StylesZone.EnuLevel.Advanced Then
                     mReturn &= " OESZ_Adv"
                 End If
             End If
@@ -747,21 +747,21 @@ Namespace WebElement.Elements
             Dim mZone = StylesSkin.GetZone(Name)
             If mZone Is Nothing Then Return String.Empty
             Dim mClass As String = String.Empty
-            Dim StyleON1 = mZone.FindStyles(StylesManager.StylesZone.EnuStyleState.Down).ToCss(Page)
-            Dim StyleON2 = mZone.FindStyles(StylesManager.StylesZone.EnuStyleState.Over).ToCss(Page)
+            Dim StyleON1 = mZone.GetStyles("DEFAULT", StylesManager.StylesZone.EnuStyleState.Down).ToCss(Page)
+            Dim StyleON2 = mZone.GetStyles("DEFAULT", StylesManager.StylesZone.EnuStyleState.Over).ToCss(Page)
             Dim StyleModelON1 As String = String.Empty
             Dim StyleModelON2 As String = String.Empty
             Dim mModelZone = StylesSkin.StylesSkinModel
             If mModelZone IsNot Nothing Then
                 Dim mEModelZoneST = mModelZone.GetZone(Name)
                 If mEModelZoneST IsNot Nothing Then
-                    StyleModelON1 = mEModelZoneST.FindStyles(StylesManager.StylesZone.EnuStyleState.Down).ToCss(Page)
-                    StyleModelON2 = mEModelZoneST.FindStyles(StylesManager.StylesZone.EnuStyleState.Over).ToCss(Page)
+                    StyleModelON1 = mEModelZoneST.GetStyles("DEFAULT", StylesManager.StylesZone.EnuStyleState.Down).ToCss(Page)
+                    StyleModelON2 = mEModelZoneST.GetStyles("DEFAULT", StylesManager.StylesZone.EnuStyleState.Over).ToCss(Page)
                 End If
             End If
 
             If (Page.RenderMode = Page.EnuTypeRenderMode.Editor And InTemplate() = False) Or Not String.IsNullOrEmpty(StyleON2) Or Not String.IsNullOrEmpty(StyleModelON2) Then
-                If mZone.GlobalStyleStateEvent Then
+                If mZone.Config.GlobalEvent Then
                     mClass &= " OEGo"
                 Else
                     mClass &= " OEo"
@@ -769,7 +769,7 @@ Namespace WebElement.Elements
             End If
 
             If (Page.RenderMode = Page.EnuTypeRenderMode.Editor And InTemplate() = False) Or Not String.IsNullOrEmpty(StyleON1) Or Not String.IsNullOrEmpty(StyleModelON1) Then
-                If mZone.GlobalStyleStateEvent Then
+                If mZone.Config.GlobalEvent Then
                     mClass &= " OEGd"
                 Else
                     mClass &= " OEd"

@@ -141,7 +141,7 @@ Namespace WebElement.Elements
 
         ''' <summary>
         ''' Copies each section's DEFAULT position mode into its template. It then sets that mode on
-        ''' every element of every template in Templates.ha, so elements follow their zone.
+        ''' every element of every template in Templates.Templates, so elements follow their zone.
         ''' </summary>
         Protected Sub UpdateTemplatesPositionMode()
             Dim templateContent As Template = Templates.GetTemplate("Content")
@@ -157,7 +157,7 @@ Namespace WebElement.Elements
                 templateLeft.PositionMode = .GetSectionData(SectionsData.EnuPanelName.Left).PositionMode
                 templateRight.PositionMode = .GetSectionData(SectionsData.EnuPanelName.Right).PositionMode
             End With
-            For Each curTemplate As Template In Templates.ha.Values
+            For Each curTemplate As Template In Templates.Templates.Values
                 For Each curElement As ElementBase In curTemplate.Elements
                     curElement.PositionType = curTemplate.PositionMode
                 Next
@@ -216,10 +216,10 @@ Namespace WebElement.Elements
             Dim classesAttr As String = Nothing
 
             If String.IsNullOrEmpty(classes) Then
-                classesAttr = GetClassStyleZone(classStyleZone, False) + " " + GetClassTemplate(zoneName)
+                classesAttr = GetClassStyleZone(classStyleZone, False) + " " + GetTemplateClass(zoneName)
 
             Else
-                classesAttr = GetClassStyleZone(classStyleZone, False) + " " + GetClassTemplate(zoneName) + " " + classes
+                classesAttr = GetClassStyleZone(classStyleZone, False) + " " + GetTemplateClass(zoneName) + " " + classes
 
             End If
             classesAttr = AddElementSpecificClasses(classesAttr)

@@ -13,6 +13,7 @@ Namespace WebElement.StylesManager
     ''' </summary>
     <Serializable()> _
     Public Class Styles
+        Inherits Common.CssBase
         Implements IDisposable, IUpdated
 
 #Region " Declare variables "
@@ -83,12 +84,15 @@ Namespace WebElement.StylesManager
         ''' Setters on this class set the flag, and ToCss clears it. Setting it to True from outside
         ''' forces the next ToCss to rebuild instead of returning the cache.
         ''' </summary>
-        Public Property IsUpdated() As Boolean Implements Common.IUpdated.IsUpdated
+        Public Shadows Property IsUpdated() As Boolean Implements Common.IUpdated.IsUpdated
             Get
-                Return _IsUpdated
+                ' Items of the CssBase generation (units, fonts, spacings) report their changes
+                ' through the CssBase flag.
+                Return _IsUpdated OrElse MyBase.IsUpdated
             End Get
             Set(ByVal value As Boolean)
                 _IsUpdated = value
+                MyBase.IsUpdated = value
             End Set
         End Property
 
@@ -236,12 +240,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0028_D")> _
             Public Property Bottom() As CssItems.CssUnit
             Get
-                If _Bottom Is Nothing Then _Bottom = New CssItems.CssUnit(Me)
+                If _Bottom Is Nothing Then _Bottom = New CssItems.CssUnit(CssBase.EnuStyleName.Bottom, Me)
                 Return _Bottom
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Bottom = Value
-                Value.IUpdated = Me
+                _Bottom = OnIniUpdate(Value, CssBase.EnuStyleName.Bottom)
                 _IsUpdated = True
             End Set
         End Property
@@ -255,12 +258,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0061_D")> _
             Public Property Right() As CssItems.CssUnit
             Get
-                If _Right Is Nothing Then _Right = New CssItems.CssUnit(Me)
+                If _Right Is Nothing Then _Right = New CssItems.CssUnit(CssBase.EnuStyleName.Right, Me)
                 Return _Right
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Right = Value
-                Value.IUpdated = Me
+                _Right = OnIniUpdate(Value, CssBase.EnuStyleName.Right)
                 _IsUpdated = True
             End Set
         End Property
@@ -343,12 +345,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0033_D")> _
             Public Property Left() As CssItems.CssUnit
             Get
-                If _Left Is Nothing Then _Left = New CssItems.CssUnit(Me)
+                If _Left Is Nothing Then _Left = New CssItems.CssUnit(CssBase.EnuStyleName.Left, Me)
                 Return _Left
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Left = Value
-                Value.IUpdated = Me
+                _Left = OnIniUpdate(Value, CssBase.EnuStyleName.Left)
                 _IsUpdated = True
             End Set
         End Property
@@ -413,12 +414,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0037_D")> _
             Public Property Top() As CssItems.CssUnit
             Get
-                If _Top Is Nothing Then _Top = New CssItems.CssUnit(Me)
+                If _Top Is Nothing Then _Top = New CssItems.CssUnit(CssBase.EnuStyleName.Top, Me)
                 Return _Top
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Top = Value
-                Value.IUpdated = Me
+                _Top = OnIniUpdate(Value, CssBase.EnuStyleName.Top)
                 _IsUpdated = True
             End Set
         End Property
@@ -485,12 +485,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0009_D")> _
             Public Property Font() As CssItems.CssFont
             Get
-                If _Font Is Nothing Then _Font = New CssItems.CssFont(Me)
+                If _Font Is Nothing Then _Font = New CssItems.CssFont(CssBase.EnuStyleName.Font, Me)
                 Return _Font
             End Get
             Set(ByVal Value As CssItems.CssFont)
-                _Font = Value
-                Value.IUpdated = Me
+                _Font = OnIniUpdate(Value, CssBase.EnuStyleName.Font)
                 _IsUpdated = True
             End Set
         End Property
@@ -504,12 +503,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0010_D")> _
             Public Property LetterSpacing() As CssItems.CssUnit
             Get
-                If _LetterSpacing Is Nothing Then _LetterSpacing = New CssItems.CssUnit(Me)
+                If _LetterSpacing Is Nothing Then _LetterSpacing = New CssItems.CssUnit(CssBase.EnuStyleName.LetterSpacing, Me)
                 Return _LetterSpacing
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _LetterSpacing = Value
-                Value.IUpdated = Me
+                _LetterSpacing = OnIniUpdate(Value, CssBase.EnuStyleName.LetterSpacing)
                 _IsUpdated = True
             End Set
         End Property
@@ -523,12 +521,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0011_D")> _
         Public Property LineHeight() As CssItems.CssUnit
             Get
-                If _LineHeight Is Nothing Then _LineHeight = New CssItems.CssUnit(Me)
+                If _LineHeight Is Nothing Then _LineHeight = New CssItems.CssUnit(CssBase.EnuStyleName.LineHeight, Me)
                 Return _LineHeight
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _LineHeight = Value
-                Value.IUpdated = Me
+                _LineHeight = OnIniUpdate(Value, CssBase.EnuStyleName.LineHeight)
                 _IsUpdated = True
             End Set
         End Property
@@ -593,12 +590,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0015_D")> _
         Public Property TextIndent() As CssItems.CssUnit
             Get
-                If _TextIndent Is Nothing Then _TextIndent = New CssItems.CssUnit(Me)
+                If _TextIndent Is Nothing Then _TextIndent = New CssItems.CssUnit(CssBase.EnuStyleName.TextIndent, Me)
                 Return _TextIndent
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _TextIndent = Value
-                Value.IUpdated = Me
+                _TextIndent = OnIniUpdate(Value, CssBase.EnuStyleName.TextIndent)
                 _IsUpdated = True
             End Set
         End Property
@@ -646,12 +642,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0018_D")> _
             Public Property WordSpacing() As CssItems.CssUnit
             Get
-                If _WordSpacing Is Nothing Then _WordSpacing = New CssItems.CssUnit(Me)
+                If _WordSpacing Is Nothing Then _WordSpacing = New CssItems.CssUnit(CssBase.EnuStyleName.WordSpacing, Me)
                 Return _WordSpacing
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _WordSpacing = Value
-                Value.IUpdated = Me
+                _WordSpacing = OnIniUpdate(Value, CssBase.EnuStyleName.WordSpacing)
                 _IsUpdated = True
             End Set
         End Property
@@ -665,12 +660,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0019_D")> _
         Public Property Height() As CssItems.CssUnit
             Get
-                If _Height Is Nothing Then _Height = New CssItems.CssUnit(Me)
+                If _Height Is Nothing Then _Height = New CssItems.CssUnit(CssBase.EnuStyleName.Height, Me)
                 Return _Height
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Height = Value
-                Value.IUpdated = Me
+                _Height = OnIniUpdate(Value, CssBase.EnuStyleName.Height)
                 _IsUpdated = True
             End Set
         End Property
@@ -684,12 +678,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0020_D")> _
         Public Property MaxHeight() As CssItems.CssUnit
             Get
-                If _MaxHeight Is Nothing Then _MaxHeight = New CssItems.CssUnit(Me)
+                If _MaxHeight Is Nothing Then _MaxHeight = New CssItems.CssUnit(CssBase.EnuStyleName.MaxHeight, Me)
                 Return _MaxHeight
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MaxHeight = Value
-                Value.IUpdated = Me
+                _MaxHeight = OnIniUpdate(Value, CssBase.EnuStyleName.MaxHeight)
                 _IsUpdated = True
             End Set
         End Property
@@ -703,12 +696,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0021_D")> _
         Public Property MinHeight() As CssItems.CssUnit
             Get
-                If _MinHeight Is Nothing Then _MinHeight = New CssItems.CssUnit(Me)
+                If _MinHeight Is Nothing Then _MinHeight = New CssItems.CssUnit(CssBase.EnuStyleName.MinHeight, Me)
                 Return _MinHeight
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MinHeight = Value
-                Value.IUpdated = Me
+                _MinHeight = OnIniUpdate(Value, CssBase.EnuStyleName.MinHeight)
                 _IsUpdated = True
             End Set
         End Property
@@ -722,12 +714,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0022_D")> _
         Public Property Width() As CssItems.CssUnit
             Get
-                If _Width Is Nothing Then _Width = New CssItems.CssUnit(Me)
+                If _Width Is Nothing Then _Width = New CssItems.CssUnit(CssBase.EnuStyleName.Width, Me)
                 Return _Width
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Width = Value
-                Value.IUpdated = Me
+                _Width = OnIniUpdate(Value, CssBase.EnuStyleName.Width)
                 _IsUpdated = True
             End Set
         End Property
@@ -741,12 +732,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0023_D")> _
          Public Property MaxWidth() As CssItems.CssUnit
             Get
-                If _MaxWidth Is Nothing Then _MaxWidth = New CssItems.CssUnit(Me)
+                If _MaxWidth Is Nothing Then _MaxWidth = New CssItems.CssUnit(CssBase.EnuStyleName.MaxWidth, Me)
                 Return _MaxWidth
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MaxWidth = Value
-                Value.IUpdated = Me
+                _MaxWidth = OnIniUpdate(Value, CssBase.EnuStyleName.MaxWidth)
                 _IsUpdated = True
             End Set
         End Property
@@ -760,12 +750,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0024_D")> _
             Public Property MinWidth() As CssItems.CssUnit
             Get
-                If _MinWidth Is Nothing Then _MinWidth = New CssItems.CssUnit(Me)
+                If _MinWidth Is Nothing Then _MinWidth = New CssItems.CssUnit(CssBase.EnuStyleName.MinWidth, Me)
                 Return _MinWidth
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MinWidth = Value
-                Value.IUpdated = Me
+                _MinWidth = OnIniUpdate(Value, CssBase.EnuStyleName.MinWidth)
                 _IsUpdated = True
             End Set
         End Property
@@ -779,12 +768,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0026_D")> _
         Public Property Margin() As CssItems.CssSpacing
             Get
-                If _Margin Is Nothing Then _Margin = New CssItems.CssSpacing(Me)
+                If _Margin Is Nothing Then _Margin = New CssItems.CssSpacing(CssBase.EnuStyleName.Margin, Me)
                 Return _Margin
             End Get
             Set(ByVal Value As CssItems.CssSpacing)
-                _Margin = Value
-                Value.IUpdated = Me
+                _Margin = OnIniUpdate(Value, CssBase.EnuStyleName.Margin)
                 _IsUpdated = True
             End Set
         End Property
@@ -798,12 +786,11 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0027_D")> _
                Public Property Padding() As CssItems.CssSpacing
             Get
-                If _Padding Is Nothing Then _Padding = New CssItems.CssSpacing(Me)
+                If _Padding Is Nothing Then _Padding = New CssItems.CssSpacing(CssBase.EnuStyleName.Padding, Me)
                 Return _Padding
             End Get
             Set(ByVal Value As CssItems.CssSpacing)
-                _Padding = Value
-                Value.IUpdated = Me
+                _Padding = OnIniUpdate(Value, CssBase.EnuStyleName.Padding)
                 _IsUpdated = True
             End Set
         End Property
@@ -840,6 +827,24 @@ Namespace WebElement.StylesManager
         ''' </summary>
         Public Sub New()
             _IsUpdated = True
+        End Sub
+
+        ''' <summary>
+        ''' Styles of a zone for one media query and state: empty values are looked up in the
+        ''' parent styles and the model (CssBase).
+        ''' </summary>
+        Friend Sub New(ByVal stylesZone As StylesZone, ByVal mediaKey As String, ByVal state As StylesZone.EnuStyleState)
+            Me.New()
+            ParentStylesZone = stylesZone
+            Me.MediaKey = mediaKey
+            StyleState = state
+        End Sub
+
+        Friend Sub New(ByVal stylesZone As StylesZone, ByVal mediaKey As String, ByVal state As StylesZone.EnuStyleState, ByVal css As String)
+            Me.New(stylesZone, mediaKey, state)
+            LockUpdateEvents = True
+            Me.FromCss(css)
+            LockUpdateEvents = False
         End Sub
 
         ''' <summary>

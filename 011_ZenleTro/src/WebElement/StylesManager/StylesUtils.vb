@@ -409,9 +409,9 @@ Namespace WebElement.StylesManager
                             If element.StylesSkin.ParentModelName.Equals(stylesSkinModel.UniqueName) Then
                                 ' The class is read before and after the change so the browser
                                 ' swaps the old class for the new one.
-                                Dim oldClassName = element.GetClassSkin
+                                Dim oldClassName = element.GetSkinClass
                                 element.StylesSkin.ParentModelName = "Default"
-                                frmPage.ToJS.ReplaceClass(element.ID, oldClassName, element.GetClassSkin, "BaseDiv")
+                                frmPage.ToJS.ReplaceClass(element.ID, oldClassName, element.GetSkinClass, "BaseDiv")
                             End If
                         Next
                     Next
@@ -580,9 +580,9 @@ Namespace WebElement.StylesManager
                 ' This loop updates the page's current selection rather than the elements list
                 ' passed in.
                 For Each element In BaseForm.CurrentFrmPageEdit.Selected.Elements
-                    Dim oldClassName = element.GetClassSkin
+                    Dim oldClassName = element.GetSkinClass
                     element.StylesSkin.ParentModelName = modelName
-                    BaseForm.CurrentFrmPageEdit.ToJS.ReplaceClass(element.ID, oldClassName, element.GetClassSkin, "BaseDiv")
+                    BaseForm.CurrentFrmPageEdit.ToJS.ReplaceClass(element.ID, oldClassName, element.GetSkinClass, "BaseDiv")
                 Next
 
                 BaseForm.CurrentFrmPageEdit.LiveUpdateStylesSkin(mModel)

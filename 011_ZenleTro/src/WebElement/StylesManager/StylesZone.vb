@@ -889,6 +889,11 @@ Namespace WebElement.StylesManager
             GroupBackground
             Padding
             Margin
+            NoEditable
+            NewLi
+            NewTable
+            Image
+            Link
         End Enum
     End Class
 

@@ -682,8 +682,8 @@ FailFindLanguageCode:
         Private Function DeserializeJson(ByVal JSONRep As String) As Dictionary(Of String, Object)
             ' JSon.Net - Key value
             Dim serializer As JsonSerializer = New JsonSerializer
-            Using reader As JsonReader = New JsonReader(New StringReader(JSONRep))
-                DeserializeJson = serializer.Deserialize(reader)
+            Using reader As JsonReader = New JsonTextReader(New StringReader(JSONRep))
+                DeserializeJson = serializer.Deserialize(reader, GetType(JavaScriptObject))
                 reader.Close()
             End Using
 

@@ -80,7 +80,7 @@ Friend NotInheritable Class Library
 			If msg <> My.Resources.Text.MsgBox._0080 Then resultMsg = msg & vbCrLf
 			If msg2 <> My.Resources.Text.MsgBox._0081 Then resultMsg &= msg2
 
-			ShowUserError("01 2 2 04", resultMsg, "", "")
+			OError.ShowUserError("01 2 2 04", resultMsg, "", "")
 			Return False
 		End If
 
@@ -224,18 +224,18 @@ Friend NotInheritable Class Library
 		Dim oldPath As String = actionArg.Argument1
 		Dim newPath As String = actionArg.Argument2
 		Dim name = Tools.Path.GetFileOrFolderName(newPath, False)
-		BrilavikValidChar(name, False)
+		Various.BrilavikValidChar(name, False)
 
 		Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0005, True)
 
 		' A name already pending Add or present on the work connection is refused.
 		If ListContains(newPath) Then
-			ShowUserError("01 2 0 10", "", "", "")
+			OError.ShowUserError("01 2 0 10", "", "", "")
 			Return False
 		End If
 
 		If Common.GlobalConfiguration.WorkingSystem.WorkConnection.Exist(newPath) = zenleTro.OESuccess.Yes Then
-			ShowUserError("01 2 0 10", "", "", "")
+			OError.ShowUserError("01 2 0 10", "", "", "")
 			Return False
 		End If
 

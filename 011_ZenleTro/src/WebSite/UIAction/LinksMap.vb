@@ -134,7 +134,7 @@ Friend NotInheritable Class LinksMap
                 linksMapConnection.LinksMap.ReplaceAllLinksPath(oldPath, newPath)
                 RenameDataPagesPathInOpenPage(oldPath, newPath, listFrmBrilavikWebEdit)
                 ListPageDejaModif.Add(newPath)
-                Dim linksPage = ModLinksTools.ExtractLinksPage(linksMapConnection.LinksMap, newPath)
+                Dim linksPage = ModLinksTools.ExtractLinksPage(linksMapConnection.LinksMap, newPath, False)
                 WebElement.Page.WriteHtmlFiles(newPath, linksPage, Tools.Common.GlobalConfiguration.LocalRootPath)
                 Tools.File.CreateUpdateFile(newPath)
             End If

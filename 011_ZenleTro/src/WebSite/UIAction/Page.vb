@@ -79,7 +79,7 @@ Namespace WebSite.UIAction
                 End If
 
                 'Renomme les pages dans la Table LinksMap:
-                RenameDataPagesPath(oldFilePath, newFilePath)
+                LinksMap.RenameDataPagesPath(oldFilePath, newFilePath)
 
                 'Mise a jour .htpasswd:
                 WebElement.HtAccess.HtAccess.MoveSecurePage(oldFilePath, newFilePath, Nothing)
@@ -122,7 +122,7 @@ Namespace WebSite.UIAction
             End If
 
             'Renomme les pages dans la Table LinksMap:
-            RenameDataPagesPath(oldPath, newPath)
+            LinksMap.RenameDataPagesPath(oldPath, newPath)
 
             'Mise a jour .htpasswd:
             WebElement.HtAccess.HtAccess.MoveSecurePage(oldPath, newPath, Nothing)

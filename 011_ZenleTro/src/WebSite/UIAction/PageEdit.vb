@@ -260,7 +260,7 @@ Namespace WebSite.UIAction
             ' is returned.
             Dim pageconn As PageConn = GlobalConfiguration.WorkingSystem.PageOpen(dataPagePath, rights)
             If pageconn Is Nothing Then
-                ShowUserError("01 2 0 31", dataPagePath, "", "")
+                OError.ShowUserError("01 2 0 31", dataPagePath, "", "")
                 Return Nothing
             Else
                 Dim frmPageEdit As New FrmPageEdit(pageconn, openAsync)
@@ -271,7 +271,7 @@ Namespace WebSite.UIAction
                     ' without notice.
                     frmPageEdit.Selected.Elements.Clear()
                     For Each SelElemID As String In selectElemID
-                        Dim FindElem As Elements.ElementBase = frmPageEdit.PageConnection.Page.FindElementByID(SelElemID)
+                        Dim FindElem As WebElement.Elements.ElementBase = frmPageEdit.PageConnection.Page.FindElementByID(SelElemID)
                         If FindElem IsNot Nothing Then
                             frmPageEdit.Selected.Elements.Add(FindElem)
                             frmPageEdit.Selected.ZoneName = "BaseDiv"
@@ -414,7 +414,7 @@ Namespace WebSite.UIAction
                 Dim listFrmPageEdit As List(Of FrmPageEdit) = actionArgs.Argument1
                 Dim listError As List(Of String) = actionArgs.Argument2
 
-                Dim listPageTemplate As New List(Of Page)
+                Dim listPageTemplate As New List(Of WebElement.Page)
                 Dim listFrmTemplateLink As New List(Of FrmPageEdit)
                 Dim listFrmPage As New List(Of FrmPageEdit)
 
@@ -489,7 +489,7 @@ Namespace WebSite.UIAction
                     If listFrmPageEdit.Count = listError.Count Then
                         sError = My.Resources.Text.MsgBox._0083 'Save failed for all pages
                     End If
-                    ShowUserError("01 2 0 50", sError, "", "")
+                    OError.ShowUserError("01 2 0 50", sError, "", "")
                 End If
 
                 If listPageTemplate.Count = 0 Then Exit Sub
@@ -536,7 +536,7 @@ Namespace WebSite.UIAction
                 Next
 
                 Dim linksMapConnection As New LinksMapConnection(False)
-                For Each pageTemplate As Page In listPageTemplate
+                For Each pageTemplate As WebElement.Page In listPageTemplate
                     Frm.Wait.SetText2(My.Resources.Text.Wait._0190 & pageTemplate.DataPagePath, True)
                     ' UpdateScriptServer picks full saves or HTML-only rewrites for the dependent
                     ' pages. It is reset after use so the next save does not repeat the full
@@ -562,7 +562,7 @@ Namespace WebSite.UIAction
         ''' descends into each child template found the same way. Paths in listExcludePage are
         ''' skipped.
         ''' </summary>
-        Private Shared Sub AfterSaveTemplate(templatePath As String, linksMap As LinksMap, listPageOfTemplate As List(Of Page), ByRef updateListAction As List(Of LinkAction), listExcludePage As List(Of String), recordPage As Boolean)
+        Private Shared Sub AfterSaveTemplate(templatePath As String, linksMap As WebElement.LinksManager.LinksMap, listPageOfTemplate As List(Of WebElement.Page), ByRef updateListAction As List(Of LinkAction), listExcludePage As List(Of String), recordPage As Boolean)
             Dim listPagePath As List(Of String) = linksMap.FindPagesByLink(templatePath, Nothing, False)
             'Only update the page use this template 
             'do not update this template, he must be update before
@@ -623,8 +623,8 @@ Namespace WebSite.UIAction
         ''' <summary>
         ''' The comparison uses String.Equals, so paths must match exactly, including case.
         ''' </summary>
-        Private Shared Function TemplateInSaveList(savePageList As List(Of Page), templatePath As String) As Boolean
-            For Each p As Page In savePageList
+        Private Shared Function TemplateInSaveList(savePageList As List(Of WebElement.Page), templatePath As String) As Boolean
+            For Each p As WebElement.Page In savePageList
                 If String.Equals(p.DataPagePath, templatePath) Then Return True
             Next
             Return False
@@ -723,7 +723,7 @@ Namespace WebSite.UIAction
         ''' </summary>
         Private Shared Function SortTemplateList(templateList As List(Of FrmPageEdit)) As List(Of FrmPageEdit)
             Dim returnValue As New List(Of FrmPageEdit)
-            Dim linkMap As LinksMap = (New LinksMapConnection(False)).LinksMap
+            Dim linkMap As WebElement.LinksManager.LinksMap = (New LinksMapConnection(False)).LinksMap
 
             For Each frmPageEdit As FrmPageEdit In templateList
                 If returnValue.Contains(frmPageEdit) Then Continue For
@@ -746,7 +746,7 @@ Namespace WebSite.UIAction
         ''' that are not open are only looked up in the links map to reach the grandparent; they are
         ''' never added.
         ''' </summary>
-        Private Shared Sub SortParentTemplateList(ByRef finalTemplateList As List(Of FrmPageEdit), parentTemplatePath As String, tempOpenTemplateList As List(Of FrmPageEdit), linkMap As LinksMap)
+        Private Shared Sub SortParentTemplateList(ByRef finalTemplateList As List(Of FrmPageEdit), parentTemplatePath As String, tempOpenTemplateList As List(Of FrmPageEdit), linkMap As WebElement.LinksManager.LinksMap)
             'Recursive function
             Dim frmPageEdit As FrmPageEdit = Nothing
             'Test if the parent templates are already in the finalTemplateList

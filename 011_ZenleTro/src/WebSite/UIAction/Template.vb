@@ -22,7 +22,7 @@ Namespace WebSite.UIAction
 
             Dim newFileName As String = Path.GetFileOrFolderName(newPath, False)
 
-            Call WebSite.Various.BrilavikValidChar(newFileName, False)
+            Call Various.BrilavikValidChar(newFileName, False)
 
             Frm.Wait.SetText2(Text.Wait._0028, True)
             ' Order matters here. The destination-exists check and the open check both come before
@@ -34,7 +34,7 @@ Namespace WebSite.UIAction
 
             Frm.Wait.SetText2(String.Format(Text.Wait._0029, Path.GetFileOrFolderName(oldPath, False)), True)
 
-            If WebPageIsOpen(oldPath) Then
+            If Various.WebPageIsOpen(oldPath) Then
                 OError.ShowUserError("01 2 0 04", "", "", "")
                 Return False
             End If
@@ -44,13 +44,13 @@ Namespace WebSite.UIAction
             End If
 
             'Renomme les pages dans la Table LinksMap:
-            RenameDataPagesPath(oldPath, newPath)
+            LinksMap.RenameDataPagesPath(oldPath, newPath)
 
             ' The selection and the forbidden-template list are refreshed after the rename so they
             ' show the new name.
             CurrentFrmMain.LoadCurrentSelection()
 
-            WebSite.PageEdit.UpdateForbiddenTemplateList()
+            PageEdit.UpdateForbiddenTemplateList()
 
             Frm.Wait.SetText2(String.Format(Text.Wait._0191, Path.GetFileOrFolderName(oldPath, False)), True)
             Dim temp As New WebElement.LinksManager.LinksMapConnection(False)
@@ -99,7 +99,7 @@ Namespace WebSite.UIAction
                 CurrentFrmMain.LoadCurrentSelection()
             End If
 
-            WebSite.PageEdit.UpdateForbiddenTemplateList()
+            PageEdit.UpdateForbiddenTemplateList()
 
             Return result
 

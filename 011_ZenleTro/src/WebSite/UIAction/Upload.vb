@@ -1,4 +1,4 @@
-Imports System.Xml, zenleTro.Tools.Enu, zenleTro.WebSite.WikiEngine, zenleTro.Tools.Common, zenleTro.Tools.File, zenleTro.WebElement.LinksManager, zenleTro.Tools, zenleTro.WebSite.Connection, zenleTro.WebSite
+Imports System.Xml, zenleTro.Tools.Enu, zenleTro.WebSite.WikiEngine, zenleTro.Tools.Common, zenleTro.Tools.File, zenleTro.WebElement.LinksManager, zenleTro.Tools, zenleTro.WebSite.Connection, zenleTro.WebSite, zenleTro.Forms
 
 Namespace WebSite.UIAction
 
@@ -18,7 +18,7 @@ Namespace WebSite.UIAction
             End If
 
             'Vérifie si la connexion en ligne est possible
-            If FrmUpload.ExistOnlineConnection() Then
+            If Forms.FrmUpload.ExistOnlineConnection() Then
                 If GlobalConfiguration.ErrorOnlineConnection Then
                     OEMsgBox(Text.MsgBox._0234, ModMsgBox.MsgBoxType.Err, "")
                     Exit Sub
@@ -36,27 +36,27 @@ Namespace WebSite.UIAction
                         Frm.Wait.RunAction(AddressOf PreviewUploadAnalyse, Text.Wait._0145, "", Wait.WaitIconType.Loading)
                     End If
 
-                    If FrmUpload.ShowDialog(fromCtlSiteMap, elementToUploadPath) <> Windows.Forms.DialogResult.OK Then
+                    If Forms.FrmUpload.ShowDialog(fromCtlSiteMap, elementToUploadPath) <> Windows.Forms.DialogResult.OK Then
                         Exit Sub
                     End If
 
                     ' The dialog results are copied before Dispose and are not read from the form
                     ' afterwards.
-                    Dim typeFile As FrmUpload.UploadTypeFile = FrmUpload.TypeFile
-                    Dim modeuUpload As Boolean = FrmUpload.ModeComplet
-                    Dim listToUpload As List(Of String) = FrmUpload.ListToUpload
+                    Dim typeFile As Forms.FrmUpload.UploadTypeFile = Forms.FrmUpload.TypeFile
+                    Dim modeuUpload As Boolean = Forms.FrmUpload.ModeComplet
+                    Dim listToUpload As List(Of String) = Forms.FrmUpload.ListToUpload
 
-                    FrmUpload.Dispose()
+                    Forms.FrmUpload.Dispose()
                     Select Case typeFile
 
-                        Case FrmUpload.UploadTypeFile.Project
+                        Case Forms.FrmUpload.UploadTypeFile.Project
                             If modeuUpload Then
                                 CompleteUpload()
                             Else
                                 LightUpload()
                             End If
 
-                        Case FrmUpload.UploadTypeFile.ConfigFile
+                        Case Forms.FrmUpload.UploadTypeFile.ConfigFile
                             If modeuUpload Then
                                 ' Upload_CurrentType is set only for SiteSync uploads here.
                                 ' Project and list uploads leave it as it was.

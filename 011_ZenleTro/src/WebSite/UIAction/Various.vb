@@ -74,7 +74,7 @@ Friend NotInheritable Class Various
             For Each node As DevExpress.XtraTreeList.Nodes.TreeListNode In selectedNode.Nodes
                 ' The child path is the parent path joined to the node name with "/", so nodePath
                 ' must be the full path in the same "/" form.
-                Dim path As String = Tools.Path.CombinePath(nodePath, BaseForm.CurrentFrmMain.CtldXSiteMap.GetNode_FullName(node), "/")
+                Dim path As String = Tools.Path.CombinePath(nodePath, BaseForm.CurrentFrmMain.CtldXSiteMap.GetNode_FullName(node, Controls.CtlSiteMap.OENode.none), "/")
                 If Tools.Path.IsDirectory(path) Then
                     isNodeOpen = IsOpen(node, TypeSiteMap.Folder, path)
                 Else
@@ -299,7 +299,7 @@ Friend NotInheritable Class Various
         Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0008)
         ' The LinksMap entry is registered only after the folder exists, and its serial is
         ' returned with the name.
-        Dim serial As String = WebSite.LinksMap.CreateFolder(CombinePath(parentFolder, folderName, "/"))
+        Dim serial As String = LinksMap.CreateFolder(CombinePath(parentFolder, folderName, "/"))
         Return New NewFolderReturn(serial, folderName)
     End Function
 
@@ -314,7 +314,7 @@ Friend NotInheritable Class Various
         ' Depth-first, this stops at the first page that refuses to close. An empty folder gives
         ' True.
         For Each node As DevExpress.XtraTreeList.Nodes.TreeListNode In folderNode.Nodes
-            Dim path As String = Tools.Path.CombinePath(parentFolderPath, BaseForm.CurrentFrmMain.CtldXSiteMap.GetNode_FullName(node), "/")
+            Dim path As String = Tools.Path.CombinePath(parentFolderPath, BaseForm.CurrentFrmMain.CtldXSiteMap.GetNode_FullName(node, Controls.CtlSiteMap.OENode.none), "/")
             If Tools.Path.IsDirectory(path) Then
                 If Not FolderClose(node, path) Then
                     Return False
@@ -343,8 +343,8 @@ Friend NotInheritable Class Various
         Dim lstMap As New Dictionary(Of String, String)
         Dim lstRename As New Dictionary(Of String, String)
         lstRename.Add(oldFolderPath, newFolderPath)
-        WebSite.LinksMap.Add_MAJLinkMapAction(lstMap, lstRename, folderChildren, oldFolderPath, newFolderPath)
-        WebSite.LinksMap.RenameFolderAndPagePath(lstRename, lstMap)
+        LinksMap.Add_MAJLinkMapAction(lstMap, lstRename, folderChildren, oldFolderPath, newFolderPath)
+        LinksMap.RenameFolderAndPagePath(lstRename, lstMap)
 
     End Sub
 

@@ -1254,5 +1254,11 @@ Namespace My.Resources.Text
                 Return ResourceManager.GetString("_0203", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property _0208() As String
+            Get
+                Return ResourceManager.GetString("_0208", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace
