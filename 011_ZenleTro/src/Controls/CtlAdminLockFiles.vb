@@ -7,6 +7,7 @@ Imports zenleTro.Tools.Enu
 Imports zenleTro.WebSite.Config
 Imports zenleTro.WebSite.Config.Lock
 Imports zenleTro.WebSite.SiteMap
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlAdminLockFiles

@@ -5,6 +5,7 @@ Imports zenleTro.WebElement
 Imports zenleTro.Database
 Imports zenleTro.Cef
 Imports DevExpress.XtraTab
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlAdminMaintenance

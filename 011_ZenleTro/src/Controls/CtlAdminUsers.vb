@@ -15,6 +15,7 @@ Imports DevExpress.XtraBars
 Imports System.ComponentModel
 Imports zenleTro.WebSite.SiteMap
 Imports zenleTro.Modules
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlAdminUsers

@@ -1,6 +1,7 @@
 Imports zenleTro.Modules
 Imports System.IO
 Imports System.Threading
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlDebug

@@ -2,6 +2,7 @@ Imports DevExpress.XtraBars
 Imports ZenleTro.Modules
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlHtListIP

@@ -1,5 +1,6 @@
 Imports DevExpress.XtraBars
 Imports DevExpress.Utils.Menu
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlHtListUsers

@@ -280,5 +280,11 @@ Namespace My.Resources.Text
                 Return ResourceManager.GetString("_0047", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property _0048() As String
+            Get
+                Return ResourceManager.GetString("_0048", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace
