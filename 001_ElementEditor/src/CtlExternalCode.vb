@@ -431,12 +431,12 @@ Public Class CtlExternalCode
         BtnUsersProperties.DropDownItems.Clear()
         If _CurrentScriptBlock.Type <> EnuScriptType.JavaScript And _CurrentScriptBlock.Type <> EnuScriptType.PHP Then Exit Sub
         Dim giveModeEditor As Boolean = (_CurrentScriptBlock.Type = EnuScriptType.JavaScript)
-        ' JavaScript blocks list properties exported as Instance, and PHP blocks list those
-        ' exported as GlobalVar. Properties exported as Both appear for either.
-        neededGType = If(giveModeEditor, ExportVar.EnuVarType.Instance, ExportVar.EnuVarType.GlobalVar)
+        ' JavaScript blocks list properties exported as Js, and PHP blocks list those
+        ' exported as Php. Properties exported as All appear for either.
+        neededGType = If(giveModeEditor, ExportVar.EnuVarType.Js, ExportVar.EnuVarType.Php)
         addedProp = 0
         For Each propGen As GProperty In _GData.GenericProperties
-            If propGen.ExportValue = ExportVar.EnuVarType.Both OrElse propGen.ExportValue = neededGType Then
+            If propGen.ExportValue = ExportVar.EnuVarType.All OrElse propGen.ExportValue = neededGType Then
                 addedProp += 1
                 Dim itmProp As New ToolStripMenuItem
                 itmProp.Text = propGen.Name & " (" & propGen.Format.Name & ")"

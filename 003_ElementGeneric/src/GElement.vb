@@ -81,8 +81,8 @@ Public Class GElement
         AddExternalScriptsFiles()
 
         'Add External Other Files (Ex: DLL,RichTextEditor) Current Default ResXFile
-        AddExternalResourcesFiles(GData.ResXListFileImage, Link.EnuLinkType.ImageStatic)
-        AddExternalResourcesFiles(GData.ResXListFileOther, Link.EnuLinkType.OtherStatic)
+        AddExternalResourcesFiles(GData.ResXListFileImage, Link.EnuLinkType.ElementImage)
+        AddExternalResourcesFiles(GData.ResXListFileOther, Link.EnuLinkType.OtherScript)
 
         MyBase.OnInitExternalFiles()
     End Sub
@@ -98,7 +98,7 @@ Public Class GElement
         For Each zh As GScriptBlock In GData.ExternalCodes
             ' In Edit render mode a block is included only when ActiveInEditor is set; in
             ' every other mode all blocks are included.
-            If Page.RenderMode <> Page.EnuTypeRenderMode.Edit OrElse zh.ActiveInEditor = True Then
+            If Page.RenderMode <> Page.EnuTypeRenderMode.Editor OrElse zh.ActiveInEditor = True Then
                 Dim tt = zh.Position
                 If tt <> -1 Then
                     ScriptsAddBlock(zh, zh.StartUpHeight)
@@ -119,7 +119,7 @@ Public Class GElement
         For Each x As KeyValuePair(Of String, CssItems.CssEnum.PositionMode) In Me.GData.Containers
             ' Each container name is registered with its stored position mode and the default
             ' overflow.
-            Templates.SetTemplate(x.Key, x.Value, StylesManager.CssItems.CssEnum.Overflow.Default)
+            Templates.SetTemplate(x.Key, x.Value, StylesManager.CssItems.CssEnum.Overflow.novalue)
         Next
 
 
@@ -239,7 +239,7 @@ Public Class GElement
                     Dim resFolderPrefix As String
                     Dim PrtyName As String
                     Select Case linkType
-                        Case Link.EnuLinkType.ImageStatic
+                        Case Link.EnuLinkType.ElementImage
                             ' The element type must expose a property with this name holding a
                             ' Link, e.g. "ResXFileImg_logo"; without it nothing is written or
                             ' linked, though the folder below is still created.
@@ -317,17 +317,17 @@ Public Class GElement
 
             Dim scrFolderSub As String
             For Each zh As GScriptBlock In Me.GData.ExternalCodes
-                If Page.RenderMode <> Page.EnuTypeRenderMode.Edit OrElse zh.ActiveInEditor = True Then
+                If Page.RenderMode <> Page.EnuTypeRenderMode.Editor OrElse zh.ActiveInEditor = True Then
                     Dim tt = zh.Position
                     If tt = -1 Then
                         Select Case zh.Type
                             Case EnuScriptType.Javascript
                                 scrFolderSub = "Js"
-                            Case EnuScriptType.StyleSheet
+                            Case EnuScriptType.Css
                                 scrFolderSub = "Css"
-                            Case EnuScriptType.ServerSide
+                            Case EnuScriptType.Php
                                 scrFolderSub = "Php"
-                            Case EnuScriptType.HtmlCode
+                            Case EnuScriptType.Html
                                 scrFolderSub = "Html"
                             Case Else
                                 scrFolderSub = "Other"

@@ -295,4 +295,53 @@ Public Class Console
     Private Sub TSBClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBClear.Click
         TextBoxLog.Clear()
     End Sub
+
+    ''' <summary>
+    ''' Adds a line to the log. With toBuffer the line waits in the buffer (LogX lines, many a page);
+    ''' otherwise the buffer and the line are written at once: to the console window (on its own
+    ''' thread), to the system console when asked, and to the output file when turned on.
+    ''' </summary>
+    Public Shared Sub Log(ByVal text As String, ByVal toBuffer As Boolean)
+        Dim out As String
+        SyncLock _LogBuff
+            If toBuffer AndAlso Not _DesactivateLogBuff Then
+                _LogBuff.AppendLine(text)
+                If _LogBuff.Length < 4000 Then Return
+                out = _LogBuff.ToString()
+            Else
+                If _LogBuff.Length > 0 Then
+                    out = _LogBuff.ToString() & text
+                Else
+                    out = text
+                End If
+            End If
+            _LogBuff.Clear()
+        End SyncLock
+        If String.IsNullOrEmpty(out) Then Return
+        out = out.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+
+        If _OutputToSysConsole AndAlso Not _DesactivateLogBuff Then System.Console.WriteLine(out)
+        If _OutToFile Then
+            Try
+                System.IO.File.AppendAllText(CStr(_OutFilePath), out & Environment.NewLine)
+            Catch ex As Exception
+            End Try
+        End If
+        Dim c As Console = _Console
+        If c Is Nothing OrElse c.IsDisposed OrElse Not c.IsHandleCreated Then Return
+        Try
+            If c.InvokeRequired Then
+                c.BeginInvoke(New WriteLogD(AddressOf c.WriteLog), out)
+            Else
+                c.WriteLog(out)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>A debug line, written only in debug mode.</summary>
+    Public Shared Sub DebugMessage(ByVal level As Integer, ByVal text As String)
+        If Not InternalDebug Then Return
+        Log("[" & level & "] " & text, False)
+    End Sub
 End Class

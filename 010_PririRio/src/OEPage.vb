@@ -123,7 +123,7 @@ Imports System.IO
             If _Project Is Nothing OrElse _Project.LinksMap Is Nothing Then
                 Return Nothing
             End If
-            Dim pages As Dictionary(Of String, LinksManager.LinksPage) = _Project.LinksMap.LinksPages
+            Dim pages As Dictionary(Of String, LinksManager.LinksPage) = DirectCast(_Project.LinksMap.LinksPages, Dictionary(Of String, LinksManager.LinksPage))
             Dim foundPage As LinksManager.LinksPage = Nothing
             ' Lookup uses the lowercased page path, so LinksPages must be keyed in lowercase.
             If Not pages.TryGetValue(_Path.ToLower(), foundPage) Then
@@ -133,7 +133,7 @@ Imports System.IO
         End Get
     End Property
 
-    Public ReadOnly Property PathHTML(Optional ByVal culture As String = Nothing, Optional ByVal nothingIfNoFile As Boolean = False) As String
+    Default Public ReadOnly Property PathHTML(ByVal culture As String, Optional ByVal nothingIfNoFile As Boolean = False) As String
         Get
             If _Project Is Nothing OrElse String.IsNullOrEmpty(_Project.Path) Then
                 Return Nothing

@@ -349,7 +349,7 @@ Imports HtmlAgilityPack
         ' Commands have the form "key:argument", such as "ResetTimeInDB:" followed by a page
         ' serial. A command without a colon is matched by its full text, and unknown keys are
         ' skipped.
-        For Each Command In proj.QueuedCommands
+        For Each Command As String In proj.QueuedCommands
           ' Each command has its own Try, so one failing command does not stop the rest.
           Try
             If String.IsNullOrEmpty(Command) Then Continue For

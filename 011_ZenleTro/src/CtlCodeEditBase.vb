@@ -350,7 +350,7 @@ Partial Public Class CtlCodeEditBase
         If Not IsInDesignMode Then
             Dim cefSettings As New CtlBrowser.BrowserSettings
             cefSettings.PageCacheDisabled = True
-            _CtlBrowser = New CtlBrowser(cefSettings, HTMLEditPath(True) & "\CodeEdit\Start.html", Me)
+            _CtlBrowser = New CtlBrowser(cefSettings, WebElement.Utils.HTMLEditPath(True) & "\CodeEdit\Start.html", Me)
             _CtlBrowser.Dock = DockStyle.Fill
             _CtlBrowser.ShortcutsEnabled = False
             _CtlBrowser.AuthorizeNavigation = False
@@ -566,7 +566,7 @@ Partial Public Class CtlCodeEditBase
     Public Function GetTernDefs() As String()
         ' Four entries in a fixed order: browser, ecma5, oe, jquery.
         Dim result(4 - 1) As String
-        Dim pathDef As String = HTMLEditPath(False) & "\CodeEdit\tern\defs\{0}.json"
+        Dim pathDef As String = WebElement.Utils.HTMLEditPath(False) & "\CodeEdit\tern\defs\{0}.json"
         result(0) = OEIO.StreamReader.ReadText(String.Format(pathDef, "browser"), True, True)
         result(1) = OEIO.StreamReader.ReadText(String.Format(pathDef, "ecma5"), True, True)
         result(2) = OEIO.StreamReader.ReadText(String.Format(pathDef, "oe"), True, True)
@@ -597,7 +597,7 @@ Partial Public Class CtlCodeEditBase
     Public Function JsGetIntellisenseList() As String
         ' An empty dictionary replaces Nothing so the page always receives a dictionary. IIf
         ' evaluates both branches and returns Object.
-        Return JsonSerializer(IIf(_IntellisenseList Is Nothing, New Dictionary(Of String, List(Of IntellisenseItem)), _IntellisenseList))
+        Return WebElement.Utils.JsonSerializer(IIf(_IntellisenseList Is Nothing, New Dictionary(Of String, List(Of IntellisenseItem)), _IntellisenseList))
     End Function
 
 

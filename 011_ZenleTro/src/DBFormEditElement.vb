@@ -34,7 +34,7 @@ Public Class DBFormEditElement
         _UpdateOnHMChange()
         ' Conditions are loaded only once, so later refreshes keep the condition selection.
         If ListC.Items.Count < 1 Then
-            For Each cd As DB.Actions.DBCondition In _El.Page.DynConditions
+            For Each cd As DB.Actions.DBCondition In _El.Page.DB.DynConditions
                 ListC.Items.Add(cd.Name)
             Next
             If ListC.Items.Count > 0 Then
@@ -74,7 +74,7 @@ Public Class DBFormEditElement
                 For Each prop In _El.Properties
                     For i1 = 0 To prop.Values.Count - 1
                         If fi.Equals(prop.Values(i1)) Then
-                            ListP.Items.Add("{P" + ListP.Items.Count.ToString + "}<=" + prop.Name(i1) + "<=" + prop.Values(i1).PrintSrcID)
+                            ListP.Items.Add("{P" + ListP.Items.Count.ToString + "}<=" + prop.Name(i1) + "<=" + CStr(prop.Values(i1).Print(False)))
                         End If
                     Next
                 Next
@@ -103,7 +103,7 @@ Public Class DBFormEditElement
     Private Sub _UpdateOnConditionChange()
         TBCondition.Clear()
         If ListC.SelectedIndex < 0 Then Exit Sub
-        Dim c As DB.Actions.DBCondition = _El.Page.DynConditions(ListC.SelectedIndex)
+        Dim c As DB.Actions.DBCondition = _El.Page.DB.DynConditions(ListC.SelectedIndex)
         TBCondition.Text = c.Print
     End Sub
 
@@ -116,7 +116,7 @@ Public Class DBFormEditElement
         ListDP.Items.Clear()
         For Each prop In _El.Properties
             For i1 = 0 To prop.TypeFields.Count - 1
-                ListDP.Items.Add(prop.Name(i1) + "<=" + prop.Values(i1).PrintSrcID)
+                ListDP.Items.Add(prop.Name(i1) + "<=" + CStr(prop.Values(i1).Print(False)))
             Next
         Next
         If ListDP.Items.Count > 0 Then
@@ -137,7 +137,7 @@ Public Class DBFormEditElement
         ListSrc.Items.Clear()
         Dim srcContainers As New List(Of DB.Exchange.DataContainerBase)
         Dim srcIDS As New List(Of String)
-        Dim WEs = _El.Page.AllElementsCache(True)
+        Dim WEs = _El.Page.GetElementsCache(True)
         _GetSrcList(srcContainers, srcIDS)
         For i1 = 0 To srcContainers.Count - 1
             Dim srcID = srcIDS(i1)
@@ -168,11 +168,11 @@ Public Class DBFormEditElement
 
     Private Sub _UpdateActions()
         ListA.Items.Clear()
-        For Each ev As DB.Actions.DBEvent In _El.Page.DynEvents
+        For Each ev As DB.Actions.DBEvent In _El.Page.DB.DynEvents
             If ev.Type <> "Event.OnLoad" Then Continue For
             For Each ap In ev.ActionPacks
                 For Each a In ap.Actions
-                    Dim print = DBTools.AllExceptFirstInSplit(a.Name, "_")
+                    Dim print = DB.DBTools.AllExceptFirstInSplit(a.Name, "_")
                     If a.Condition IsNot Nothing Then
                         print += " (" + a.Condition.Name + ")"
                     End If
@@ -200,7 +200,7 @@ Public Class DBFormEditElement
     Private Sub _GetSrcList(ByRef containers As List(Of DB.Exchange.DataContainerBase), ByRef ids As List(Of String))
 
         'Database values
-        For Each a In _El.Page.DynActions
+        For Each a In _El.Page.DB.DynActions
             Dim sq = a.SQLGen
             If sq IsNot Nothing Then
                 If TypeOf (sq) Is DB.Exchange.DBSQLBaseRead Then
@@ -218,8 +218,8 @@ Public Class DBFormEditElement
 
         'Page containers (without DBelementContainer)
         Dim namedConts As New List(Of DB.Exchange.NamedDataContainer)
-        namedConts.Add(_El.Page.DynConstContainer)
-        namedConts.Add(_El.Page.DynHTMLInputContainer)
+        namedConts.Add(_El.Page.DB.DynConstContainer)
+        namedConts.Add(_El.Page.DB.DynHTMLInputContainer)
         For Each cont In namedConts
             Dim _ids As List(Of String) = cont.GetAllSrcIDs
             For i1 = 0 To _ids.Count - 1
@@ -255,7 +255,7 @@ Public Class DBFormEditElement
     Private Function _CurrCondition() As DB.Actions.DBCondition
         If ListC.Items.Count < 1 Then Return Nothing
         If ListC.SelectedIndex < 0 Then Return Nothing
-        Return _El.Page.DynConditions(ListC.SelectedIndex)
+        Return _El.Page.DB.DynConditions(ListC.SelectedIndex)
     End Function
 
     ''' <summary>

@@ -8,8 +8,9 @@ Friend NotInheritable Class FrmHTML
     Inherits OEXtraForm
 
     Private ReadOnly _Tabs As New TabControl
-    Private ReadOnly _EditHtml As New CtlCodeEdit
-    Private ReadOnly _EditCss As New CtlCodeEdit
+    Private ReadOnly _EditHtml As New CtlCodeEditBase
+    Private ReadOnly _EditCss As New CtlCodeEditBase
+    Private _EditorsCreated As Boolean
     Private ReadOnly _BtnOK As New Button
     Private ReadOnly _BtnCancel As New Button
 
@@ -33,9 +34,7 @@ Friend NotInheritable Class FrmHTML
         Me.Size = New Size(800, 600)
 
         _EditHtml.Dock = DockStyle.Fill
-        _EditHtml.ScriptType = WebElement.Common.EnuScriptType.Html
         _EditCss.Dock = DockStyle.Fill
-        _EditCss.ScriptType = WebElement.Common.EnuScriptType.Css
 
         Dim pageHtml As New TabPage("HTML")
         pageHtml.Controls.Add(_EditHtml)
@@ -71,11 +70,19 @@ Friend NotInheritable Class FrmHTML
         If html Is Nothing Then html = New HtmlBlock
         _HtmlBlock = html
         _Culture = culture
-        _EditHtml.SourceCode = html.Html.GetValue(culture)
-        _EditCss.SourceCode = html.CSS.GetValue(culture)
+        If _EditorsCreated Then
+            _EditHtml.UpdateSourceCode(html.Html.GetValue(culture))
+            _EditCss.UpdateSourceCode(html.CSS.GetValue(culture))
+        Else
+            _EditorsCreated = True
+            _EditHtml.CreateEditor(html.Html.GetValue(culture), WebElement.Common.EnuScriptType.Html)
+            _EditCss.CreateEditor(html.CSS.GetValue(culture), WebElement.Common.EnuScriptType.Css)
+        End If
     End Sub
 
     Private Sub BtnOK_Click(sender As Object, e As EventArgs)
+        _EditHtml.ApplyChange()
+        _EditCss.ApplyChange()
         _HtmlBlock.Html.SetValue(_EditHtml.SourceCode, _Culture)
         _HtmlBlock.CSS.SetValue(_EditCss.SourceCode, _Culture)
     End Sub

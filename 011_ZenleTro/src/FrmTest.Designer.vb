@@ -28,7 +28,6 @@ Partial Class FrmTest
         Me.CtlCodeEdit1.Location = New System.Drawing.Point(0, 0)
         Me.CtlCodeEdit1.Name = "CtlCodeEdit1"
         Me.CtlCodeEdit1.Size = New System.Drawing.Size(701, 412)
-        Me.CtlCodeEdit1.SourceCode = Nothing
         Me.CtlCodeEdit1.TabIndex = 0
         '
         'FrmTest

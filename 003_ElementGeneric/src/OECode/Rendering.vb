@@ -114,10 +114,10 @@ Public Class Rendering
             Case EnuGBlockType.Editor
                 Dim isElse As Boolean = False
                 Dim block = CType(blockBase, GSourceBlockEditor)
-                ' And binds tighter than Or. The first part renders when the state is "on" in View
+                ' And binds tighter than Or. The first part renders when the state is "on" in Editor
                 ' mode, or "off" in any other mode. And and Or do not short-circuit, and Equals is
                 ' case-sensitive, so State must not be Nothing.
-                If block.State.Equals("on") And element.Page.RenderMode = WebElement.Page.EnuTypeRenderMode.View Or block.State.Equals("off") And element.Page.RenderMode <> WebElement.Page.EnuTypeRenderMode.View Then
+                If block.State.Equals("on") And element.Page.RenderMode = WebElement.Page.EnuTypeRenderMode.Editor Or block.State.Equals("off") And element.Page.RenderMode <> WebElement.Page.EnuTypeRenderMode.Editor Then
                     'Render
                     Console.WriteLine("[Editor:" & block.State & "]")
                     For Each childBlock In block.Child

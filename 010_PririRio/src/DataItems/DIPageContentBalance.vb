@@ -455,12 +455,12 @@ Friend Class DIPageContentBalance
                 Dim pq As DIPageKeywords.EnuFPhraseQuality = dKW(culture).PhraseQuality(sTitle, r)
                 ' Flagged when keywords come late in the title. If the page has keywords but none
                 ' appear early, a milder item follows instead.
-                If FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.KeywordsNotEarly) Then
+                If FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.KWEarly) Then
                     trsit = AddTResultItem(tiTitle, "META_TITLE_KWLATE", _
                                            String.Format(My.Res.Analysis._0120, _
                                                          My.Res.Analysis._0125), , _
                                            100, 20)
-                ElseIf dKW(culture)(True).Count > 0 AndAlso Not FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.EarlySomeKeywords) Then
+                ElseIf dKW(culture)(True).Count > 0 AndAlso Not FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.KWEarly) Then
                     trsit = AddTResultItem(tiTitle, "META_TITLE_KWLATE", _
                                            String.Format(My.Res.Analysis._0121, _
                                                          My.Res.Analysis._0125), , _
@@ -471,12 +471,12 @@ Friend Class DIPageContentBalance
                     trsi = trsit
 
                 'Check for p.keywords being mentioned more than once
-                If FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.KWRepeated) Then
+                If FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.KWRepeats) Then
                     trsit = AddTResultItem(tiTitle, "META_TITLE_KWREPEAT", _
                                            String.Format(My.Res.Analysis._0122, _
                                                          My.Res.Analysis._0125), , _
                        C_WMetaTitleContainsKeywords, 20)
-                ElseIf FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.WordRepeatInPhrase) Then
+                ElseIf FlagPresent(pq, DIPageKeywords.EnuFPhraseQuality.WordRepeats) Then
                     trsit = AddTResultItem(tiTitle, "META_TITLE_KWREPEAT", _
                                            String.Format(My.Res.Analysis._0123, _
                                                          My.Res.Analysis._0125), , _

@@ -99,7 +99,7 @@ Namespace DataItems
                     _MetaKeywords = value
                 End Set
             End Property
-            Public ReadOnly Property Keywords(Optional ByVal formatted As Boolean = True) As List(Of String)
+            Default Public ReadOnly Property Keywords(ByVal formatted As Boolean) As List(Of String)
                 Get
                     ' All three collections are created together on first access, whichever list
                     ' is requested.
@@ -782,7 +782,7 @@ Namespace DataItems
             End Set
         End Property
 
-        Friend Property Info(Optional ByVal culture As String = "DEFAULT") As CultureInfo
+        Default Friend Property Info(ByVal culture As String) As CultureInfo
             'Default Page culture info
             Get
                 Dim v As CultureInfo = Nothing

@@ -22,7 +22,7 @@ Namespace DataItems
       End Get
     End Property
 
-    Public ReadOnly Property Code(Optional culture As String = "DEFAULT") As String
+    Default Public ReadOnly Property Code(culture As String) As String
       Get
         Dim page As OEPage = LinkedOEPage
         If page Is Nothing Then Return Nothing

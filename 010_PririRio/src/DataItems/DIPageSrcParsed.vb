@@ -15,7 +15,7 @@ Namespace DataItems
     ''' <summary>
     ''' Gets a parser object able to parse the HTML code of the page, using HTML Agility Pack
     ''' </summary>
-    Public ReadOnly Property [SrcParsed](Optional culture As String = "DEFAULT") As HtmlDocument
+    Default Public ReadOnly Property [SrcParsed](culture As String) As HtmlDocument
       Get
         Dim page As OEPage = LinkedOEPage
         If page Is Nothing Then Return Nothing

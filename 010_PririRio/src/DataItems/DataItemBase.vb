@@ -156,7 +156,7 @@ Namespace DataItems
         ''' Writes one item of a result: its description, the elements concerned, its score (1 bad ..
         ''' 100 good) and weight (-1 keeps the registered one).
         ''' </summary>
-        Friend Function AddTResultItem(ByVal tr As TResult, ByVal itemSerial As String, ByVal descr As String, ByVal elemIDs As String, ByVal score As Integer, ByVal weight As Integer) As TResultItem
+        Friend Function AddTResultItem(ByVal tr As TResult, ByVal itemSerial As String, ByVal descr As String, Optional ByVal elemIDs As String = "", Optional ByVal score As Integer = 1, Optional ByVal weight As Integer = -1) As TResultItem
             If tr Is Nothing Then Return Nothing
             Dim buffer As DBResultsBuffer = Manager.DBResBuffer
             Dim item As TResultItem = buffer.GetTResultItem(itemSerial, tr.Serial, DBResultsBuffer.CultureFromSerial(tr.Serial, True))
@@ -170,13 +170,21 @@ Namespace DataItems
         End Function
 
         ''' <summary>An item that breaks the rule (score 1).</summary>
-        Friend Function AddTRI_Bad(ByVal resultSerial As String, ByVal culture As String, ByVal itemSerial As String, ByVal descr As String, ByVal weight As Integer, ByVal elemIDs As String) As TResultItem
+        Friend Function AddTRI_Bad(ByVal resultSerial As String, ByVal culture As String, ByVal itemSerial As String, ByVal descr As String, ByVal weight As Integer, Optional ByVal elemIDs As String = "") As TResultItem
             Return AddTResultItem(resultSerial, culture, itemSerial, descr, elemIDs, 1, weight)
         End Function
 
+        Friend Function AddTRI_Bad(ByVal tr As TResult, ByVal itemSerial As String, ByVal descr As String, ByVal weight As Integer, Optional ByVal elemIDs As String = "") As TResultItem
+            Return AddTResultItem(tr, itemSerial, descr, elemIDs, 1, weight)
+        End Function
+
         ''' <summary>An item that meets the rule (score 100).</summary>
-        Friend Function AddTRI_Good(ByVal resultSerial As String, ByVal culture As String, ByVal itemSerial As String, ByVal descr As String, ByVal weight As Integer, ByVal elemIDs As String) As TResultItem
+        Friend Function AddTRI_Good(ByVal resultSerial As String, ByVal culture As String, ByVal itemSerial As String, ByVal descr As String, ByVal weight As Integer, Optional ByVal elemIDs As String = "") As TResultItem
             Return AddTResultItem(resultSerial, culture, itemSerial, descr, elemIDs, 100, weight)
+        End Function
+
+        Friend Function AddTRI_Good(ByVal tr As TResult, ByVal itemSerial As String, ByVal descr As String, ByVal weight As Integer, Optional ByVal elemIDs As String = "") As TResultItem
+            Return AddTResultItem(tr, itemSerial, descr, elemIDs, 100, weight)
         End Function
 
         ''' <summary>An information item, outside the score.</summary>

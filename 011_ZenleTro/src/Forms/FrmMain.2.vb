@@ -390,6 +390,18 @@ Partial Friend NotInheritable Class FrmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' The elements panel taking the focus while it is already the active panel raises no
+    ''' ActivePanelChanged, so the Page ribbon is brought forward here too (the Site page is
+    ''' left as it is), as ActivePanelChanged does for this panel.
+    ''' </summary>
+    Private Sub DockPaneElements_GotFocus(sender As Object, e As EventArgs) Handles DockPaneElements.GotFocus
+        If BaseForm.CurrentFrmPageEdit Is Nothing Then Return
+        If RPPage.Visible AndAlso Not Me.Ribbon.SelectedPage.Name.Equals("RPSite") Then
+            Me.Ribbon.SelectedPage = RPPage
+        End If
+    End Sub
+
     Private Sub DockPanelCode_CustomButtonClick(sender As Object, e As DevExpress.XtraBars.Docking2010.ButtonEventArgs) Handles DockPanelCode.CustomButtonClick
         Select Case e.Button.Properties.Tag
             Case "0"

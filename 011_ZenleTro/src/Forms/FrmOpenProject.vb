@@ -81,7 +81,7 @@ Friend NotInheritable Class FrmOpenProject
     End Sub
 
     Private Sub CtlFilesSystem_BrilavikNodeDoubleClick(sender As Object, e As EventArgs) Handles CtlFilesSystem.NodeDoubleClick
-        If CtlFilesSystem.SelectedNodeType = Controls.CtlFileSystem.TypeNode.File Then
+        If CtlFilesSystem.SelectedNodeType = zenleTro.Controls.CtlFileSystem.TypeNode.File Then
             ' A double-click opens only files whose selected path ends in ".ope", compared
             ' case-sensitively.
             If _SelectedPath.EndsWith(".ope") Then

@@ -131,7 +131,7 @@ Public Class Config
     ''' </summary>
     Public Sub Save()
         Dim cfgPath As String = Path.Combine(ProjectPath, FilePath)
-        Serialization.SerializeFile(Of Config)(Me, cfgPath)
+        Serialization.SerializeFile(Me, cfgPath)
     End Sub
 
     ''' <summary>

@@ -98,7 +98,7 @@ Namespace PririRio
             ' The page is reported as changed whether or not registration ran, so the panel
             ' re-evaluates.
             If (_CurrentFrmPageEdit IsNot Nothing) Then
-                zenleTro.ProcessTools.SendPageChanged(_CurrentFrmPageEdit.PageConnection.Page.DataPagePath, False)
+                PririRio.ProcessTools.SendPageChanged(_CurrentFrmPageEdit.PageConnection.Page.DataPagePath, False)
             End If
         End Sub
 
@@ -142,7 +142,7 @@ Namespace PririRio
             ShowElement(elementID)
             If (_CurrentFrmPageEdit IsNot Nothing) Then
                 Dim frmExtractL10N As New WebElement.Editors.Form.FrmBatchLocalizable(_CurrentFrmPageEdit, elementID, filter)
-                frmExtractL10N.ShowDialog(_CurrentFrmMain)
+                frmExtractL10N.ShowDialog(CurrentFrmMain)
                 If (frmExtractL10N.IsUpdated) Then
                     SavePageEdit(_CurrentFrmPageEdit)
                 End If
@@ -157,7 +157,7 @@ Namespace PririRio
             If (My.Forms.FrmOptimizeImage.EditFile(fileName)) Then
                 If (My.Forms.FrmOptimizeImage.ShowDialog() = DialogResult.OK) Then
                     If (_CurrentFrmPageEdit IsNot Nothing) Then
-                        zenleTro.ProcessTools.SendPageChanged(_CurrentFrmPageEdit.PageConnection.Page.DataPagePath, False)
+                        PririRio.ProcessTools.SendPageChanged(_CurrentFrmPageEdit.PageConnection.Page.DataPagePath, False)
                     End If
                     Return True
                 End If
@@ -220,12 +220,12 @@ Namespace PririRio
                 If (directSQL) Then
                     ' The reset is sent as a special command carrying the serial rather than
                     ' written here.
-                    zenleTro.ProcessTools.SendSpecialCommand($"ResetTimeInDB:{tInputSerial}")
+                    PririRio.ProcessTools.SendSpecialCommand($"ResetTimeInDB:{tInputSerial}")
                 End If
 
                 If (sendPageChanged) Then
                     If (_CurrentFrmPageEdit IsNot Nothing) Then
-                        zenleTro.ProcessTools.SendPageChanged(_CurrentFrmPageEdit.PageConnection.Page.DataPagePath, False)
+                        PririRio.ProcessTools.SendPageChanged(_CurrentFrmPageEdit.PageConnection.Page.DataPagePath, False)
                     End If
                 End If
             Catch ex As Exception

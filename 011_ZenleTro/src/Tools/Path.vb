@@ -58,6 +58,7 @@ Public Class Enu
         LightsiteSync = 12
         LightSelection = 13
         LocalfolderCopy = 14
+        Cache
         none = 100
     End Enum
     Public Enum EnuSnapShootType As Short

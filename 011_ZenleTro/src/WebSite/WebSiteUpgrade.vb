@@ -373,7 +373,7 @@ Namespace WebSite
                     LinksMapCon.LinksMap.Folders = folders
 
                     '  Creer ajouter les pages 
-                    For Each currentPage As LinksPage In LinksMapCon.LinksMap.LinksPages.Values
+                    For Each currentPage As LinksPage In LinksMapCon.LinksMap.LinksPagesValues
 
                         ' Check link content AutoPage et path
                         For Each pageLink As Link In currentPage.Links
@@ -414,7 +414,7 @@ Namespace WebSite
                         Dim local As New LocalConnection(ConnectionUsage.Work, Common.GlobalConfiguration.LocalRootPath)
                         Dim nbTotal As Integer = LinksMapCon.LinksMap.LinksPages.Count
                         Dim nbDone As Integer = 1
-                        For Each currentPage As LinksPage In LinksMapCon.LinksMap.LinksPages.Values
+                        For Each currentPage As LinksPage In LinksMapCon.LinksMap.LinksPagesValues
                             Frm.Wait.SetText2(Text.Wait._0199 & currentPage.DataPagePath & "  (" & nbDone & "/" & nbTotal & ")")
                             Dim dataPath As String = currentPage.DataPagePath
                             If local.Exist(dataPath) Then Page.WriteHtmlFiles(dataPath, currentPage, Common.GlobalConfiguration.LocalRootPath)
@@ -508,7 +508,7 @@ Namespace WebSite
                                         OError.ShowUserError("01 4 0 13")
                                     End If
 
-                                    Dim dirFile As OEIO.DirectoryInfo = Common.GlobalConfiguration.WorkingSystem.WorkConnection.Create(fdelet)
+                                    Dim dirFile As SiteMap.InfoFile = Common.GlobalConfiguration.WorkingSystem.WorkConnection.Create(fdelet)
                                     If dirFile Is Nothing Then
                                         OError.ShowUserError("01 5 2 01")
                                     End If

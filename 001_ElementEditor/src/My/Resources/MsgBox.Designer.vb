@@ -273,5 +273,17 @@ Namespace My.Resources
                 Return ResourceManager.GetString("_0025", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property SaveProposal() As String
+            Get
+                Return ResourceManager.GetString("SaveProposal", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property deleteCode() As String
+            Get
+                Return ResourceManager.GetString("deleteCode", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace

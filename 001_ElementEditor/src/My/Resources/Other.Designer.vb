@@ -328,5 +328,59 @@ Namespace My.Resources
                 Return ResourceManager.GetString("_0031", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property Title() As String
+            Get
+                Return ResourceManager.GetString("Title", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property mnuWECodeInitModeAll() As String
+            Get
+                Return ResourceManager.GetString("mnuWECodeInitModeAll", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property DOMElementFound() As String
+            Get
+                Return ResourceManager.GetString("DOMElementFound", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property ElementPropsValues() As String
+            Get
+                Return ResourceManager.GetString("ElementPropsValues", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property ModeEditorStuff() As String
+            Get
+                Return ResourceManager.GetString("ModeEditorStuff", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property ModeRenderStuff() As String
+            Get
+                Return ResourceManager.GetString("ModeRenderStuff", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property StartUpModeWidth() As String
+            Get
+                Return ResourceManager.GetString("StartUpModeWidth", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property StartUpModeImgZone1() As String
+            Get
+                Return ResourceManager.GetString("StartUpModeImgZone1", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property StartUpModeProp() As String
+            Get
+                Return ResourceManager.GetString("StartUpModeProp", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace

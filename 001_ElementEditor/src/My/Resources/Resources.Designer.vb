@@ -153,5 +153,11 @@ Namespace My.Resources
                 Return ResourceManager.GetString("_0012", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property ctlElementCodeBtnNone() As String
+            Get
+                Return ResourceManager.GetString("ctlElementCodeBtnNone", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

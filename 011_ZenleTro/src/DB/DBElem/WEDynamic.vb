@@ -108,7 +108,7 @@ Namespace DB.DBElem
             ' The element is pre-rendered so its modifiers and iteration zones exist before the
             ' dialog reads DBEl.
             CType(el, WEDynamic).PreRenderToInitialize()
-            FrmDBEditElement.OpenDynEditDialog(DirectCast(el, WEDynamic).DBEl)
+            DBFormEditElement.EditModifiers(DirectCast(el, WEDynamic).DBEl)
             BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(EnuSnapShootType.After)
             If parentForm IsNot Nothing AndAlso TypeOf parentForm Is FrmPageEdit Then
                 DirectCast(parentForm, FrmPageEdit).PageUpdated = True

@@ -434,7 +434,7 @@ Namespace DB.Exchange
                 'if both have different ID but allowSimilar - check if they are similar links
                 Dim tp As WebElement.LinksManager.Link.EnuLinkType = l1.GetLinkType(Nothing)
                 If tp <> l2.GetLinkType(Nothing) Then Return False
-                If tp = WebElement.LinksManager.Link.EnuLinkType.AlternateLanguage Then
+                If tp = WebElement.LinksManager.Link.EnuLinkType.CurrentPage Then
                     'currently compare only same pageID
                     If l1.CompareTo(l2) = 0 Then Return True
                     Return False

@@ -381,7 +381,7 @@ Namespace DB.Packs
         Friend Shared Sub InstallPacks(folder$)
             Dim strSource$ = InstallPacksFolder()
             If OEIO.Directory.Exists(strSource) = OESuccess.Yes Then
-                WebSite.Connection.LocalConnection.CopyDirectory(New OEIO.DirectoryInfo(strSource), New OEIO.DirectoryInfo(folder), False, True)
+                WebSite.Connection.LocalConnection.CopyDirectory(New OEIO.DirectoryInfo(strSource), New OEIO.DirectoryInfo(folder), False)
             End If
         End Sub
 
@@ -1521,7 +1521,7 @@ SelectFileLabel:
 
                 'update element map if elem. exists
                 If hasElem AndAlso TypeOf parentForm Is Forms.FrmPageEdit Then
-                    DirectCast(parentForm, Forms.FrmPageEdit).ControlElementMap.RunElementMap(Controls.CtlElementMap.EnuElementMapAction.Added, EMapAdd)
+                    DirectCast(parentForm, Forms.FrmPageEdit).ControlElementMap.RunElementMap(Controls.CtlElementMap.EnuElementMapAction.Add, EMapAdd)
                 End If
 
             Catch ex As Exception
@@ -1598,7 +1598,7 @@ SelectFileLabel:
                     'No Link, add as new
                     link.NewID()
 
-                Case WebElement.LinksManager.Link.EnuLinkType.ElementMark
+                Case WebElement.LinksManager.Link.EnuLinkType.Anchor
                     'Add link only if it is set
                     If S0(link.GetLink("DEFAULT")) Then Return Nothing
                     link.NewID()

@@ -678,9 +678,9 @@ Namespace WebElement.Common
 
         Friend Function FindElementTemplateName(id As String) As String
             ' The first template holding the id wins. Returns Nothing when none does.
-            For Each template In Templates
-                If template.Value.FindElementLineIndex(id) > -1 Then
-                    Return template.Key
+            For Each tpl In Templates
+                If tpl.Value.FindElementLineIndex(id) > -1 Then
+                    Return tpl.Key
                 End If
             Next
             Return Nothing
@@ -700,8 +700,8 @@ Namespace WebElement.Common
         ''' Returns -1 when the id is absent.
         ''' </summary>
         Friend Function FindElementLineIndex(id As String) As Integer
-            For Each template In Templates
-                Dim line As Integer = template.Value.FindElementLineIndex(id)
+            For Each tpl In Templates
+                Dim line As Integer = tpl.Value.FindElementLineIndex(id)
                 If line > -1 Then
                     Return line
                 End If
@@ -710,8 +710,8 @@ Namespace WebElement.Common
         End Function
 
         Friend Function FindElementIndex(id As String) As Integer
-            For Each template In Templates
-                Dim index As Integer = template.Value.FindElementIndex(id)
+            For Each tpl In Templates
+                Dim index As Integer = tpl.Value.FindElementIndex(id)
                 If index > -1 Then
                     Return index
                 End If
@@ -720,8 +720,8 @@ Namespace WebElement.Common
         End Function
 
         Friend Function DeleteElementByID(id As String) As Boolean
-            For Each template In Templates
-                If template.Value.DeleteElementByID(id) = True Then
+            For Each tpl In Templates
+                If tpl.Value.DeleteElementByID(id) = True Then
                     Return True
                 End If
             Next
@@ -730,8 +730,8 @@ Namespace WebElement.Common
 
 
         Friend Function ReplaceElementByID(id As String, newElement As Elements.ElementBase) As Boolean
-            For Each template In Templates
-                If template.Value.ReplaceElementByID(id, newElement) = True Then
+            For Each tpl In Templates
+                If tpl.Value.ReplaceElementByID(id, newElement) = True Then
                     Return True
                 End If
             Next

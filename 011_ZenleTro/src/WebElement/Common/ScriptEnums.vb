@@ -15,18 +15,29 @@ Namespace WebElement.Common
         custom
         links
         styles
+        ' Called by ElementEditor (001): a file of any other kind, and the element template's editor language.
+        Other
+        XML
     End Enum
 
     ''' <summary>
     ''' Where a script block is written in the page.
     ''' </summary>
     Public Enum EnuScriptPosition
-        None
+        ''' <summary>
+        ''' A generic element's block written as a file rather than inline (GElement tests Position -1).
+        ''' </summary>
+        None = -1
         StartDocument
         Header
         Head
         StartBody
         EndBody
+        ' The positions a generic element's code block may take (ElementGeneric.GScriptBlock.GetPositionNames).
+        Startup
+        Body
+        JSCode
+        ViewBase
     End Enum
 
     ''' <summary>
@@ -41,6 +52,10 @@ Namespace WebElement.Common
         ZenleTroUI
         openTip
         GoogleRecaptcha
+        ' Offered to generic elements (ElementGeneric.FrmSharedScripts).
+        servicesBooleanV1001
+        actionBooleanV100
+        servicesV100
     End Enum
 
     ''' <summary>

@@ -178,22 +178,32 @@ Namespace WebElement.Elements
         End Function
 
         ''' <summary>
-        ''' Yes when the element div is hidden (visibility:hidden in its default styles).
+        ''' Visibility of the element div in its default styles: Yes visible, No hidden, Nomodif
+        ''' when not set.
         ''' </summary>
         <System.ComponentModel.Browsable(False)>
         Friend ReadOnly Property Visibility As Styles.EnuIgnoreYesNo
             Get
-                Return StylesSkin.BaseDiv.BaseStylesDefault.Visibility
+                Select Case StylesSkin.BaseDiv.BaseStylesDefault.Visibility
+                    Case CssItems.CssEnum.Visibility.visible : Return Styles.EnuIgnoreYesNo.Yes
+                    Case CssItems.CssEnum.Visibility.hidden : Return Styles.EnuIgnoreYesNo.No
+                    Case Else : Return Styles.EnuIgnoreYesNo.Nomodif
+                End Select
             End Get
         End Property
 
         ''' <summary>
-        ''' Yes when the element div is not displayed (display:none in its default styles).
+        ''' Yes when the element div is not displayed (display:none in its default styles), No when
+        ''' another display is set.
         ''' </summary>
         <System.ComponentModel.Browsable(False)>
         Friend ReadOnly Property DisplayNone As Styles.EnuIgnoreYesNo
             Get
-                Return StylesSkin.BaseDiv.BaseStylesDefault.DisplayNone
+                Select Case StylesSkin.BaseDiv.BaseStylesDefault.Display
+                    Case CssItems.CssEnum.Display.none : Return Styles.EnuIgnoreYesNo.Yes
+                    Case CssItems.CssEnum.Display.novalue : Return Styles.EnuIgnoreYesNo.Nomodif
+                    Case Else : Return Styles.EnuIgnoreYesNo.No
+                End Select
             End Get
         End Property
 

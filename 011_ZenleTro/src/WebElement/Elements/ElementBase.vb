@@ -81,6 +81,7 @@ Namespace WebElement.Elements
             Width
             Height
             None
+            KeepRatio
         End Enum
 
         ''' <summary>

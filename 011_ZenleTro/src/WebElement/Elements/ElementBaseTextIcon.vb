@@ -41,7 +41,7 @@ Public MustInherit Class ElementBaseTextIcon
             ' found.
             Dim zone As StylesManager.StylesZone
             zone = StylesSkin.GetZone(Me.TextIconZoneName)
-            If zone IsNot Nothing Then Return zone.GetStyles(Enumerations.Style.StatusElement.Default, StylesManager.StylesZone.EnuStyleState.Normal).Background.ImageLink
+            If zone IsNot Nothing Then Return zone.GetStyles([DEFAULT], StylesManager.StylesZone.EnuStyleState.Normal).Background.ImageLink
             Return Nothing
         End Get
         Set(ByVal value As LinksManager.Link)
@@ -65,7 +65,7 @@ Public MustInherit Class ElementBaseTextIcon
         Get
             Dim zone As StylesManager.StylesZone
             zone = StylesSkin.GetZone(Me.TextIconZoneName)
-            If zone IsNot Nothing Then Return zone.GetStyles(Enumerations.Style.StatusElement.Default, StylesManager.StylesZone.EnuStyleState.Over).Background.ImageLink
+            If zone IsNot Nothing Then Return zone.GetStyles([DEFAULT], StylesManager.StylesZone.EnuStyleState.Over).Background.ImageLink
             Return Nothing
         End Get
         Set(ByVal value As LinksManager.Link)
@@ -83,7 +83,7 @@ Public MustInherit Class ElementBaseTextIcon
     Protected Friend Sub SetContentIcon(ByVal icon As LinksManager.Link, ByVal state As StylesManager.StylesZone.EnuStyleState)
         Dim zone As StylesManager.StylesZone
         zone = StylesSkin.GetZone(Me.TextIconZoneName)
-        With zone.GetStyles(Enumerations.Style.StatusElement.Default, state)
+        With zone.GetStyles([DEFAULT], state)
             .Background.ImageLink = icon
             .Background.Repeat = StylesManager.CssItems.CssEnum.Repeat.no_repeat
             .Display = StylesManager.CssItems.CssEnum.Display.inline_block
@@ -104,7 +104,7 @@ Public MustInherit Class ElementBaseTextIcon
     Protected Friend Sub RemoveContentIcon(ByVal state As StylesManager.StylesZone.EnuStyleState)
         Dim zone As StylesManager.StylesZone
         zone = StylesSkin.GetZone(Me.TextIconZoneName)
-        With zone.GetStyles(Enumerations.Style.StatusElement.Default, state)
+        With zone.GetStyles([DEFAULT], state)
             .Background.ImageLink = Nothing
             .Background.Repeat = StylesManager.CssItems.CssEnum.Repeat.novalue
             .Padding.Left.Value = String.Empty

@@ -69,7 +69,8 @@ Namespace WebElement.Elements
         ''' added. The base OnOpen runs last, so it gets all six zones in the list.
         ''' </summary>
         Protected Friend Overrides Sub OnOpen(ByVal configStylesZones As List(Of ConfigStylesZone), Optional deleteOldZones As Boolean = True)
-            Dim sectionSMedia As SectionsData = SectionsMedia.GetSectionsData([DEFAULT])
+            ' (A local named sectionSMedia would hide the SectionsMedia property: VB ignores case.)
+            Dim sectionSMedia As SectionsData = Me.SectionsMedia.GetSectionsData([DEFAULT])
 
             Templates.SetTemplate("Content", sectionSMedia.GetSectionData(SectionsData.EnuPanelName.Content).PositionMode, CssItems.CssEnum.Overflow.novalue)
             Templates.SetTemplate("Footer", sectionSMedia.GetSectionData(SectionsData.EnuPanelName.Bottom).PositionMode, CssItems.CssEnum.Overflow.novalue)
@@ -284,6 +285,17 @@ Namespace WebElement.Elements
             Private _element As ElementZonables
 
             ''' <summary>
+            ''' Same type, page, place and ID as the owner, so the zones it gets match the owner's
+            ''' selectors. The base constructor ran OnOpen before _element was set: it runs again.
+            ''' </summary>
+            Friend Sub New(element As ElementZonables)
+                MyBase.New(element.ElementType, element.UniqueName, element.Page, element.ParentID, element.TemplateName)
+                _element = element
+                If Not String.Equals(ID(False), element.ID(False)) Then ChangeID(element.ID(False))
+                OnOpen()
+            End Sub
+
+            ''' <summary>
             ''' Returning True flags the zones added by the list-taking OnOpen as hidden from the
             ''' editor script.
             ''' </summary>
@@ -311,7 +323,7 @@ Namespace WebElement.Elements
             ''' Writes the owner's SectionsMedia into this object's style zones.
             ''' </summary>
             Sub SyncStyleZonesFromSectionsMedia()
-                SectionsToCSS(_element.SectionsMedia, Me, Nothing)
+                CSSConv.SectionsToCSS(_element.SectionsMedia, Me, Nothing)
             End Sub
 
         End Class

@@ -108,10 +108,20 @@ Namespace WebElement.LinksManager
             End Get
         End Property
 
-        Friend ReadOnly Property Folders() As IEnumerable(Of KeyValuePair(Of String, Folder))
+        ''' <summary>
+        ''' Setting replaces all folders; each is keyed again with FormatKeyFolder, whatever key it
+        ''' came with.
+        ''' </summary>
+        Friend Property Folders() As IEnumerable(Of KeyValuePair(Of String, Folder))
             Get
                 Return GetFolders
             End Get
+            Set(ByVal value As IEnumerable(Of KeyValuePair(Of String, Folder)))
+                _FoldersList = New Dictionary(Of String, Folder)
+                For Each kvp As KeyValuePair(Of String, Folder) In value
+                    _FoldersList(FormatKeyFolder(kvp.Value.FolderPath)) = kvp.Value
+                Next
+            End Set
         End Property
 
         Private ReadOnly Property GetFolders() As Dictionary(Of String, Folder)

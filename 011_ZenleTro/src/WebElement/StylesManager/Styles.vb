@@ -820,6 +820,20 @@ Namespace WebElement.StylesManager
 
 #End Region
 
+        ''' <summary>
+        ''' Element settings that leave the styles as they are (Nomodif) or force a value.
+        ''' </summary>
+        Public Enum EnuIgnoreYesNo As Short
+            Nomodif = 0
+            Yes = 1
+            No = 2
+        End Enum
+
+        Public Enum EnuDefaultYes As Short
+            Nomodif = 0
+            Yes = 1
+        End Enum
+
 #Region " Constructor "
         ''' <summary>
         ''' Starts flagged as updated, so the first ToCss builds the string instead of returning the

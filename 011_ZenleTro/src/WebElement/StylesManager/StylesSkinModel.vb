@@ -20,6 +20,10 @@ Namespace WebElement.StylesManager
             Application = 0
             Site = 1
             None = 2
+            ''' <summary>
+            ''' The default styles model stored in a generic element's DLL (ElementGeneric.GStylesModel).
+            ''' </summary>
+            Model = 3
         End Enum
 
         ''' <summary>

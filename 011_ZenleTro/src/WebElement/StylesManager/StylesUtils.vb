@@ -139,7 +139,7 @@ Namespace WebElement.StylesManager
         ''' Builds a throwaway page holding only this element and renders it to TempPage.htm under
         ''' LocalRootPath. Every call overwrites that same file, and its path is returned.
         ''' </summary>
-        Friend Shared Function WriteTempPageWithElement(element As WebElement.Elements.ElementBase, bgColor As Color, withStylesSkinsModel As Boolean, mediaKey As String) As String
+        Friend Shared Function WriteTempPageWithElement(element As WebElement.Elements.ElementBase, bgColor As Color, Optional withStylesSkinsModel As Boolean = False, Optional mediaKey As String = "DEFAULT") As String
             Dim tempPage As New Page
             Dim tempPageFilePath = Tools.Path.CombinePath(Tools.Common.GlobalConfiguration.LocalRootPath, "TempPage.htm", "/"c)
             tempPage.Initialize("TempPage.dat", New LinksPage("TempPage.dat", tempPage.Serial), Nothing)

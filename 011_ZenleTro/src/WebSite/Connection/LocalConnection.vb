@@ -81,7 +81,7 @@ Namespace WebSite.Connection
         ''' <summary>
         ''' Recursive copy of a folder into the destination folder.
         ''' </summary>
-        Friend Shared Function CopyDirectory(ByVal source As DirectoryInfo, ByVal destination As DirectoryInfo, ByVal ShowError As Boolean) As OESuccess
+        Friend Shared Function CopyDirectory(ByVal source As DirectoryInfo, ByVal destination As DirectoryInfo, ByVal ShowError As Boolean, Optional ByVal LogError As Boolean = True) As OESuccess
             If Not (source.IsValide = OESuccess.Yes) Or Not (destination.IsValide = OESuccess.Yes) Then
                 Return OESuccess.Err
             End If
@@ -90,23 +90,23 @@ Namespace WebSite.Connection
             For Each FileItem As FileInfo In source.GetFiles
                 ' The walk stops at the first file that fails. Files already copied are left in
                 ' place.
-                If CopyFile(FileItem, Tools.Path.CombinePath(destination.FullName, FileItem.Name), ShowError) <> OESuccess.Yes Then
+                If CopyFile(FileItem, Tools.Path.CombinePath(destination.FullName, FileItem.Name), ShowError, LogError) <> OESuccess.Yes Then
                     Return OESuccess.No
                 End If
             Next
             For Each SubFolder As DirectoryInfo In source.GetDirectories
                 ' CreateSubdirectory makes the child folder before the recursion fills it.
-                If CopyDirectory(SubFolder, destination.CreateSubdirectory(SubFolder.Name), ShowError) = OESuccess.No Then
+                If CopyDirectory(SubFolder, destination.CreateSubdirectory(SubFolder.Name), ShowError, LogError) = OESuccess.No Then
                     Return OESuccess.No
                 End If
             Next
             Return OESuccess.Yes
         End Function
 
-        Friend Shared Function CopyFile(ByVal FileSource As FileInfo, ByVal DestinationPath As String, ByVal ShowError As Boolean) As OESuccess
+        Friend Shared Function CopyFile(ByVal FileSource As FileInfo, ByVal DestinationPath As String, ByVal ShowError As Boolean, Optional ByVal LogError As Boolean = True) As OESuccess
             Tools.Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0018, FileSource.Name))
             ' Success is judged only by CopyTo returning a non-Nothing value.
-            If FileSource.CopyTo(True, DestinationPath, ShowError, True) IsNot Nothing Then
+            If FileSource.CopyTo(True, DestinationPath, ShowError, LogError) IsNot Nothing Then
                 Return OESuccess.Yes
             End If
             Return OESuccess.No

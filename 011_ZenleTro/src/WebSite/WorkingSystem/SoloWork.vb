@@ -27,7 +27,7 @@ Friend NotInheritable Class SoloWork
 
         For Each pageFile As FilesMap In listDatFile.CollFile
             If String.Equals(pageFile.Extension, ".dat")
-                If Not light OrElse WorkConnection.Exist(UpdateFilePath(pageFile.FilePath)) = OESuccess.Yes
+                If Not light OrElse WorkConnection.Exist(File.UpdateFilePath(pageFile.FilePath)) = OESuccess.Yes
                     WritePageFiles(linksMap, pageFile.FilePath)
                 End If
             End If
@@ -89,7 +89,7 @@ Friend NotInheritable Class SoloWork
             If lmConnexion.LinksMap Is Nothing Then Return False
             Dim linkMap As LinksMap = lmConnexion.LinksMap
             ' Create sitemap.xml
-            SitemapXML.GenerateSiteMap(linkMap)
+            Web.SitemapXML.GenerateSiteMap(linkMap)
 
             For Each path As String In listPath
                 ' Creation of folder listing
@@ -100,7 +100,7 @@ Friend NotInheritable Class SoloWork
                     If Not String.IsNullOrEmpty(path) Then
                         ' The folder's own update marker is added so it is handled along with the
                         ' files once the upload ends. An empty path adds none.
-                        updateList.Add(UpdateFilePath(path))
+                        updateList.Add(File.UpdateFilePath(path))
                     End If
                     Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0149, True)
                     Dim filesList As FilesMap = WorkConnection.GetListElement(path, "*.dat", True, False)
@@ -299,7 +299,7 @@ Friend NotInheritable Class SoloWork
                         Continue For
                     Case ".upd"
                         ' This adds the marker of the page, not the name found in the list.
-                        updateList.Add(UpdateFilePath(filePath))
+                        updateList.Add(File.UpdateFilePath(filePath))
                         Continue For
                     Case ".htm"
                         If ExcludeFileToUpload(file) Then Continue For
@@ -390,7 +390,7 @@ Friend NotInheritable Class SoloWork
             End If
 
             ' Write css and js files
-            If Tools.Path.GetFileExtention(path) = ".dat" AndAlso WorkConnection.Exist(UpdateFilePath(path)) = OESuccess.Yes
+            If Tools.Path.GetFileExtention(path) = ".dat" AndAlso WorkConnection.Exist(File.UpdateFilePath(path)) = OESuccess.Yes
                 WritePageFiles(linkMap, path)
             End If
 
@@ -403,15 +403,15 @@ Friend NotInheritable Class SoloWork
         ' Add Sitemap 
         If (uploadFileList.Count <> 0)
             ' Create sitemap.xml
-            SitemapXML.GenerateSiteMap(linkMap)
+            Web.SitemapXML.GenerateSiteMap(linkMap)
             ' Search the Sitemap.dat exist
             Dim sitemapInfoFile As OEIO.FileInfo = New OEIO.FileInfo(Tools.Path.GetStructurePath(Enu.StructureType.SiteMap, Common.GlobalConfiguration.LocalRootPath, ""), True, True)
-            If sitemapInfoFile.Exists(True, True) = OESuccess.Yes AndAlso CBool(Not WorkConnection.Exist(UpdateFilePath(Tools.Path.GetStructurePath(Enu.StructureType.SiteMap, "", ""))))
+            If sitemapInfoFile.Exists(True, True) = OESuccess.Yes AndAlso CBool(Not WorkConnection.Exist(File.UpdateFilePath(Tools.Path.GetStructurePath(Enu.StructureType.SiteMap, "", ""))))
                 uploadFileList.Add(New InfoFile(Tools.Path.GetStructurePath(Enu.StructureType.SiteMap, "", ""), sitemapInfoFile.FullName(True, True), sitemapInfoFile.Length(True, True), False, sitemapInfoFile.CreationTime(True, True), sitemapInfoFile.LastWriteTime(True, True)))
             End If
             ' Search the RobotSitemap.dat exist
             sitemapInfoFile = New OEIO.FileInfo(Tools.Path.GetStructurePath(Enu.StructureType.RobotSiteMap, Common.GlobalConfiguration.LocalRootPath, ""), True, True)
-            If sitemapInfoFile.Exists(True, True) = OESuccess.Yes AndAlso CBool(Not WorkConnection.Exist(UpdateFilePath(Tools.Path.GetStructurePath(Enu.StructureType.RobotSiteMap, "", ""))))
+            If sitemapInfoFile.Exists(True, True) = OESuccess.Yes AndAlso CBool(Not WorkConnection.Exist(File.UpdateFilePath(Tools.Path.GetStructurePath(Enu.StructureType.RobotSiteMap, "", ""))))
                 uploadFileList.Add(New InfoFile(Tools.Path.GetStructurePath(Enu.StructureType.RobotSiteMap, "", ""), sitemapInfoFile.FullName(True, True), sitemapInfoFile.Length(True, True), False, sitemapInfoFile.CreationTime(True, True), sitemapInfoFile.LastWriteTime(True, True)))
             End If
         End If
@@ -455,7 +455,7 @@ Friend NotInheritable Class SoloWork
         Tools.Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0118, folderPath), True)
 
         ' Create a dat file for all the folder
-        Select Case WorkConnection.Exist(UpdateFilePath(folderPath))
+        Select Case WorkConnection.Exist(File.UpdateFilePath(folderPath))
             ' A folder that has its own update marker is sent whole, regardless of markers on its
             ' content.
             Case OESuccess.Yes
@@ -510,7 +510,7 @@ Friend NotInheritable Class SoloWork
                                                    , file.FilePath _
                                                    , templateList)
                     ' Add dat file in the localSite
-                    If Common.ApplicationConfig.AppSaveOnline AndAlso CBool(WorkConnection.Exist(UpdateFilePath(file.FilePath)))
+                    If Common.ApplicationConfig.AppSaveOnline AndAlso CBool(WorkConnection.Exist(File.UpdateFilePath(file.FilePath)))
                         uploadList.Add(New InfoFile(Path.CombinePath("Backup", file.FilePath, "/") _
                                                     , file.FullFilePath _
                                                     , file.Size))
@@ -525,7 +525,7 @@ Friend NotInheritable Class SoloWork
                     ' the last branch, which gives ".htaccess.dat.upd".
                     Dim obsoleteFileName As String = ""
                     If file.FileName.EndsWith("(var)")
-                        obsoleteFileName = UpdateFilePath(Common.GlobalConfiguration.DefaultFileName)
+                        obsoleteFileName = File.UpdateFilePath(Common.GlobalConfiguration.DefaultFileName)
                         ' This value is the one used; the name minus its five-character "(var)"
                         ' suffix, plus ".dat.upd".
                         obsoleteFileName = file.FileName.Substring(0, file.FileName.Length - 5) & ".dat.upd"
@@ -548,7 +548,7 @@ Friend NotInheritable Class SoloWork
                                                         , file.UpdateDate))
                             isValide = True
                         Case OESuccess.No
-                            If CBool(WorkConnection.Exist(UpdateFilePath(file.FilePath)))
+                            If CBool(WorkConnection.Exist(File.UpdateFilePath(file.FilePath)))
                                 uploadList.Add(New InfoFile(file.FilePath _
                                                       , Path.CombinePath(Common.GlobalConfiguration.LocalRootPath, file.FilePath, "/") _
                                                       , file.Size _
@@ -664,7 +664,7 @@ Friend NotInheritable Class SoloWork
 
         If String.Equals(Path.GetFileExtention(filePath), ".dat")
             ' Create file Info Ressource
-            Select Case WorkConnection.Exist(UpdateFilePath(filePath))
+            Select Case WorkConnection.Exist(File.UpdateFilePath(filePath))
                 ' A page with no marker is not sent itself, but its linked resources that carry
                 ' their own markers still are.
                 Case OESuccess.No
@@ -695,7 +695,7 @@ Friend NotInheritable Class SoloWork
 
                     ' The page marker goes into updateList so it is handled with the other update
                     ' entries once the upload ends.
-                    updateList.Add(UpdateFilePath(filePath))
+                    updateList.Add(File.UpdateFilePath(filePath))
 
                     Dim directoryPath As String = Path.GetParentDirectory(filePath)
 
@@ -778,7 +778,7 @@ Friend NotInheritable Class SoloWork
                         Case Else
                             ' Only resources carrying an update marker are sent in a light upload.
                             ' Unchanged resources stay as they are on the host.
-                            If WorkConnection.Exist(UpdateFilePath(linkPath.Value)) = OESuccess.Yes
+                            If WorkConnection.Exist(File.UpdateFilePath(linkPath.Value)) = OESuccess.Yes
                                 Dim exportInfoRessource As New InfoFile(linkPath.Value _
                                                                         , Path.CombinePath(Common.GlobalConfiguration.LocalRootPath, linkPath.Value, "/"))
                                 ' A resource shared by several pages is queued once.
@@ -789,7 +789,7 @@ Friend NotInheritable Class SoloWork
                                     ' below.
                                     If exportInfoRessource.Size > 0
                                         uploadList.Add(exportInfoRessource)
-                                        updateList.Add(UpdateFilePath(linkPath.Value))
+                                        updateList.Add(File.UpdateFilePath(linkPath.Value))
                                     End If
                                     CreateListingFolder(folderList, linkPath.Value)
                                 End If
@@ -976,7 +976,7 @@ Friend NotInheritable Class SoloWork
         End If
         ' Change the modification date
         ' Change the modification date of the file
-        Dim fileToUpdate As String = UpdateFilePath(filePath)
+        Dim fileToUpdate As String = File.UpdateFilePath(filePath)
         ' The update marker is written before the rename, so the page is listed by the next light
         ' upload.
         WorkConnection.WriteFile(fileToUpdate, Now.ToShortDateString)
@@ -1021,7 +1021,7 @@ Friend NotInheritable Class SoloWork
                                        , Optional canReplace As Boolean = True) As Boolean
 
         ' Change the modification date of the file
-        Dim fileToUpdate As String = UpdateFilePath(originPath)
+        Dim fileToUpdate As String = File.UpdateFilePath(originPath)
         ' The marker is written before the move, so it travels with the associated files.
         WorkConnection.WriteFile(fileToUpdate, Now.ToShortDateString)
 
@@ -1074,7 +1074,7 @@ Friend NotInheritable Class SoloWork
             Return False
         Else
             ' Change the modification date
-            Dim fileToUpdate As String = UpdateFilePath(destinationPath)
+            Dim fileToUpdate As String = File.UpdateFilePath(destinationPath)
             ' The marker on the copy makes the next light upload send the duplicated page.
             WorkConnection.WriteFile(fileToUpdate, Now.ToShortDateString)
             ' Update all needed info about the data page
@@ -1161,8 +1161,8 @@ Friend NotInheritable Class SoloWork
         Else
             ' The update marker moves with the resource, so the new path is uploaded and the old
             ' marker is not left behind.
-            WorkConnection.Delete(UpdateFilePath(oldPath))
-            WorkConnection.WriteFile(UpdateFilePath(newPath), Now.ToShortDateString) ' Update the file
+            WorkConnection.Delete(File.UpdateFilePath(oldPath))
+            WorkConnection.WriteFile(File.UpdateFilePath(newPath), Now.ToShortDateString) ' Update the file
             Return True
         End If
     End Function

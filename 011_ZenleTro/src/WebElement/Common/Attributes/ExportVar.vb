@@ -30,6 +30,10 @@ Public Class ExportVar
             Js = 0
             Php = 1
             All = 2
+            ''' <summary>
+            ''' Not exported: the default of a generic element's property (ElementGeneric.GProperty.ExportValue).
+            ''' </summary>
+            None = -1
         End Enum
 
         Private _VarType As EnuVarType

@@ -29,7 +29,6 @@ Partial Class FrmCodeBlock
 		resources.ApplyResources(Me.CtlCodeEdit1, "CtlCodeEdit1")
 		Me.CtlCodeEdit1.Name = "CtlCodeEdit1"
 		Me.CtlCodeEdit1.ScriptType = WebElement.Common.EnuScriptType.Html
-		Me.CtlCodeEdit1.SourceCode = Nothing
 		'
 		'FrmCodeBlock
 		'

@@ -36,7 +36,8 @@ Namespace WebElement.Editors.Form
 			If e.CloseReason = CloseReason.UserClosing Then
 
 				' Unchanged code closes without asking and without writing back.
-				If CtlCodeEdit1.Modified Then
+				CtlCodeEdit1.ApplyChange()
+				If CtlCodeEdit1.IsChanged Then
 
 					Dim _Code As String = CtlCodeEdit1.SourceCode
 
@@ -58,7 +59,7 @@ Namespace WebElement.Editors.Form
 		End Sub
 
 		Private Sub FrmCodeBlock_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-			CtlCodeEdit1.SourceCode = CodeBlock.Code.GetValue(Culture)
+			CtlCodeEdit1.CreateEditor(CodeBlock.Code.GetValue(Culture), CtlCodeEdit1.ScriptType)
 		End Sub
 
 #End Region

@@ -239,6 +239,14 @@ ExitOfSub:
         Me.TreeList.Focus()
     End Sub
 
+    ''' <summary>
+    ''' The tab headers are hidden and the tool bar buttons switch the pages; coming back to the
+    ''' link page puts the focus back on the tree, as when the form is shown.
+    ''' </summary>
+    Private Sub TabControlLink_SelectedPageChanged(sender As Object, e As DevExpress.XtraTab.TabPageChangedEventArgs) Handles TabControlLink.SelectedPageChanged
+        If e.Page Is Tab_Link Then Me.TreeList.Focus()
+    End Sub
+
 #Region "Language"
 
     Private Sub CreateLisTLanguage()

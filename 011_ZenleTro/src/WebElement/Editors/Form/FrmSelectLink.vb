@@ -13,6 +13,25 @@ Partial Public Class FrmSelectLink
 
     Private _ThisPageNode As TreeListNode 'NOEUD DE LA PAGE COURANTE
 
+    ''' <summary>
+    ''' Each tree node stores these numbers as text in its TypeNode column (FillTreeView writes
+    ''' the root nodes' numbers directly: inherit 7, empty 1, this page 8, scripts 2, site 4).
+    ''' </summary>
+    Private Enum EnuTypeNode
+
+        [Base] = 0
+        eraseNode = 1
+        JavaScriptParent = 2
+        JavascriptNode = 3
+        ProjectParent = 4
+        ProjectFolder = 5
+        ProjectFile = 6
+        Inherit = 7
+        CurrentPage = 8
+        Anchor = 9
+
+    End Enum
+
 #End Region
 
 End Class

@@ -221,7 +221,7 @@ Public Class WEPack
 
     <Runtime.Serialization.OnDeserialized()> _
     Private Sub OnDeserialized(context As System.Runtime.Serialization.StreamingContext)
-        MyBase.OnDynDeserialized(context)
+        Me.OnDynDeserialized(context)
     End Sub
 
     Private Sub OnDynSerializing(context As System.Runtime.Serialization.StreamingContext) Implements DB.Exchange.IDBSerializable.OnDynSerializing
