@@ -211,7 +211,7 @@ Public NotInheritable Class OEApplication
         Dim conf As AppConfig.ApplicationConfig = Nothing
 
         ' A missing file gets a default config with AppVersion 0.0, written at once.
-        If File.Exists(Tools.Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", "")) = False Then
+        If IO.File.Exists(Tools.Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", "")) = False Then
             conf = New AppConfig.ApplicationConfig()
             conf.AppVersion = New Version(0, 0)
             Dim connect As New AppConfig.ApplicationConfigConn(Tools.Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", ""), conf)

@@ -261,6 +261,7 @@ Friend NotInheritable Class OELog : Implements IDisposable
     Private Shared _LastPath As String
 
     Public Enum EnuLogType As Short : Err : Ftp : Test : Upload : Export : End Enum
+    Public Enum EnuLogPath As Short : AppData : Project : End Enum
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _FilePath = Nothing
@@ -328,6 +329,19 @@ Friend NotInheritable Class OELog : Implements IDisposable
             ' Logging is off here so that a failing write does not call Write again.
             OEBug.Capture(ex, True, False)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the old log files of the application data folder or of the open project.
+    ''' </summary>
+    Friend Shared Sub Clear(ByVal LogPath As EnuLogPath)
+        Select Case LogPath
+            Case EnuLogPath.AppData
+                OELog.Clear(Path.GetStructurePath(Tools.Enu.StructureType.LogAppData, "", ""))
+            Case EnuLogPath.Project
+                If Tools.Common.GlobalConfiguration Is Nothing Then Exit Sub
+                OELog.Clear(Path.CombinePath(Tools.Common.GlobalConfiguration.LocalRootPath, Tools.Path.GetStructurePath(Enu.StructureType.LogProject, "", ""), "/"c))
+        End Select
     End Sub
 
     Private Shared Sub Clear(ByVal BaseFolder As String)

@@ -23,4 +23,39 @@ Public Class OEXtraForm
         End Get
     End Property
 
+    Private _IconPng As Bitmap
+
+    ''' <summary>
+    ''' The form's icon as a picture (the designers read it from the form's resources); it
+    ''' becomes the window icon.
+    ''' </summary>
+    Public Property IconPng As Bitmap
+        Get
+            Return _IconPng
+        End Get
+        Set(value As Bitmap)
+            _IconPng = value
+            If value IsNot Nothing Then Icon = Icon.FromHandle(value.GetHicon())
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Whether the form keeps its position from one showing to the next. Every form that sets it
+    ''' sets False, so nothing is stored.
+    ''' </summary>
+    Public Property SaveAndRestaurePosition As Boolean
+
+    ''' <summary>
+    ''' True: the user cannot resize the form (fixed border, no maximize); the code still can.
+    ''' </summary>
+    Public Property FixeSize As Boolean
+        Get
+            Return FormBorderStyle = FormBorderStyle.FixedDialog
+        End Get
+        Set(value As Boolean)
+            FormBorderStyle = If(value, FormBorderStyle.FixedDialog, FormBorderStyle.Sizable)
+            If value Then MaximizeBox = False
+        End Set
+    End Property
+
 End Class

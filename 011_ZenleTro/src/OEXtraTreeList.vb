@@ -13,3 +13,16 @@ Public Class OEXtraTreeList
 	End Function
 
 End Class
+
+''' <summary>
+''' The view info of OEXtraTreeList: the layout of the stand-in TreeList (first column indent from
+''' the level indent and the node images).
+''' </summary>
+Public Class MyTreeListViewInfo
+	Inherits TreeListViewInfo
+
+	Public Sub New(treeList As TreeList)
+		MyBase.New(treeList)
+	End Sub
+
+End Class

@@ -106,7 +106,7 @@ Public Class Rendering
                 Dim block = CType(blockBase, GSourceBlockContainer)
                 'Render
                 writer.WriteOpenTag("div")
-                writer.WriteAttribute("class", element.GetClassTemplate(block.Name))
+                writer.WriteAttribute("class", element.GetTemplateClass(block.Name))
                 writer.WriteCloseTag()
                 element.RenderTemplate(writer, block.Name, False)
                 writer.WriteEndTag("div")

@@ -756,10 +756,8 @@ Namespace DataItems
             Dim tKW As String = ""
             Dim tPh As String = ""
             tKW = TRSerials.Keywords
-            With ParamsTResult
-                .RegisterTitle_Type_Token_Addr(tKW, My.Res.Analysis._0073, My.Res.Analysis._0074, EnuIconType.Hint, _
+            ParamsTResult.RegisterTitle_Type_Token_Addr(tKW, My.Res.Analysis._0073, My.Res.Analysis._0074, EnuIconType.Hint, _
                          "<6>", "1-401-403", False)
-            End With
         End Sub
 
         Protected Function InsureInfo(ByVal culture As String) As CultureInfo

@@ -897,16 +897,16 @@ Namespace Controls
             Dim relatifDestinationElement As ElementBase = Get_Element(relatifDestinationNode)
             ' Only a static-positioned destination needs the page reordered. The before/after
             ' snapshots wrap the move as one undoable step.
-            If relatifDestinationElement IsNot Nothing AndAlso relatifDestinationElement.PositionType = CssItems.CssEnum.PositionMode.static Then
+            If relatifDestinationElement IsNot Nothing AndAlso relatifDestinationElement.PositionType = CssItems.CssEnum.PositionMode.relative Then
                 Dim sourceID As String = Get_ElementID(sourceNode)
                 Dim newRelElemId As String = Get_ElementID(relatifDestinationNode)
 
                 Dim listIDs = {sourceID}
 
-                _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.BeforeModif)
+                _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
                 Dim movedElements As New List(Of zenleTro.WebSite.SiteMap.ElementMap)
                 _FrmPageEdit.PageConnection.Page.MoveElementRelToSide(listIDs, newRelElemId, sidename, movedElements)
-                _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.AfterModif)
+                _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
 
 
                 ' The destination element's parent node is its template zone, and the node above
@@ -1355,9 +1355,9 @@ Namespace Controls
                         Dim idPere As String = updateElements(0).UpdateElementBasePere.ID
                         Dim idFils As String = updateElements(0).UpdateElementBase.ID
 
-                        _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.BeforeModif)
+                        _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
                         _FrmPageEdit.PageConnection.Page.MoveElementToTemplate(idFils, idPere, idTemplateZone)
-                        _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.AfterModif)
+                        _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
                         ' The moved ID is passed as a one-item array literal, for example ["id"].
                         _FrmPageEdit.ToJS.LiveUpdateMoveElement("[""" & idFils & """]", idPere, idTemplateZone)
                     Case EnuElementMapAction.Delete
@@ -1491,7 +1491,7 @@ Namespace Controls
                         If element Is Nothing Then Return Nothing
                         ' Only static-positioned elements can move up or down, and only when a
                         ' single node is selected.
-                        If element.PositionType <> CssItems.CssEnum.PositionMode.static Then Return Nothing
+                        If element.PositionType <> CssItems.CssEnum.PositionMode.relative Then Return Nothing
                         For Each noseNode As TreeListNode In TL_ElementMap.Selection
                             count += 1
                             If count > 1 Then
@@ -1515,7 +1515,7 @@ Namespace Controls
                     Return Nothing
                 End If
                 If String.IsNullOrEmpty(element.ParentID) Then Return Nothing
-                If element.PositionType <> CssItems.CssEnum.PositionMode.static Then Return Nothing
+                If element.PositionType <> CssItems.CssEnum.PositionMode.relative Then Return Nothing
                 Return element
             End If
         End Function
@@ -1530,7 +1530,7 @@ Namespace Controls
             Dim parentElement As ElementBase = element.Page.FindElementByID(parentelementId)
             If parentElement Is Nothing Then Exit Sub
 
-            _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.BeforeModif)
+            _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
 
             Dim parentTemplate As Template = parentElement.Templates.Templates(element.TemplateName)
             Dim elementIndex As Integer = parentTemplate.FindElementLineIndex(element.ID)
@@ -1551,7 +1551,7 @@ Namespace Controls
 
             parentTemplate.AddElement(element, -1, -1, elementIndex, Nothing)
 
-            _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.AfterModif)
+            _FrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
 
             If parentElement IsNot Nothing Then
                 _FrmPageEdit.ToJS.LiveUpdateHtmlElement(parentElement)

@@ -162,7 +162,7 @@ Friend NotInheritable Class CtlFileSystem
         For Each basePath As KeyValuePair(Of String, Integer) In _ListBasePath
             Dim tempNode() As String = {Path.GetFileOrFolderName(basePath.Key, True), basePath.Key}
             ' One root node per base path, using the image index stored with that path.
-            parentTemp = TreeList.AppendNode(tempNode, Nothing)
+            parentTemp = TreeList.AppendNode(tempNode, CType(Nothing, TreeListNode))
             parentTemp.ImageIndex = basePath.Value
             parentTemp.SelectImageIndex = parentTemp.ImageIndex
 

@@ -207,8 +207,8 @@ Partial Friend NotInheritable Class CtlProperty
 
                 ' Records the pre-edit clone of the page, then a second PageBefore snapshot, then
                 ' reloads the editor so it shows the change.
-                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(_OldSelectedObject(0), Tools.Enu.EnuSnapShootType.PageBefore)
-                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.PageBefore)
+                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(_OldSelectedObject(0), Tools.Enu.EnuSnapShootType.Before)
+                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
                 BaseForm.CurrentFrmPageEdit.ReloadCurrentEditor()
 
             End If
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class CtlProperty
 
                     Dim l As New List(Of ElementMap)
                     l.Add(New ElementMap(PropertyGrid.SelectedObject, Nothing, Nothing, Nothing))
-                    BaseForm.CurrentFrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Refresh, l)
+                    BaseForm.CurrentFrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Rename, l)
                     If BaseForm.CurrentFrmPageEdit.CtlCodePageEditor.Activated Then
                         BaseForm.CurrentFrmPageEdit.CtlCodePageEditor.UpdateMenuItem(PropertyGrid.SelectedObject)
                     End If
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class CtlProperty
 
                 ' Only the visual editor updates the page in place. It gets the pre-edit elements
                 ' and the name of the changed field.
-                If BaseForm.CurrentFrmPageEdit.EditorType = zenleTro.WebBrowser.EnuEditorType.VisualEditor Then
+                If BaseForm.CurrentFrmPageEdit.EditorType = zenleTro.Forms.FrmPageEdit.EnuEditorType.WYSIWYG Then
                     Tools.Various.PageUpdateElementByPropertyMode(oldSelectedElements, PropertyGrid.SelectedObject, e.Row.Properties.FieldName)
                 End If
 

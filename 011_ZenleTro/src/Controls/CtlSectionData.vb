@@ -61,16 +61,16 @@ Public Class CtlSectionData
         Next
         '-------------------------------------------------
         'Taille 
-        If String.IsNullOrEmpty(sectionData.Size(False).Value) Then
+        If String.IsNullOrEmpty(sectionData.CssSize(False).Value) Then
             ' An empty stored value leaves the spin editor empty, which shows its null text,
             ' instead of showing zero.
             SPSize.EditValue = Nothing
         Else
-            SPSize.EditValue = sectionData.Size(False).GetNumberFloat
+            SPSize.EditValue = sectionData.CssSize(False).GetNumberFloat
         End If
 
         For Each Item As ComboBoxItem In CBESizeUnit.Properties.Items
-            If sectionData.Size(False).Unit = Item.Value Then
+            If sectionData.CssSize(False).Unit = Item.Value Then
                 CBESizeUnit.SelectedItem = Item
                 Exit For
             End If
@@ -79,7 +79,7 @@ Public Class CtlSectionData
         GroupSize.BeginUpdate()
         If SizeAutoAllowed() Then
             LayoutSizeAuto.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
-            If sectionData.Size(False).Auto Then
+            If sectionData.CssSize(False).Auto Then
                 CESizeAuto.Checked = True
                 GroupSize.Enabled = False
             Else
@@ -159,7 +159,7 @@ Public Class CtlSectionData
             ' Unchecking raises CheckedChanged. Outside loading, that writes Auto as False and
             ' re-enables the size group. During LoadData the handler skips the write, so the
             ' stored Auto is left as it is.
-            If _SectionData.Size(False).Auto Then
+            If _SectionData.CssSize(False).Auto Then
                 CESizeAuto.Checked = False
             End If
         End If
@@ -199,37 +199,37 @@ Public Class CtlSectionData
         If _IsLoadData = False Then
             ' A copy of the size is edited and assigned back whole through the Size setter, rather
             ' than changing the object the getter returned.
-            Dim value As WebElement.StylesManager.CssItems.CssUnit = Serialization.Clone(Of WebElement.StylesManager.CssItems.CssUnit)(_SectionData.Size(False))
+            Dim value As WebElement.StylesManager.CssItems.CssUnit = Serialization.Clone(Of WebElement.StylesManager.CssItems.CssUnit)(_SectionData.CssSize(False))
             If SPSize.EditValue Is Nothing Then
                 ' An empty spin editor stores an empty value, not zero.
                 value.Value = ""
             Else
                 value.Value = CStr(SPSize.EditValue)
             End If
-            _SectionData.Size(False) = value
+            _SectionData.CssSize(False) = value
         End If
     End Sub
 
     Private Sub CBESizeUnit_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBESizeUnit.EditValueChanged
         If _IsLoadData = False Then
-            Dim value As WebElement.StylesManager.CssItems.CssUnit = Serialization.Clone(Of WebElement.StylesManager.CssItems.CssUnit)(_SectionData.Size(False))
+            Dim value As WebElement.StylesManager.CssItems.CssUnit = Serialization.Clone(Of WebElement.StylesManager.CssItems.CssUnit)(_SectionData.CssSize(False))
             value.Unit = CType(CType(CBESizeUnit.SelectedItem, ComboBoxItem).Value, WebElement.StylesManager.CssItems.CssEnum.Unit)
-            _SectionData.Size(False) = value
+            _SectionData.CssSize(False) = value
         End If
     End Sub
     Private Sub CBESizeUnit_EditValueChanging(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles CBESizeUnit.EditValueChanging
         ' Percent is accepted only for the Left and Right panels. For any other panel the change
         ' is cancelled and the previous unit stays selected.
-        If CType(CType(e.NewValue, ComboBoxItem).Value, WebElement.StylesManager.CssItems.CssEnum.Unit) = WebElement.StylesManager.CssItems.CssEnum.Unit.percent And Not (_SectionData.Name = SectionsData.EnuPanelName.Left Or _SectionData.Name = SectionsData.EnuPanelName.Right) Then
+        If CType(CType(e.NewValue, ComboBoxItem).Value, WebElement.StylesManager.CssItems.CssEnum.Unit) = WebElement.StylesManager.CssItems.CssEnum.Unit.percentage And Not (_SectionData.Name = SectionsData.EnuPanelName.Left Or _SectionData.Name = SectionsData.EnuPanelName.Right) Then
             Modules.ModMsgBox.OEMsgBox(My.Resources.Text.Control._0516, Modules.ModMsgBox.MsgBoxType.Err, "")
             e.Cancel = True
         End If
     End Sub
     Private Sub CESizeAuto_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CESizeAuto.CheckedChanged
         If _IsLoadData = False Then
-            Dim value As WebElement.StylesManager.CssItems.CssUnit = Serialization.Clone(Of WebElement.StylesManager.CssItems.CssUnit)(_SectionData.Size(False))
+            Dim value As WebElement.StylesManager.CssItems.CssUnit = Serialization.Clone(Of WebElement.StylesManager.CssItems.CssUnit)(_SectionData.CssSize(False))
             value.Auto = CESizeAuto.Checked
-            _SectionData.Size(False) = value
+            _SectionData.CssSize(False) = value
             If CESizeAuto.Checked Then
                 GroupSize.Enabled = False
 

@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
         'Ajout des balises
         Dim Rootnode As DevExpress.XtraTreeList.Nodes.TreeListNode
-        Rootnode = TreeListSiteMap.AppendNode(FillNode(rootMap), Nothing)
+        Rootnode = TreeListSiteMap.AppendNode(FillNode(rootMap), CType(Nothing, DevExpress.XtraTreeList.Nodes.TreeListNode))
 
         If rootMap.LockInfo.IsLock Then
             Rootnode.ImageIndex = -1

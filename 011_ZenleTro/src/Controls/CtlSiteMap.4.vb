@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class CtlSiteMap
                 BaseForm.CurrentFrmLibrary.ShowDialog(FrmLibrary.EnuOpenMode.Navigate)
 
             Case OENode.OESiteMap
-                SitemapXML.GenerateSiteMap()
+                WebSite.SitemapXML.GenerateSiteMap()
                 WebSite.UIAction.Page.OtherPageOpen(Path.GetStructurePath(StructureType.SiteMap, GlobalConfiguration.LocalRootPath, ""))
 
             Case OENode.OEDBConn
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
         ' Créé le dossier
 
-        Dim result = FolderCreate(folderParentName, folderName)
+        Dim result = WebSite.UIAction.Various.FolderCreate(folderParentName, folderName)
         If result Is Nothing Then Return
 
         folderName = result.FolderName

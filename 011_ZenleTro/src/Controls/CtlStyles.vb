@@ -192,14 +192,14 @@ Friend NotInheritable Class CtlStyles
     ''' </summary>
     Private Sub CtlStylesCss_AfterUpdate() Handles CtlStylesCss.AfterUpdate
         BaseForm.CurrentFrmPageEdit.LiveUpdateStylesSelected(CtlStylesCss.SelectedZone.Name, CtlStylesCss.SelectedZoneState.StyleState)
-        BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(CtlStylesCss.SelectedZone.Name, CtlStylesCss.SelectedZoneState.StyleState, CtlStylesCss.SelectedMediaKey, EnuSnapShootType.AfterModif)
+        BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(CtlStylesCss.SelectedZone.Name, CtlStylesCss.SelectedZoneState.StyleState, CtlStylesCss.SelectedMediaKey, EnuSnapShootType.After)
     End Sub
     ''' <summary>
     ''' Paired with the AfterModif snapshot in AfterUpdate. Together they record the styles before
     ''' and after each change.
     ''' </summary>
     Private Sub CtlStylesCss_BeforeUpdate() Handles CtlStylesCss.BeforeUpdate
-        BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(CtlStylesCss.SelectedZone.Name, CtlStylesCss.SelectedZoneState.StyleState, CtlStylesCss.SelectedMediaKey, EnuSnapShootType.BeforeModif)
+        BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(CtlStylesCss.SelectedZone.Name, CtlStylesCss.SelectedZoneState.StyleState, CtlStylesCss.SelectedMediaKey, EnuSnapShootType.Before)
     End Sub
     Private Overloads Sub CtlStylesCss_ZoneChanged() Handles CtlStylesCss.ZoneChanged
         StylesUtils.ActivateStylesZone(CtlStylesCss.SelectedZone.Name, True)

@@ -188,7 +188,7 @@ Friend NotInheritable Class PageEditToJs
         Return value
     End Function
 
-    Friend Sub ClipboardCut(ByVal localizableHtml As DataType.LocalizableHtml)
+    Friend Sub ClipboardCut(ByVal localizableHtml As WebElement.DataType.LocalizableHtml)
         ' The copy must run before the delete, because it reads the selection that the delete
         ' removes.
         ClipboardCopy(localizableHtml)
@@ -200,7 +200,7 @@ Friend NotInheritable Class PageEditToJs
     ''' </summary>
     ''' <param name="localizableHtml">In WET context the localizableHtml is selected by webEditor</param>
     ''' <remarks></remarks>
-    Friend Sub ClipboardCopy(ByVal localizableHtml As DataType.LocalizableHtml)
+    Friend Sub ClipboardCopy(ByVal localizableHtml As WebElement.DataType.LocalizableHtml)
 
         ' The copied HTML is the editor's current selection, not the content of localizableHtml.
         ' localizableHtml only supplies the link records.
@@ -212,7 +212,7 @@ Friend NotInheritable Class PageEditToJs
 
         ' Only links whose oelink token appears in the selected HTML are put on the clipboard.
         For Each link In localizableHtml.Links.Values
-            If BaseForm.CurrentFrmPageEdit.Selected.TextEdit.Html.Contains(DataType.LocalizableHtml.CreateOelink(link.ID)) _
+            If BaseForm.CurrentFrmPageEdit.Selected.TextEdit.Html.Contains(WebElement.DataType.LocalizableHtml.CreateOelink(link.ID)) _
                Then
 
                 links.Add(link.ID, link)
@@ -279,7 +279,7 @@ Friend NotInheritable Class PageEditToJs
                                 attribut = "href"
                         End Select
 
-                        Dim link = DataType.LocalizableHtml.ConvertHtmlLinkToLink(node.GetAttributeValue(attribut, String.Empty), links)
+                        Dim link = WebElement.DataType.LocalizableHtml.ConvertHtmlLinkToLink(node.GetAttributeValue(attribut, String.Empty), links)
 
                         If link IsNot Nothing Then
                             ' The clipboard link is cloned and given a new ID, so the pasted copy
@@ -287,7 +287,7 @@ Friend NotInheritable Class PageEditToJs
                             ' rewritten to point at the new ID, this element and this property.
                             link = Serialization.Clone(link)
                             link.NewID()
-                            node.SetAttributeValue(attribut, DataType.LocalizableHtml.CreateOelink(link.ID, element.ID, propertyName))
+                            node.SetAttributeValue(attribut, WebElement.DataType.LocalizableHtml.CreateOelink(link.ID, element.ID, propertyName))
                             localizableHtml.AddLink(link)
                         End If
                     Next
@@ -393,7 +393,7 @@ Friend NotInheritable Class PageEditToJs
                 ' is rebuilt as bytes and decoded again. On a Windows-1252 system the two
                 ' characters "Ã©" (0xC3 0xA9) become "é".
                 html = ConvertAscToUTF8(html)
-                html = HtmlSanitizer.Sanitize(html)
+                html = New Ganss.Xss.HtmlSanitizer().Sanitize(html)
 
                 ' If the user answers No, or sanitizing leaves nothing, the code falls through to
                 ' the plain-text paste.

@@ -53,12 +53,12 @@ Public Class DBResults
             _BranchIcons("ignore") = "5"
             ' Numeric statuses share the codes of the named ones, so IconCode accepts either a
             ' name or CInt(status).ToString(). warn and improve both show the improvement code.
-            _BranchIcons(CInt(OERulesResults.enuRStatus.ok).ToString()) = _BranchIcons("ok")
-            _BranchIcons(CInt(OERulesResults.enuRStatus.error).ToString()) = _BranchIcons("error")
-            _BranchIcons(CInt(OERulesResults.enuRStatus.warn).ToString()) = _BranchIcons("improvement")
-            _BranchIcons(CInt(OERulesResults.enuRStatus.improve).ToString()) = _BranchIcons("improvement")
-            _BranchIcons(CInt(OERulesResults.enuRStatus.infoed).ToString()) = _BranchIcons("info")
-            _BranchIcons(CInt(OERulesResults.enuRStatus.ignore).ToString()) = _BranchIcons("ignore")
+            _BranchIcons(CInt(TResult.EnuResultStatus.Ok).ToString()) = _BranchIcons("ok")
+            _BranchIcons(CInt(TResult.EnuResultStatus.Error).ToString()) = _BranchIcons("error")
+            _BranchIcons(CInt(TResult.EnuResultStatus.Warning).ToString()) = _BranchIcons("improvement")
+            _BranchIcons(CInt(TResult.EnuResultStatus.Hint).ToString()) = _BranchIcons("improvement")
+            _BranchIcons(CInt(TResult.EnuResultStatus.Info).ToString()) = _BranchIcons("info")
+            _BranchIcons(CInt(TResult.EnuResultStatus.Ignored).ToString()) = _BranchIcons("ignore")
         End If
     End Sub
     ''' <summary>
@@ -1061,7 +1061,7 @@ Public Class DBResults
             'Set initial counters - Per last branch (leaf)
             Dim resultCTS As New Dictionary(Of String, DBResCounters)()
             For Each tResult As TResult In tResults
-                If tResult.RealStatus < OERulesResults.enuRStatus.error Then Continue For
+                If tResult.RealStatus < PririRio.TResult.EnuResultStatus.Error Then Continue For
                 Dim branchesCODEs As List(Of String) = tResult.GetBranchIDs()
                 If branchesCODEs.Count < 1 Then Continue For
                 For Each branchCODE As String In branchesCODEs

@@ -23,7 +23,7 @@ Public Class ExternalUrl
          "&SerialConn=" & ftpConnection.GetSerialWithPrefix & _
          "&SiteName=" & System.Web.HttpUtility.UrlEncode(globalConf.SiteName) & _
          "&Version=" & Various.FormatedOEVersion() & _
-         "&Active=" & ftpConnection.IsOEHost & _
+         "&Active=" & ftpConnection.IsOnlineConn & _
          "&Up=" & Date.Now.Ticks
     End Function
 End Class

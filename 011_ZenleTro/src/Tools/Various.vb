@@ -503,6 +503,15 @@ Public Class Various
   End Sub
 
 
+#Region "Call from other project"
+    ''' <summary>
+    ''' A console message of a page (CtlBrowser): the built debug panel has no log box, so the
+    ''' line goes to the Test log file.
+    ''' </summary>
+    Friend Shared Sub AddJsLog(Line As String)
+        OELog.Write("Js | " & Line, OELog.EnuLogType.Test)
+    End Sub
+#End Region
 #Region "BackgroundWorker"
   ''' <summary>
   '''   Arrête un BackgroundWorker de maniere asynchrone

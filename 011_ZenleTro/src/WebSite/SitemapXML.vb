@@ -2,7 +2,7 @@ Imports System.Xml
 Imports zenleTro.Tools
 Imports zenleTro.WebElement.LinksManager
 
-Namespace Web
+Namespace WebSite
 
     ''' <summary>
     ''' Writes the site's sitemap.xml (sitemaps.org format) from the links map: one URL per page and
@@ -18,17 +18,17 @@ Namespace Web
         End Sub
 
         Friend Shared Sub GenerateSiteMap(ByVal linksMap As LinksMap)
-            Dim config As WebSite.Config.GlobalConfig = Common.GlobalConfiguration
-            If config Is Nothing OrElse linksMap Is Nothing Then Return
+            Dim globalConf As Config.GlobalConfig = Common.GlobalConfiguration
+            If globalConf Is Nothing OrElse linksMap Is Nothing Then Return
 
             Dim siteUrl As String = String.Empty
-            Dim ftp = TryCast(config.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection)
+            Dim ftp = TryCast(globalConf.WorkingSystem.OnlineConnection, Connection.FTPConnection)
             If ftp IsNot Nothing AndAlso Not String.IsNullOrEmpty(ftp.WebSiteUrl) Then siteUrl = ftp.WebSiteUrl
             If siteUrl <> String.Empty AndAlso Not siteUrl.EndsWith("/") Then siteUrl &= "/"
 
             Try
                 Dim settings As New XmlWriterSettings With {.Indent = True, .Encoding = New System.Text.UTF8Encoding(False)}
-                Using writer As XmlWriter = XmlWriter.Create(Path.GetStructurePath(Enu.StructureType.SiteMap, config.LocalRootPath, ""), settings)
+                Using writer As XmlWriter = XmlWriter.Create(Path.GetStructurePath(Enu.StructureType.SiteMap, globalConf.LocalRootPath, ""), settings)
                     writer.WriteStartDocument()
                     writer.WriteStartElement("urlset", "http://www.sitemaps.org/schemas/sitemap/0.9")
                     For Each linksPage As LinksPage In linksMap.LinksPagesValues
@@ -47,7 +47,7 @@ Namespace Web
                 End Using
 
                 If siteUrl <> String.Empty Then
-                    System.IO.File.WriteAllText(Path.GetStructurePath(Enu.StructureType.RobotSiteMap, config.LocalRootPath, ""),
+                    System.IO.File.WriteAllText(Path.GetStructurePath(Enu.StructureType.RobotSiteMap, globalConf.LocalRootPath, ""),
                                                 "User-agent: *" & vbLf & "Sitemap: " & siteUrl & Path.GetStructurePath(Enu.StructureType.SiteMap, "", "") & vbLf)
                 End If
             Catch ex As Exception

@@ -89,7 +89,7 @@ namespace DevExpress.XtraTreeList
 
     public class TreeListOptionsLayout { public bool AddNewColumns { get; set; } }
     public class TreeListOptionsMenu { public bool EnableColumnMenu { get; set; } public bool EnableFooterMenu { get; set; } }
-    public class TreeListOptionsNavigation { public bool MoveOnEdit { get; set; } public bool AutoMoveRowFocus { get; set; } public bool EnterMovesNextColumn { get; set; } public bool UseTabKey { get; set; } }
+    public class TreeListOptionsNavigation { public bool AutoFocusNewNode { get; set; } public bool MoveOnEdit { get; set; } public bool AutoMoveRowFocus { get; set; } public bool EnterMovesNextColumn { get; set; } public bool UseTabKey { get; set; } }
 
     public class TreeListOptionsSelection
     {
@@ -144,10 +144,10 @@ namespace DevExpress.XtraTreeList
         public int Count { get { return _items.Count; } }
         public TreeListNode this[int index] { get { return _items[index]; } }
         public bool Contains(TreeListNode node) { return _items.Contains(node); }
-        public void Add(TreeListNode node) { if (node != null && !_items.Contains(node)) { _items.Add(node); _owner.PaintSelection(node); } }
+        public void Add(TreeListNode node) { if (node != null && !_items.Contains(node)) { _items.Add(node); _owner.PaintSelection(node); _owner.OnSelectionChanged(); } }
         public void Add(IEnumerable nodes) { foreach (TreeListNode n in nodes) Add(n); }
-        public void Remove(TreeListNode node) { if (_items.Remove(node)) _owner.PaintSelection(node); }
-        public void Clear() { var old = _items.ToArray(); _items.Clear(); foreach (var n in old) _owner.PaintSelection(n); }
+        public void Remove(TreeListNode node) { if (_items.Remove(node)) { _owner.PaintSelection(node); _owner.OnSelectionChanged(); } }
+        public void Clear() { var old = _items.ToArray(); _items.Clear(); foreach (var n in old) _owner.PaintSelection(n); if (old.Length > 0) _owner.OnSelectionChanged(); }
         public void Set(TreeListNode node) { Clear(); Add(node); }
         public IEnumerator GetEnumerator() { return new List<TreeListNode>(_items).GetEnumerator(); }
     }
@@ -332,8 +332,8 @@ namespace DevExpress.XtraTreeList
         }
         public object ColumnsImageList { get; set; }
         public string ImageIndexFieldName { get; set; }
-        public string KeyFieldName { get; set; }
-        public string ParentFieldName { get; set; }
+        public string KeyFieldName { get; set; } = "ID";
+        public string ParentFieldName { get; set; } = "ParentID";
         public int TreeLevelWidth { get { return Indent; } set { Indent = Math.Max(value, 1); } }
         public bool HasFocus { get { return ContainsFocus; } }
 
@@ -408,6 +408,9 @@ namespace DevExpress.XtraTreeList
         public event GetStateImageEventHandler GetStateImage;
         public event CalcNodeDragImageIndexEventHandler CalcNodeDragImageIndex;
         public event TreeListMenuItemClickEventHandler TreeListMenuItemClick;
+        /// <summary>Raised when a node joins or leaves Selection.</summary>
+        public event EventHandler SelectionChanged;
+        internal void OnSelectionChanged() { var h = SelectionChanged; if (h != null) h(this, EventArgs.Empty); }
 
         public void BeginInit() { }
         public void EndInit() { RefreshTexts(); }
@@ -432,13 +435,22 @@ namespace DevExpress.XtraTreeList
             _syncing++;
             try { coll.Add(node.View); } finally { _syncing--; }
             if (CheckBoxes) SyncCheck(node);
-            if (OptionsBehavior.AutoFocusNewNode) FocusedNode = node;
+            if (OptionsBehavior.AutoFocusNewNode || OptionsNavigation.AutoFocusNewNode) FocusedNode = node;
             return node;
         }
 
         public TreeListNode AppendNode(object nodeData, int parentNodeId)
         {
             return AppendNode(nodeData, parentNodeId < 0 ? null : FindNodeByID(parentNodeId));
+        }
+
+        public TreeListNode AppendNode(object nodeData, int parentNodeId, int imageIndex, int selectImageIndex, int stateImageIndex)
+        {
+            var n = AppendNode(nodeData, parentNodeId);
+            n.ImageIndex = imageIndex;
+            n.SelectImageIndex = selectImageIndex;
+            n.StateImageIndex = stateImageIndex;
+            return n;
         }
 
         public TreeListNode AppendNode(object nodeData, TreeListNode parentNode, object tag)
@@ -533,6 +545,67 @@ namespace DevExpress.XtraTreeList
                 yield return n;
                 if (n.Expanded) foreach (var c in VisibleNodes(n.Nodes)) yield return c;
             }
+        }
+
+        /// <summary>Moves the node to this position among its siblings.</summary>
+        public void SetNodeIndex(TreeListNode node, int index)
+        {
+            if (node == null) return;
+            MoveNode(node, node.ParentNode, index);
+        }
+
+        // ---- data binding: a DataTable (or DataView) gives one node per row, linked by KeyFieldName / ParentFieldName ----
+        private object _dataSource;
+        public object DataSource
+        {
+            get { return _dataSource; }
+            set { _dataSource = value; BindDataSource(); }
+        }
+
+        private void BindDataSource()
+        {
+            ClearNodes();
+            var table = _dataSource as System.Data.DataTable;
+            var view = _dataSource as System.Data.DataView;
+            if (view != null) table = view.Table;
+            if (table == null) return;
+            var rows = new List<System.Data.DataRow>();
+            if (view != null) foreach (System.Data.DataRowView rv in view) rows.Add(rv.Row);
+            else foreach (System.Data.DataRow r in table.Rows) if (r.RowState != System.Data.DataRowState.Deleted) rows.Add(r);
+            string keyField = KeyFieldName, parentField = ParentFieldName;
+            bool linked = !string.IsNullOrEmpty(keyField) && !string.IsNullOrEmpty(parentField) && table.Columns.Contains(keyField) && table.Columns.Contains(parentField);
+            var keys = new HashSet<string>();
+            var children = new Dictionary<string, List<System.Data.DataRow>>();
+            var roots = new List<System.Data.DataRow>();
+            if (linked) foreach (var r in rows) keys.Add(Convert.ToString(r[keyField]));
+            foreach (var r in rows)
+            {
+                string parent = linked ? Convert.ToString(r[parentField]) : null;
+                if (parent == null || !keys.Contains(parent) || parent == Convert.ToString(r[keyField])) { roots.Add(r); continue; }
+                List<System.Data.DataRow> list;
+                if (!children.TryGetValue(parent, out list)) children.Add(parent, list = new List<System.Data.DataRow>());
+                list.Add(r);
+            }
+            BeginUnboundLoad();
+            try { foreach (var r in roots) AppendRow(r, null, linked ? keyField : null, children); }
+            finally { EndUnboundLoad(); }
+        }
+
+        private void AppendRow(System.Data.DataRow row, TreeListNode parent, string keyField, Dictionary<string, List<System.Data.DataRow>> children)
+        {
+            var values = new object[Columns.Count];
+            for (int i = 0; i < Columns.Count; i++)
+            {
+                var f = Columns[i].FieldName;
+                if (!string.IsNullOrEmpty(f) && row.Table.Columns.Contains(f)) values[i] = row[f];
+            }
+            var node = AppendNode(values, parent);
+            node.Row = row;
+            if (!string.IsNullOrEmpty(ImageIndexFieldName) && row.Table.Columns.Contains(ImageIndexFieldName) && !(row[ImageIndexFieldName] is DBNull))
+                node.ImageIndex = Convert.ToInt32(row[ImageIndexFieldName]);
+            List<System.Data.DataRow> list;
+            if (keyField != null && children.TryGetValue(Convert.ToString(row[keyField]), out list))
+                foreach (var c in list) AppendRow(c, node, keyField, children);
         }
 
         public void MoveNode(TreeListNode node, TreeListNode newParent, int index)

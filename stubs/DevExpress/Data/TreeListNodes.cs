@@ -245,15 +245,22 @@ namespace DevExpress.XtraTreeList.Nodes
             return -1;
         }
 
+        /// <summary>The data row the node was made from (DataSource), which also answers for fields without a column.</summary>
+        internal System.Data.DataRow Row { get; set; }
+
         public object GetValue(object column)
         {
             int i = IndexOfColumn(column);
+            var s = column as string;
+            if (i < 0 && s != null && Row != null && Row.Table.Columns.Contains(s)) return Row[s];
             return i >= 0 && i < _values.Length ? _values[i] : null;
         }
 
         public void SetValue(object column, object value)
         {
             int i = IndexOfColumn(column);
+            var s = column as string;
+            if (i < 0 && s != null && Row != null && Row.Table.Columns.Contains(s)) { Row[s] = value ?? DBNull.Value; return; }
             if (i < 0) return;
             if (i >= _values.Length) Array.Resize(ref _values, i + 1);
             _values[i] = value;

@@ -154,7 +154,7 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend Shared ReadOnly Property ctlElementCodeBtnNone() As String
+        Friend ReadOnly Property ctlElementCodeBtnNone() As String
             Get
                 Return ResourceManager.GetString("ctlElementCodeBtnNone", resourceCulture)
             End Get

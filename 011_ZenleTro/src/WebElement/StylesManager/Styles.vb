@@ -724,6 +724,29 @@ Namespace WebElement.StylesManager
         End Property
 
         ''' <summary>
+        ''' The width that applies to this media: its own value, else the one inherited from the
+        ''' parent media or the model (R_Height likewise).
+        ''' </summary>
+        Friend ReadOnly Property R_Width() As CssItems.CssUnit
+            Get
+                Return ResolvedUnit(Width, NameOf(Width))
+            End Get
+        End Property
+
+        Friend ReadOnly Property R_Height() As CssItems.CssUnit
+            Get
+                Return ResolvedUnit(Height, NameOf(Height))
+            End Get
+        End Property
+
+        Private Function ResolvedUnit(own As CssItems.CssUnit, propertyName As String) As CssItems.CssUnit
+            If Not IsEmptyValue(own) Then Return own
+            Dim inherited As InheritedValue = FindInheritedValue(propertyName)
+            If inherited IsNot Nothing Then Return CType(inherited.Value, CssItems.CssUnit)
+            Return own
+        End Function
+
+        ''' <summary>
         ''' Settings for maxwidth
         ''' </summary>
         ''' <remarks></remarks>

@@ -12,8 +12,8 @@ Namespace WebSite.UIAction
 
         Friend Shared Function PageDelete(ByVal pagePath As String, ByVal sizePage As String) As Boolean
 
-            If OEMsgBox(Text.MsgBox._0017, ModMsgBox.MsgBoxType.Question_YesNo, "") = ModMsgBox.MsgBoxReturn.Yes Then
-                Return Frm.Wait.RunFunction(Of Boolean)(AddressOf PageDelete, New Wait.ActionArg(Of String, String)(pagePath, sizePage), String.Format(Text.Wait._0026, Path.GetFileOrFolderName(pagePath, False)), "", Wait.WaitIconType.Loading)
+            If OEMsgBox(My.Resources.Text.MsgBox._0017, ModMsgBox.MsgBoxType.Question_YesNo, "") = ModMsgBox.MsgBoxReturn.Yes Then
+                Return Frm.Wait.RunFunction(Of Boolean)(AddressOf PageDelete, New Wait.ActionArg(Of String, String)(pagePath, sizePage), String.Format(My.Resources.Text.Wait._0026, Path.GetFileOrFolderName(pagePath, False)), "", Wait.WaitIconType.Loading)
             Else
                 Return False
             End If
@@ -51,7 +51,7 @@ Namespace WebSite.UIAction
                 Return False
             End If
 
-            Return Frm.Wait.RunFunction(Of Boolean)(AddressOf PageRename, New Wait.ActionArg(Of String, String, String)(oldFilePath, newName, newFilePath), String.Format(Text.Wait._0016, Path.GetFileOrFolderName(newName, False)), "", Wait.WaitIconType.Loading)
+            Return Frm.Wait.RunFunction(Of Boolean)(AddressOf PageRename, New Wait.ActionArg(Of String, String, String)(oldFilePath, newName, newFilePath), String.Format(My.Resources.Text.Wait._0016, Path.GetFileOrFolderName(newName, False)), "", Wait.WaitIconType.Loading)
 
         End Function
 
@@ -61,7 +61,7 @@ Namespace WebSite.UIAction
             Dim newName As String = actionArg.Argument2
             Dim newFilePath As String = actionArg.Argument3
 
-            Frm.Wait.SetText2(String.Format(Text.Wait._0005, Path.GetFileOrFolderName(oldFilePath, False)), True)
+            Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0005, Path.GetFileOrFolderName(oldFilePath, False)), True)
             ' The destination is checked before renaming, so an existing file is never
             ' overwritten. The error is shown and nothing changes.
             If GlobalConfiguration.WorkingSystem.WorkConnection.FileNameExist(newFilePath, False) = OESuccess.Yes Then   'Si le fichier de destination existe deja
@@ -71,7 +71,7 @@ Namespace WebSite.UIAction
 
             Else
 
-                Frm.Wait.SetText2(String.Format(Text.Wait._0086, Path.GetFileOrFolderName(oldFilePath, False)), True)
+                Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0086, Path.GetFileOrFolderName(oldFilePath, False)), True)
                 ' On failure the LinksMap and .htpasswd are left untouched and keep matching the
                 ' old path. They are updated only after a successful rename.
                 If Not GlobalConfiguration.WorkingSystem.PageRename(oldFilePath, newName, newFilePath) Then
@@ -98,7 +98,7 @@ Namespace WebSite.UIAction
                 Return False
             End If
 
-            Return Frm.Wait.RunFunction(Of Boolean)(AddressOf PageMoveTo, New Wait.ActionArg(Of String, String, Boolean)(oldPath, newPath, canReplace), String.Format(Text.Wait._0017, Path.GetFileOrFolderName(oldPath, False)), "", Wait.WaitIconType.Loading)
+            Return Frm.Wait.RunFunction(Of Boolean)(AddressOf PageMoveTo, New Wait.ActionArg(Of String, String, Boolean)(oldPath, newPath, canReplace), String.Format(My.Resources.Text.Wait._0017, Path.GetFileOrFolderName(oldPath, False)), "", Wait.WaitIconType.Loading)
 
         End Function
 

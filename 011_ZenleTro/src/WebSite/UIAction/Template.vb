@@ -11,7 +11,7 @@ Namespace WebSite.UIAction
 
         Friend Shared Function RenameTemplate(ByVal oldPath As String, ByVal newPath As String) As Boolean
 
-            Return Frm.Wait.RunFunction(Of Boolean)(AddressOf RenameTemplate, New Wait.ActionArg(Of String, String)(oldPath, newPath), String.Format(Text.Wait._0029, Path.GetFileOrFolderName(newPath, False)), "", Wait.WaitIconType.Loading)
+            Return Frm.Wait.RunFunction(Of Boolean)(AddressOf RenameTemplate, New Wait.ActionArg(Of String, String)(oldPath, newPath), String.Format(My.Resources.Text.Wait._0029, Path.GetFileOrFolderName(newPath, False)), "", Wait.WaitIconType.Loading)
 
         End Function
 
@@ -24,7 +24,7 @@ Namespace WebSite.UIAction
 
             Call Various.BrilavikValidChar(newFileName, False)
 
-            Frm.Wait.SetText2(Text.Wait._0028, True)
+            Frm.Wait.SetText2(My.Resources.Text.Wait._0028, True)
             ' Order matters here. The destination-exists check and the open check both come before
             ' PageRename, so a refusal leaves files and the LinksMap unchanged.
             If GlobalConfiguration.WorkingSystem.WorkConnection.FileNameExist(newPath, False) = OESuccess.Yes Then
@@ -32,7 +32,7 @@ Namespace WebSite.UIAction
                 Return False
             End If
 
-            Frm.Wait.SetText2(String.Format(Text.Wait._0029, Path.GetFileOrFolderName(oldPath, False)), True)
+            Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0029, Path.GetFileOrFolderName(oldPath, False)), True)
 
             If Various.WebPageIsOpen(oldPath) Then
                 OError.ShowUserError("01 2 0 04", "", "", "")
@@ -52,7 +52,7 @@ Namespace WebSite.UIAction
 
             PageEdit.UpdateForbiddenTemplateList()
 
-            Frm.Wait.SetText2(String.Format(Text.Wait._0191, Path.GetFileOrFolderName(oldPath, False)), True)
+            Frm.Wait.SetText2(String.Format(My.Resources.Text.Wait._0191, Path.GetFileOrFolderName(oldPath, False)), True)
             Dim temp As New WebElement.LinksManager.LinksMapConnection(False)
             ' Every template except the renamed one goes through PageUpdate. The list holds bare
             ' file names, so they are compared with newFileName (case-sensitive) and only then
@@ -73,8 +73,8 @@ Namespace WebSite.UIAction
         Friend Shared Function DeleteTemplate(ByVal filePath As String, ByVal sizePage As String) As Boolean
 
             ' Deletion happens only on Yes. Any other answer returns False without touching files.
-            If OEMsgBoxRich(ModMsgBoxRich.MsgBoxRichType.ConfirmPlusYesNo, Text.MsgBox._0087, Text.Question._0031, Text.MsgBox._0088, Forms.FrmRichMsgBox.EnuRichMsgBoxImageType.About, "", Text.MsgBox._0090, Text.MsgBox._0089) = ModMsgBoxRich.MsgBoxRichReturn.Yes Then
-                Return Frm.Wait.RunFunction(Of Boolean)(AddressOf DeleteTemplate, New Wait.ActionArg(Of String, String)(filePath, sizePage), String.Format(Text.Wait._0030, Path.GetFileOrFolderName(filePath, False)), "", Wait.WaitIconType.Loading)
+            If OEMsgBoxRich(ModMsgBoxRich.MsgBoxRichType.ConfirmPlusYesNo, My.Resources.Text.MsgBox._0087, My.Resources.Text.Question._0031, My.Resources.Text.MsgBox._0088, Forms.FrmRichMsgBox.EnuRichMsgBoxImageType.About, "", My.Resources.Text.MsgBox._0090, My.Resources.Text.MsgBox._0089) = ModMsgBoxRich.MsgBoxRichReturn.Yes Then
+                Return Frm.Wait.RunFunction(Of Boolean)(AddressOf DeleteTemplate, New Wait.ActionArg(Of String, String)(filePath, sizePage), String.Format(My.Resources.Text.Wait._0030, Path.GetFileOrFolderName(filePath, False)), "", Wait.WaitIconType.Loading)
             Else
                 Return False
             End If

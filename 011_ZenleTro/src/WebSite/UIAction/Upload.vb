@@ -13,14 +13,14 @@ Namespace WebSite.UIAction
             ' The cast requires OnlineConnection to be an FTPConnection; any other type throws
             ' InvalidCastException. Upload is blocked while sync files remain.
             If CType(GlobalConfiguration.WorkingSystem.OnlineConnection, FTPConnection).SyncFilesExiste Then ' S'il y a des fichier .isz dans le dossier de synchro
-                OEMsgBox(Text.MsgBox._0210, ModMsgBox.MsgBoxType.Info, "")
+                OEMsgBox(My.Resources.Text.MsgBox._0210, ModMsgBox.MsgBoxType.Info, "")
                 Exit Sub
             End If
 
             'Vérifie si la connexion en ligne est possible
             If Forms.FrmUpload.ExistOnlineConnection() Then
                 If GlobalConfiguration.ErrorOnlineConnection Then
-                    OEMsgBox(Text.MsgBox._0234, ModMsgBox.MsgBoxType.Err, "")
+                    OEMsgBox(My.Resources.Text.MsgBox._0234, ModMsgBox.MsgBoxType.Err, "")
                     Exit Sub
                 End If
 
@@ -33,7 +33,7 @@ Namespace WebSite.UIAction
                     ' files whose last upload failed are marked again before the dialog opens.
                     If CBool(GlobalConfiguration.WorkingSystem.WorkConnection.Exist(Path.GetStructurePath(StructureType.XmlUpload, "", ""))) Then    'Il s'agit de la mise en ligne manuelle (et non la mise en ligne cache)
                         'Lance l'analyse de mise en ligne à partir des FtpRaport pour verifier si certains fichiers n'ont pas été mis en ligne: 
-                        Frm.Wait.RunAction(AddressOf PreviewUploadAnalyse, Text.Wait._0145, "", Wait.WaitIconType.Loading)
+                        Frm.Wait.RunAction(AddressOf PreviewUploadAnalyse, My.Resources.Text.Wait._0145, "", Wait.WaitIconType.Loading)
                     End If
 
                     If Forms.FrmUpload.ShowDialog(fromCtlSiteMap, elementToUploadPath) <> Windows.Forms.DialogResult.OK Then
@@ -158,7 +158,7 @@ Namespace WebSite.UIAction
 
             ' Ok or Yes sets AppSaveOnline True and No sets it False. Cancel aborts before any
             ' folder is created, although Upload_CurrentType has already been set.
-            Select Case OEMsgBox(Text.Question._0048, ModMsgBox.MsgBoxType.Question_YesNoCancel, "")
+            Select Case OEMsgBox(My.Resources.Text.Question._0048, ModMsgBox.MsgBoxType.Question_YesNoCancel, "")
                 Case ModMsgBox.MsgBoxReturn.Ok, ModMsgBox.MsgBoxReturn.Yes
                     ApplicationConfig.AppSaveOnline = True
                 Case ModMsgBox.MsgBoxReturn.No
@@ -236,10 +236,10 @@ Namespace WebSite.UIAction
             Dim tempPath As String = OEIO.Path.GetTempPath(True, True) & "zenleTroFtp"
 
             If String.IsNullOrEmpty(tempPath) Then
-                OEMsgBox(Text.MsgBox._0219, ModMsgBox.MsgBoxType.Critique, "")
+                OEMsgBox(My.Resources.Text.MsgBox._0219, ModMsgBox.MsgBoxType.Critique, "")
                 Return False
             ElseIf OEIO.Directory.Exists(tempPath, True, True) <> OESuccess.Yes AndAlso OEIO.Directory.CreateDirectory(tempPath, True, True) Is Nothing Then
-                OEMsgBox(String.Format(Text.MsgBox._0220, tempPath), ModMsgBox.MsgBoxType.Err, Text.MsgBox._0221)
+                OEMsgBox(String.Format(My.Resources.Text.MsgBox._0220, tempPath), ModMsgBox.MsgBoxType.Err, My.Resources.Text.MsgBox._0221)
                 Return False
             Else
 
@@ -248,25 +248,25 @@ Namespace WebSite.UIAction
 
                 'Supprime le dossier SiteName si precedement cree: 
                 If OEIO.Directory.Exists(Upload_TempDirectoryPath, True, True) = OESuccess.Yes AndAlso OEIO.Directory.Delete(Upload_TempDirectoryPath, True, False, True) <> OESuccess.Yes Then
-                    OEMsgBox(Text.MsgBox._0222 & vbCrLf & Upload_TempDirectoryPath & vbCrLf & Text.MsgBox._0223, ModMsgBox.MsgBoxType.Err, "")
-                    OEMsgBox(Text.MsgBox._0224, ModMsgBox.MsgBoxType.Info, "")
+                    OEMsgBox(My.Resources.Text.MsgBox._0222 & vbCrLf & Upload_TempDirectoryPath & vbCrLf & My.Resources.Text.MsgBox._0223, ModMsgBox.MsgBoxType.Err, "")
+                    OEMsgBox(My.Resources.Text.MsgBox._0224, ModMsgBox.MsgBoxType.Info, "")
                     Upload_TempDirectoryPath = Path.CombinePath(tempPath, Path.SearchFolderName("", New LocalConnection(Config.ConnectionUsage.Work, tempPath), GlobalConfiguration.SiteName.Trim), "/")
                 End If
 
                 'Supprime le dossier de backup si precedement cree: 
                 If OEIO.Directory.Exists(Upload_TempDirectoryBackupPath, True, True) = OESuccess.Yes AndAlso OEIO.Directory.Delete(Upload_TempDirectoryBackupPath, True, False, True) <> OESuccess.Yes Then
-                    OEMsgBox(Text.MsgBox._0222 & vbCrLf & Upload_TempDirectoryBackupPath & vbCrLf & Text.MsgBox._0223, ModMsgBox.MsgBoxType.Err, "")
-                    OEMsgBox(Text.MsgBox._0224, ModMsgBox.MsgBoxType.Info, "")
+                    OEMsgBox(My.Resources.Text.MsgBox._0222 & vbCrLf & Upload_TempDirectoryBackupPath & vbCrLf & My.Resources.Text.MsgBox._0223, ModMsgBox.MsgBoxType.Err, "")
+                    OEMsgBox(My.Resources.Text.MsgBox._0224, ModMsgBox.MsgBoxType.Info, "")
                     Upload_TempDirectoryBackupPath = Path.CombinePath(tempPath, Path.SearchFolderName("", New LocalConnection(Config.ConnectionUsage.Work, tempPath), GlobalConfiguration.SiteName.Trim & "_Backup"), "/")
                 End If
 
                 ' Both folders must be created; if either fails, False is returned and callers
                 ' abort the upload.
                 If OEIO.Directory.CreateDirectory(Upload_TempDirectoryPath, False, True) Is Nothing Then
-                    OEMsgBox(String.Format(Text.MsgBox._0225, Upload_TempDirectoryPath), ModMsgBox.MsgBoxType.Err, Text.MsgBox._0221)
+                    OEMsgBox(String.Format(My.Resources.Text.MsgBox._0225, Upload_TempDirectoryPath), ModMsgBox.MsgBoxType.Err, My.Resources.Text.MsgBox._0221)
                     Return False
                 ElseIf OEIO.Directory.CreateDirectory(Upload_TempDirectoryBackupPath, False, True) Is Nothing Then
-                    OEMsgBox(String.Format(Text.MsgBox._0225, Upload_TempDirectoryBackupPath), ModMsgBox.MsgBoxType.Err, Text.MsgBox._0221)
+                    OEMsgBox(String.Format(My.Resources.Text.MsgBox._0225, Upload_TempDirectoryBackupPath), ModMsgBox.MsgBoxType.Err, My.Resources.Text.MsgBox._0221)
                     Return False
                 Else
                     Return True

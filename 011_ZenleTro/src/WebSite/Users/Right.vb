@@ -2,7 +2,8 @@ Namespace WebSite.Users
     ''' <summary>
     ''' The five rights of a user on an element; the value is the index in the rights array
     ''' {Display, Rename, Add_Update, Delete, Upload} that FrmNewUser builds.
-    ''' Read and None check the Display right, Update the Add_Update right.
+    ''' Read, None, SiteMap_View and L_ReadOnly check the Display right, Update the Add_Update right,
+    ''' UploadFile the Upload right.
     ''' </summary>
     Friend Enum Right As Short
         Display = 0
@@ -13,6 +14,9 @@ Namespace WebSite.Users
         Read = Display
         None = Display
         Update = Add_Update
+        SiteMap_View = Display
+        L_ReadOnly = Display
+        UploadFile = Upload
     End Enum
 
     ''' <summary>

@@ -89,7 +89,7 @@ Friend NotInheritable Class SoloWork
             If lmConnexion.LinksMap Is Nothing Then Return False
             Dim linkMap As LinksMap = lmConnexion.LinksMap
             ' Create sitemap.xml
-            Web.SitemapXML.GenerateSiteMap(linkMap)
+            SitemapXML.GenerateSiteMap(linkMap)
 
             For Each path As String In listPath
                 ' Creation of folder listing
@@ -299,7 +299,7 @@ Friend NotInheritable Class SoloWork
                         Continue For
                     Case ".upd"
                         ' This adds the marker of the page, not the name found in the list.
-                        updateList.Add(File.UpdateFilePath(filePath))
+                        updateList.Add(Tools.File.UpdateFilePath(filePath))
                         Continue For
                     Case ".htm"
                         If ExcludeFileToUpload(file) Then Continue For
@@ -403,7 +403,7 @@ Friend NotInheritable Class SoloWork
         ' Add Sitemap 
         If (uploadFileList.Count <> 0)
             ' Create sitemap.xml
-            Web.SitemapXML.GenerateSiteMap(linkMap)
+            SitemapXML.GenerateSiteMap(linkMap)
             ' Search the Sitemap.dat exist
             Dim sitemapInfoFile As OEIO.FileInfo = New OEIO.FileInfo(Tools.Path.GetStructurePath(Enu.StructureType.SiteMap, Common.GlobalConfiguration.LocalRootPath, ""), True, True)
             If sitemapInfoFile.Exists(True, True) = OESuccess.Yes AndAlso CBool(Not WorkConnection.Exist(File.UpdateFilePath(Tools.Path.GetStructurePath(Enu.StructureType.SiteMap, "", ""))))
@@ -510,7 +510,7 @@ Friend NotInheritable Class SoloWork
                                                    , file.FilePath _
                                                    , templateList)
                     ' Add dat file in the localSite
-                    If Common.ApplicationConfig.AppSaveOnline AndAlso CBool(WorkConnection.Exist(File.UpdateFilePath(file.FilePath)))
+                    If Common.ApplicationConfig.AppSaveOnline AndAlso CBool(WorkConnection.Exist(Tools.File.UpdateFilePath(file.FilePath)))
                         uploadList.Add(New InfoFile(Path.CombinePath("Backup", file.FilePath, "/") _
                                                     , file.FullFilePath _
                                                     , file.Size))
@@ -525,7 +525,7 @@ Friend NotInheritable Class SoloWork
                     ' the last branch, which gives ".htaccess.dat.upd".
                     Dim obsoleteFileName As String = ""
                     If file.FileName.EndsWith("(var)")
-                        obsoleteFileName = File.UpdateFilePath(Common.GlobalConfiguration.DefaultFileName)
+                        obsoleteFileName = Tools.File.UpdateFilePath(Common.GlobalConfiguration.DefaultFileName)
                         ' This value is the one used; the name minus its five-character "(var)"
                         ' suffix, plus ".dat.upd".
                         obsoleteFileName = file.FileName.Substring(0, file.FileName.Length - 5) & ".dat.upd"
@@ -548,7 +548,7 @@ Friend NotInheritable Class SoloWork
                                                         , file.UpdateDate))
                             isValide = True
                         Case OESuccess.No
-                            If CBool(WorkConnection.Exist(File.UpdateFilePath(file.FilePath)))
+                            If CBool(WorkConnection.Exist(Tools.File.UpdateFilePath(file.FilePath)))
                                 uploadList.Add(New InfoFile(file.FilePath _
                                                       , Path.CombinePath(Common.GlobalConfiguration.LocalRootPath, file.FilePath, "/") _
                                                       , file.Size _

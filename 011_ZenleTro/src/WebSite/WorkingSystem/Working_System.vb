@@ -882,7 +882,7 @@ Friend MustInherit Class Working_System
                 If pageLinksConnection.LinksMap Is Nothing Then
                     pageLinksConnection.LinksMap = New LinksMap
                 End If
-                Web.SitemapXML.GenerateSiteMap(pageLinksConnection.LinksMap)
+                SitemapXML.GenerateSiteMap(pageLinksConnection.LinksMap)
 
                 Dim sitemapFile As OEIO.FileInfo
 

@@ -88,11 +88,11 @@ Namespace Forms.RibbonCore.App
         End Sub
 
         Private Shared Sub BBIAppSaveAll_ItemClick(sender As Object, e As ItemClickEventArgs)
-            Call PageEdit.SaveAll()
+            Call WebSite.UIAction.PageEdit.SaveAll()
         End Sub
 
         Private Shared Sub BBIAppSave_ItemClick(sender As Object, e As ItemClickEventArgs)
-            Call PageEdit.SaveActive()
+            Call WebSite.UIAction.PageEdit.SaveActive()
         End Sub
 
         Private Shared Sub BBIAppPageRefresh_ItemClick(sender As Object, e As ItemClickEventArgs)

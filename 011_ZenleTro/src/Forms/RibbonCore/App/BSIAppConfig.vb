@@ -58,26 +58,26 @@ Namespace Forms.RibbonCore.App
             ' Shift-click restores the user's saved layout. It skips the confirmation and all of
             ' the resets below.
             If My.Computer.Keyboard.ShiftKeyDown Then
-                CurrentFrmMain.DockManager.RestoreLayoutFromXml(Path.GetStructurePath(StructureType.XmlUserDockManager))
+                CurrentFrmMain.DockManager.RestoreLayoutFromXml(Path.GetStructurePath(Enu.StructureType.XmlUserDockManager))
             Else
                 ' If the default layout file is missing, an error is shown and nothing is changed.
-                If OEIO.File.Exists(Path.GetStructurePath(StructureType.XmlDefaultUserDockManager), True, True) <> OESuccess.Yes Then
+                If OEIO.File.Exists(Path.GetStructurePath(Enu.StructureType.XmlDefaultUserDockManager), True, True) <> OESuccess.Yes Then
                     ModMsgBox.OEMsgBox(Settings.MsgBox._0226, ModMsgBox.MsgBoxType.Err)
                 Else
                     If ModMsgBox.OEMsgBox(Settings.MsgBox._0228, ModMsgBox.MsgBoxType.Question_YesNo, Settings.MsgBox._0227) = ModMsgBox.MsgBoxReturn.Yes Then
-                        CurrentFrmMain.DockManager.RestoreLayoutFromXml(Path.GetStructurePath(StructureType.XmlDefaultUserDockManager))
+                        CurrentFrmMain.DockManager.RestoreLayoutFromXml(Path.GetStructurePath(Enu.StructureType.XmlDefaultUserDockManager))
                         ' The state is captured and saved right after the restore. This makes the
                         ' saved user layout match the default.
                         CurrentFrmMain.CaptureDockManagerState()
                         CurrentFrmMain.SaveUserUIConfigDockManager()
                         ' The user tools-box file is deleted before LoadElements, so the reload
                         ' cannot read it.
-                        OEIO.File.Delete(Path.GetStructurePath(StructureType.XmlUserToolsBox), True, True)
+                        OEIO.File.Delete(Path.GetStructurePath(Enu.StructureType.XmlUserToolsBox), True, True)
                         CurrentFrmMain.CtlToolsBox.LoadElements()
                         ' Display infos are cleared, then the configuration file is written at
                         ' once.
                         Common.ApplicationConfig.CleanDisplayInfos()
-                        Dim ApplicationConfigConn = New AppConfig.ApplicationConfigConn(Path.GetStructurePath(StructureType.ApplicationConfigFile), Common.ApplicationConfig)
+                        Dim ApplicationConfigConn = New AppConfig.ApplicationConfigConn(Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile), Common.ApplicationConfig)
                         ApplicationConfigConn.Save()
                     End If
                 End If

@@ -1,5 +1,5 @@
 Imports DevExpress.XtraBars
-Imports zenleTro.FrmPageView
+Imports zenleTro.Forms.FrmPageView
 Imports zenleTro.Tools
 Imports Form = System.Windows.Forms.Form
 

@@ -12,7 +12,7 @@ Namespace Forms.RibbonCore.RPPage
 
         Friend Shared Sub StartSelect()
             ' The clipboard group is shown only in the page editor.
-            If CurrentFrmPageEdit.EditorType = WebElement.EnuEditorType.Page Then
+            If CurrentFrmPageEdit.EditorType = FrmPageEdit.EnuEditorType.WYSIWYG Then
                 CurrentFrmMain.RPGPageClipboard.Visible = True
             Else
                 CurrentFrmMain.RPGPageClipboard.Visible = False

@@ -53,7 +53,7 @@ Namespace Forms.RibbonCore.RPPage
         Friend Shared Sub StartSelect()
             ''''GRID
 
-            If BaseForm.CurrentFrmPageEdit.EditorType = WebElement.Page.EnuEditorType.EditorCode Then
+            If BaseForm.CurrentFrmPageEdit.EditorType = FrmPageEdit.EnuEditorType.WYSIWYG Then
                 BaseForm.CurrentFrmMain.BBIPageDocumentZoom.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
                 BaseForm.CurrentFrmMain.BSIPageDocumentGrid.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
                 BaseForm.CurrentFrmMain.BBIDuplicateToTemplate.Visibility = DevExpress.XtraBars.BarItemVisibility.Always

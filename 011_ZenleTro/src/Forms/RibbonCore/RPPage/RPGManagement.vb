@@ -46,7 +46,7 @@ Namespace Forms.RibbonCore.RPPage
                 ' For any other editor the group is hidden and the method stops here. Security,
                 ' language, scripts, media queries and the source button then keep their previous
                 ' state.
-                If BaseForm.CurrentFrmPageEdit.EditorType = WebElement.Page.EnuEditorType.EditorCode Then
+                If BaseForm.CurrentFrmPageEdit.EditorType = FrmPageEdit.EnuEditorType.WYSIWYG Then
                     BaseForm.CurrentFrmMain.RPGPageManagement.Visible = True
                 Else
                     BaseForm.CurrentFrmMain.RPGPageManagement.Visible = False
@@ -163,7 +163,7 @@ Namespace Forms.RibbonCore.RPPage
                     Case OESuccess.Err
                         OEMsgBox(My.Resources.Text.Control._0154, ModMsgBox.MsgBoxType.Err, "") '"Error - No protection found"        
                         Exit Sub
-                    Case OESuccess.Success
+                    Case OESuccess.Yes
                         If Not WebSite.UIAction.Various.SaveHtAccess() Then OEMsgBox(My.Resources.Text.Control._0153, ModMsgBox.MsgBoxType.Err, "") 'Error while saving htaccess file
                         StartSelect()
                 End Select

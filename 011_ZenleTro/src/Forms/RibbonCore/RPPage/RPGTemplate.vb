@@ -25,7 +25,7 @@ Namespace Forms.RibbonCore.RPPage
 
             ' Templates apply only to the Page editor type. Other editors hide the group and leave
             ' the menu unfilled.
-            If CurrentFrmPageEdit.EditorType = zenleTro.Tools.Enu.EditorType.Page Then
+            If CurrentFrmPageEdit.EditorType = FrmPageEdit.EnuEditorType.WYSIWYG Then
                 CurrentFrmMain.RPGPageTemplate.Visible = True
             Else
                 CurrentFrmMain.RPGPageTemplate.Visible = False

@@ -130,7 +130,7 @@ Public NotInheritable Class RPGHome
                 ModMsgBox.OEMsgBox(String.Format(MsgBox._0300, BackupNewPath, CorrectSyzelenght), ModMsgBox.MsgBoxType.Info, "")
 
             Else
-                ModMsgBox.OEMsgBox(Msg._0111, ModMsgBox.MsgBoxType.Err, "")
+                ModMsgBox.OEMsgBox(MsgBox._0111, ModMsgBox.MsgBoxType.Err, "")
             End If
 
         Catch ex As Exception

@@ -59,7 +59,7 @@ Public NotInheritable Class RPGPages
         ' The favicon is always stored under this fixed name, whatever the chosen file is called.
         Dim FavIconName As String = "favicon.oe.ico"
         Dim ListOfExtention As String() = {".ico"}
-        Dim MyConfigBiblio As New ConfigBiblio(False, False, False, False, True, ListOfExtention)
+        Dim MyConfigBiblio As New WebElement.Common.Attributes.ConfigBiblio(False, False, False, False, True, ListOfExtention)
 
         BaseForm.CurrentFrmLibrary.Config = MyConfigBiblio
 

@@ -133,14 +133,14 @@ Public NotInheritable Class RPGSize
         If _ActivatorItem Is Nothing = False Then
             With CurrentFrmPageEdit.Selected.Elements(0)
                 ' The before and after snapshots must wrap the style change.
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.Before)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.Before)
                 If _ActivatorItem Is _BBISizeWidth Then
                     ' This handler assigns Unit only. It never sets Value.
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Width.Unit = WebElement.StylesManager.CssItems.CssEnum.Unit.pixel
                 ElseIf _ActivatorItem Is _BBISizeHeight Then
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Height.Unit = WebElement.StylesManager.CssItems.CssEnum.Unit.pixel
                 End If
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.After)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.After)
                 UpdateUI()
             End With
         End If
@@ -151,13 +151,13 @@ Public NotInheritable Class RPGSize
 
         If _ActivatorItem Is Nothing = False Then
             With CurrentFrmPageEdit.Selected.Elements(0)
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.Before)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.Before)
                 If _ActivatorItem Is _BBISizeWidth Then
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Width.Unit = WebElement.StylesManager.CssItems.CssEnum.Unit.percentage
                 ElseIf _ActivatorItem Is _BBISizeHeight Then
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Height.Unit = WebElement.StylesManager.CssItems.CssEnum.Unit.percentage
                 End If
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.After)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.After)
                 UpdateUI()
             End With
         End If
@@ -169,7 +169,7 @@ Public NotInheritable Class RPGSize
 
         If _ActivatorItem Is Nothing = False Then
             With CurrentFrmPageEdit.Selected.Elements(0)
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.Before)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.Before)
                 If _ActivatorItem Is _BBISizeWidth Then
                     ' A box that is 100% wide with a nonzero left offset extends past its
                     ' container, so Left is reset. Top is reset the same way for a 100% height.
@@ -179,7 +179,7 @@ Public NotInheritable Class RPGSize
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Height.SetCss("100%")
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Top.SetCss("0")
                 End If
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.After)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.After)
                 UpdateUI()
 
             End With
@@ -191,7 +191,7 @@ Public NotInheritable Class RPGSize
         If _ActivatorItem Is Nothing = False Then
             With CurrentFrmPageEdit.Selected.Elements(0)
 
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.Before)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.Before)
 
                 If _ActivatorItem Is _BBISizeWidth Then
                     ' Only the Auto flag is set and the unit is kept. UpdatePMElemSizeCheck tests
@@ -200,7 +200,7 @@ Public NotInheritable Class RPGSize
                 ElseIf _ActivatorItem Is _BBISizeHeight Then
                     .StylesSkin.BaseDiv(CurrentFrmPageEdit.MediaKey).Height.Auto = True
                 End If
-                CurrentFrmPageEdit.AddSnapShootStyles(.ID, Tools.Enu.EnuSnapShootType.After)
+                CurrentFrmPageEdit.AddSnapShootStyles(CurrentFrmPageEdit.Selected.Elements(0), Tools.Enu.EnuSnapShootType.After)
 
                 UpdateUI()
 

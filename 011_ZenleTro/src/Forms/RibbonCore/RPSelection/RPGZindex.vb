@@ -70,7 +70,7 @@ Public NotInheritable Class RPGZindex
         ' The selection boxes are refreshed first, then the browser z-indexes, and only then is
         ' the after snapshot taken.
         CurrentFrmPageEdit.ControlElementMap.RunElementMap( _
-            Controls.CtlElementMap.EnuElementMapAction.select_box_update, _
+            Controls.CtlElementMap.EnuElementMapAction.UpdateZindex, _
             CurrentFrmPageEdit.Selected.Elements)
         CurrentFrmPageEdit.ToJS.UpdateAllZIndex()
         CurrentFrmPageEdit.AddPageSnapShootAllElementsIndex(Tools.Enu.EnuSnapShootType.After)
@@ -85,7 +85,7 @@ Public NotInheritable Class RPGZindex
             CurrentFrmPageEdit.PageConnection.Page.ZindexNext(oElement.ID)
         Next
         CurrentFrmPageEdit.ControlElementMap.RunElementMap( _
-            Controls.CtlElementMap.EnuElementMapAction.select_box_update, _
+            Controls.CtlElementMap.EnuElementMapAction.UpdateZindex, _
             CurrentFrmPageEdit.Selected.Elements)
         CurrentFrmPageEdit.ToJS.UpdateAllZIndex()
         CurrentFrmPageEdit.AddPageSnapShootAllElementsIndex(Tools.Enu.EnuSnapShootType.After)
@@ -100,7 +100,7 @@ Public NotInheritable Class RPGZindex
             CurrentFrmPageEdit.PageConnection.Page.ZindexFirst(oElement.ID)
         Next
         CurrentFrmPageEdit.ControlElementMap.RunElementMap( _
-            Controls.CtlElementMap.EnuElementMapAction.select_box_update, _
+            Controls.CtlElementMap.EnuElementMapAction.UpdateZindex, _
             CurrentFrmPageEdit.Selected.Elements)
         CurrentFrmPageEdit.ToJS.UpdateAllZIndex()
         CurrentFrmPageEdit.AddPageSnapShootAllElementsIndex(Tools.Enu.EnuSnapShootType.After)
@@ -115,7 +115,7 @@ Public NotInheritable Class RPGZindex
             CurrentFrmPageEdit.PageConnection.Page.ZindexBack(oElement.ID)
         Next
         CurrentFrmPageEdit.ControlElementMap.RunElementMap( _
-           Controls.CtlElementMap.EnuElementMapAction.select_box_update, _
+           Controls.CtlElementMap.EnuElementMapAction.UpdateZindex, _
            CurrentFrmPageEdit.Selected.Elements)
         CurrentFrmPageEdit.ToJS.UpdateAllZIndex()
         CurrentFrmPageEdit.AddPageSnapShootAllElementsIndex(Tools.Enu.EnuSnapShootType.After)

@@ -283,13 +283,13 @@ Namespace Forms.RibbonCore.RPStyles
                 Exit Sub
             End If
 
-            ' The BeforeChanged snapshot must come before the loop and AfterChanged after it, so
+            ' The Before snapshot must come before the loop and After after it, so
             ' that the pair brackets exactly these style writes.
-            BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Tools.Enu.EnuSnapShootType.BeforeChanged)
+            BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Tools.Enu.EnuSnapShootType.Before)
             For Each ele In BaseForm.CurrentFrmPageEdit.Selected.Elements
                 ele.StylesSkin.GetZone(_ZoneName).GetStyles(_MediaKey, _StyleState).Font.Family = _SelectedValue
             Next
-            BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Tools.Enu.EnuSnapShootType.AfterChanged)
+            BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Tools.Enu.EnuSnapShootType.After)
 
             BaseForm.CurrentFrmPageEdit.LiveUpdateStylesSelected(_ZoneName, _StyleState)
             BaseForm.CurrentFrmMain.CtlStyles.CtlStylesCss.PropertyGrid.Refresh()

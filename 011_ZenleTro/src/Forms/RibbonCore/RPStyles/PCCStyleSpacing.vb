@@ -99,13 +99,13 @@ Namespace Forms.RibbonCore.RPStyles
 
                 ' The OnLiveUpdate snapshot must be taken before the values change and
                 ' OnLiveUpdateWithResult after, so the undo entry covers both states.
-                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.OnLiveUpdate)
+                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.Before)
 
                 For Each element As ElementBase In CurrentFrmPageEdit.Selected.Elements
                     SetStyleSpacingElement(element, _SelectedValue)
                 Next
 
-                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.OnLiveUpdateWithResult)
+                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.After)
 
                 CurrentFrmPageEdit.LiveUpdateStylesSelected(_ZoneName, _StyleState)
                 CurrentFrmMain.CtlStyles.CtlStylesCss.PropertyGrid.Refresh()

@@ -112,14 +112,14 @@ Namespace Forms.RibbonCore.RPStyles
 
                 ' The before and after snapshots must bracket the writes in this order for undo to
                 ' restore the previous width.
-                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.OnLiveUpdate)
+                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.Before)
 
                 For Each element As ElementBase In CurrentFrmPageEdit.Selected.Elements
                     ' Only the number is written here. The width's unit is left as it was.
                     element.StylesSkin.GetZone(_ZoneName).GetStyles(_MediaKey, _StyleState).Border.Width.Value = _SelectedValue
                 Next
 
-                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.OnLiveUpdateWithResult)
+                CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.After)
 
                 CurrentFrmPageEdit.LiveUpdateStylesSelected(_ZoneName, _StyleState)
                 CurrentFrmMain.CtlStyles.CtlStylesCss.PropertyGrid.Refresh()

@@ -306,15 +306,15 @@ Namespace Forms.RibbonCore.RPStyles
                                     End If
                                 Next
                             End If
-                            ' The Code snapshot must come before AddLink and the _ElementStruct
+                            ' The Before snapshot must come before AddLink and the After
                             ' snapshot after it, so that both states around the change are
                             ' recorded.
                             If isChangePath Then
-                                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(Enu.EnuSnapShootType.Code)
+                                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(Enu.EnuSnapShootType.Before)
                             End If
                             localizableHtml.AddLink(frm.SelectedLink)
                             If isChangePath Then
-                                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(Enu.EnuSnapShootType._ElementStruct)
+                                BaseForm.CurrentFrmPageEdit.AddPageSnapShootPage(Enu.EnuSnapShootType.After)
                             End If
 
                             ' The anchor value is built from the link id, the element id and the

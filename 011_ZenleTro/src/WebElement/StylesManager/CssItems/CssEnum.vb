@@ -106,6 +106,8 @@ Namespace WebElement.StylesManager.CssItems
             block = 2
             none = 3
             inline_block = 4
+            table = 5
+            table_cell = 6
         End Enum
 
         <TypeConverter(GetType(TConvCssEnumVisibility))>
@@ -250,6 +252,9 @@ Namespace WebElement.StylesManager.CssItems
             xheight = 6
             point = 7
             pica = 8
+            root_typo = 9
+            viewport_width = 10
+            viewport_height = 11
         End Enum
 
         <TypeConverter(GetType(TConvCssEnumInset))>
