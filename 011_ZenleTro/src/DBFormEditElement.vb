@@ -200,7 +200,7 @@ Public Class DBFormEditElement
     Private Sub _GetSrcList(ByRef containers As List(Of DB.Exchange.DataContainerBase), ByRef ids As List(Of String))
 
         'Database values
-        For Each a In _El.Page.DB.DynActions
+        For Each a As DB.Actions.DBActionBase In _El.Page.DB.DynActions
             Dim sq = a.SQLGen
             If sq IsNot Nothing Then
                 If TypeOf (sq) Is DB.Exchange.DBSQLBaseRead Then

@@ -42,7 +42,7 @@ Public Class ElementEditorService
 			undo.Add(Clone(_Element))
 			prp.SetValue(_Element, newValue)
 			PageUpdateElementByPropertyMode(New List(Of ElementBase) From {_Element}, _Element, propertyName)
-			FrmPageEdit.PageUpdated = True
+			BaseForm.CurrentFrmPageEdit.PageUpdated = True
 		End If
 	End Sub
 

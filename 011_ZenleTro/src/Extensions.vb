@@ -174,6 +174,15 @@ Public Class SkinsImages
         End If
     End Sub
 
+    ''' <summary>
+    ''' The form designers give the picture itself (My.Resources.LibImg16) with its library path:
+    ''' it is inserted under its name at that index.
+    ''' </summary>
+    <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
+    Public Shadows Sub InsertImage(image As Image, name As String, path As String, index As Integer)
+        MyBase.InsertImage(image, name, index)
+    End Sub
+
     Friend Sub ChangeSkin()
         _ImagesEx.ChangeSkin
     End Sub

@@ -317,7 +317,7 @@ Quit:
 
         If Selected.IsTextEdit Then
 
-            Dim clipHtmlLoc As WebElement.DataType.LocalizableHtml = Selected.Elements(0).Item(Selected.PropertyName)
+            Dim clipHtmlLoc As WebElement.DataType.LocalizableHtml = Selected.Elements(0).PropertyValue(Selected.PropertyName)
             If clipHtmlLoc IsNot Nothing Then ToJS.ClipboardCopy(clipHtmlLoc)
 
         Else
@@ -335,7 +335,7 @@ Quit:
 
         If Selected.IsTextEdit Then
 
-            Dim clipHtmlLoc As WebElement.DataType.LocalizableHtml = Selected.Elements(0).Item(Selected.PropertyName)
+            Dim clipHtmlLoc As WebElement.DataType.LocalizableHtml = Selected.Elements(0).PropertyValue(Selected.PropertyName)
             If clipHtmlLoc IsNot Nothing Then ToJS.ClipboardCut(clipHtmlLoc)
 
         Else

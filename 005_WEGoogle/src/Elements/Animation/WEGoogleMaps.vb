@@ -21,7 +21,7 @@ Namespace Elements.Animation
         ''' This uses the same converter type as the analytics element.
         ''' </summary>
         <TypeConverter(GetType(TConvGoogleAnalytics))> _
-        <PageUpdateMode(PageUpdateMode.EnuUpdateMode.Non)> _
+        <PageUpdateMode(PageUpdateMode.EnuUpdateMode.None)> _
         <LocalizableCatAtt(LocalizableCatAtt.EnumWECategory.Edition)> _
         <Editor(GetType(UITypeGoogleMaps), GetType(System.Drawing.Design.UITypeEditor))> _
         <LocalizableDescAtt("_D002")> _
@@ -36,7 +36,7 @@ Namespace Elements.Animation
         '*******************************
         Public Sub New(ByVal page As Page, ByVal parentID As String, ByVal templateName As String)
             ' The type name passed here must match the class name.
-            MyBase.New(ElementBase.EnuElementType.div, "WEGoogleMaps", page, parentID, templateName)
+            MyBase.New(ElementBase.EnuElementType.PageEdit, "WEGoogleMaps", page, parentID, templateName)
         End Sub
 
 #End Region
@@ -49,15 +49,15 @@ Namespace Elements.Animation
         Protected Overrides Sub OnOpen()
             '******************************************
             'Proprietés de l'onglet "Element" de la toolbox
-            ElementInfo.ToolBoxCaption = My.Resources.Text.GoogleProperties._GM001
-            ElementInfo.ToolBoxDescription = My.Resources.Text.GoogleProperties._GM002
-            ElementInfo.VersionMajor = 1
-            ElementInfo.VersionMinor = 0
-            ElementInfo.GroupName = "NBGroupAnimation"
+            ElementInfo.UserInfos.CurrentCaption = My.Resources.Text.GoogleProperties._GM001
+            ElementInfo.UserInfos.CurrentDescription = My.Resources.Text.GoogleProperties._GM002
+            ElementInfo.Version = New Version(1, 0)
+            ElementInfo.Group = ElementInfo.EnuGroup.Animation
+            ElementInfo.UserInfos.CurrentGroup = "NBGroupAnimation"
             ElementInfo.ToolBoxIco = My.Resources.WEMap
             ' The element can be resized in every direction, and the placeholder table is sized to
             ' fill whatever box results.
-            TypeResize = ElementBase.EnuTypeResize.All
+            TypeResize = ElementBase.EnuTypeResize.Both
             '******************************************
             'Proprietés de l'onglet "Properties" de l'objet dans l'arbre des calques
             'Propriétés ouverte par defaut
@@ -77,7 +77,7 @@ Namespace Elements.Animation
             ' The begin and end tags wrap both branches, so the div is always written.
             Me.RenderBeginTag(writer)
             'Rendu du contenu de l'objet
-            If String.IsNullOrEmpty(Script) Or Page.RenderMode = Page.EnuTypeRenderMode.Edition Then
+            If String.IsNullOrEmpty(Script) Or Page.RenderMode = Page.EnuTypeRenderMode.Editor Then
                 ' The placeholder is used when Script is empty and always in Edition mode, so the
                 ' real map only appears in rendered pages.
                 writer.WriteBeginTag("table")

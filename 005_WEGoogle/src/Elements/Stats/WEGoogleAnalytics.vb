@@ -36,7 +36,7 @@ Namespace Elements.Stats
         '*******************************
         Public Sub New(ByVal page As Page, ByVal parentID As String, ByVal templateName As String)
             ' The type name passed here must match the class name.
-            MyBase.New(ElementBase.EnuElementType.html, "WEGoogleAnalytics", page, parentID, templateName)
+            MyBase.New(ElementBase.EnuElementType.HiddenEdit, "WEGoogleAnalytics", page, parentID, templateName)
         End Sub
 
 #End Region
@@ -49,14 +49,14 @@ Namespace Elements.Stats
         Protected Overrides Sub OnOpen()
             '******************************************
             'Propriétés de l'onglet "Elément" de la toolbox
-            ElementInfo.ToolBoxCaption = My.Resources.Text.GoogleProperties._GA001
-            ElementInfo.ToolBoxDescription = My.Resources.Text.GoogleProperties._GA002
-            ElementInfo.VersionMajor = 1
-            ElementInfo.VersionMinor = 0
-            ElementInfo.GroupName = "NBGroupStats"
+            ElementInfo.UserInfos.CurrentCaption = My.Resources.Text.GoogleProperties._GA001
+            ElementInfo.UserInfos.CurrentDescription = My.Resources.Text.GoogleProperties._GA002
+            ElementInfo.Version = New Version(1, 0)
+            ElementInfo.Group = ElementInfo.EnuGroup.Stats
+            ElementInfo.UserInfos.CurrentGroup = "NBGroupStats"
             ElementInfo.ToolBoxIco = My.Resources.WEAnalytics
             ' The element has a fixed size and cannot be resized.
-            TypeResize = zenleTro.WebElement.Elements.ElementBase.EnuTypeResize.Non
+            TypeResize = zenleTro.WebElement.Elements.ElementBase.EnuTypeResize.None
 
             '******************************************
             'Proprietés de l'onglet "Properties" de l'objet dans l'arbre des calques
@@ -77,10 +77,10 @@ Namespace Elements.Stats
             ' Only View mode is handled, so in any other mode no script block is added and the
             ' base handler is not called.
             Select Case mode
-                Case Page.EnuTypeRenderMode.View
+                Case Page.EnuTypeRenderMode.Export
                     ' The element ID names the block, and Script goes into the head exactly as
                     ' typed.
-                    blocJs = New ScriptBlock(Me.ID, EnuScriptType.RenderCode, Me.Script, EnuScriptPosition.Head)
+                    blocJs = New ScriptBlock(Me.ID, EnuScriptType.Javascript, Me.Script, EnuScriptPosition.Head)
                     AddBlockScripts(blocJs)
                     ' The base call sits inside the View case, so it runs only in that mode.
                     MyBase.OnPageBeforeRender(mode)

@@ -228,7 +228,7 @@ Public Class FrmDBActionRead
             CGroupBy.Checked = False
             If sqlI IsNot Nothing AndAlso DBTools.S1(sqlI.SQLOperation) Then
                 TFormula.Text = sqlI.SQLOperation
-                CGroupBy.Checked = _Action.SQLGet.SQLItemGroupBy(sqlI)
+                CGroupBy.Checked = _Action.SQLGet.GroupByItem(sqlI)
             End If
         Catch ex As Exception
             OEBug.Capture(ex, True, True, "")
@@ -535,7 +535,7 @@ Public Class FrmDBActionRead
                 Dim sqlI As zenleTro.DB.DBValues.DBSQLColumnItem
                 sqlI = _CurrentSQLItem()
                 If sqlI Is Nothing Then Exit Sub
-                _Action.SQLGet.SQLItemGroupBy(sqlI) = CGroupBy.Checked
+                _Action.SQLGet.GroupByItem(sqlI) = CGroupBy.Checked
                 _UpdateSQL()
             Catch ex As Exception
                 OEBug.Capture(ex, True, True, "")

@@ -1,4 +1,5 @@
 Imports ZenleTro.DB.DBValues
+Imports ZenleTro.DB.Exchange
 Imports ZenleTro.WebElement
 
 Namespace DB.DBForm

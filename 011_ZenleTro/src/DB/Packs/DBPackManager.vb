@@ -855,7 +855,7 @@ SelectFileLabel:
                                 'html modifiers 
                                 For Each m In el.HtmlModifiers
                                     If m IsNot Nothing Then
-                                        Dim fi = m(False, False)
+                                        Dim fi = m.FormattedItem(False, False)
                                         If fi IsNot Nothing Then
 
                                             If Not packList.Contains(fi) Then packList.Add(fi)
@@ -1341,8 +1341,8 @@ SelectFileLabel:
                     'HTML Modifiers 
                     For Each m In el.HtmlModifiers
                         If m Is Nothing Then Continue For
-                        If m(False, False) IsNot Nothing Then
-                            If usedDynItems.Contains(m(False, False)) = False Then usedDynItems.Add(m(False, False))
+                        If m.FormattedItem(False, False) IsNot Nothing Then
+                            If usedDynItems.Contains(m.FormattedItem(False, False)) = False Then usedDynItems.Add(m.FormattedItem(False, False))
                         End If
                     Next
                 End If

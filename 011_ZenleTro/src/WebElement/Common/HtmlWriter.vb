@@ -199,6 +199,39 @@ Namespace WebElement.Common
             End If
         End Sub
 
+        ''' <summary>
+        ''' Writes the HTML held by the element's property (a LocalizableHtml, in the page's culture),
+        ''' editable in place in the editor (see ElementBase.RenderBeginTextEdit). Used by the generic
+        ''' elements' oe:property:htmledit tag.
+        ''' </summary>
+        Public Sub WriteHtmlBlockEdit(ByVal element As Elements.ElementBase, ByVal propertyName As String, ByVal multiline As Boolean)
+            element.RenderBeginTextEdit(Me, propertyName, multiline)
+            Dim prop As Reflection.PropertyInfo = element.GetType().GetProperty(propertyName)
+            Dim value As Object = If(prop Is Nothing, Nothing, prop.GetValue(element, Nothing))
+            If TypeOf value Is DataType.LocalizableString Then
+                Write(CType(value, DataType.LocalizableString).GetValue(element.Page.Culture))
+            ElseIf value IsNot Nothing Then
+                Write(value.ToString())
+            End If
+            element.RenderEndTextEdit(Me)
+        End Sub
+
+        ''' <summary>
+        ''' As WriteHtmlBlockEdit, inside a link to the target of link (a LinksManager.Link) when it has one.
+        ''' </summary>
+        Public Sub WriteHtmlBlockLinkEdit(ByVal element As Elements.ElementBase, ByVal propertyName As String, ByVal multiline As Boolean, ByVal link As Object, ByVal withTarget As Boolean, Optional ByVal culture As String = "Current")
+            Dim lnk As LinksManager.Link = TryCast(link, LinksManager.Link)
+            If lnk Is Nothing Then
+                WriteHtmlBlockEdit(element, propertyName, multiline)
+                Exit Sub
+            End If
+            WriteOpenTag("a")
+            WriteHrefAttribute(element, lnk, withTarget, culture)
+            WriteCloseTag()
+            WriteHtmlBlockEdit(element, propertyName, multiline)
+            WriteEndTag("a")
+        End Sub
+
     End Class
 
 End Namespace

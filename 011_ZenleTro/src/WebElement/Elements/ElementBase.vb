@@ -442,7 +442,12 @@ Namespace WebElement.Elements
 #Region "Events"
 
         Protected Friend Overridable Sub OnOpen()
-            OnOpen(New List(Of StylesManager.ConfigStylesZone))
+            ' A generic element opens from its definition (OnOpenGData), which sets its zones itself.
+            If IsGeneric() Then
+                OpenGenericData()
+            Else
+                OnOpen(New List(Of StylesManager.ConfigStylesZone))
+            End If
         End Sub
 
         ''' <summary>

@@ -328,7 +328,7 @@ Namespace Forms.RibbonCore.RPStyles
                     GlobalConfiguration.CreateSiteFontsCssFile()
                     LoadSiteFonts()
 
-                    ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.Control._0340, vbNewLine))
+                    ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.Control._0340, vbNewLine), ModMsgBox.MsgBoxType.Info)
 
                     For Each frm As FrmPageEdit In Tools.Frm.GetAllOpenPageEdit()
                         frm.ReloadCurrentEditor()
@@ -425,7 +425,7 @@ Namespace Forms.RibbonCore.RPStyles
 
                 'Copier la police dans le dossier du site
                 If OEIO.File.Exists(destFilePath) OrElse GlobalConfiguration.FindSiteFontByName(FontName) IsNot Nothing Then
-                    ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.Control._0341, FontName))
+                    ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.Control._0341, FontName), ModMsgBox.MsgBoxType.Info)
                     Exit Sub
                 End If
 

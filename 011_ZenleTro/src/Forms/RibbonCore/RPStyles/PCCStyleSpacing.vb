@@ -97,8 +97,8 @@ Namespace Forms.RibbonCore.RPStyles
         Private Shared Sub SaveResult()
             If CurrentFrmPageEdit IsNot Nothing Then
 
-                ' The OnLiveUpdate snapshot must be taken before the values change and
-                ' OnLiveUpdateWithResult after, so the undo entry covers both states.
+                ' The Before snapshot must be taken before the values change and
+                ' After after, so the undo entry covers both states.
                 CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, EnuSnapShootType.Before)
 
                 For Each element As ElementBase In CurrentFrmPageEdit.Selected.Elements

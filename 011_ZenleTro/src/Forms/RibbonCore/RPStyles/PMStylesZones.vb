@@ -41,7 +41,7 @@ Friend NotInheritable Class PMStylesZones
         _PMStylesZones.BeginUpdate()
         ' Zones are listed only when every selected element has the same type; otherwise only the
         ' first element's BaseDiv is offered.
-        If IsSelectedElementsSameType() Then
+        If Tools.WebElem.IsSelectedElementsSameType() Then
             Dim i As Integer = 1
             Dim elemName As String = CurrentFrmPageEdit.Selected.Elements(0).UniqueName
             For Each z In CurrentFrmPageEdit.Selected.Elements(0).StylesSkin.ZonesSorted

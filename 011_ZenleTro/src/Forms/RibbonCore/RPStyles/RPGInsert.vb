@@ -34,8 +34,8 @@ Namespace Forms.RibbonCore.RPStyles
             ' Only acts when exactly one element is selected. With none or several selected, the
             ' click does nothing.
             If CurrentFrmPageEdit.Selected.Elements.Count = 1 Then
-                Dim element As Elements.ElementBase = CurrentFrmPageEdit.Selected.Elements(0)
-                Dim html As DataType.LocalizableHtml = element.Item(CurrentFrmPageEdit.Selected.PropertyName)
+                Dim element As WebElement.Elements.ElementBase = CurrentFrmPageEdit.Selected.Elements(0)
+                Dim html As DataType.LocalizableHtml = element.PropertyValue(CurrentFrmPageEdit.Selected.PropertyName)
 
                 ' If the selected property gives no HTML value, the dialog is never shown.
                 If html IsNot Nothing Then

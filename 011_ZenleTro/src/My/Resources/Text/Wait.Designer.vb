@@ -1260,5 +1260,131 @@ Namespace My.Resources.Text
                 Return ResourceManager.GetString("_0208", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property _0204() As String
+            Get
+                Return ResourceManager.GetString("_0204", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0205() As String
+            Get
+                Return ResourceManager.GetString("_0205", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0206() As String
+            Get
+                Return ResourceManager.GetString("_0206", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0207() As String
+            Get
+                Return ResourceManager.GetString("_0207", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0209() As String
+            Get
+                Return ResourceManager.GetString("_0209", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0210() As String
+            Get
+                Return ResourceManager.GetString("_0210", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0211() As String
+            Get
+                Return ResourceManager.GetString("_0211", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0212() As String
+            Get
+                Return ResourceManager.GetString("_0212", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0213() As String
+            Get
+                Return ResourceManager.GetString("_0213", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0214() As String
+            Get
+                Return ResourceManager.GetString("_0214", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0215() As String
+            Get
+                Return ResourceManager.GetString("_0215", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0216() As String
+            Get
+                Return ResourceManager.GetString("_0216", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0217() As String
+            Get
+                Return ResourceManager.GetString("_0217", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0218() As String
+            Get
+                Return ResourceManager.GetString("_0218", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0219() As String
+            Get
+                Return ResourceManager.GetString("_0219", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0220() As String
+            Get
+                Return ResourceManager.GetString("_0220", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0221() As String
+            Get
+                Return ResourceManager.GetString("_0221", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0222() As String
+            Get
+                Return ResourceManager.GetString("_0222", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0223() As String
+            Get
+                Return ResourceManager.GetString("_0223", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0224() As String
+            Get
+                Return ResourceManager.GetString("_0224", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0225() As String
+            Get
+                Return ResourceManager.GetString("_0225", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace
