@@ -39,9 +39,9 @@ Public Class ElementEditorService
 		If Not oldValue Is newValue Then
 			Dim undo As New List(Of ElementBase)
 			' The clone is taken before SetValue, so it holds the old state.
-			undo.Add(Clone(_Element))
+			undo.Add(Serialization.Clone(_Element))
 			prp.SetValue(_Element, newValue)
-			PageUpdateElementByPropertyMode(New List(Of ElementBase) From {_Element}, _Element, propertyName)
+			PageUpdateElementByPropertyMode(undo, _Element, propertyName)
 			BaseForm.CurrentFrmPageEdit.PageUpdated = True
 		End If
 	End Sub

@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class CtlSiteMap
                 ' --------------------
 
                 If Not GlobalConfiguration.IamADMIN Then
-                    Dim Connexion = New LinksMapConnection()
+                    Dim Connexion = New LinksMapConnection(False)
 
                     ' Non-admins need a links map and read rights on the home page. Otherwise the
                     ' open silently does nothing.
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class CtlSiteMap
                 BlockedByMe(_selectedNode)
 
                 Dim nodePath = GetNode_FullPath(_selectedNode)
-                WebSite.UIAction.PageEdit.Open(nodePath, New Rights(nodePath, True, _RenameRight, _Add_UpdateRight, _DeleteRight, _UploadRight))
+                WebSite.UIAction.PageEdit.Open(nodePath, New Rights(nodePath, True, _RenameRight, _Add_UpdateRight, _DeleteRight, _UploadRight), False)
 
             Case OENode.OEGarbage
                 Dim FrmGarbage As New FrmGarbage
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class CtlSiteMap
                 Dim FrmDBConn = New DB.DBForm.FrmDBConn(My.Resources.Text.Control._0367, GlobalConfiguration.DBConnProject.Item("Default"))
                 Select Case FrmDBConn.ShowDialog
                     Case Windows.Forms.DialogResult.OK
-                        GlobalConfiguration.SaveSiteConfig1()
+                        GlobalConfiguration.SaveSiteConfig1(False)
                         DB.DBSrc.DBConn.UpdateConnectionsToPHP()
                 End Select
 
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class CtlSiteMap
     Private Sub OpenExternalTools(toolName As String)
         ' Modifié 04/08/2017
         Wait.RunAction(Sub(actionArg) RunExternalTools(actionArg),
-                       New Wait.ActionArg(Of String)(GetExternalUrl(toolName)),
+                       New Wait.ActionArg(Of String)(Tools.Path.GetExternalUrl(toolName)),
                        "Open web service")
     End Sub
 
@@ -213,22 +213,22 @@ Partial Friend NotInheritable Class CtlSiteMap
         ' -------------------
         Select Case _selectedTypeNode
             Case OENode.UserNodeFolder              ' Supprime répertoire
-                If Not FolderDelete(nodeToDelete, GetNode_FullPath(nodeToDelete)) Then Return
+                If Not WebSite.UIAction.Various.FolderDelete(nodeToDelete, GetNode_FullPath(nodeToDelete)) Then Return
 
             Case OENode.UserNodeFile                ' Supprime fichier .xml
                 ' Vérification    
                 ' --------------
-                If Not WebSite.UIAction.Page.PageDelete(nodePath, SizeWriting(GetNode_ObjectSize(nodeToDelete))) Then Return
+                If Not WebSite.UIAction.Page.PageDelete(nodePath, Tools.Various.SizeWriting(GetNode_ObjectSize(nodeToDelete))) Then Return
 
             Case OENode.UserNode
                 ' A generic user node is handled as a folder or as a file depending on what is on
                 ' disk at its path.
                 If Path.IsDirectory(nodePath) Then
                     ' Supprime répertoire
-                    If Not FolderDelete(nodeToDelete, GetNode_FullPath(nodeToDelete)) Then Return
+                    If Not WebSite.UIAction.Various.FolderDelete(nodeToDelete, GetNode_FullPath(nodeToDelete)) Then Return
                 Else
                     ' Supprime un fichier
-                    If Not WebSite.UIAction.Page.PageDelete(nodePath, SizeWriting(GetNode_ObjectSize(nodeToDelete))) Then Return
+                    If Not WebSite.UIAction.Page.PageDelete(nodePath, Tools.Various.SizeWriting(GetNode_ObjectSize(nodeToDelete))) Then Return
                 End If
 
             Case OENode.OETemplates
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class CtlSiteMap
             If ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0192, MsgBoxType.Question_YesNo, "") <> MsgBoxReturn.No Then
 
                 ' Close form
-                Dim frmDefaultPage = FindFrmPageEdit(GlobalConfiguration.DefaultFileName)
+                Dim frmDefaultPage = Tools.Frm.FindFrmPageEdit(GlobalConfiguration.DefaultFileName)
                 If frmDefaultPage IsNot Nothing Then
                     ' Cleared before closing, so the form is closed as having no pending changes
                     ' before its file is deleted.
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class CtlSiteMap
                 End If
 
                 ' 1.2) Delete default file
-                GlobalConfiguration.WorkingSystem.PageDelete(GlobalConfiguration.DefaultFileName)
+                GlobalConfiguration.WorkingSystem.PageDelete(GlobalConfiguration.DefaultFileName, "")
 
                 ' If the home node is the current selection, this also clears _selectedNode, so
                 ' the copy of child nodes further down is skipped.
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class CtlSiteMap
                 Dim newPage = GlobalConfiguration.WorkingSystem.PageNew("", GlobalConfiguration.DefaultFileName)
 
                 ' Save the new file into the working folder
-                GlobalConfiguration.WorkingSystem.PageSave(newPage, True)
+                GlobalConfiguration.WorkingSystem.PageSave(newPage, True, True, False)
             End If
 
         End If
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class CtlSiteMap
         ' ----
 
         Dim serialNumber As String = String.Empty
-        Dim Connexion = New LinksMapConnection()
+        Dim Connexion = New LinksMapConnection(False)
 
         ' Without a links map, no serial can be read and the tree is not updated. The view is only
         ' refreshed.
@@ -490,13 +490,13 @@ Partial Friend NotInheritable Class CtlSiteMap
             Dim nodeFileName = OEIO.Path.GetFileNameWithoutExtension(sourcefile)
 
             ' 1) Home -> temp
-            If PageRename(destFile, tempGuid, newFileExt) Then step4 += 1
+            If GlobalConfiguration.WorkingSystem.PageRename(destFile, tempGuid, newFileExt) Then step4 += 1
 
             ' 2) Node -> home
-            If PageRename(sourcefile, newFileName, destFile) Then step4 += 1
+            If GlobalConfiguration.WorkingSystem.PageRename(sourcefile, newFileName, destFile) Then step4 += 1
 
             ' 3) temp -> node
-            If PageRename(newFileExt, nodeFileName, sourcefile) Then step4 += 1
+            If GlobalConfiguration.WorkingSystem.PageRename(newFileExt, nodeFileName, sourcefile) Then step4 += 1
 
             ' Renames that already succeeded are not undone here. The files stay in their
             ' intermediate names and the message asks the user to finish the swap by hand.
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
             ' The home page is reopened with every right set, whatever the user's rights for the
             ' swapped page.
-            PageEdit.Open(destFile, New Rights(destFile, True, True, True, True, True))
+            PageEdit.Open(destFile, New Rights(destFile, True, True, True, True, True), False)
 
         Catch ex As Exception
             OEBug.Capture(ex, True, True)
@@ -725,13 +725,13 @@ Partial Friend NotInheritable Class CtlSiteMap
                 Select Case nodeType
 
                     Case OENode.UserNodeFolder
-                        validChange = FolderRename(oldNodeName, newFileName, newNodeName, e.Node)
+                        validChange = WebSite.UIAction.Various.FolderRename(oldNodeName, newFileName, newNodeName, e.Node)
 
                     Case OENode.UserNodeFile, OENode.UserNode
-                        validChange = PageRename(oldNodeName, newFileName, newNodeName, e.Node)
+                        validChange = WebSite.UIAction.Page.PageRename(oldNodeName, newFileName, newNodeName, e.Node)
 
                     Case OENode.OETemplates
-                        validChange = RenameTemplate(oldNodeName, newNodeName)
+                        validChange = WebSite.UIAction.Template.RenameTemplate(oldNodeName, newNodeName)
 
                 End Select
 

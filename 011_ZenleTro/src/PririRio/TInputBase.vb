@@ -463,6 +463,8 @@ Namespace PririRio
 
         Enum EnuWriteMode
             All = 0
+            ''' <summary>The usual write: the same as All.</summary>
+            Normal = All
             TimeOnly = 1
         End Enum
 

@@ -26,6 +26,14 @@ Public Class TPage
         _Serial = serial
     End Sub
 
+    ''' <summary>
+    ''' Values of the Status column: 0 once the page is analysed, PreliminaryCheck (1) while it waits
+    ''' for its analysis (see DBResults.IsPageQueuedForAnalysis).
+    ''' </summary>
+    Enum enuStatus
+        PreliminaryCheck = 1
+    End Enum
+
     Dim _Summaries As Dictionary(Of String, Object)
     ''' <summary>
     ''' Key/Value stockage; peu être utilisé et envoyer à la vue

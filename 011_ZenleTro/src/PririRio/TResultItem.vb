@@ -35,6 +35,16 @@ Public Class TResultItem
         Ignored = 200
     End Enum
 
+    ''' <summary>
+    ''' Values of the State column (see RealStatus): NA_Auto for a new item, whose status follows its
+    ''' score; OK_User for an item the user set OK, which counts as ignored and is left out of the
+    ''' result queries (State!=3).
+    ''' </summary>
+    Enum enuState
+        NA_Auto = 1
+        OK_User = 3
+    End Enum
+
     Public Sub New(ByVal objReader As Data.SQLite.SQLiteDataReader)
         Dim sNull As String = ""
         ' If the plain "ID" column reads as null or missing, every column is read by its

@@ -61,11 +61,10 @@ Namespace WebElement.Common
                 ElementItem.DLLFile = DLLFile
 
                 ' The instance exists only to read ElementInfo and UniqueName. The type must
-                ' derive from ElementBase and have a constructor taking a Page and two strings.
-                Dim oArguments() As Object = _
-                    {New Page(), "", ""}
+                ' derive from ElementBase and have a constructor taking a Page and two strings
+                ' (a generic element also takes its unique name first: CreateElementInstance).
                 Dim oElementBase As ElementBase = _
-                    CType(Activator.CreateInstance(Type, oArguments), ElementBase)
+                    Tools.WebElem.CreateElementInstance(Type, New Page(), "", "")
                 ElementItem.ElementInfo = oElementBase.ElementInfo
                 ElementItem.UniqueName = oElementBase.UniqueName
 

@@ -1403,6 +1403,20 @@ Public Class Link
 
         ''' <summary>Non-link function : an anchor to a page</summary>
         Anchor = 20
+
+        ''' <summary>Kinds the page analyser (PririRio) sorts a page's resources into by their use</summary>
+        None = 21
+        Page = 22
+        ExtLink = 23
+        ExtAnchor = 24
+        Image = 25
+        WEImage = 26
+        Sound = 27
+        Media = 28
+        Script = 29
+        conCSS = 30
+        CSSBackground = 31
+        InternRes = 32
     End Enum
 
 #End Region

@@ -520,15 +520,15 @@ Namespace WebElement.StylesManager
             ' Before and After snapshots bracket the change so it can be undone as one step.
             BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(Enu.EnuSnapShootType.Before)
             For Each Element In BaseForm.CurrentFrmPageEdit.Selected.Elements
-                ' Only the DEFAULT state of these zones is cleared, plus the base div padding.
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.BordersInside).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.BordersOutside).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.BordersContent).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.BordersInline).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.Dimensions).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.Sizing).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.Effects).ClearAllStyles("DEFAULT")
-                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.Others).ClearAllStyles("DEFAULT")
+                ' Only the DEFAULT state of the eight frame zones is cleared, plus the base div padding.
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivLeft1).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivLeft2).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivLeft3).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivLeft4).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivRight1).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivRight2).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivRight3).ClearAllStyles("DEFAULT")
+                Element.StylesSkin.GetZone(StylesSkinBase.EnuBaseZoneName.DivRight4).ClearAllStyles("DEFAULT")
                 Element.StylesSkin.BaseDiv.BaseStylesDefault.Padding.SetCss(String.Empty)
             Next
             BaseForm.CurrentFrmPageEdit.AddSnapShootSelectedStyles(Enu.EnuSnapShootType.After)

@@ -963,15 +963,15 @@ Friend NotInheritable Class FrmSkinEditFrame
                 End If
                 '-------------------------------------------------------------------------------------
                 'Recupere les Managestylestate 
-                Dim StylesCornerTopLeft As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_TopLeft).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesSideTop As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_SideTop).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesCornerTopRight As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_TopRigth).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesSideLeft As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_SideLeft).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesSideRight As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_SideRigth).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesCornerBottomLeft As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_LowerLeft).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesSideBottom As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_SideLower).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesCornerBottomRight As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_LowerRight).NewStyles("DEFAULT", ItemRequirementState.Key)
-                Dim StylesBackground As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.Bord_Background).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesCornerTopLeft As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivLeft1).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesSideTop As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivLeft2).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesCornerTopRight As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivLeft3).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesSideLeft As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivLeft4).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesSideRight As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivRight1).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesCornerBottomLeft As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivRight2).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesSideBottom As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivRight3).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesCornerBottomRight As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivRight4).NewStyles("DEFAULT", ItemRequirementState.Key)
+                Dim StylesBackground As StylesManager.Styles = stylesSkin.GetZone(StylesManager.StylesSkinBase.EnuBaseZoneName.DivContent).NewStyles("DEFAULT", ItemRequirementState.Key)
 
                 '------------------------------------------------------------------------------
 

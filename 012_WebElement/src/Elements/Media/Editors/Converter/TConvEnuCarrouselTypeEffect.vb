@@ -8,13 +8,13 @@ Namespace Elements.Media.Editors.Converter
 
 
   ''' <summary>
-  ''' Supplies localized captions for EnuCarrousel_HorizontalDirection in the property panel.
+  ''' Supplies localized captions for EnuCarrouselHorizontalDirection in the property panel.
   ''' </summary>
   Public Class TConvEnuCarrouselDirection
     Inherits System.ComponentModel.EnumConverter
 
     Public Sub New()
-      MyBase.New(GetType(EnuCarrousel_HorizontalDirection))
+      MyBase.New(GetType(EnuCarrouselHorizontalDirection))
     End Sub
 
 
@@ -27,9 +27,9 @@ Namespace Elements.Media.Editors.Converter
       ' A caption is returned whatever destinationType asks for, and a value outside the Short
       ' range throws here.
       Select Case CShort(value)
-        Case EnuCarrousel_HorizontalDirection.LeftToRigth
+        Case EnuCarrouselHorizontalDirection.LeftToRigth
           Return My.Resources.text.LocalizableFormAndConverter._0091
-        Case EnuCarrousel_HorizontalDirection.RigthToLeft
+        Case EnuCarrouselHorizontalDirection.RigthToLeft
           Return My.Resources.text.LocalizableFormAndConverter._0092
         ' Any unlisted value falls back to the _0093 caption, the same fallback used by the
         ' vertical direction and effect converters.
@@ -46,13 +46,13 @@ Namespace Elements.Media.Editors.Converter
 #Region "Position verticale"
 
   ''' <summary>
-  ''' Supplies localized captions for EnuCarrousel_VerticalDirection.
+  ''' Supplies localized captions for EnuCarrouselVerticalDirection.
   ''' </summary>
   Public Class TConvEnuCarrousel_VerticalDirection
     Inherits System.ComponentModel.EnumConverter
 
     Public Sub New()
-      MyBase.New(GetType(EnuCarrousel_VerticalDirection))
+      MyBase.New(GetType(EnuCarrouselVerticalDirection))
     End Sub
 
 
@@ -63,9 +63,9 @@ Namespace Elements.Media.Editors.Converter
           ByVal destinationType As Type) As Object
 
       Select Case CShort(value)
-        Case EnuCarrousel_VerticalDirection.TopToBottom
+        Case EnuCarrouselVerticalDirection.TopToBottom
           Return My.Resources.text.LocalizableFormAndConverter._0126
-        Case EnuCarrousel_VerticalDirection.BottomToTop
+        Case EnuCarrouselVerticalDirection.BottomToTop
           Return My.Resources.text.LocalizableFormAndConverter._0127
         Case Else
           Return My.Resources.text.LocalizableFormAndConverter._0093
@@ -80,14 +80,14 @@ Namespace Elements.Media.Editors.Converter
 #Region "TypeEffect"
 
   ''' <summary>
-  ''' Supplies localized captions for EnuCarrousel_TypeEffect; only Translucent and SlideMagicFade
+  ''' Supplies localized captions for EnuCarrouselTypeEffect; only Translucent and SlideMagicFade
   ''' get their own text.
   ''' </summary>
   Public Class TConvEnuCarrouselTypeEffect
     Inherits System.ComponentModel.EnumConverter
 
     Public Sub New()
-      MyBase.New(GetType(EnuCarrousel_TypeEffect))
+      MyBase.New(GetType(EnuCarrouselTypeEffect))
     End Sub
 
 
@@ -98,9 +98,9 @@ Namespace Elements.Media.Editors.Converter
           ByVal destinationType As Type) As Object
 
       Select Case CShort(value)
-        Case EnuCarrousel_TypeEffect.Translucent
+        Case EnuCarrouselTypeEffect.Translucent
           Return My.Resources.text.LocalizableFormAndConverter._0123
-        Case EnuCarrousel_TypeEffect.SlideMagicFade
+        Case EnuCarrouselTypeEffect.SlideMagicFade
           Return My.Resources.text.LocalizableFormAndConverter._0125
         Case Else
           Return My.Resources.text.LocalizableFormAndConverter._0093
