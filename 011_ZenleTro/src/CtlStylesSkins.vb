@@ -220,7 +220,7 @@ Public Class CtlStylesSkins
     End Sub
     Private Sub NavBarControl_GroupCollapsed(sender As Object, e As NavBarGroupEventArgs) Handles NavBarControl.GroupCollapsed
         If e.Group Is NavBarGroupWeb AndAlso Not e.Group.Expanded Then
-            LayoutWebFilter.Visibility = XtraLayout.Utils.LayoutVisibility.Never
+            LayoutWebFilter.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         End If
     End Sub
 #End Region
@@ -340,9 +340,9 @@ Public Class CtlStylesSkins
         End If
 
         If NavBarGroupWeb.Expanded Then
-            LayoutWebFilter.Visibility = XtraLayout.Utils.LayoutVisibility.Always
+            LayoutWebFilter.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         Else
-            LayoutWebFilter.Visibility = XtraLayout.Utils.LayoutVisibility.Never
+            LayoutWebFilter.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         End If
     End Sub
 #Region "NavBarGroupSite"
@@ -1085,7 +1085,7 @@ Public Class CtlStylesSkins
         Dim index As Integer
 
         If tagsID IsNot Nothing Then
-            For Each tag In tagsID
+            For Each tag As Integer In tagsID
                 If Common.WebSkinsTagsCache.ContainsKey(tag) Then
                     result &= Common.WebSkinsTagsCache(tag).Name
                     index += 1

@@ -75,9 +75,9 @@ Public Class Serialization
     ''' </summary>
     Private Shared Sub AutoBackup(backupMode As EnuBackupMode, filePath As String, typeFile As EnuFileType)
         '=== Restore File backup only if the file is missing ======================
-        If backupMode = EnuBackupMode.Restore AndAlso OEIO.File.Exists(filePath, True, True) Then Exit Sub
+        If backupMode = EnuBackupMode.Restore AndAlso OEIO.File.Exists(filePath, True, True) = OESuccess.Yes Then Exit Sub
         '=== MAKE A BACKUP OF THE FILE BEFORE WRITTING IT ========================
-        If backupMode = EnuBackupMode.Save AndAlso OEIO.File.Exists(filePath, True, True) = False Then Exit Sub
+        If backupMode = EnuBackupMode.Save AndAlso OEIO.File.Exists(filePath, True, True) <> OESuccess.Yes Then Exit Sub
 
         '--- Select target/backup folder ---
         Dim backupFolder As String
@@ -90,7 +90,7 @@ Public Class Serialization
             Case Else
                 Exit Sub
         End Select
-        If OEIO.Directory.Exists(backupFolder, True, True) = False Then
+        If OEIO.Directory.Exists(backupFolder, True, True) <> OESuccess.Yes Then
             OEIO.Directory.CreateDirectory(backupFolder, True, True)
         End If
 
@@ -103,7 +103,7 @@ Public Class Serialization
                 OEIO.File.Copy(filePath, backupPath, True, False, True)
             End If
             '=== Restore ================================================
-            If backupMode = EnuBackupMode.Restore AndAlso OEIO.File.Exists(backupPath, True, True) Then
+            If backupMode = EnuBackupMode.Restore AndAlso OEIO.File.Exists(backupPath, True, True) = OESuccess.Yes Then
                 ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.MsgBox._0325, backupName, vbCrLf), ModMsgBox.MsgBoxType.Critique, "")
                 OEIO.File.Copy(backupPath, filePath, False, True, True)
             End If
@@ -359,7 +359,7 @@ Public Class Serialization
                             Return GetType(System.Collections.Generic.List(Of DataType.WERss.RSSArticle))
                         End If
                         If typeName.StartsWith("System.Collections.Generic.List`1[[WebElement.Elements.Interactivity.ImgLightBox") Then
-                            Return GetType(System.Collections.Generic.List(Of WebElement.ElementWECommon.Interactivity.Forms.FrmLightBox1.ImgLightBoxConfig))
+                            Return GetType(System.Collections.Generic.List(Of )).MakeGenericType(FindWECommonType("WebElement.Elements.Interactivity.ImgLightBox"))
                         End If
 
                         Select Case typeName
@@ -408,9 +408,9 @@ Public Class Serialization
                             Case "WebElement.Elements.Interactivity.RSSArticle"
                                 Return GetType(DataType.WERss.RSSArticle)
                             Case "WebElement.Elements.Interactivity.ImgLightBox"
-                                Return GetType(WebElement.ElementWECommon.Interactivity.Forms.FrmLightBox1.ImgLightBoxConfig)
+                                Return FindWECommonType("WebElement.Elements.Interactivity.ImgLightBox")
                             Case "WebElement.Elements.Form.WERadioButtonListElement"
-                                Return GetType(WebElement.ElementWECommon.Form.Forms.FrmRadioListElements.WERadioButtonListElement)
+                                Return FindWECommonType("WebElement.Elements.Form.WERadioButtonListElement")
                             Case "WebElement.Elements.Media.EnuCarrousel_VerticalDirection"
                                 Return FindWECommonType("WebElement.Elements.Media.EnuCarrouselVerticalDirection")
                             Case "WebElement.Elements.Media.EnuCarrousel_HorizontalDirection"

@@ -30,7 +30,7 @@ Public Class SkinsManager
 
 		UserLookAndFeel.Default.SetSkinStyle(currentSkin)
 		' GetSkinColor reads this name, so it must match the active skin.
-		Forms.FrmMain.DefaultLook.LookAndFeel.SkinName = currentSkin
+		BaseForm.CurrentFrmMain.DefaultLook.LookAndFeel.SkinName = currentSkin
 	End Sub
 
 	Enum SkinItem
@@ -38,7 +38,7 @@ Public Class SkinsManager
 	End Enum
 
 	Friend Shared Function GetSkinColor(item As SkinItem) As Color
-		Select Case Forms.FrmMain.DefaultLook.LookAndFeel.SkinName
+		Select Case BaseForm.CurrentFrmMain.DefaultLook.LookAndFeel.SkinName
 			Case "ZendeNix"
 				Select Case item
 					Case SkinItem.HightLightText

@@ -118,7 +118,7 @@ Public Class SplitContainerBrowserMedia
             _SplitterDragging = False
             ' Reapplies the last live position so the drag ends where the mouse last was.
             SplitterPosition = _LastSplitterPosition
-            UpdateDockPosition()
+            LayoutPanels()
             RaiseEvent SplitterDragStop()
         End If
     End Sub

@@ -102,8 +102,8 @@ Namespace DataItems
       ' Parameters are stripped before the extension check, so "a.js?v=2" reads as "js".
       Dim url_denominator As String = GLTools.RemoveURLParams(url)
 
-      If lType = LinksManager.Link.EnuLinkType.None Then
-        ' guess link type by extension
+      If lType = LinksManager.Link.EnuLinkType.None OrElse lType = LinksManager.Link.EnuLinkType.InternRes Then
+        ' guess link type by extension (internal resources found in the sources too)
         Dim i As Integer = url_denominator.LastIndexOf(".")
         ' URLs without a dot are not tracked.
         If i < 0 Then Exit Sub

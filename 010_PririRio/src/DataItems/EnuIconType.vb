@@ -9,5 +9,9 @@ Public Enum EnuIconType
     Warning = 2
     Hint =3
     Info=4
+    ''' <summary>
+    ''' A result whose data could not be read: its items keep their description unformatted.
+    ''' </summary>
+    BadData = 5
 End Enum
 End Namespace

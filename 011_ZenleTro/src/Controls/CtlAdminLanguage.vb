@@ -1,5 +1,6 @@
 Imports System.Text.RegularExpressions
 Imports System.Web
+Imports zenleTro.Forms
 
 Namespace Controls
 Friend NotInheritable Class CtlAdminLanguage

@@ -152,7 +152,7 @@ Friend NotInheritable Class CtlAdminLockFiles
 
         ' Only exclusive locks show the user, date and unlock icon; any other lock shows as an
         ' unlocked row.
-        If fileElement.LockInfo.IsLock AndAlso fileElement.LockInfo.LockedByWho = Version.eLockType.Exclusive Then
+        If fileElement.LockInfo.IsLock AndAlso fileElement.LockInfo.LockedByWho = WebSite.Config.Lock.LockContent.WhoLock.MySelf Then
             NewNode = TreeListModeExclusive.AppendNode(New Object() {filename, fileElement.FilePath, fileElement.LockInfo.LockerLogin, UnLockDate, _IconUnLock}, parentNode)
         Else
             NewNode = TreeListModeExclusive.AppendNode(New Object() {filename, fileElement.FilePath, "", "", _IconEmpty}, parentNode)

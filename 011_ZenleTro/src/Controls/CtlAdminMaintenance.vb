@@ -13,9 +13,9 @@ Friend NotInheritable Class CtlAdminMaintenance
     Private Sub CtlAdminMaintenance_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If (GlobalConfiguration Is Nothing) = False Then
 
-            ' The Classic work type hides the lock repair row and its help icon; without a
+            ' Outside team work (no locks), this hides the lock repair row and its help icon; without a
             ' configuration, the designer state is kept.
-            If GlobalConfiguration.WorkType = Enu.WorkType.Classic Then
+            If GlobalConfiguration.WorkType <> WebSite.Config.WorkType.TeamWork Then
                 LayoutControlItemLockRepair.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
                 LayoutControlItemLockRepairInfo.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             Else

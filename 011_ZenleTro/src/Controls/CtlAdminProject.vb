@@ -93,7 +93,7 @@ Friend NotInheritable Class CtlAdminProject
         Dim NewNameFile As String
         Dim PagNode As DevExpress.XtraTreeList.Nodes.TreeListNode
 
-        Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0120)
+        Wait.SetText2(My.Resources.Text.Wait._0120)
 
         Tools.Common.GlobalConfiguration.SiteName = Me.TxtCommonSiteName.Text
 
@@ -112,8 +112,8 @@ Friend NotInheritable Class CtlAdminProject
             ' the new name; No creates a new page. If the page already exists, only the configured
             ' name changes.
             If PagNode Is Nothing Then
-                If Modules.ModMsgBoxRich.OEMsgBoxRich(Modules.ModMsgBoxRich.MsgBoxRichType.Confirm_YesNo, My.Resources.Text.Question._0032, My.Resources.Text.Question._0033, "", Forms.FrmRichMsgBox.EnuRichMsgBoxImageType.Question, "", "", "") = Modules.ModMsgBoxRich.MsgBoxRichReturn.Yes Then
-                    Tools.Frm.WaitSetText2(My.Resources.Text.Wait._0129)
+                If Modules.ModMsgBoxRich.OEMsgBoxRich(Modules.ModMsgBoxRich.MsgBoxRichType.ConfirmYesNo, My.Resources.Text.Question._0032, My.Resources.Text.Question._0033, "", Forms.FrmRichMsgBox.EnuRichMsgBoxImageType.Question, "", "", "") = Modules.ModMsgBoxRich.MsgBoxRichReturn.Yes Then
+                    Wait.SetText2(My.Resources.Text.Wait._0129)
                     Dim NodeDefaultFile As DevExpress.XtraTreeList.Nodes.TreeListNode
                     NodeDefaultFile = My.Forms.FrmMain.CtldXSiteMap.GetNodeByPath(OldNameFile)
                     If WebSite.UIAction.Page.PageRename(OldNameFile, NewNameFile, NewNameFile & ".dat", NodeDefaultFile) = False Then

@@ -394,4 +394,14 @@ Friend NotInheritable Class CtlBrilavikConFTP
 
 End Class
 
+''' <summary>
+''' The object the host's connection pages see as window.external. The browser can call only
+''' public members of a COM-visible object, so this class stays public and ComVisible; the pages
+''' call no member of it that the program needs.
+''' </summary>
+<System.Security.Permissions.PermissionSet(System.Security.Permissions.SecurityAction.Demand, Name:="FullTrust")> _
+<System.Runtime.InteropServices.ComVisible(True)> _
+Public NotInheritable Class CtlBrilavikConFTPFromJs
+End Class
+
 End Namespace

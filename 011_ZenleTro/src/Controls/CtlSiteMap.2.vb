@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class CtlSiteMap
 
         ' Serial errors are reported only outside read-only mode. The build counts as successful
         ' either way.
-        If _ErreurSerial.Count = 0 OrElse GlobalConfiguration.WorkType = WorkMode.ReadOnly Then Return True
+        If _ErreurSerial.Count = 0 OrElse GlobalConfiguration.WorkType = WebSite.Config.WorkType.SoloWork Then Return True
         OError.ShowUserError("01 5 4 01", "", "", "")
 
         Return True

@@ -234,18 +234,18 @@ Partial Friend NotInheritable Class CtlSiteMap
         Frm.Wait.SetText2(My.Resources.Text.Wait._0171, True)
 
         Dim ext As String = Tools.Path.GetFileExtention(newFilePath)
-        Dim fileType As FilesMapType = SiteMap.FilesMap.GetFileType(ext)
+        Dim fileType As Tools.Enu.FilesMapType = SiteMap.FilesMap.GetFileType(ext)
 
         Dim finfo As SiteMap.FilesMap
 
         ' Online, new nodes are created unlocked with no locker. Offline, known file types are
         ' created locked by the current user. Unknown types are unlocked but still record the
         ' current login and date.
-        If GlobalConfiguration.WorkType = enuWorkType.Online Then
+        If GlobalConfiguration.WorkType = WebSite.Config.WorkType.SoloWork Then
             finfo = New SiteMap.FilesMap(newFilePath, name, ext, Now, Now, 0, False, "", Nothing, fileType)
         Else
 
-            If fileType = FilesMapType.unknow Then
+            If fileType = Tools.Enu.FilesMapType.Unknows Then
                 finfo = New SiteMap.FilesMap(newFilePath, name, ext, Now, Now, 0, False, GlobalConfiguration.CurrentUser.Login, Now, fileType)
             Else
                 finfo = New SiteMap.FilesMap(newFilePath, name, ext, Now, Now, 0, True, GlobalConfiguration.CurrentUser.Login, Now, fileType)
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class CtlSiteMap
         Frm.Wait.SetText2(My.Resources.Text.Wait._0126, True)
 
         ' Lock state is only tracked when not working online; the wait text is still set first.
-        If GlobalConfiguration.WorkType = enuWorkType.Online Then Exit Sub
+        If GlobalConfiguration.WorkType = WebSite.Config.WorkType.SoloWork Then Exit Sub
 
         TreeListSiteMap.BeginUnboundLoad()
         For Each oLock As WebSite.Config.Lock.LockContent In newLockInfoList

@@ -146,8 +146,9 @@ Partial Friend NotInheritable Class CtlSiteMap
             Return
         End If
         Dim sRelativePath As String = GetNode_FullPath(Me.SelectedNode)
-        FrmHtPwdProtect.ShowDialog(sRelativePath, True)
-        FrmHtPwdProtect.Dispose()
+        Dim frmPwdProtect As New Global.ZenleTro.Forms.FrmHtPwdProtect
+        frmPwdProtect.ShowDialog(sRelativePath, True)
+        frmPwdProtect.Dispose()
     End Sub
     Private Sub PM_WebPageUnSecure_ItemClick(sender As Object, e As EventArgs) Handles PMWebPageUnSecure.ItemClick
         Dim sRelativePath As String = GetNode_FullPath(Me.SelectedNode)

@@ -230,7 +230,7 @@ Friend NotInheritable Class CtlToolsBox
         ' the default color is restored so an item that stops being new loses the orange.
         If elementItem.IsGeneric Then
             If elementItem.IsNew Then
-                item.Appearance.ForeColor = Drawing.Color.FromArgb(238, 83, 21)
+                item.Appearance.ForeColor = System.Drawing.Color.FromArgb(238, 83, 21)
                 item.Caption = String.Format("N) {0}", caption)
             Else
                 item.Appearance.ForeColor = NavBarControl.Appearance.Item.ForeColor

@@ -109,7 +109,7 @@ Namespace Forms
             _SiteConfigBlocked = False
             Dim Success As Boolean = True
 
-            Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0064)
+            Frm.Wait.Init(Me, False, My.Resources.Text.Wait._0064)
             'Sauvegarde application Config
             Dim AppConfFile As New ApplicationConfigConn(Path.GetStructurePath(Enu.StructureType.ApplicationConfigFile, "", ""), Tools.Common.ApplicationConfig)
             ' The application config is written on every save, before any step that can abort, so
@@ -229,7 +229,7 @@ Namespace Forms
                 End If
                 ' The wait box is reopened because the question box may have been shown in
                 ' between.
-                Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0064)
+                Frm.Wait.Init(Me, False, My.Resources.Text.Wait._0064)
                 ' On success the lock is ended with both flags True. The error paths pass False,
                 ' False.
                 If Not GlobalConfiguration.WorkingSystem.EndBlockFileConfig(Enu.StructureType.ConfigSite, True, True) Then
@@ -342,7 +342,7 @@ Namespace Forms
             If ModMsgBox.OEMsgBox(My.Resources.Text.Question._0017, ModMsgBox.MsgBoxType.Question_YesNo, "") <> ModMsgBox.MsgBoxReturn.Yes Then
                 Exit Sub
             End If
-            Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0063)
+            Frm.Wait.Init(Me, False, My.Resources.Text.Wait._0063)
             Dim unlocked As Boolean = GlobalConfiguration.UnLockAll
             Frm.Wait.Terminate()
             If unlocked Then

@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class FrmNewProject
             _tempCreate = True
         End If
         Me.Visible = False
-        Tools.Frm.Wait.Init(BaseForm.CurrentFrmMain, True, My.Resources.Text.Wait._0077)
+        Tools.Frm.Wait.Init(BaseForm.CurrentFrmMain, False, My.Resources.Text.Wait._0077)
         Tools.Frm.Wait.SetText2(My.Resources.Text.Wait._0079)
 
         ' The system config is saved before the model is fetched. If it fails, CancelCreateProject
@@ -388,6 +388,7 @@ Partial Friend NotInheritable Class FrmNewProject
         ' An empty path means fetching or extracting the model failed. The wizard is sent back to
         ' PageModel.
         If String.IsNullOrEmpty(Me._TempModelPath) Then
+            Tools.Frm.Wait.Terminate()
             ZenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0157, ZenleTro.Modules.ModMsgBox.MsgBoxType.Err, My.Resources.Text.MsgBox._0158)
             Me.WizardControl1.SelectedPage = Me.PageModel
             Exit Sub
@@ -442,6 +443,7 @@ Partial Friend NotInheritable Class FrmNewProject
         End If
 
         Me.Close()
+        Tools.Frm.Wait.Terminate()
         If Me.CheckOpenProject.Checked Then
             'Ouvre le system
             ZenleTro.WebSite.WebSite.Open(Me._TempGlobalConf.LocalSystemConfigPath, True)
@@ -573,6 +575,7 @@ Partial Friend NotInheritable Class FrmNewProject
     ''' Create run on a connection to the local root.
     ''' </summary>
     Private Sub CancelCreateProject()
+        Tools.Frm.Wait.Terminate()
         OELog.Close()
         Dim LC As New ZenleTro.WebSite.Connection.LocalConnection(ConnectionUsage.Work, Me._TempGlobalConf.LocalRootPath)
         LC.Delete("")

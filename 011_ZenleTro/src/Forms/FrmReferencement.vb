@@ -109,7 +109,7 @@ Friend NotInheritable Class FrmReferencement
     End Sub
 
     Private Sub Save()
-        Frm.Wait.Init(Me, True, My.Resources.Text.Wait._0184)
+        Frm.Wait.Init(Me, False, My.Resources.Text.Wait._0184)
         ' Double quotes are removed because each value ends up inside a double-quoted attribute,
         ' as the preview shows.
         Dim Title As String = Txt_title.Text.Replace("""", "")

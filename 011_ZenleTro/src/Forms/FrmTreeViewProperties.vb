@@ -361,7 +361,7 @@ Friend NotInheritable Class FrmTreeViewProperties
                 _uploadDate = My.Resources.Text.Control._0112
             Else
 
-                Wait.Init(Me, True, My.Resources.Text.Wait._0127)
+                Wait.Init(Me, False, My.Resources.Text.Wait._0127)
 
                 Try
                     'recup la date de dernier upload

@@ -371,18 +371,18 @@ Friend NotInheritable Class PageEditToJs
         If clipboardData.GetDataPresent(DataFormats.Html) Then
             Dim msgReturn As Modules.ModMsgBox.MsgBoxReturn
 
-            ' When no answer is stored, the user is asked. Ticking the checkbox stores the answer,
-            ' and later pastes skip the question. The stored value is cast back to MsgBoxReturn,
-            ' so the two enums are matched by their numeric values.
+            ' When no answer is stored, the user is asked. Ticking the checkbox stores the answer
+            ' (YesAll / NoAll share the numbers of the rich box's Yes / No), and later pastes skip
+            ' the question.
             If zenleTro.Tools.Common.ApplicationConfig.AutoMsgboxFormatHtml = Modules.ModMsgBoxRich.EnuAutoMsgBoxYesNo.Manual Then
                 Dim frmMsg As New FrmRichMsgBox(Modules.ModMsgBoxRich.MsgBoxRichType.CheckYesNo, "", My.Resources.Text.MsgBox._0267, "Ne plus me poser la question.", FrmRichMsgBox.EnuRichMsgBoxImageType.Question, "", "", "")
-                msgReturn = CType(frmMsg.ReponseReturn, Modules.ModMsgBox.MsgBoxReturn)
+                msgReturn = If(frmMsg.ReponseReturn = Modules.ModMsgBoxRich.MsgBoxRichReturn.Yes, Modules.ModMsgBox.MsgBoxReturn.Yes, Modules.ModMsgBox.MsgBoxReturn.No)
 
                 If frmMsg.CheckBox.Checked Then
                     zenleTro.Tools.Common.ApplicationConfig.AutoMsgboxFormatHtml = CType(frmMsg.ReponseReturn, Modules.ModMsgBoxRich.EnuAutoMsgBoxYesNo)
                 End If
             Else
-                msgReturn = CType(zenleTro.Tools.Common.ApplicationConfig.AutoMsgboxFormatHtml, Modules.ModMsgBox.MsgBoxReturn)
+                msgReturn = If(zenleTro.Tools.Common.ApplicationConfig.AutoMsgboxFormatHtml = Modules.ModMsgBoxRich.EnuAutoMsgBoxYesNo.YesAll, Modules.ModMsgBox.MsgBoxReturn.Yes, Modules.ModMsgBox.MsgBoxReturn.No)
             End If
 
             If msgReturn = Modules.ModMsgBox.MsgBoxReturn.Yes Then

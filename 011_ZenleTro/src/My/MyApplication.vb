@@ -44,6 +44,11 @@ Namespace My
             OEBug.Log(e.Exception)
         End Sub
 
+        ''' <summary>
+        ''' Set once the splash window (FrmSplash2) has loaded.
+        ''' </summary>
+        Friend Shared Property SplashLoaded As Boolean
+
         Protected Shared ReadOnly Property UseCompatibleTextRendering() As Boolean
             Get
                 Return True

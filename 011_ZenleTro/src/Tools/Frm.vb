@@ -56,7 +56,7 @@ Namespace Tools
       BaseForm.CurrentFrmLibrary.OpenMode = FrmLibrary.EnuOpenMode.SelectLink
 
       ' Any result other than Yes returns an empty string.
-      If BaseForm.CurrentFrmLibrary.ShowDialog() = DialogResult.Yes Then
+      If BaseForm.CurrentFrmLibrary.ShowDialog(FrmLibrary.EnuOpenMode.SelectLink) = DialogResult.Yes Then
         Return BaseForm.CurrentFrmLibrary.LinkValue
       End If
 
@@ -68,7 +68,7 @@ Namespace Tools
       BaseForm.CurrentFrmLibrary.Config = config
       BaseForm.CurrentFrmLibrary.OpenMode = FrmLibrary.EnuOpenMode.SelectLink
 
-      If BaseForm.CurrentFrmLibrary.ShowDialog() = DialogResult.Yes Then
+      If BaseForm.CurrentFrmLibrary.ShowDialog(FrmLibrary.EnuOpenMode.SelectLink) = DialogResult.Yes Then
         ' The caller's link is changed in place. On cancel it is left untouched and Nothing is
         ' returned.
         If existingLink Is Nothing Then existingLink = New Link

@@ -415,7 +415,7 @@ Namespace Tools
       Dim parentFolder = Tools.Path.GetParentDirectory(_TempModelPath)
       ' Unzips next to the zip into a folder named after it without its extension:
       ' C:\t\x\model.zip goes to C:\t\x\model.
-      Dim destFolder As String = Tools.Path.CombinePath(parentFolder, Tools.Path.GetFileOrFolderName(_TempModelPath, withExtension:=False), "\"c)
+      Dim destFolder As String = Tools.Path.CombinePath(parentFolder, Tools.Path.GetFileOrFolderName(_TempModelPath, withExtenction:=False), "\"c)
       If Not OEIO.Directory.Exists(destFolder) Then OEIO.Directory.CreateDirectory(destFolder)
       _UnzippedPath = destFolder
       Frm.Wait.SetText2(My.Resources.Text.Wait._0183)
@@ -470,7 +470,7 @@ Namespace Tools
         If Not dirStructureFound Then
           If String.Equals(dirInfo.FullName(), _TempModelPath) Then
             _DeleteTemp()
-            OError.ShowUserError()
+            OError.ShowUserError("01 5 0 08")
             Return False
           End If
         End If

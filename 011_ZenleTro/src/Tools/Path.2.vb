@@ -440,7 +440,7 @@ Namespace Tools
         ''' extension should include its dot, e.g. ".png".
         ''' </summary>
         Friend Shared Function GetTempFile(extension$, folder As EnuTempFolder)
-            Return Path.CombinePath(GetProjectTempFolder(folder), Ext.IO.Path.GetRandomFileName & extension)
+            Return Path.CombinePath(GetProjectTempFolder(folder), Global.ZenleTro.OEIO.Path.GetRandomFileName() & extension)
         End Function
 
         Friend Shared Function GetProjectTempPath(fileName$, folder As EnuTempFolder) As String
@@ -468,7 +468,7 @@ Namespace Tools
             End Select
         End Function
         Private Shared Function _GetTempPath() As String
-            Return Ext.IO.Path.GetTempPath & "zenleTro"
+            Return Global.ZenleTro.OEIO.Path.GetTempPath() & "zenleTro"
         End Function
 
         ''' <summary>

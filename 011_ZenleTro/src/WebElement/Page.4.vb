@@ -478,7 +478,7 @@ Namespace WebElement
 
 				' In the editor preview the anchor list is rebuilt from the elements during this
 				' render.
-				If mode = EnuTypeRenderMode.Runtime Then
+				If mode = EnuTypeRenderMode.Editor Then
 					Anchors.Clear()
 				End If
 				ConflictsID.Clear()
@@ -486,7 +486,7 @@ Namespace WebElement
 					Try
 						e.Page = Me
 						e.OnPageBeforeRender(mode)
-						If mode = EnuTypeRenderMode.Runtime AndAlso TypeOf e Is Interfaces.IAnchor Then
+						If mode = EnuTypeRenderMode.Editor AndAlso TypeOf e Is Interfaces.IAnchor Then
 							AnchorsAdd(CType(e, Interfaces.IAnchor).OriginName, e)
 						End If
 						If e.ConflictsIDNumber > 0 Then ConflictsID.Add(e.ID, e.ID(False))
@@ -495,7 +495,7 @@ Namespace WebElement
 					End Try
 				Next
 				RenderMode = mode
-				If mode = EnuTypeRenderMode.Runtime Then
+				If mode = EnuTypeRenderMode.Editor Then
 					' The preview always inlines all CSS, whatever includeCss was passed.
 					includeCss = EnuIncludeCssType.InternalAll
 					ScriptManager.AddSharedScriptFile(Common.EnuSharedScript.openTip)
@@ -525,7 +525,7 @@ Namespace WebElement
 					writer.WriteAttribute("http-equiv", "content-type")
 					writer.WriteAttribute("content", "text/html; charset=UTF-8")
 					writer.WriteSelfCloseTag()
-					If mode = EnuTypeRenderMode.Runtime Then
+					If mode = EnuTypeRenderMode.Editor Then
 						writer.WriteOpenTag("base")
 						' The base points at the page folder, so relative resource paths resolve
 						' from the local disk in the preview.
@@ -555,7 +555,7 @@ Namespace WebElement
 						writer.WriteInlineText(HttpUtility.HtmlEncode(pageTitle))
 						writer.WriteEndTag("title", False)
 					End If
-					If mode = EnuTypeRenderMode.Runtime Then
+					If mode = EnuTypeRenderMode.Editor Then
 						Dim sb As New StringBuilder
 						' Script errors go to the host object and are marked handled, so the
 						' browser does not report them itself.
@@ -607,7 +607,7 @@ Namespace WebElement
 					writer.WriteEndTag("form", False)
 
 					RenderScriptManagerScriptBlocks(writer, Common.EnuScriptPosition.StartBody)
-					If mode = EnuTypeRenderMode.Runtime Then RenderEditorGlobalSVG(writer)
+					If mode = EnuTypeRenderMode.Editor Then RenderEditorGlobalSVG(writer)
 					XBody.Render(writer)
 
 					' This must run before the EndBody blocks are rendered, or the preload block
@@ -618,7 +618,7 @@ Namespace WebElement
 
 					writer.WriteEndTag("html", False)
 
-					If mode = EnuTypeRenderMode.Runtime Then
+					If mode = EnuTypeRenderMode.Editor Then
 						' This polls every 5 ms until WEEdEnd is defined, and then starts the
 						' editor script.
 						RenderAddJsBlock(writer, "function StartUpTest() {" &

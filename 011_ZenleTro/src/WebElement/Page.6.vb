@@ -21,6 +21,7 @@ Namespace WebElement
         Public Enum EnuTypeRenderSubMode As Short
             Local
             Upload
+            PreviewExtern
         End Enum
 
         Public Enum EnuModeUpdateLinksPage As Short

@@ -257,7 +257,7 @@ Partial Public NotInheritable Class Page
     ''' integration.
     ''' </summary>
     Public Sub AddIntegrationInfoJS(ByRef infoCode As String)
-        If RenderMode = EnuTypeRenderMode.Edit AndAlso IntegrationIsActive Then
+        If RenderMode = EnuTypeRenderMode.Editor AndAlso IntegrationIsActive Then
             Dim json As String = zenleTro.DB.DBTools.JSONFromObj(GetIntegrationInfoForJS())
             infoCode = infoCode & vbCrLf & "var WEInfoIntegration = " & json & ";"
         End If

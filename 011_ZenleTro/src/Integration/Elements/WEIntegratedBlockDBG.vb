@@ -24,9 +24,9 @@ Public Class WEIntegratedBlockDBG
     ''' never holds an entry with no change.
     ''' </summary>
     Public Shared Sub AddElementFromBlock_WithUndoAndRefresh(blockID As String, Optional pos As Point = Nothing, Optional size As Size = Nothing)
-        CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.BeforeElementCreated)
+        CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
         If AddElementFromBlock(blockID, pos, size) Then
-            CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.AfterElementCreated)
+            CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
             CurrentFrmPageEdit.ReloadCurrentEditor()
         Else
             CurrentFrmPageEdit.RemoveLastSnapShoot()
@@ -234,7 +234,7 @@ Public Class WEIntegratedBlockDBG
                 Dim actionAsEl = action.Contains("AsElement")
 
                 '- undo
-                CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.BeforeElementCreated)
+                CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
 
                 '- action
                 If (actionOff) Then
@@ -246,7 +246,7 @@ Public Class WEIntegratedBlockDBG
 
                 '- undo
                 If (ok) Then
-                    CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.AfterElementCreated)
+                    CurrentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
                     CurrentFrmPageEdit.ReloadCurrentEditor()
                 Else
                     ' Nothing changed, so the "before" snapshot is dropped.
@@ -413,7 +413,7 @@ Public Class WEIntegratedBlockDBG
         If Not (Me.IntegratedPage IsNot Nothing AndAlso Me.IntegratedPage.ParentSystem IsNot Nothing) Then Return
 
         '- get mode
-        Dim std = (Page.RenderMode <> Tools.Enu.EnuRenderMode.Export)
+        Dim std = (Page.RenderMode <> Page.EnuTypeRenderMode.Export)
 
         RenderBeginTag(writer, "", "oe-int-element")
 

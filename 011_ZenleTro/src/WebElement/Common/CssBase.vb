@@ -254,10 +254,10 @@ Namespace WebElement.Common
             PositionType
             'additional...
             Background
-            Left
-            Top
-            Right
-            Bottom
+            Position_Left
+            Position_Top
+            Position_Right
+            Position_Bottom
             'End
             Width
             Height

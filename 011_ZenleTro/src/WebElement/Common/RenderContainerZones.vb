@@ -697,8 +697,8 @@ Public Class RenderContainerZones
 
       If SingleZone <> EnuZoneType.Undefined Then
         Dim addAttributes As Dictionary(Of String, String) = Nothing
-        ' The size unit attribute is written only in Design mode.
-        If renderMode = Page.EnuTypeRenderMode.Design Then
+        ' The size unit attribute is written only in Editor mode.
+        If renderMode = Page.EnuTypeRenderMode.Editor Then
           addAttributes = New Dictionary(Of String, String)
           addAttributes("data-size-unit") = allZones(SingleZone).GetSizeUnit_Str
         End If

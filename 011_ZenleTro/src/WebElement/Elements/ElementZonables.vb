@@ -166,23 +166,23 @@ Namespace WebElement.Elements
         End Sub
 
         ''' <summary>
-        ''' Does nothing without a ParentFrmPageEdit. A BeginUpdate snapshot is taken before the
+        ''' Does nothing without a ParentFrmPageEdit. A Before snapshot is taken before the
         ''' dialog opens. If SectionsMedia.Updated is false afterwards, that snapshot is removed.
-        ''' Otherwise an EndUpdate snapshot closes the pair.
+        ''' Otherwise an After snapshot closes the pair.
         ''' </summary>
         Protected Friend Sub ShowSectionsMediaEditor()
             If Not Page.ParentFrmPageEdit Is Nothing Then
-                Page.ParentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.BeginUpdate)
+                Page.ParentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.Before)
                 Dim editorForm As New Forms.FrmPageSection With {
                     .SectionsMedia = SectionsMedia
                 }
                 editorForm.ShowDialog()
                 If SectionsMedia.Updated Then
 
-                    ' Templates are updated before the EndUpdate snapshot, so the snapshot records
+                    ' Templates are updated before the After snapshot, so the snapshot records
                     ' the new position modes.
                     UpdateTemplatesPositionMode()
-                    Page.ParentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.EndUpdate)
+                    Page.ParentFrmPageEdit.AddPageSnapShootPage(Tools.Enu.EnuSnapShootType.After)
                     Page.ParentFrmPageEdit.PageUpdated = True
                     Page.ParentFrmPageEdit.ReloadCurrentEditor()
                     ' A message is shown only when the returned text is not empty. That text is

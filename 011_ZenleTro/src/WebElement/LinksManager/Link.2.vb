@@ -1163,7 +1163,7 @@ Public Class Link
 
     Public Shared Function ConvertToRelativeLinkInPage(ByVal page As Page, ByVal linkPath As String) As String
         If linkPath.StartsWith("file:") Then
-            If page.RenderMode = Page.EnuTypeRenderMode.Export AndAlso page.RenderSubMode = Page.EnuTypeSubRenderMode.PreviewExtern AndAlso _
+            If page.RenderMode = Page.EnuTypeRenderMode.Export AndAlso page.RenderSubMode = Page.EnuTypeRenderSubMode.PreviewExtern AndAlso _
                 linkPath.StartsWith(("file:///" + Tools.Path.GetProjectTempFolder(Tools.Path.EnuTempFolder.LinkFile)).Replace("\", "/"), StringComparison.InvariantCultureIgnoreCase) Then
                 ' Si un chemin commence par un file:/// et qu'il fait référene à un fichier temporaire ou il manque un File_ en début de nom de fichier, alors il s'agit d'un chemin vers l'image de substitution (EN COURS D'EXPORT et PREVIEWEXTERN)
                 linkPath = "OETempFiles/" + OEIO.Path.GetFileName(linkPath, True, True)

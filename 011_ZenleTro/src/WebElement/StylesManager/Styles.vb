@@ -47,7 +47,7 @@ Namespace WebElement.StylesManager
         Private _BorderRight As CssItems.CssBorder
         Private _BorderBottom As CssItems.CssBorder
         Private _Clear As CssItems.CssEnum.Clear
-        Private _Color As Color
+        Private _Color As CssItems.CssColor
         Private _Cursor As CssItems.CssEnum.Cursor
         Private _Direction As CssItems.CssEnum.Direction
         Private _Display As CssItems.CssEnum.Display
@@ -106,8 +106,11 @@ Namespace WebElement.StylesManager
                 Return _PositionType
             End Get
             Set(ByVal Value As CssEnum.PositionMode)
-                _PositionType = Value
-                _IsUpdated = True
+                If Not Equals(_PositionType, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.PositionType)
+                    _PositionType = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.PositionType)
+                End If
             End Set
         End Property
 
@@ -124,15 +127,15 @@ Namespace WebElement.StylesManager
                 ' Created on first access rather than in the constructor, so every getter returns
                 ' an object and never Nothing. After Dispose clears the field, the next read
                 ' creates a fresh default item.
-                If _Background Is Nothing Then _Background = New CssItems.CssBackground(Me)
+                If _Background Is Nothing Then _Background = New CssItems.CssBackground(CssBase.EnuStyleName.Background, Me)
                 Return _Background
             End Get
             Set(ByVal Value As CssItems.CssBackground)
-                _Background = Value
-                ' Links the assigned item back to this object as its IUpdated owner, the same link
-                ' that the lazy getter creates through the constructor argument.
-                Value.IUpdated = Me
-                _IsUpdated = True
+                If Not Equals(_Background, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Background)
+                    _Background = OnIniUpdate(Value, CssBase.EnuStyleName.Background)
+                    OnAfterUpdate(CssBase.EnuStyleName.Background)
+                End If
             End Set
         End Property
 
@@ -145,13 +148,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0002_D")> _
         Public Property Border() As CssItems.CssBorder
             Get
-                If _Border Is Nothing Then _Border = New CssItems.CssBorder(Me)
+                If _Border Is Nothing Then _Border = New CssItems.CssBorder(CssBase.EnuStyleName.Border, Me)
                 Return _Border
             End Get
             Set(ByVal Value As CssItems.CssBorder)
-                _Border = Value
-                Value.IUpdated = Me
-                _IsUpdated = True
+                If Not Equals(_Border, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Border)
+                    _Border = OnIniUpdate(Value, CssBase.EnuStyleName.Border)
+                    OnAfterUpdate(CssBase.EnuStyleName.Border)
+                End If
             End Set
         End Property
 
@@ -164,13 +169,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0003_D")> _
         Public Property BorderTop() As CssItems.CssBorder
             Get
-                If _BorderTop Is Nothing Then _BorderTop = New CssItems.CssBorder(Me)
+                If _BorderTop Is Nothing Then _BorderTop = New CssItems.CssBorder(CssBase.EnuStyleName.BorderTop, Me)
                 Return _BorderTop
             End Get
             Set(ByVal Value As CssItems.CssBorder)
-                _BorderTop = Value
-                Value.IUpdated = Me
-                _IsUpdated = True
+                If Not Equals(_BorderTop, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BorderTop)
+                    _BorderTop = OnIniUpdate(Value, CssBase.EnuStyleName.BorderTop)
+                    OnAfterUpdate(CssBase.EnuStyleName.BorderTop)
+                End If
             End Set
         End Property
 
@@ -183,13 +190,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0004_D")> _
         Public Property BorderLeft() As CssItems.CssBorder
             Get
-                If _BorderLeft Is Nothing Then _BorderLeft = New CssItems.CssBorder(Me)
+                If _BorderLeft Is Nothing Then _BorderLeft = New CssItems.CssBorder(CssBase.EnuStyleName.BorderLeft, Me)
                 Return _BorderLeft
             End Get
             Set(ByVal Value As CssItems.CssBorder)
-                _BorderLeft = Value
-                Value.IUpdated = Me
-                _IsUpdated = True
+                If Not Equals(_BorderLeft, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BorderLeft)
+                    _BorderLeft = OnIniUpdate(Value, CssBase.EnuStyleName.BorderLeft)
+                    OnAfterUpdate(CssBase.EnuStyleName.BorderLeft)
+                End If
             End Set
         End Property
 
@@ -202,13 +211,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0005_D")> _
         Public Property BorderRight() As CssItems.CssBorder
             Get
-                If _BorderRight Is Nothing Then _BorderRight = New CssItems.CssBorder(Me)
+                If _BorderRight Is Nothing Then _BorderRight = New CssItems.CssBorder(CssBase.EnuStyleName.BorderRight, Me)
                 Return _BorderRight
             End Get
             Set(ByVal Value As CssItems.CssBorder)
-                _BorderRight = Value
-                Value.IUpdated = Me
-                _IsUpdated = True
+                If Not Equals(_BorderRight, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BorderRight)
+                    _BorderRight = OnIniUpdate(Value, CssBase.EnuStyleName.BorderRight)
+                    OnAfterUpdate(CssBase.EnuStyleName.BorderRight)
+                End If
             End Set
         End Property
 
@@ -221,13 +232,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0006_D")> _
          Public Property BorderBottom() As CssItems.CssBorder
             Get
-                If _BorderBottom Is Nothing Then _BorderBottom = New CssItems.CssBorder(Me)
+                If _BorderBottom Is Nothing Then _BorderBottom = New CssItems.CssBorder(CssBase.EnuStyleName.BorderBottom, Me)
                 Return _BorderBottom
             End Get
             Set(ByVal Value As CssItems.CssBorder)
-                _BorderBottom = Value
-                Value.IUpdated = Me
-                _IsUpdated = True
+                If Not Equals(_BorderBottom, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BorderBottom)
+                    _BorderBottom = OnIniUpdate(Value, CssBase.EnuStyleName.BorderBottom)
+                    OnAfterUpdate(CssBase.EnuStyleName.BorderBottom)
+                End If
             End Set
         End Property
 
@@ -240,12 +253,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0028_D")> _
             Public Property Bottom() As CssItems.CssUnit
             Get
-                If _Bottom Is Nothing Then _Bottom = New CssItems.CssUnit(CssBase.EnuStyleName.Bottom, Me)
+                If _Bottom Is Nothing Then _Bottom = New CssItems.CssUnit(CssBase.EnuStyleName.Position_Bottom, Me)
                 Return _Bottom
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Bottom = OnIniUpdate(Value, CssBase.EnuStyleName.Bottom)
-                _IsUpdated = True
+                If Not Equals(_Bottom, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Position_Bottom)
+                    _Bottom = OnIniUpdate(Value, CssBase.EnuStyleName.Position_Bottom)
+                    OnAfterUpdate(CssBase.EnuStyleName.Position_Bottom)
+                End If
             End Set
         End Property
 
@@ -258,12 +274,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0061_D")> _
             Public Property Right() As CssItems.CssUnit
             Get
-                If _Right Is Nothing Then _Right = New CssItems.CssUnit(CssBase.EnuStyleName.Right, Me)
+                If _Right Is Nothing Then _Right = New CssItems.CssUnit(CssBase.EnuStyleName.Position_Right, Me)
                 Return _Right
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Right = OnIniUpdate(Value, CssBase.EnuStyleName.Right)
-                _IsUpdated = True
+                If Not Equals(_Right, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Position_Right)
+                    _Right = OnIniUpdate(Value, CssBase.EnuStyleName.Position_Right)
+                    OnAfterUpdate(CssBase.EnuStyleName.Position_Right)
+                End If
             End Set
         End Property
 
@@ -279,8 +298,11 @@ Namespace WebElement.StylesManager
                 Return _Clear
             End Get
             Set(ByVal Value As CssEnum.Clear)
-                _Clear = Value
-                _IsUpdated = True
+                If Not Equals(_Clear, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Clear)
+                    _Clear = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Clear)
+                End If
             End Set
         End Property
 
@@ -297,8 +319,11 @@ Namespace WebElement.StylesManager
                 Return _Cursor
             End Get
             Set(ByVal Value As CssEnum.Cursor)
-                _Cursor = Value
-                _IsUpdated = True
+                If Not Equals(_Cursor, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Cursor)
+                    _Cursor = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Cursor)
+                End If
             End Set
         End Property
 
@@ -314,8 +339,11 @@ Namespace WebElement.StylesManager
                 Return _Display
             End Get
             Set(ByVal Value As CssEnum.Display)
-                _Display = Value
-                _IsUpdated = True
+                If Not Equals(_Display, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Display)
+                    _Display = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Display)
+                End If
             End Set
         End Property
 
@@ -331,8 +359,11 @@ Namespace WebElement.StylesManager
                 Return _Float
             End Get
             Set(ByVal Value As CssEnum.Float)
-                _Float = Value
-                _IsUpdated = True
+                If Not Equals(_Float, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Float)
+                    _Float = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Float)
+                End If
             End Set
         End Property
 
@@ -345,12 +376,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0033_D")> _
             Public Property Left() As CssItems.CssUnit
             Get
-                If _Left Is Nothing Then _Left = New CssItems.CssUnit(CssBase.EnuStyleName.Left, Me)
+                If _Left Is Nothing Then _Left = New CssItems.CssUnit(CssBase.EnuStyleName.Position_Left, Me)
                 Return _Left
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Left = OnIniUpdate(Value, CssBase.EnuStyleName.Left)
-                _IsUpdated = True
+                If Not Equals(_Left, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Position_Left)
+                    _Left = OnIniUpdate(Value, CssBase.EnuStyleName.Position_Left)
+                    OnAfterUpdate(CssBase.EnuStyleName.Position_Left)
+                End If
             End Set
         End Property
 
@@ -366,8 +400,11 @@ Namespace WebElement.StylesManager
                 Return _Overflow
             End Get
             Set(ByVal Value As CssEnum.Overflow)
-                _Overflow = Value
-                _IsUpdated = True
+                If Not Equals(_Overflow, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Overflow)
+                    _Overflow = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Overflow)
+                End If
             End Set
         End Property
 
@@ -383,8 +420,11 @@ Namespace WebElement.StylesManager
                 Return _OverflowX
             End Get
             Set(ByVal Value As CssEnum.Overflow)
-                _OverflowX = Value
-                _IsUpdated = True
+                If Not Equals(_OverflowX, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.OverflowX)
+                    _OverflowX = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.OverflowX)
+                End If
             End Set
         End Property
 
@@ -400,8 +440,11 @@ Namespace WebElement.StylesManager
                 Return _OverflowY
             End Get
             Set(ByVal Value As CssEnum.Overflow)
-                _OverflowY = Value
-                _IsUpdated = True
+                If Not Equals(_OverflowY, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.OverflowY)
+                    _OverflowY = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.OverflowY)
+                End If
             End Set
         End Property
 
@@ -414,12 +457,15 @@ Namespace WebElement.StylesManager
         LocalizableDescrAtt("_0037_D")> _
             Public Property Top() As CssItems.CssUnit
             Get
-                If _Top Is Nothing Then _Top = New CssItems.CssUnit(CssBase.EnuStyleName.Top, Me)
+                If _Top Is Nothing Then _Top = New CssItems.CssUnit(CssBase.EnuStyleName.Position_Top, Me)
                 Return _Top
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Top = OnIniUpdate(Value, CssBase.EnuStyleName.Top)
-                _IsUpdated = True
+                If Not Equals(_Top, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Position_Top)
+                    _Top = OnIniUpdate(Value, CssBase.EnuStyleName.Position_Top)
+                    OnAfterUpdate(CssBase.EnuStyleName.Position_Top)
+                End If
             End Set
         End Property
 
@@ -435,8 +481,11 @@ Namespace WebElement.StylesManager
                 Return _Visibility
             End Get
             Set(ByVal Value As CssEnum.Visibility)
-                _Visibility = Value
-                _IsUpdated = True
+                If Not Equals(_Visibility, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Visibility)
+                    _Visibility = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Visibility)
+                End If
             End Set
         End Property
 
@@ -447,14 +496,18 @@ Namespace WebElement.StylesManager
         <LocalizableCatAtt("_Att04"), _
         LocalizableNameAtt("_0007_N"), _
         LocalizableDescrAtt("_0007_D"), _
-        TypeConverter(GetType(TConvCssColor))> _
-            Public Property Color() As Color
+        TypeConverter(GetType(TConvCssColor2))> _
+            Public Property Color() As CssItems.CssColor
             Get
+                If _Color Is Nothing Then _Color = New CssItems.CssColor(CssBase.EnuStyleName.Color, Me)
                 Return _Color
             End Get
-            Set(ByVal Value As Color)
-                _Color = Value
-                _IsUpdated = True
+            Set(ByVal Value As CssItems.CssColor)
+                If Not Equals(_Color, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Color)
+                    _Color = OnIniUpdate(Value, CssBase.EnuStyleName.Color)
+                    OnAfterUpdate(CssBase.EnuStyleName.Color)
+                End If
             End Set
         End Property
 
@@ -470,8 +523,11 @@ Namespace WebElement.StylesManager
                 Return _Direction
             End Get
             Set(ByVal Value As CssEnum.Direction)
-                _Direction = Value
-                _IsUpdated = True
+                If Not Equals(_Direction, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Direction)
+                    _Direction = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Direction)
+                End If
             End Set
         End Property
 
@@ -489,8 +545,11 @@ Namespace WebElement.StylesManager
                 Return _Font
             End Get
             Set(ByVal Value As CssItems.CssFont)
-                _Font = OnIniUpdate(Value, CssBase.EnuStyleName.Font)
-                _IsUpdated = True
+                If Not Equals(_Font, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Font)
+                    _Font = OnIniUpdate(Value, CssBase.EnuStyleName.Font)
+                    OnAfterUpdate(CssBase.EnuStyleName.Font)
+                End If
             End Set
         End Property
 
@@ -507,8 +566,11 @@ Namespace WebElement.StylesManager
                 Return _LetterSpacing
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _LetterSpacing = OnIniUpdate(Value, CssBase.EnuStyleName.LetterSpacing)
-                _IsUpdated = True
+                If Not Equals(_LetterSpacing, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.LetterSpacing)
+                    _LetterSpacing = OnIniUpdate(Value, CssBase.EnuStyleName.LetterSpacing)
+                    OnAfterUpdate(CssBase.EnuStyleName.LetterSpacing)
+                End If
             End Set
         End Property
 
@@ -525,8 +587,11 @@ Namespace WebElement.StylesManager
                 Return _LineHeight
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _LineHeight = OnIniUpdate(Value, CssBase.EnuStyleName.LineHeight)
-                _IsUpdated = True
+                If Not Equals(_LineHeight, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.LineHeight)
+                    _LineHeight = OnIniUpdate(Value, CssBase.EnuStyleName.LineHeight)
+                    OnAfterUpdate(CssBase.EnuStyleName.LineHeight)
+                End If
             End Set
         End Property
 
@@ -542,8 +607,11 @@ Namespace WebElement.StylesManager
                 Return _TextAlign
             End Get
             Set(ByVal Value As CssEnum.TextAlign)
-                _TextAlign = Value
-                _IsUpdated = True
+                If Not Equals(_TextAlign, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.TextAlign)
+                    _TextAlign = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.TextAlign)
+                End If
             End Set
         End Property
 
@@ -559,8 +627,11 @@ Namespace WebElement.StylesManager
                 Return _VerticalAlign
             End Get
             Set(ByVal Value As CssEnum.VerticalAlign)
-                _VerticalAlign = Value
-                _IsUpdated = True
+                If Not Equals(_VerticalAlign, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.VerticalAlign)
+                    _VerticalAlign = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.VerticalAlign)
+                End If
             End Set
         End Property
 
@@ -576,8 +647,11 @@ Namespace WebElement.StylesManager
                 Return _TextDecoration
             End Get
             Set(ByVal Value As CssEnum.TextDecoration)
-                _TextDecoration = Value
-                _IsUpdated = True
+                If Not Equals(_TextDecoration, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.TextDecoration)
+                    _TextDecoration = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.TextDecoration)
+                End If
             End Set
         End Property
 
@@ -594,8 +668,11 @@ Namespace WebElement.StylesManager
                 Return _TextIndent
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _TextIndent = OnIniUpdate(Value, CssBase.EnuStyleName.TextIndent)
-                _IsUpdated = True
+                If Not Equals(_TextIndent, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.TextIndent)
+                    _TextIndent = OnIniUpdate(Value, CssBase.EnuStyleName.TextIndent)
+                    OnAfterUpdate(CssBase.EnuStyleName.TextIndent)
+                End If
             End Set
         End Property
 
@@ -611,8 +688,11 @@ Namespace WebElement.StylesManager
                 Return _TextTransform
             End Get
             Set(ByVal Value As CssEnum.TextTransform)
-                _TextTransform = Value
-                _IsUpdated = True
+                If Not Equals(_TextTransform, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.TextTransform)
+                    _TextTransform = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.TextTransform)
+                End If
             End Set
         End Property
 
@@ -628,8 +708,11 @@ Namespace WebElement.StylesManager
                 Return _WhiteSpace
             End Get
             Set(ByVal Value As CssEnum.WhiteSpace)
-                _WhiteSpace = Value
-                _IsUpdated = True
+                If Not Equals(_WhiteSpace, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.WhiteSpace)
+                    _WhiteSpace = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.WhiteSpace)
+                End If
             End Set
         End Property
 
@@ -646,8 +729,11 @@ Namespace WebElement.StylesManager
                 Return _WordSpacing
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _WordSpacing = OnIniUpdate(Value, CssBase.EnuStyleName.WordSpacing)
-                _IsUpdated = True
+                If Not Equals(_WordSpacing, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.WordSpacing)
+                    _WordSpacing = OnIniUpdate(Value, CssBase.EnuStyleName.WordSpacing)
+                    OnAfterUpdate(CssBase.EnuStyleName.WordSpacing)
+                End If
             End Set
         End Property
 
@@ -664,8 +750,11 @@ Namespace WebElement.StylesManager
                 Return _Height
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Height = OnIniUpdate(Value, CssBase.EnuStyleName.Height)
-                _IsUpdated = True
+                If Not Equals(_Height, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Height)
+                    _Height = OnIniUpdate(Value, CssBase.EnuStyleName.Height)
+                    OnAfterUpdate(CssBase.EnuStyleName.Height)
+                End If
             End Set
         End Property
 
@@ -682,8 +771,11 @@ Namespace WebElement.StylesManager
                 Return _MaxHeight
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MaxHeight = OnIniUpdate(Value, CssBase.EnuStyleName.MaxHeight)
-                _IsUpdated = True
+                If Not Equals(_MaxHeight, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.MaxHeight)
+                    _MaxHeight = OnIniUpdate(Value, CssBase.EnuStyleName.MaxHeight)
+                    OnAfterUpdate(CssBase.EnuStyleName.MaxHeight)
+                End If
             End Set
         End Property
 
@@ -700,8 +792,11 @@ Namespace WebElement.StylesManager
                 Return _MinHeight
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MinHeight = OnIniUpdate(Value, CssBase.EnuStyleName.MinHeight)
-                _IsUpdated = True
+                If Not Equals(_MinHeight, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.MinHeight)
+                    _MinHeight = OnIniUpdate(Value, CssBase.EnuStyleName.MinHeight)
+                    OnAfterUpdate(CssBase.EnuStyleName.MinHeight)
+                End If
             End Set
         End Property
 
@@ -718,8 +813,11 @@ Namespace WebElement.StylesManager
                 Return _Width
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _Width = OnIniUpdate(Value, CssBase.EnuStyleName.Width)
-                _IsUpdated = True
+                If Not Equals(_Width, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Width)
+                    _Width = OnIniUpdate(Value, CssBase.EnuStyleName.Width)
+                    OnAfterUpdate(CssBase.EnuStyleName.Width)
+                End If
             End Set
         End Property
 
@@ -759,8 +857,11 @@ Namespace WebElement.StylesManager
                 Return _MaxWidth
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MaxWidth = OnIniUpdate(Value, CssBase.EnuStyleName.MaxWidth)
-                _IsUpdated = True
+                If Not Equals(_MaxWidth, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.MaxWidth)
+                    _MaxWidth = OnIniUpdate(Value, CssBase.EnuStyleName.MaxWidth)
+                    OnAfterUpdate(CssBase.EnuStyleName.MaxWidth)
+                End If
             End Set
         End Property
 
@@ -777,8 +878,11 @@ Namespace WebElement.StylesManager
                 Return _MinWidth
             End Get
             Set(ByVal Value As CssItems.CssUnit)
-                _MinWidth = OnIniUpdate(Value, CssBase.EnuStyleName.MinWidth)
-                _IsUpdated = True
+                If Not Equals(_MinWidth, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.MinWidth)
+                    _MinWidth = OnIniUpdate(Value, CssBase.EnuStyleName.MinWidth)
+                    OnAfterUpdate(CssBase.EnuStyleName.MinWidth)
+                End If
             End Set
         End Property
 
@@ -795,8 +899,11 @@ Namespace WebElement.StylesManager
                 Return _Margin
             End Get
             Set(ByVal Value As CssItems.CssSpacing)
-                _Margin = OnIniUpdate(Value, CssBase.EnuStyleName.Margin)
-                _IsUpdated = True
+                If Not Equals(_Margin, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Margin)
+                    _Margin = OnIniUpdate(Value, CssBase.EnuStyleName.Margin)
+                    OnAfterUpdate(CssBase.EnuStyleName.Margin)
+                End If
             End Set
         End Property
 
@@ -813,8 +920,11 @@ Namespace WebElement.StylesManager
                 Return _Padding
             End Get
             Set(ByVal Value As CssItems.CssSpacing)
-                _Padding = OnIniUpdate(Value, CssBase.EnuStyleName.Padding)
-                _IsUpdated = True
+                If Not Equals(_Padding, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Padding)
+                    _Padding = OnIniUpdate(Value, CssBase.EnuStyleName.Padding)
+                    OnAfterUpdate(CssBase.EnuStyleName.Padding)
+                End If
             End Set
         End Property
 
@@ -836,8 +946,11 @@ Namespace WebElement.StylesManager
                 ' Anything outside 1 to 100 is stored as 100. For example, 0, -5 and 150 all
                 ' become 100, so the stored value always stays in 1 to 100 once set.
                 If Value <= 0 Or Value > 100 Then Value = 100
-                _Opacity = Value
-                _IsUpdated = True
+                If Not Equals(_Opacity, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Opacity)
+                    _Opacity = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.Opacity)
+                End If
             End Set
         End Property
 

@@ -52,23 +52,23 @@ Namespace Elements.Interactivity
 
 
         Public Sub New(ByVal page As zenleTro.WebElement.Page, ByVal parentID As String, ByVal templateName As String)
-            MyBase.New(zenleTro.WebElement.Elements.ElementBase.EnuElementType.WebControl, "WECodeBlock", page, parentID, templateName)
+            MyBase.New(zenleTro.WebElement.Elements.ElementBase.EnuElementType.PageEdit, "WECodeBlock", page, parentID, templateName)
         End Sub
 
 
         Protected Overrides Sub OnOpen()
 
             'Libellé l'ors de la création de l'élément
-            ElementInfo.ToolBoxCaption = My.Resources.text.LocalizableOpen._0126
+            ElementInfo.UserInfos.CurrentCaption = My.Resources.text.LocalizableOpen._0126
 
             'Version BDD de l'élément
-            ElementInfo.VersionMajor = 1
-            ElementInfo.VersionMinor = 0
+            ElementInfo.Version = New Version(1, 0)
 
             'Propriétés de l'objet dans l'interface de construction
-            ElementInfo.GroupName = "NBGroupInteractivity"
+            ElementInfo.Group = ElementInfo.EnuGroup.Interactivity
+            ElementInfo.UserInfos.CurrentGroup = "NBGroupInteractivity"
             ElementInfo.ToolBoxIco = My.Resources.Resources.WECodeBlock
-            ElementInfo.ToolBoxDescription = My.Resources.text.LocalizableOpen._0311
+            ElementInfo.UserInfos.CurrentDescription = My.Resources.text.LocalizableOpen._0311
             ElementInfo.AutoOpenProperty = "CodeBlock"
             DisabledStyles = False
 
@@ -92,7 +92,7 @@ Namespace Elements.Interactivity
             ' In the editor only a grey placeholder with the Code.png image is drawn, so the
             ' author's code is never output there; on the published page the code for Page.Culture
             ' is written as stored.
-            If Page.RenderMode = Page.EnuTypeRenderMode.Edition Then
+            If Page.RenderMode = Page.EnuTypeRenderMode.Editor Then
                 writer.WriteBeginTag("table")
                 writer.WriteAttribute("style", "width:100%;height:100%;background-color:#999999;")
                 ' WriteBeginTag leaves the tag open, so the closing bracket is written separately.

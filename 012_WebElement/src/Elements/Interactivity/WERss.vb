@@ -3,7 +3,9 @@ Imports zenleTro.WebElement.Common
 Imports zenleTro.WebElement.Common.Attributes
 Imports zenleTro.WebElement.Elements
 Imports zenleTro.WebElement.LinksManager
-Imports zenleTro.WebElement.Editors.Control.CtlEditListOf
+Imports zenleTro.WebElement.Editors.EditListOfCommon
+Imports zenleTro.WebElement.DataType.WERss
+Imports zenleTro.WebElement.ElementWECommon.Interactivity.Forms.FrmRss
 Imports WebElement.Ressource.localizable
 Imports System.ComponentModel
 
@@ -65,10 +67,6 @@ Public Class WERss
     Public Property RssMeta() As MetaRSS
         Get
             If _RssMeta Is Nothing Then _RssMeta = New MetaRSS
-            _RssMeta.Title.SetValue("Test", Me.Page.Culture)
-            _RssMeta.Link.SetValue("Test.com", Me.Page.Culture)
-            _RssMeta.Description.SetValue("Test test test test test test test test test test", Me.Page.Culture)
-
             Return _RssMeta
         End Get
         Set(ByVal value As MetaRSS)
@@ -77,18 +75,18 @@ Public Class WERss
     End Property
 
     Sub New(ByVal Page As zenleTro.WebElement.Page, ByVal ParentID As String, ByVal TemplateName As String)
-        MyBase.New(ElementBase.EnuElementType.BALISEBASE, "WERss", Page, ParentID, TemplateName)
-        Me.TypeResize = EnuTypeResize.RESIZE_ALL
+        MyBase.New(ElementBase.EnuElementType.PageEdit, "WERss", Page, ParentID, TemplateName)
+        Me.TypeResize = EnuTypeResize.Both
     End Sub
 
     Protected Overrides Sub OnOpen()
 
-        Me.ElementInfo.ToolBoxCaption = My.Resources.text.LocalizableOpen._0334
-        Me.ElementInfo.VersionMajor = 1
-        Me.ElementInfo.VersionMinor = 0
-        Me.ElementInfo.GroupName = "NBGroupInteractivity"
+        Me.ElementInfo.UserInfos.CurrentCaption = My.Resources.text.LocalizableOpen._0334
+        Me.ElementInfo.Version = New Version(1, 0)
+        Me.ElementInfo.Group = ElementInfo.EnuGroup.Interactivity
+        Me.ElementInfo.UserInfos.CurrentGroup = "NBGroupInteractivity"
         Me.ElementInfo.ToolBoxIco = My.Resources.Resources.WERss
-        Me.ElementInfo.ToolBoxDescription = My.Resources.text.LocalizableOpen._0335
+        Me.ElementInfo.UserInfos.CurrentDescription = My.Resources.text.LocalizableOpen._0335
 
         Me.ElementInfo.SortPropertyList.Add(New SortProperty("RssObject", "", My.Resources.text.LocalizableOpen._0335))
         Me.ElementInfo.SortPropertyList.Add(New SortProperty("RssArticleGenrator", "", ""))
@@ -162,7 +160,7 @@ Public Class WERss
         description.InnerText = MetasRss.Description.GetValue(Nothing).ToString()
 
         link = xmldoc.CreateElement("link")
-        link.InnerText = MetasRss.Link.GetValue(Nothing).ToString()
+        link.InnerText = MetasRss.Link.GetSitePath
 
         channel = xmldoc.CreateElement("channel")
         xmldoc.DocumentElement.AppendChild(channel)

@@ -10,17 +10,17 @@ Public Class WEText
         Inherits ElementBase
 
         Public Sub New(page As zenleTro.WebElement.Page, parentID As String, templateName As String)
-            MyBase.New(EnuElementType.Div, "WEText", page, parentID, templateName)
-            MyBase.TypeResize = ElementBase.EnuTypeResize.AutoWidthHeight
+            MyBase.New(EnuElementType.PageEdit, "WEText", page, parentID, templateName)
+            MyBase.TypeResize = ElementBase.EnuTypeResize.None
         End Sub
 
         Protected Overrides Sub OnOpen()
-            ElementInfo.ToolBoxCaption = My.Resources.text.LocalizableOpen._0001
-            ElementInfo.VersionMajor = 1
-            ElementInfo.VersionMinor = 0
-            ElementInfo.GroupName = "NBGroupStandard"
+            ElementInfo.UserInfos.CurrentCaption = My.Resources.text.LocalizableOpen._0001
+            ElementInfo.Version = New Version(1, 0)
+            ElementInfo.Group = ElementInfo.EnuGroup.Standard
+            ElementInfo.UserInfos.CurrentGroup = "NBGroupStandard"
             ElementInfo.ToolBoxIco = My.Resources.Resources.WEText
-            ElementInfo.ToolBoxDescription = My.Resources.text.LocalizableOpen._0002
+            ElementInfo.UserInfos.CurrentDescription = My.Resources.text.LocalizableOpen._0002
             MyBase.OnOpen()
         End Sub
 
@@ -48,7 +48,7 @@ Public Property Text As LocalizableHtml
 
             ' The edit wrapper is written only in Standard render mode. The end call below uses
             ' the same test, so both checks must change together.
-            If Me.Page.RenderMode = zenleTro.WebElement.Page.EnuTypeRenderMode.Standard Then
+            If Me.Page.RenderMode = zenleTro.WebElement.Page.EnuTypeRenderMode.Editor Then
                 MyBase.RenderBeginTextEdit(writer, "Text", True, True)
             End If
 
@@ -57,7 +57,7 @@ Public Property Text As LocalizableHtml
             Dim value As String = Me.Text.GetHtmlValue(Me, "Text")
             writer.Write(value)
 
-            If Me.Page.RenderMode = zenleTro.WebElement.Page.EnuTypeRenderMode.Standard Then
+            If Me.Page.RenderMode = zenleTro.WebElement.Page.EnuTypeRenderMode.Editor Then
                 MyBase.RenderEndTextEdit(writer)
             End If
 

@@ -46,10 +46,10 @@ Public Class FrmGoogleMaps
     Private Function GetScript() As Boolean
         _Script = GoogleMapsScript.Text
         If String.IsNullOrEmpty(_Script) Then
-            zenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.formAndConverter._FC001, zenleTro.Modules.ModMsgBox.MsgBoxType.msgError, "")
+            zenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.formAndConverter._FC001, zenleTro.Modules.ModMsgBox.MsgBoxType.Err, "")
             Return False
         ElseIf Not _Script.StartsWith("<iframe") Or Not _Script.EndsWith(">") Then
-            zenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.formAndConverter._FC002, zenleTro.Modules.ModMsgBox.MsgBoxType.msgError, "")
+            zenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.formAndConverter._FC002, zenleTro.Modules.ModMsgBox.MsgBoxType.Err, "")
             Return False
         Else
             ChangeHeight()
@@ -72,7 +72,7 @@ Public Class FrmGoogleMaps
         If Not Modified Then Exit Sub
         If Not e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then Exit Sub
         ' Any answer other than Yes lets the close go on without a script.
-        If zenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.formAndConverter._FC003, zenleTro.Modules.ModMsgBox.MsgBoxType.msgYesNoCancel, "") = zenleTro.Modules.ModMsgBox.MsgBoxReturn.msgYes Then
+        If zenleTro.Modules.ModMsgBox.OEMsgBox(My.Resources.Text.formAndConverter._FC003, zenleTro.Modules.ModMsgBox.MsgBoxType.Question_YesNoCancel, "") = zenleTro.Modules.ModMsgBox.MsgBoxReturn.Yes Then
             If GetScript() Then
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else

@@ -212,13 +212,13 @@ Friend NotInheritable Class FrmSkinEditFrame
 
         ' The snapshots are taken before and after the CSS rewrite, so keep them on either side of
         ' the loop.
-        _FrmPageEdit.AddSnapShootSelectedStyles(Tools.Enu.EnuSnapShootType.Selected_Style)
+        _FrmPageEdit.AddSnapShootSelectedStyles(Tools.Enu.EnuSnapShootType.Before)
 
         For Each Item In _FrmPageEdit.Selected.Elements
             CreateCss(Item.StylesSkin)
         Next
 
-        _FrmPageEdit.AddSnapShootSelectedStyles(Tools.Enu.EnuSnapShootType.Selected_NewStyle)
+        _FrmPageEdit.AddSnapShootSelectedStyles(Tools.Enu.EnuSnapShootType.After)
         _FrmPageEdit.LiveUpdateAllStylesSelected()
     End Sub
 

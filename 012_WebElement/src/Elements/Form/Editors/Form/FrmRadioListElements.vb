@@ -311,7 +311,7 @@ Public Class FrmRadioListElements
         If Not _isModify Then
             Exit Sub
         End If
-        Select Case ModMsgBox.OEMsgBox(My.Resources.text.LocalizableOpen._0123, ModMsgBox.MsgBoxType.YesNoCancle, My.Resources.text.LocalizableFormAndConverter._0159)
+        Select Case ModMsgBox.OEMsgBox(My.Resources.text.LocalizableOpen._0123, ModMsgBox.MsgBoxType.Question_YesNoCancel, My.Resources.text.LocalizableFormAndConverter._0159)
             Case ModMsgBox.MsgBoxReturn.OK, ModMsgBox.MsgBoxReturn.Yes
                 ' Yes commits the edits exactly as the OK button does.
                 BTN_ok_Click(sender, e)

@@ -146,7 +146,7 @@ Namespace Elements.Interactivity.Editors.Form
             Msg = My.Resources.text.LocalizableFormAndConverter._0116
         End If
 
-        ModMsgBox.OEMsgBox(Msg, ModMsgBox.MsgBoxType.Information, "")
+        ModMsgBox.OEMsgBox(Msg, ModMsgBox.MsgBoxType.Info, "")
         Return False
     End Function
 

@@ -50,7 +50,7 @@ Public Class FrmDailymotion
         End If
 
         If vHtmlCode.StartsWith("http://") Then
-            ModMsgBox.OEMsgBox(My.Resources.text.LocalizableFormAndConverter._0146, ModMsgBox.MsgBoxType.MsgBoxExclamation, "")
+            ModMsgBox.OEMsgBox(My.Resources.text.LocalizableFormAndConverter._0146, ModMsgBox.MsgBoxType.Info, "")
 
             vHtmlCode = String.Empty
         End If
@@ -115,7 +115,7 @@ Public Class FrmDailymotion
         ' Closes not started by the user skip the prompt.
         If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
 
-        If ModMsgBox.OEMsgBox(My.Resources.text.LocalizableOpen._0123, ModMsgBox.MsgBoxType.MsgBoxQuestion, "") = ModMsgBox.MsgBoxReturn.MsgBoxYes Then
+        If ModMsgBox.OEMsgBox(My.Resources.text.LocalizableOpen._0123, ModMsgBox.MsgBoxType.Question_YesNo, "") = ModMsgBox.MsgBoxReturn.Yes Then
             Save()
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else

@@ -56,7 +56,7 @@ Public Class FrmYouTube
         Dim YouTubeFullName As String = String.Empty
         'Check the length of the name
         If (String.IsNullOrEmpty(YouTubePreviousName)) Then
-            ModMsgBox.OEMsgBox(My.Resources.text.LocalizableFormAndConverter._0062, ModMsgBox.MsgBoxType.msgBoxOKOnly, "")
+            ModMsgBox.OEMsgBox(My.Resources.text.LocalizableFormAndConverter._0062, ModMsgBox.MsgBoxType.Info, "")
             Return False
         End If
         'Check last format in short version
@@ -148,7 +148,7 @@ Public Class FrmYouTube
             Return
         End If
 
-        If (ModMsgBox.OEMsgBox(My.Resources.text.LocalizableOpen._0123, ModMsgBox.MsgBoxType.msgBoxYesNo, "")) = ModMsgBox.MsgBoxReturn.vbYes Then
+        If (ModMsgBox.OEMsgBox(My.Resources.text.LocalizableOpen._0123, ModMsgBox.MsgBoxType.Question_YesNo, "")) = ModMsgBox.MsgBoxReturn.Yes Then
             If (CreateYouTubeURL()) Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
