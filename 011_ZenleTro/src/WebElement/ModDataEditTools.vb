@@ -72,7 +72,7 @@ Namespace WebElement
         Friend Function GetDataEdit(elements As List(Of ElementBase)) As List(Of WEDataEdit)
             Dim allDataEdit As New List(Of WEDataEdit)
             For Each element As ElementBase In elements
-                Dim styleDefault As StylesManager.Styles = element.StylesSkin.BaseDiv.Item(element.Page.MediaKey)
+                Dim styleDefault As StylesManager.Styles = element.StylesSkin.BaseDiv(element.Page.MediaKey)
                 Dim dataEdit As New WEDataEdit
                 ' Creation de l'objet de config de l'élement
                 dataEdit.EdID = element.ID
@@ -96,7 +96,7 @@ Namespace WebElement
                 dataEdit.EdBottom = CSSValToJS_KeepUnitsFor0(styleDefault.Bottom)
                 dataEdit.EdRight = CSSValToJS_KeepUnitsFor0(styleDefault.Right)
 
-                For Each nameTemplate In element.Templates.Keys
+                For Each nameTemplate In element.Templates.Templates.Keys
                     dataEdit.EdTemplates.Add(New WEDataEdit.EdTemplate(nameTemplate.ToString))
                 Next
                 If String.IsNullOrEmpty(element.TemplateName) = False Then
@@ -119,7 +119,7 @@ Namespace WebElement
             Dim parentIds As List(Of String) = Nothing
             For Each dataEdit In allDataEdit
                 Dim element As ElementBase = page.FindElementByID(dataEdit.EdID)
-                Dim mediaStyles As StylesManager.Styles = element.StylesSkin.BaseDiv.Item(mediaKey)
+                Dim mediaStyles As StylesManager.Styles = element.StylesSkin.BaseDiv(mediaKey)
                 ' Positions are written back only for absolutely positioned elements; all other
                 ' elements keep their current position.
                 If mediaStyles.PositionType = CssEnum.PositionMode.absolute Then

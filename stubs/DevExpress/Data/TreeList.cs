@@ -562,13 +562,18 @@ namespace DevExpress.XtraTreeList
             set { _dataSource = value; BindDataSource(); }
         }
 
+        private System.Data.DataTable _boundTable;
+
         private void BindDataSource()
         {
             ClearNodes();
+            if (_boundTable != null) { _boundTable.RowChanged -= BoundTable_RowChanged; _boundTable = null; }
             var table = _dataSource as System.Data.DataTable;
             var view = _dataSource as System.Data.DataView;
             if (view != null) table = view.Table;
             if (table == null) return;
+            _boundTable = table;
+            table.RowChanged += BoundTable_RowChanged;
             var rows = new List<System.Data.DataRow>();
             if (view != null) foreach (System.Data.DataRowView rv in view) rows.Add(rv.Row);
             else foreach (System.Data.DataRow r in table.Rows) if (r.RowState != System.Data.DataRowState.Deleted) rows.Add(r);
@@ -589,6 +594,22 @@ namespace DevExpress.XtraTreeList
             BeginUnboundLoad();
             try { foreach (var r in roots) AppendRow(r, null, linked ? keyField : null, children); }
             finally { EndUnboundLoad(); }
+        }
+
+        // A row added to the bound table after binding becomes a node under the row its ParentFieldName names.
+        private void BoundTable_RowChanged(object sender, System.Data.DataRowChangeEventArgs e)
+        {
+            if (e.Action != System.Data.DataRowAction.Add) return;
+            var table = e.Row.Table;
+            bool linked = !string.IsNullOrEmpty(KeyFieldName) && !string.IsNullOrEmpty(ParentFieldName) && table.Columns.Contains(KeyFieldName) && table.Columns.Contains(ParentFieldName);
+            TreeListNode parent = null;
+            if (linked)
+            {
+                var parentKey = Convert.ToString(e.Row[ParentFieldName]);
+                foreach (var n in AllNodes(_nodes))
+                    if (n.Row != null && Convert.ToString(n.Row[KeyFieldName]) == parentKey) { parent = n; break; }
+            }
+            AppendRow(e.Row, parent, null, null);
         }
 
         private void AppendRow(System.Data.DataRow row, TreeListNode parent, string keyField, Dictionary<string, List<System.Data.DataRow>> children)

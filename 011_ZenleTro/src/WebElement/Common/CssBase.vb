@@ -227,9 +227,10 @@ Namespace WebElement.Common
         End Sub
 
         Friend Sub OnAfterUpdate(styleName As CssBase.EnuStyleName)
+            ' Marked updated even while events are locked or nested, and without a zone, so a
+            ' cached CSS text is rebuilt.
+            _IsUpdated = True
             If _StylesZone IsNot Nothing Then
-                ' Marked updated even while events are locked or nested.
-                _IsUpdated = True
                 _EventCount -= 1
                 If _LockUpdateEvents Or _EventCount > 0 Then
                     Return

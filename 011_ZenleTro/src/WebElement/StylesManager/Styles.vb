@@ -74,6 +74,15 @@ Namespace WebElement.StylesManager
         Private _WhiteSpace As CssItems.CssEnum.WhiteSpace
         Private _WordSpacing As CssItems.CssUnit
         Private _PositionType As CssItems.CssEnum.PositionMode
+        Private _BoxShadow As CssItems.CssBoxShadow
+        Private _TextShadow As CssItems.CssTextShadow
+        Private _BorderRadius As CssItems.CssBorderRadius
+        Private _Rotation As CssItems.CssRotation
+        Private _BorderCollapse As CssItems.CssEnum.BorderCollapse
+        Private _BoxSizing As Boolean
+        Private _FreeCode As String
+        Private _FreeCodeBefore As String
+        Private _FreeCodeAfter As String
 
 
 #End Region
@@ -954,6 +963,187 @@ Namespace WebElement.StylesManager
             End Set
         End Property
 
+        ''' <summary>
+        ''' Settings for box-shadow
+        ''' </summary>
+        <[ReadOnly](True), _
+        LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0112_N"), _
+        LocalizableDescrAtt("_0112_D")> _
+        Public Property BoxShadow() As CssItems.CssBoxShadow
+            Get
+                If _BoxShadow Is Nothing Then _BoxShadow = New CssItems.CssBoxShadow(CssBase.EnuStyleName.BoxShadow, Me)
+                Return _BoxShadow
+            End Get
+            Set(ByVal Value As CssItems.CssBoxShadow)
+                If Not Equals(_BoxShadow, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BoxShadow)
+                    _BoxShadow = OnIniUpdate(Value, CssBase.EnuStyleName.BoxShadow)
+                    OnAfterUpdate(CssBase.EnuStyleName.BoxShadow)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for text-shadow
+        ''' </summary>
+        <[ReadOnly](True), _
+        LocalizableCatAtt("_Att04"), _
+        LocalizableNameAtt("_0113_N"), _
+        LocalizableDescrAtt("_0113_D")> _
+        Public Property TextShadow() As CssItems.CssTextShadow
+            Get
+                If _TextShadow Is Nothing Then _TextShadow = New CssItems.CssTextShadow(CssBase.EnuStyleName.TextShadow, Me)
+                Return _TextShadow
+            End Get
+            Set(ByVal Value As CssItems.CssTextShadow)
+                If Not Equals(_TextShadow, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.TextShadow)
+                    _TextShadow = OnIniUpdate(Value, CssBase.EnuStyleName.TextShadow)
+                    OnAfterUpdate(CssBase.EnuStyleName.TextShadow)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border-radius
+        ''' </summary>
+        <[ReadOnly](True), _
+        LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0118_N"), _
+        LocalizableDescrAtt("_0118_D")> _
+        Public Property BorderRadius() As CssItems.CssBorderRadius
+            Get
+                If _BorderRadius Is Nothing Then _BorderRadius = New CssItems.CssBorderRadius(CssBase.EnuStyleName.BorderRadius, Me)
+                Return _BorderRadius
+            End Get
+            Set(ByVal Value As CssItems.CssBorderRadius)
+                If Not Equals(_BorderRadius, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BorderRadius)
+                    _BorderRadius = OnIniUpdate(Value, CssBase.EnuStyleName.BorderRadius)
+                    OnAfterUpdate(CssBase.EnuStyleName.BorderRadius)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for the rotation (transform: rotate)
+        ''' </summary>
+        <[ReadOnly](True), _
+        LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0120_N"), _
+        LocalizableDescrAtt("_0120_D")> _
+        Public Property Rotation() As CssItems.CssRotation
+            Get
+                If _Rotation Is Nothing Then _Rotation = New CssItems.CssRotation(CssBase.EnuStyleName.Rotation, Me)
+                Return _Rotation
+            End Get
+            Set(ByVal Value As CssItems.CssRotation)
+                If Not Equals(_Rotation, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.Rotation)
+                    _Rotation = OnIniUpdate(Value, CssBase.EnuStyleName.Rotation)
+                    OnAfterUpdate(CssBase.EnuStyleName.Rotation)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Settings for border-collapse
+        ''' </summary>
+        <LocalizableCatAtt("_Att02"), _
+        LocalizableNameAtt("_0122_N"), _
+        LocalizableDescrAtt("_0122_D")> _
+        Public Property BorderCollapse() As CssEnum.BorderCollapse
+            Get
+                Return _BorderCollapse
+            End Get
+            Set(ByVal Value As CssEnum.BorderCollapse)
+                If Not Equals(_BorderCollapse, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BorderCollapse)
+                    _BorderCollapse = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.BorderCollapse)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' True writes box-sizing:border-box, so padding and border are counted in the width and
+        ''' height. False writes nothing.
+        ''' </summary>
+        <LocalizableCatAtt("_Att03"), _
+        LocalizableNameAtt("_0124_N"), _
+        LocalizableDescrAtt("_0124_D")> _
+        Public Property BoxSizing() As Boolean
+            Get
+                Return _BoxSizing
+            End Get
+            Set(ByVal Value As Boolean)
+                If Not Equals(_BoxSizing, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.BoxSizing)
+                    _BoxSizing = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.BoxSizing)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Declarations the other properties do not cover, as "name:value;" text. They are written
+        ''' after all other declarations.
+        ''' </summary>
+        <LocalizableCatAtt("_Att07"), _
+        LocalizableNameAtt("_0151_N"), _
+        LocalizableDescrAtt("_0151_D")> _
+        Public Property FreeCode() As String
+            Get
+                Return _FreeCode
+            End Get
+            Set(ByVal Value As String)
+                If Not String.Equals(_FreeCode, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.FreeCode)
+                    _FreeCode = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.FreeCode)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Declarations of the :before pseudo-element of this zone and state.
+        ''' </summary>
+        <LocalizableCatAtt("_Att07"), _
+        LocalizableNameAtt("_0152_N"), _
+        LocalizableDescrAtt("_0152_D")> _
+        Public Property FreeCodeBefore() As String
+            Get
+                Return _FreeCodeBefore
+            End Get
+            Set(ByVal Value As String)
+                If Not String.Equals(_FreeCodeBefore, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.FreeCodeBefore)
+                    _FreeCodeBefore = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.FreeCodeBefore)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Declarations of the :after pseudo-element of this zone and state.
+        ''' </summary>
+        <LocalizableCatAtt("_Att07"), _
+        LocalizableNameAtt("_0153_N"), _
+        LocalizableDescrAtt("_0153_D")> _
+        Public Property FreeCodeAfter() As String
+            Get
+                Return _FreeCodeAfter
+            End Get
+            Set(ByVal Value As String)
+                If Not String.Equals(_FreeCodeAfter, Value) Then
+                    OnBeforeUpdate(CssBase.EnuStyleName.FreeCodeAfter)
+                    _FreeCodeAfter = Value
+                    OnAfterUpdate(CssBase.EnuStyleName.FreeCodeAfter)
+                End If
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>
@@ -998,8 +1188,8 @@ Namespace WebElement.StylesManager
         End Sub
 
         ''' <summary>
-        ''' Any exception raised while parsing, such as from ColorTranslator.FromHtml, propagates
-        ''' out of this constructor.
+        ''' Any exception raised while parsing, such as from the colour converter, propagates out of
+        ''' this constructor.
         ''' </summary>
         Public Sub New(ByVal Css As String)
             _IsUpdated = True
@@ -1039,6 +1229,11 @@ Namespace WebElement.StylesManager
             If _MinWidth IsNot Nothing Then _MinWidth.Dispose()
             If _TextIndent IsNot Nothing Then _TextIndent.Dispose()
             If _WordSpacing IsNot Nothing Then _WordSpacing.Dispose()
+            If _Color IsNot Nothing Then _Color.Dispose()
+            If _BoxShadow IsNot Nothing Then _BoxShadow.Dispose()
+            If _TextShadow IsNot Nothing Then _TextShadow.Dispose()
+            If _BorderRadius IsNot Nothing Then _BorderRadius.Dispose()
+            If _Rotation IsNot Nothing Then _Rotation.Dispose()
             ' Values
             _Background = Nothing
             _Left = Nothing
@@ -1052,8 +1247,6 @@ Namespace WebElement.StylesManager
             _BorderBottom = Nothing
             _Bottom = Nothing
             _Clear = CssEnum.Clear.novalue
-            ' Nothing for a Color is Color.Empty, which ColorTranslator.ToHtml turns into an empty
-            ' string.
             _Color = Nothing
             _Cursor = CssEnum.Cursor.novalue
             _Direction = CssEnum.Direction.novalue
@@ -1081,12 +1274,21 @@ Namespace WebElement.StylesManager
             _WhiteSpace = CssEnum.WhiteSpace.novalue
             _WordSpacing = Nothing
             _PositionType = CssEnum.PositionMode.relative
+            _BoxShadow = Nothing
+            _TextShadow = Nothing
+            _BorderRadius = Nothing
+            _Rotation = Nothing
+            _BorderCollapse = CssEnum.BorderCollapse.novalue
+            _BoxSizing = False
+            _FreeCode = Nothing
+            _FreeCodeBefore = Nothing
+            _FreeCodeAfter = Nothing
         End Sub
 
         ''' <summary>
         ''' Reads a "name: value; name: value" list into the properties. Names are matched without
-        ''' regard to case, and unknown names are ignored. When a name appears twice, the later one
-        ''' is applied last.
+        ''' regard to case, and declarations no property covers are kept in FreeCode. When a name
+        ''' appears twice, the later one is applied last.
         ''' </summary>
         Private Sub FromCss(ByVal Css As String)
             ' Null or empty input leaves every property at its default.
@@ -1094,6 +1296,8 @@ Namespace WebElement.StylesManager
 
             ' Ein Quellhtml kann http: enthalten, was nicht fälschlicherweise an den CssString weiter gegeben werden soll!
             Css = Css.Replace(":/", "!/")
+
+            Dim freeCode As New System.Text.StringBuilder
 
             ' A trailing ";" gives an empty part, which fails the length check below and is
             ' skipped.
@@ -1117,9 +1321,9 @@ Namespace WebElement.StylesManager
                         Case "top" : Me.Top.SetCss(Value)
                         Case "width" : Me.Width.SetCss(Value)
                         Case "height" : Me.Height.SetCss(Value)
-                        ' ColorTranslator.FromHtml accepts "#rrggbb", "#rgb" and known color
-                        ' names. Other text can make it throw, and that is not caught here.
-                        Case "background-color" : Me.Background.Color = ColorTranslator.FromHtml(Value)
+                        ' The colour converter accepts "#rrggbb", "#rgb", rgb()/rgba() and known
+                        ' color names. Other text can make it throw, and that is not caught here.
+                        Case "background-color" : Me.Background.Color.SetCss(Value)
                         Case "background-repeat" : Me.Background.Repeat = CssItems.CssEnumConverter.RepeatFromCss(Value)
                         Case "background-position" : Me.Background.Position.SetCss(Value)
                         Case "background-attachment" : Me.Background.Attachment = CssItems.CssEnumConverter.AttachmentFromCss(Value)
@@ -1132,7 +1336,7 @@ Namespace WebElement.StylesManager
                         Case "right" : Me.Right.SetCss(Value)
                         Case "clear" : Me.Clear = CssItems.CssEnumConverter.ClearFromCss(Value)
                         ' Same parsing and the same exception behaviour as background-color.
-                        Case "color" : Me.Color = ColorTranslator.FromHtml(Value)
+                        Case "color" : Me.Color.SetCss(Value)
                         Case "cursor" : Me.Cursor = CssItems.CssEnumConverter.CursorFromCss(Value)
                         Case "direction" : Me.Direction = CssItems.CssEnumConverter.DirectionFromCss(Value)
                         Case "display" : Me.Display = CssItems.CssEnumConverter.DisplayFromCss(Value)
@@ -1184,11 +1388,34 @@ Namespace WebElement.StylesManager
                         Case "visibility" : Me.Visibility = CssItems.CssEnumConverter.VisibilityFromCss(Value)
                         Case "white-space" : Me.WhiteSpace = CssItems.CssEnumConverter.WhiteSpaceFromCss(Value)
                         Case "word-spacing" : Me.WordSpacing.SetCss(Value)
+                        Case "background-size" : Me.Background.Size.SetCss(Value)
+                        Case "box-shadow" : Me.BoxShadow.SetCss(Value)
+                        Case "text-shadow" : Me.TextShadow.SetCss(Value)
+                        Case "border-radius" : Me.BorderRadius.SetCss(Value)
+                        Case "transform" : Me.Rotation.SetCss(Value)
+                        Case "border-collapse" : Me.BorderCollapse = CssItems.CssEnumConverter.BorderCollapseFromCss(Value)
+                        Case "box-sizing" : Me.BoxSizing = String.Equals(Value, "border-box", StringComparison.OrdinalIgnoreCase)
+                        ' The pseudo-element blocks are kept escaped by ToCssSerialization.
+                        Case FreeCodeBeforeName : Me.FreeCodeBefore = Uri.UnescapeDataString(Value)
+                        Case FreeCodeAfterName : Me.FreeCodeAfter = Uri.UnescapeDataString(Value)
+                        ' The picture is a link of its own and filter only repeats the opacity.
+                        Case "background-image", "filter"
+                        Case Else
+                            ' Any other declaration is kept as free code, with the "://" that was
+                            ' masked above given back.
+                            freeCode.Append(PropertyName & ":" & String.Join(":", PropertyValue, 1, PropertyValue.Length - 1).Trim().Replace("!/", ":/") & ";")
 
                     End Select
                 End If
             Next Part
+            If freeCode.Length > 0 Then Me.FreeCode = freeCode.ToString
         End Sub
+
+        ''' <summary>
+        ''' Names under which ToCssSerialization keeps the :before and :after blocks.
+        ''' </summary>
+        Private Const FreeCodeBeforeName As String = "free-code-before"
+        Private Const FreeCodeAfterName As String = "free-code-after"
 
         ''' <summary>
         ''' Builds the declaration string in a fixed order. Under CSS rules the later declaration
@@ -1201,10 +1428,190 @@ Namespace WebElement.StylesManager
             ' the Page passed in.
             BackImage = Me.Background.ImageLink.ToCss(Page)
 
-            ' Returns the cache only when no setter has run since the last build and the resolved
-            ' image text is the same as last time.
-            If _IsUpdated = False And String.Equals(_OldBackImage, BackImage) Then Return _ToCssCache
+            ' Returns the cache only when nothing has changed since the last build and the
+            ' resolved image text is the same as last time.
+            If IsUpdated = False And String.Equals(_OldBackImage, BackImage) Then Return _ToCssCache
 
+            ' Cleanse
+            Me._ToCssCache = BuildCss(BackImage)
+            Me.IsUpdated = False
+            Me._OldBackImage = BackImage
+            Return Me._ToCssCache
+
+        End Function
+
+        ''' <summary>
+        ''' The declarations as they are saved: everything but the background picture, which is
+        ''' kept as a link of its own, and the :before and :after blocks as escaped values that
+        ''' FromCss reads back.
+        ''' </summary>
+        Friend Function ToCssSerialization() As String
+            Dim Value As New System.Text.StringBuilder(BuildCss(String.Empty))
+            If Not String.IsNullOrEmpty(FreeCodeBefore) Then Value.Append(FreeCodeBeforeName & ":" & Uri.EscapeDataString(FreeCodeBefore) & ";")
+            If Not String.IsNullOrEmpty(FreeCodeAfter) Then Value.Append(FreeCodeAfterName & ":" & Uri.EscapeDataString(FreeCodeAfter) & ";")
+            Return Value.ToString
+        End Function
+
+        ''' <summary>
+        ''' Declarations of the :before pseudo-element; empty when there are none.
+        ''' </summary>
+        Friend Function ToCssBefore() As String
+            If String.IsNullOrEmpty(FreeCodeBefore) Then Return String.Empty
+            Return FreeCodeBefore.Trim
+        End Function
+
+        ''' <summary>
+        ''' Declarations of the :after pseudo-element; empty when there are none.
+        ''' </summary>
+        Friend Function ToCssAfter() As String
+            If String.IsNullOrEmpty(FreeCodeAfter) Then Return String.Empty
+            Return FreeCodeAfter.Trim
+        End Function
+
+        ''' <summary>
+        ''' Empty when nothing would be saved and there is no background picture.
+        ''' </summary>
+        Friend Function IsEmpty() As Boolean
+            Return String.IsNullOrEmpty(ToCssSerialization()) AndAlso Background.ImageLink.IsEmpty()
+        End Function
+
+        ''' <summary>
+        ''' The CSS as an RTF fragment with one line per declaration, in the layout of
+        ''' StylesLinks.ToCssRtf. With disableLink False, each value is a HYPERLINK field whose target
+        ''' is selectorId ("media|zone|state") and the name of the property that holds it, which the
+        ''' CSS source view opens in the styles editor.
+        ''' </summary>
+        Friend Function ToCssRtf(ByVal page As Page, ByVal selectorId As String, Optional ByVal disableLink As Boolean = False) As String
+            Dim res As New System.Text.StringBuilder
+            For Each cssProperty As String In ToCss(page).Split(";"c)
+                Dim separator As Integer = cssProperty.IndexOf(":"c)
+                If separator <= 0 Then Continue For
+                Dim cssName As String = cssProperty.Substring(0, separator)
+                Dim cssValue As String = cssProperty.Substring(separator + 1)
+                res.Append("\line\tab\cf1 " & cssName & "\cf0 : ")
+                If disableLink Then
+                    res.Append("\cf4 " & cssValue)
+                Else
+                    res.Append("{\field{\*\fldinst HYPERLINK """ & selectorId & "|" & GetPropertyNameByCssName(cssName) & """}{\fldrslt{\ul\cf2 " & cssValue & "}}}")
+                End If
+                res.Append(";")
+            Next
+            Return res.ToString
+        End Function
+
+        ''' <summary>
+        ''' The property (as the property grid names it, e.g. "Background.Color") that writes a
+        ''' CSS declaration. Declarations of no property belong to FreeCode.
+        ''' </summary>
+        Public Shared Function GetPropertyNameByCssName(ByVal cssName As String) As String
+            Select Case cssName.Trim.ToLower
+                Case "display" : Return "Display"
+                Case "position" : Return "PositionType"
+                Case "left" : Return "Left"
+                Case "top" : Return "Top"
+                Case "bottom" : Return "Bottom"
+                Case "right" : Return "Right"
+                Case "width" : Return "Width"
+                Case "height" : Return "Height"
+                Case "background-image" : Return "Background.ImageLink"
+                Case "background-color" : Return "Background.Color"
+                Case "background-repeat" : Return "Background.Repeat"
+                Case "background-position" : Return "Background.Position"
+                Case "background-attachment" : Return "Background.Attachment"
+                Case "background-size" : Return "Background.Size"
+                Case "border" : Return "Border"
+                Case "border-bottom" : Return "BorderBottom"
+                Case "border-top" : Return "BorderTop"
+                Case "border-left" : Return "BorderLeft"
+                Case "border-right" : Return "BorderRight"
+                Case "clear" : Return "Clear"
+                Case "color" : Return "Color"
+                Case "cursor" : Return "Cursor"
+                Case "direction" : Return "Direction"
+                Case "float" : Return "Float"
+                Case "font-style" : Return "Font.Style"
+                Case "font-variant" : Return "Font.Variante"
+                Case "font-weight" : Return "Font.Weight"
+                Case "font-size" : Return "Font.Size"
+                Case "font-family" : Return "Font.Family"
+                Case "line-height" : Return "LineHeight"
+                Case "letter-spacing" : Return "LetterSpacing"
+                Case "margin" : Return "Margin"
+                Case "padding" : Return "Padding"
+                Case "max-height" : Return "MaxHeight"
+                Case "max-width" : Return "MaxWidth"
+                Case "min-height" : Return "MinHeight"
+                Case "min-width" : Return "MinWidth"
+                Case "opacity", "filter" : Return "Opacity"
+                Case "overflow" : Return "Overflow"
+                Case "overflow-x" : Return "OverflowX"
+                Case "overflow-y" : Return "OverflowY"
+                Case "text-align" : Return "TextAlign"
+                Case "text-decoration" : Return "TextDecoration"
+                Case "text-indent" : Return "TextIndent"
+                Case "text-transform" : Return "TextTransform"
+                Case "vertical-align" : Return "VerticalAlign"
+                Case "visibility" : Return "Visibility"
+                Case "white-space" : Return "WhiteSpace"
+                Case "word-spacing" : Return "WordSpacing"
+                Case "box-shadow" : Return "BoxShadow"
+                Case "text-shadow" : Return "TextShadow"
+                Case "border-radius" : Return "BorderRadius"
+                Case "transform" : Return "Rotation"
+                Case "border-collapse" : Return "BorderCollapse"
+                Case "box-sizing" : Return "BoxSizing"
+                Case Else : Return "FreeCode"
+            End Select
+        End Function
+
+        ''' <summary>
+        ''' Sets the four offsets as one change (LeftAndTop), as the editor reports a move. An
+        ''' empty value clears that offset.
+        ''' </summary>
+        Friend Sub Move(ByVal left As String, ByVal top As String, ByVal right As String, ByVal bottom As String)
+            OnBeforeUpdate(CssBase.EnuStyleName.LeftAndTop)
+            Me.Left.SetCss(left)
+            Me.Top.SetCss(top)
+            Me.Right.SetCss(right)
+            Me.Bottom.SetCss(bottom)
+            OnAfterUpdate(CssBase.EnuStyleName.LeftAndTop)
+        End Sub
+
+        ''' <summary>
+        ''' Sets width and height as one change (WidthAndHeight), as the editor reports a resize.
+        ''' </summary>
+        Friend Sub ReSize(ByVal width As String, ByVal height As String)
+            OnBeforeUpdate(CssBase.EnuStyleName.WidthAndHeight)
+            Me.Width.SetCss(width)
+            Me.Height.SetCss(height)
+            OnAfterUpdate(CssBase.EnuStyleName.WidthAndHeight)
+        End Sub
+
+        ''' <summary>
+        ''' The width in pixels. A width in another unit is converted with the sizes the editor
+        ''' measured for the element; with useMeasured True, the measured width is taken when the
+        ''' width cannot be converted (auto, or not measured yet gives 0).
+        ''' </summary>
+        Friend Function GraphicWidth(ByVal element As Elements.ElementBase, Optional ByVal useMeasured As Boolean = False) As Integer
+            Dim value As Integer = 0
+            If Not Width.TryGetNumberPx(value, element) AndAlso useMeasured AndAlso element IsNot Nothing Then
+                value = CInt(Math.Round(element.JSValsAndUnits("width", 0)))
+            End If
+            Return value
+        End Function
+
+        ''' <summary>
+        ''' The height in pixels, as GraphicWidth does for the width.
+        ''' </summary>
+        Friend Function GraphicHeight(ByVal element As Elements.ElementBase, Optional ByVal useMeasured As Boolean = False) As Integer
+            Dim value As Integer = 0
+            If Not Height.TryGetNumberPx(value, element) AndAlso useMeasured AndAlso element IsNot Nothing Then
+                value = CInt(Math.Round(element.JSValsAndUnits("height", 0)))
+            End If
+            Return value
+        End Function
+
+        Private Function BuildCss(ByVal BackImage As String) As String
             Dim Value As New System.Text.StringBuilder
 
             ' Add Display Style
@@ -1223,11 +1630,12 @@ Namespace WebElement.StylesManager
 
             ' Add Background Styles
             Value.Append(StylesUtils.ConcatCSSValue("background-image:", BackImage, ";"))
-            ' An unset background colour is Color.Empty, which ToHtml renders as an empty string.
-            Value.Append(StylesUtils.ConcatCSSValue("background-color:", ColorTranslator.ToHtml(Me.Background.Color), ";"))
+            ' An unset background colour renders as an empty string.
+            Value.Append(StylesUtils.ConcatCSSValue("background-color:", Me.Background.Color.ToCss(), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("background-repeat:", CssEnumConverter.RepeatToCss(Me.Background.Repeat), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("background-position:", Me.Background.Position.ToCss(), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("background-attachment:", CssEnumConverter.AttachmentToCss(Me.Background.Attachment), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("background-size:", Me.Background.Size.ToCss(), ";"))
 
             ' Add Border Styles
             Value.Append(StylesUtils.ConcatCSSValue("border:", Me.Border.ToCss(), ";"))
@@ -1240,7 +1648,7 @@ Namespace WebElement.StylesManager
             Value.Append(StylesUtils.ConcatCSSValue("clear:", CssEnumConverter.ClearToCss(Me.Clear), ";"))
 
             ' Add Font Styles
-            Value.Append(StylesUtils.ConcatCSSValue("color:", ColorTranslator.ToHtml(Color), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("color:", Me.Color.ToCss(), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("cursor:", CssEnumConverter.CursorToCss(Me.Cursor), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("direction:", CssEnumConverter.DirectionToCss(Me.Direction), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("float:", CssEnumConverter.FloatToCss(Me.Float), ";"))
@@ -1286,11 +1694,22 @@ Namespace WebElement.StylesManager
             Value.Append(StylesUtils.ConcatCSSValue("visibility:", CssEnumConverter.VisibilityToCss(Me.Visibility), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("white-space:", CssEnumConverter.WhiteSpaceToCss(Me.WhiteSpace), ";"))
             Value.Append(StylesUtils.ConcatCSSValue("word-spacing:", Me.WordSpacing.ToCss(), ";"))
-            ' Cleanse
-            Me._IsUpdated = False
-            Me._ToCssCache = Value.ToString()
-            Me._OldBackImage = BackImage
-            Return Me._ToCssCache
+
+            ' Add Effects Styles
+            Value.Append(StylesUtils.ConcatCSSValue("box-shadow:", Me.BoxShadow.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("text-shadow:", Me.TextShadow.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("border-radius:", Me.BorderRadius.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("transform:", Me.Rotation.ToCss(), ";"))
+            Value.Append(StylesUtils.ConcatCSSValue("border-collapse:", CssEnumConverter.BorderCollapseToCss(Me.BorderCollapse), ";"))
+            If Me.BoxSizing Then Value.Append("box-sizing:border-box;")
+
+            ' Free code comes last, so it overrides the declarations above.
+            If Not String.IsNullOrEmpty(Me.FreeCode) Then
+                Dim freeCode As String = Me.FreeCode.Trim
+                Value.Append(freeCode)
+                If Not freeCode.EndsWith(";") Then Value.Append(";")
+            End If
+            Return Value.ToString()
 
         End Function
 

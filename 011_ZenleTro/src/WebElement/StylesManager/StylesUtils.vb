@@ -155,7 +155,7 @@ Namespace WebElement.StylesManager
                 ' page untouched.
                 Dim clonedElement = Serialization.Clone(element)
                 ' Child elements are cleared so the preview shows the element alone.
-                For Each tpl In clonedElement.Templates.Items.Values
+                For Each tpl In clonedElement.Templates.Templates.Values
                     tpl.Elements.Clear()
                 Next
                 clonedElement.ParentID = "XBody"

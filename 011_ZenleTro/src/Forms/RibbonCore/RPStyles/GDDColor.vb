@@ -355,15 +355,15 @@ Namespace Forms.RibbonCore.RPStyles
                             Case WebElement.StylesManager.StylesZone.EnuStyleState.ActiveLink
                                 toReturn = zone.StylesLinks.ActiveColor
                             Case Else
-                                toReturn = New CssColor(zone.GetStyles(_MediaKey, _StyleState).Color)
+                                toReturn = zone.GetStyles(_MediaKey, _StyleState).Color
                         End Select
                     Else
-                        toReturn = New CssColor(zone.GetStyles(_MediaKey, _StyleState).Color)
+                        toReturn = zone.GetStyles(_MediaKey, _StyleState).Color
                     End If
                 Case "BBIElementBackgroundColor"
-                    toReturn = New CssColor(zone.GetStyles(_MediaKey, _StyleState).Background.Color)
+                    toReturn = zone.GetStyles(_MediaKey, _StyleState).Background.Color
                 Case "BBIElementBorderColor"
-                    toReturn = New CssColor(zone.GetStyles(_MediaKey, _StyleState).Border.Color)
+                    toReturn = zone.GetStyles(_MediaKey, _StyleState).Border.Color
                 Case Else
                     toReturn = New CssColor()
             End Select
@@ -392,24 +392,24 @@ Namespace Forms.RibbonCore.RPStyles
                                 SetStyleLinkColor(zone.StylesLinks.ActiveColor, color)
                             Case Else
                                 SetStyleColor(
-                                    Sub(c) zone.GetStyles(_MediaKey, _StyleState).Color = c,
+                                    zone.GetStyles(_MediaKey, _StyleState).Color,
                                     color
                                 )
                         End Select
                     Else
                         SetStyleColor(
-                            Sub(c) zone.GetStyles(_MediaKey, _StyleState).Color = c,
+                            zone.GetStyles(_MediaKey, _StyleState).Color,
                             color
                         )
                     End If
                 Case "BBIElementBackgroundColor"
                     SetStyleColor(
-                        Sub(c) zone.GetStyles(_MediaKey, _StyleState).Background.Color = c,
+                        zone.GetStyles(_MediaKey, _StyleState).Background.Color,
                         color
                     )
                 Case "BBIElementBorderColor"
                     SetStyleColor(
-                        Sub(c) zone.GetStyles(_MediaKey, _StyleState).Border.Color = c,
+                        zone.GetStyles(_MediaKey, _StyleState).Border.Color,
                         color
                     )
             End Select
@@ -420,17 +420,6 @@ Namespace Forms.RibbonCore.RPStyles
             ' then the live view is refreshed.
             CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Enu.EnuSnapShootType.Before)
             item.SetCss(value.ToCss)
-            CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Enu.EnuSnapShootType.After)
-            CurrentFrmPageEdit.LiveUpdateStylesSelected(_ZoneName, _StyleState)
-        End Sub
-
-        ''' <summary>
-        ''' The text, background and border colours of a style are plain colours: the chosen
-        ''' colour is written through setColor, between the same snapshots as above.
-        ''' </summary>
-        Private Shared Sub SetStyleColor(setColor As Action(Of Color), value As CssColor)
-            CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Enu.EnuSnapShootType.Before)
-            setColor(value.Color)
             CurrentFrmPageEdit.AddSnapShootSelectedStyles(_ZoneName, _StyleState, _MediaKey, Enu.EnuSnapShootType.After)
             CurrentFrmPageEdit.LiveUpdateStylesSelected(_ZoneName, _StyleState)
         End Sub

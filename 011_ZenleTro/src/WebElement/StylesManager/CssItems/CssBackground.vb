@@ -8,20 +8,22 @@ Imports System.Drawing.Design
 
 Namespace WebElement.StylesManager.CssItems
 ''' <summary>
-''' Every setter flags the attached IUpdated owner, and lazily created children receive the same
-''' owner. Without an owner, changes are not reported.
+''' The background settings of one Styles. Changes are reported to the owning CssBase with the
+''' Background style name; lazily created children are attached to the same owner.
 ''' </summary>
-<Serializable, TypeConverter(GetType(ZenleTro.WebElement.StylesManager.CssItems.Converter.TConvCssBackground)),  [ReadOnly](True)>Public Class CssBackground : Implements IDisposable, Common.IUpdatedChildren
-        Private _Color As Color
+<Serializable, TypeConverter(GetType(ZenleTro.WebElement.StylesManager.CssItems.Converter.TConvCssBackground)),  [ReadOnly](True)>Public Class CssBackground
+        Inherits Common.CssBaseChildren
+        Implements IDisposable
+        Private _Color As CssColor
         Private _Repeat As CssEnum.Repeat
         Private _Attachment As String
         Private _Position As CssPosition
+        Private _Size As CssBGSize
         Private _ImageUrl As String
         Private _ImageLink As LinksManager.Link
-        Private _IUpdated As Common.IUpdated
         ''' <summary>
-        ''' Only the image link is disposed; other fields are reset, and Color becomes Color.Empty.
-        ''' If the object is used afterwards, the lazy getters recreate an empty link and position.
+        ''' Only the image link is disposed; other fields are reset. If the object is used
+        ''' afterwards, the lazy getters recreate an empty colour, link, position and size.
         ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
             If _ImageLink IsNot Nothing Then _ImageLink.Dispose()
@@ -29,30 +31,27 @@ Namespace WebElement.StylesManager.CssItems
             _Repeat = CssEnum.Repeat.novalue
             _Attachment = Nothing
             _Position = Nothing
+            _Size = Nothing
             _ImageUrl = Nothing
             _ImageLink = Nothing
         End Sub
         Public Sub New()
         End Sub
-        Public Sub New(ByRef IUpdated As Common.IUpdated)
-            _IUpdated = IUpdated
+        Public Sub New(ByVal styleName As Common.CssBase.EnuStyleName, ByRef cssBase As Common.CssBase)
+            AttachUpdate(styleName, cssBase)
         End Sub
-        <Browsable(False)> Public Property IUpdated As Common.IUpdated Implements Common.IUpdatedChildren.IUpdated
+        <TypeConverter(GetType(ZenleTro.TConvCssColor2)), NotifyParentProperty(True)>
+        <Common.LocalizableDescrAtt("_0040_D"), Common.LocalizableNameAtt("_0040_N")> Public Property Color() As CssColor
             Get
-                Return _IUpdated
-            End Get
-            Set(ByVal value As Common.IUpdated)
-                _IUpdated = value
-            End Set
-        End Property
-        <TypeConverter(GetType(ZenleTro.WebElement.StylesManager.CssItems.Converter.TConvCssColor)), NotifyParentProperty(True)>
-        <Common.LocalizableDescrAtt("_0040_D"), Common.LocalizableNameAtt("_0040_N")> Public Property Color() As Color
-            Get
+                If _Color Is Nothing Then _Color = New CssColor(StyleName, CssBase)
                 Return _Color
             End Get
-            Set(ByVal value As Color)
-                _Color = value
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+            Set(ByVal value As CssColor)
+                If Not Equals(_Color, value) Then
+                    OnBeforeUpdate()
+                    _Color = OnIniUpdate(value)
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
         <Common.LocalizableDescrAtt("_0041_D"), Editor(GetType(ZenleTro.WebElement.Editors.UITypeLinkFileSkin), GetType(System.Drawing.Design.UITypeEditor)),
@@ -63,8 +62,9 @@ Namespace WebElement.StylesManager.CssItems
                 Return _ImageLink
             End Get
             Set(ByVal value As LinksManager.Link)
+                OnBeforeUpdate()
                 _ImageLink = value
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+                OnAfterUpdate()
             End Set
         End Property
         <Common.LocalizableDescrAtt("_0042_D"), Common.LocalizableNameAtt("_0042_N")>
@@ -73,23 +73,39 @@ Namespace WebElement.StylesManager.CssItems
                 Return _Repeat
             End Get
             Set(ByVal value As CssEnum.Repeat)
-                _Repeat = value
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+                If Not Equals(_Repeat, value) Then
+                    OnBeforeUpdate()
+                    _Repeat = value
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
         <Common.LocalizableNameAtt("_0043_N"), Common.LocalizableDescrAtt("_0043_D")>
         Public Property Position As CssPosition
             Get
-                ' Created with the owner current at first read. A later owner change does not
-                ' reach a position that already exists.
-                If _Position Is Nothing Then _Position = New CssPosition(_IUpdated)
+                If _Position Is Nothing Then _Position = New CssPosition(StyleName, CssBase)
                 Return _Position
             End Get
             Set(ByVal value As CssPosition)
-                _Position = value
-                ' Setting Nothing throws here, before the owner is flagged.
-                value.IUpdated = _IUpdated
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+                If Not Equals(_Position, value) Then
+                    OnBeforeUpdate()
+                    _Position = OnIniUpdate(value)
+                    OnAfterUpdate()
+                End If
+            End Set
+        End Property
+        <Common.LocalizableNameAtt("_0051_N"), Common.LocalizableDescrAtt("_0051_D")>
+        Public Property Size As CssBGSize
+            Get
+                If _Size Is Nothing Then _Size = New CssBGSize(StyleName, CssBase)
+                Return _Size
+            End Get
+            Set(ByVal value As CssBGSize)
+                If Not Equals(_Size, value) Then
+                    OnBeforeUpdate()
+                    _Size = OnIniUpdate(value)
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
         <Common.LocalizableDescrAtt("_0044_D"), Common.LocalizableNameAtt("_0044_N")>
@@ -99,66 +115,138 @@ Namespace WebElement.StylesManager.CssItems
                 Return CType(_Attachment, CssEnum.Attachment)
             End Get
             Set(ByVal value As CssEnum.Attachment)
-                _Attachment = value
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+                If Not Equals(Attachment, value) Then
+                    OnBeforeUpdate()
+                    _Attachment = value
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
+        ''' <summary>
+        ''' The background without its picture, in shorthand order: colour, repeat, attachment,
+        ''' position and, after a slash, the size. For example "#FF0000 no-repeat 0px 0px / cover".
+        ''' The picture needs a page to become a relative link, so it is left to Styles.ToCss.
+        ''' </summary>
+        Public Function ToShortCss() As String
+            Dim parts As New List(Of String)
+            Dim css As String = Color.ToCss
+            If Not String.IsNullOrEmpty(css) Then parts.Add(css)
+            css = CssEnumConverter.RepeatToCss(Repeat)
+            If Not String.IsNullOrEmpty(css) Then parts.Add(css)
+            css = CssEnumConverter.AttachmentToCss(Attachment)
+            If Not String.IsNullOrEmpty(css) Then parts.Add(css)
+            Dim positionCss As String = Position.ToCss
+            Dim sizeCss As String = Size.ToCss
+            If Not String.IsNullOrEmpty(sizeCss) Then
+                ' CSS only accepts a size right after a position.
+                If String.IsNullOrEmpty(positionCss) Then positionCss = "0% 0%"
+                parts.Add(positionCss & " / " & sizeCss)
+            ElseIf Not String.IsNullOrEmpty(positionCss) Then
+                parts.Add(positionCss)
+            End If
+            Return String.Join(" ", parts)
+        End Function
+        Public Overrides Function ToCss() As String
+            Return ToShortCss()
+        End Function
+        ''' <summary>
+        ''' Reads the shorthand written by ToShortCss: repeat and attachment keywords are picked
+        ''' out, a part after "/" is the size, a part that reads as a colour is the colour and the
+        ''' rest is the position. The picture is left as it is.
+        ''' </summary>
+        Public Overrides Sub SetCss(ByVal value As String)
+            If Object.Equals(ToCss(), value) Then Exit Sub
+            Dim parsed As New CssBackground
+            Dim sizeText As String = String.Empty
+            Dim text As String = If(value, String.Empty)
+            Dim slash As Integer = text.IndexOf("/"c)
+            If slash >= 0 Then
+                sizeText = text.Substring(slash + 1).Trim
+                text = text.Substring(0, slash)
+            End If
+            Dim positionParts As New List(Of String)
+            For Each part As String In text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+                If CssEnumConverter.RepeatFromCss(part) <> CssEnum.Repeat.novalue Then
+                    parsed.Repeat = CssEnumConverter.RepeatFromCss(part)
+                ElseIf CssEnumConverter.AttachmentFromCss(part) <> CssEnum.Attachment.novalue Then
+                    parsed.Attachment = CssEnumConverter.AttachmentFromCss(part)
+                ElseIf part.StartsWith("#") OrElse part.StartsWith("rgb", StringComparison.OrdinalIgnoreCase) OrElse System.Drawing.Color.FromName(part).IsKnownColor Then
+                    parsed.Color.SetCss(part)
+                Else
+                    positionParts.Add(part)
+                End If
+            Next
+            If positionParts.Count > 0 Then parsed.Position.SetCss(String.Join(" ", positionParts))
+            If Not String.IsNullOrEmpty(sizeText) Then parsed.Size.SetCss(sizeText)
+            OnBeforeUpdate()
+            Color = parsed.Color
+            Repeat = parsed.Repeat
+            Attachment = parsed.Attachment
+            Position = parsed.Position
+            Size = parsed.Size
+            OnAfterUpdate()
+        End Sub
     End Class
     ''' <summary>
     ''' A border shorthand value. Text conversion in both directions goes through TConvCssBorder.
     ''' </summary>
     <Serializable, TypeConverter(GetType(ZenleTro.WebElement.StylesManager.CssItems.Converter.TConvCssBorder))>
-    Public Class CssBorder : Implements IDisposable, Common.IUpdatedChildren
+    Public Class CssBorder
+        Inherits Common.CssBaseChildren
+        Implements IDisposable
         Private _Width As CssUnit
         Private _Style As CssEnum.BorderStyle
-        Private _Color As Color
-        Private _IUpdated As Common.IUpdated
+        Private _Color As CssColor
         Public Sub New()
         End Sub
-        Public Sub New(ByRef IUpdated As Common.IUpdated)
-            _IUpdated = IUpdated
+        Public Sub New(ByVal styleName As Common.CssBase.EnuStyleName, ByRef cssBase As Common.CssBase)
+            AttachUpdate(styleName, cssBase)
         End Sub
-        <Browsable(False)> Public Property IUpdated As Common.IUpdated Implements Common.IUpdatedChildren.IUpdated
-            Get
-                Return _IUpdated
-            End Get
-            Set(ByVal value As Common.IUpdated)
-                _IUpdated = value
-            End Set
-        End Property
         ''' <summary>
-        ''' After Dispose the style reads as unset, and Width is recreated empty on next read.
+        ''' After Dispose the style reads as unset, and Width and Color are recreated empty on next
+        ''' read.
         ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
             If _Width IsNot Nothing Then _Width.Dispose()
+            If _Color IsNot Nothing Then _Color.Dispose()
             _Width = Nothing
             _Style = CssEnum.BorderStyle.novalue
             _Color = Nothing
         End Sub
+        ''' <summary>
+        ''' Two borders are equal when their CSS text is identical.
+        ''' </summary>
+        Public Overrides Function Equals(obj As Object) As Boolean
+            If Not TypeOf obj Is CssBorder Then Return False
+            Return String.Equals(ToCss, CType(obj, CssBorder).ToCss)
+        End Function
         <Common.LocalizableNameAtt("_0045_N"), Common.LocalizableDescrAtt("_0045_D")>
         Public Property Width As CssUnit
             Get
-                ' Created with the owner current at first read. A later owner change does not
-                ' reach an existing Width.
-                If _Width Is Nothing Then _Width = New CssUnit(_IUpdated)
+                If _Width Is Nothing Then _Width = New CssUnit(StyleName, CssBase)
                 Return _Width
             End Get
             Set(ByVal value As CssUnit)
-                _Width = value
-                ' Setting Nothing throws here, before the owner is flagged.
-                value.IUpdated = _IUpdated
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+                If Not Equals(_Width, value) Then
+                    OnBeforeUpdate()
+                    _Width = OnIniUpdate(value)
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
-        <TypeConverter(GetType(ZenleTro.WebElement.StylesManager.CssItems.Converter.TConvCssColor)),
+        <TypeConverter(GetType(ZenleTro.TConvCssColor2)),
         Common.LocalizableNameAtt("_0046_N"), Common.LocalizableDescrAtt("_0046_D")>
-        Public Property Color As Color
+        Public Property Color As CssColor
             Get
+                If _Color Is Nothing Then _Color = New CssColor(StyleName, CssBase)
                 Return _Color
             End Get
-            Set(ByVal value As Color)
-                _Color = value
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+            Set(ByVal value As CssColor)
+                If Not Equals(_Color, value) Then
+                    OnBeforeUpdate()
+                    _Color = OnIniUpdate(value)
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
         <Common.LocalizableDescrAtt("_0047_D"), Common.LocalizableNameAtt("_0047_N")>
@@ -167,22 +255,27 @@ Namespace WebElement.StylesManager.CssItems
                 Return _Style
             End Get
             Set(ByVal value As CssEnum.BorderStyle)
-                _Style = value
-                If _IUpdated IsNot Nothing Then _IUpdated.IsUpdated = True
+                If Not Equals(_Style, value) Then
+                    OnBeforeUpdate()
+                    _Style = value
+                    OnAfterUpdate()
+                End If
             End Set
         End Property
         ''' <summary>
         ''' Returns empty text while Style is unset.
         ''' </summary>
-        Public Function ToCss() As String
+        Public Overrides Function ToCss() As String
             Return ZenleTro.WebElement.StylesManager.CssItems.Converter.SharedConverter.TConvCssBorder.ConvertTo(Me, GetType(String))
         End Function
-        Public Sub SetCss(ByVal Value As String)
-            ' Parsed values are copied through the setters, so each one flags the owner. The
-            ' parsed Width, created without an owner, is re-attached to this one. Obj.Width is
-            ' never Nothing because its getter creates it.
+        Public Overrides Sub SetCss(ByVal Value As String)
+            ' Parsed values are copied through the setters inside one update pair, so the owner
+            ' hears of the change once.
+            If Object.Equals(ToCss(), Value) Then Exit Sub
             Dim Obj As CssBorder = ZenleTro.WebElement.StylesManager.CssItems.Converter.SharedConverter.TConvCssBorder.ConvertFrom(Value)
+            OnBeforeUpdate()
             Color = Obj.Color : Style = Obj.Style : Width = Obj.Width
+            OnAfterUpdate()
         End Sub
     End Class
 End Namespace
