@@ -637,6 +637,10 @@ Friend Enum OESuccess As Short
     ''' </summary>
     Yes = -1
     Err = 1
+    ''' <summary>
+    ''' Nothing was done because nothing had to be (e.g. the file is already in place).
+    ''' </summary>
+    NoProcess = 2
 End Enum
 
 Friend Enum OETypeError

@@ -112,4 +112,16 @@ Namespace WebApp
 
     End Class
 
+    Namespace WebServices
+
+        ''' <summary>
+        ''' The vendor's element-update service. It is not reached from here: no update is looked for.
+        ''' </summary>
+        Friend NotInheritable Class Elems
+            Friend Shared Sub FindUpdate()
+            End Sub
+        End Class
+
+    End Namespace
+
 End Namespace

@@ -307,6 +307,11 @@ Namespace AppConfig
             SiteSync = 3
         End Enum
 
+        ' Working_System tests AppUploadType against Back for a complete upload; no upload type of this version is Back.
+        Public Enum EnuModeUploadType As Int16
+            Back = 4
+        End Enum
+
         <LocalizableCatAtt("_Att16")>
         <LocalizableNameAtt("_0083_N")>
         <LocalizableDescrAtt("_0083_D")>

@@ -19,7 +19,7 @@ Namespace My
             End If
         End Sub
 
-        Private Function MyResolveEventHandler(sender As Object, args As ResolveEventArgs) As Reflection.Assembly
+        Friend Function MyResolveEventHandler(sender As Object, args As ResolveEventArgs) As Reflection.Assembly
 
             ' Keeps the comma so "Foo, Version=1.0" matches a loaded "Foo, ..." by simple name
             ' whatever its version, but never "FooBar".

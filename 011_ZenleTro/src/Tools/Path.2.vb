@@ -82,7 +82,7 @@ Namespace Tools
             ' "Blog/Post" with translation "Article" becomes "Blog/Article". An empty translation
             ' keeps the original name.
             If translateLink Then
-                Dim translatedPageName As String = linksPage(culture)
+                Dim translatedPageName As String = linksPage.LocalizableName(culture)
                 If Not String.IsNullOrEmpty(translatedPageName) Then
                     Dim lastIndex = basePageName.LastIndexOf("/")
                     ' A backslash is looked for only when the path has no forward slash.

@@ -219,4 +219,44 @@ namespace DevExpress.Utils
             base.Dispose(disposing);
         }
     }
+
+    /// <summary>An image loaded by name from an image assembly (see ImageCollectionImageCache).</summary>
+    public class SolutionImageInfo : ImageInfo
+    {
+        public SolutionImageInfo(string name, Image image, string assemblyName, string fullPath) : base(name, image)
+        {
+            AssemblyName = assemblyName;
+            FullPath = fullPath;
+        }
+        public string AssemblyName { get; private set; }
+        public string FullPath { get; private set; }
+    }
+
+    /// <summary>Loads images from the embedded resources of an image assembly, once each; null when the assembly or the resource is missing.</summary>
+    public class ImageCollectionImageCache
+    {
+        public static readonly ImageCollectionImageCache Cache = new ImageCollectionImageCache();
+        private readonly Dictionary<string, Image> _images = new Dictionary<string, Image>();
+
+        public Image GetImage(string assemblyName, string fullPath, bool copy)
+        {
+            Image image;
+            lock (_images)
+            {
+                if (!_images.TryGetValue(fullPath, out image))
+                {
+                    try
+                    {
+                        var asm = System.Reflection.Assembly.Load(assemblyName);
+                        using (var stream = asm.GetManifestResourceStream(fullPath) ?? asm.GetManifestResourceStream(fullPath + ".png"))
+                            image = stream == null ? null : new Bitmap(stream);
+                    }
+                    catch (System.IO.IOException) { image = null; }
+                    catch (BadImageFormatException) { image = null; }
+                    _images[fullPath] = image;
+                }
+            }
+            return image != null && copy ? (Image)image.Clone() : image;
+        }
+    }
 }

@@ -238,7 +238,7 @@ Public Class RenderContainerZones
           If directionStylesToSection Then
             If styleUnit IsNot Nothing AndAlso Not String.IsNullOrEmpty(styleUnit.Value) Then
               modified &= dimensionCss & ":" & styleUnit.ToCss & "; "
-              secData(False) = styleUnit
+              secData.CssSize(False) = styleUnit
             End If
 
             If .OverflowX <> CssEnum.Overflow.novalue Then
@@ -266,9 +266,9 @@ Public Class RenderContainerZones
               .OverflowY = CssEnum.Overflow.novalue
             Else
               If styleUnit IsNot Nothing Then
-                styleUnit.Auto = secData(True).Auto
-                styleUnit.Value = secData(True).Value
-                styleUnit.Unit_NoValConversion = secData(True).Unit
+                styleUnit.Auto = secData.CssSize(True).Auto
+                styleUnit.Value = secData.CssSize(True).Value
+                styleUnit.Unit_NoValConversion = secData.CssSize(True).Unit
               End If
               .OverflowX = secData.CssOverflowX(True)
               .OverflowY = secData.CssOverflowY(True)
@@ -832,7 +832,7 @@ Public Class RenderContainerZones
           End If
 
           Dim extend As EnuExtendType = CLR_ExtendPanel(zoneType)
-          Me.AddZone(zoneType, sectionData(False), extend)
+          Me.AddZone(zoneType, sectionData.CssSize(False), extend)
         Next
       Next
     End With

@@ -17,6 +17,10 @@ Namespace WebElement.Common
             Top
             Right
             Bottom
+            ''' <summary>
+            ''' The element itself, parent of the five panels; always activated.
+            ''' </summary>
+            ROOT
         End Enum
 
         Public Enum EnuExtendTopLeft

@@ -475,12 +475,12 @@ Namespace WebElement.StylesManager
             BaseForm.CurrentFrmPageEdit.Selected.ZoneName = zoneName
             If withUI Then UILoadCurrentStyles()
             BaseForm.CurrentFrmPageEdit.ToJS.ActiveSelected(zoneName, "")
-            ' Panels are refreshed only for a single selection.
+            ' The element map focuses the zone only for a single selection.
             If BaseForm.CurrentFrmPageEdit.Selected.Elements.Count = 1 Then
                 Dim largeElementMap As New ElementMap(BaseForm.CurrentFrmPageEdit.Selected.Elements(0), Nothing, BaseForm.CurrentFrmPageEdit.Selected.ZoneName, Nothing)
                 Dim listElementMap As New List(Of ElementMap)
                 listElementMap.Add(largeElementMap)
-                BaseForm.CurrentFrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.UpdateAllPanels, listElementMap)
+                BaseForm.CurrentFrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Selection, listElementMap)
             End If
         End Sub
 
@@ -493,7 +493,7 @@ Namespace WebElement.StylesManager
                 Dim largeElementMap As New ElementMap(BaseForm.CurrentFrmPageEdit.Selected.Elements(0), Nothing, BaseForm.CurrentFrmPageEdit.Selected.ZoneName, BaseForm.CurrentFrmPageEdit.Selected.StyleState)
                 Dim listElementMap As New List(Of ElementMap)
                 listElementMap.Add(largeElementMap)
-                BaseForm.CurrentFrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.UpdateAllPanels, listElementMap)
+                BaseForm.CurrentFrmPageEdit.ControlElementMap.RunElementMap(CtlElementMap.EnuElementMapAction.Selection, listElementMap)
             End If
         End Sub
 
