@@ -38,9 +38,9 @@ Public Class ElementEditorTests
 
     Private Shared Function Render(element As Elements.ElementBase) As String
         Dim sw As New StringWriter()
-        Using writer As New Common.HtmlWriter(sw)
-            Dim render As MethodInfo = GetType(Elements.ElementBase).GetMethod("Render", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {GetType(Common.HtmlWriter)}, Nothing)
-            render.Invoke(element, {writer})
+        Using writer As New zenleTro.WebElement.Common.HtmlWriter(sw)
+            Dim renderMethod As MethodInfo = GetType(Elements.ElementBase).GetMethod("Render", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {GetType(zenleTro.WebElement.Common.HtmlWriter)}, Nothing)
+            renderMethod.Invoke(element, {writer})
         End Using
         Return sw.ToString()
     End Function
@@ -78,6 +78,27 @@ Public Class ElementEditorTests
         Assert.Equal(data.SourceCode, back.SourceCode)
         Assert.Equal("Title", back.GenericProperties.Single().Name)
         Assert.Equal({"Hello"}, back.GenericProperties.Single().Format.DefaultValueParams)
+    End Sub
+
+    <Fact>
+    Public Sub ZenleTroLoadsTheBuiltElementFromTheSiteElementsFolder()
+        Dim data = NewElementData("<i><oe:property:write name=""Title"" /></i>")
+        Dim dllPath = BuildDll(data)
+        Dim site As String = Path.Combine(Path.GetTempPath(), "ee-site-" & Guid.NewGuid.ToString("N"))
+        Dim elementsFolder As String = Path.Combine(Path.Combine(site, "Common"), "Elements")
+        Directory.CreateDirectory(elementsFolder)
+        File.Copy(dllPath, Path.Combine(elementsFolder, "WETest.dll"))
+
+        ' zenleTro opens a site by loading the WE*.dll of its Common\Elements folder into its catalogue of elements.
+        Dim zenleTroAssembly As Assembly = GetType(Page).Assembly
+        Dim loader As Type = zenleTroAssembly.GetType("ZenleTro.LoaderElementsLibrary", True)
+        Dim count = loader.GetMethod("LoadElementsGeneric", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(Nothing, {site})
+        Assert.Equal(1, CInt(count))
+
+        Dim memory = zenleTroAssembly.GetType("ZenleTro.Tools.Common", True).GetField("MemoryElements", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Dim item = memory.GetType().GetMethod("FindControlByTypeName", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(memory, {data.UniqueName})
+        Assert.NotNull(item)
+        Assert.Equal(data.UniqueName, CStr(item.GetType().GetProperty("UniqueName", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(item, Nothing)))
     End Sub
 
     <Fact>

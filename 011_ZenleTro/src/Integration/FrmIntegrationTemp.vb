@@ -73,7 +73,7 @@ Public Class FrmIntegrationTemp
 
         ' Blocks are read from the edited page's current variant. This runs only after the page
         ' has been integrated and saved.
-        Dim parsedBlocks As ParsedBlocks = _OEPage(0).CurrentVariant.Blocks
+        Dim parsedBlocks As ParsedBlocks = _OEPage.IntegratedPage(0).CurrentVariant.Blocks
         Dim data = parsedBlocks.ConstructTree(Nothing)
         parsedBlocks.ApplyToTreeList(data, treeList)
     End Sub

@@ -72,7 +72,7 @@ Public Class InstalledIntegratedSystems
     Public Function GetPageParams(systemName As String, pageRoute As String) As IntegratedPageParams
         Dim sys = GetSystem(systemName)
         If sys Is Nothing Then Return Nothing
-        Return sys.Item(pageRoute)
+        Return sys.Page(pageRoute)
     End Function
 
 End Class

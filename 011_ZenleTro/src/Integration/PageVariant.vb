@@ -28,7 +28,7 @@ Namespace Integration
 
 	Public Function Import()	' returns true if file is imported and processed succesfully
 		Try
-			Dim importFile As String = _Page.PageParams(_VariantID)
+			Dim importFile As String = _Page.PageParams.PathImportFile(_VariantID)
 			If (String.IsNullOrEmpty(importFile) OrElse File.Exists(importFile) <> OESuccess.Yes) Then
 				Return False
 			End If

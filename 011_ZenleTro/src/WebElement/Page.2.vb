@@ -650,7 +650,7 @@ Namespace WebElement
                     For Each p As String In listPagesToUpdate
                         ' Pages that no longer exist in the working connection are skipped rather
                         ' than written.
-                        If Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.Exist(p) = Serialization.enuExistState.Exist Then
+                        If Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.Exist(p) = OESuccess.Yes Then
                             Wait.SetText2(String.Format(My.Resources.Text.Wait._0201, p), True)
                             Tools.Common.GlobalConfiguration.WorkingSystem.WritePageFiles(linksMap, p)
                         End If

@@ -362,7 +362,7 @@ Partial Public NotInheritable Class Page
         Dim listElementProperty As Generic.List(Of Elements.ElementBase.ReflectElementProperty) = element.ReflectFindAllPropertyWithLink()
         UpdateLinksFromElementPropertyList(listElementProperty, modeUpdateLinksPage, element.ID)
         UpdateStylesLink(element.ID, element.StylesSkin, modeUpdateLinksPage)
-        Dim model As StylesManager.StylesSkinModel = zenleTro.Tools.Common.MemoryElements.CurrentStylesModels.FindModel(element.UniqueName, element.StylesSkin.ParentModelName, StylesManager.StylesSkinModel.MType.Element)
+        Dim model As StylesManager.StylesSkinModel = zenleTro.Tools.Common.MemoryElements.CurrentStylesModels.FindModel(element.UniqueName, element.StylesSkin.ParentModelName, StylesManager.StylesSkinModel.MType.None)
         If model IsNot Nothing And modeUpdateLinksPage = EnuModeUpdateLinksPage.Export Then
             UpdateStylesLink(element.ID, model, EnuModeUpdateLinksPage.Export)
         End If
@@ -417,7 +417,7 @@ Partial Public NotInheritable Class Page
     ''' </summary>
     Private Sub UpdateElementBaseExternalScripts(ByVal element As Elements.ElementBase, ByVal modeUpdateLinksPage As EnuModeUpdateLinksPage)
         If modeUpdateLinksPage = EnuModeUpdateLinksPage.Export Then
-            For Each scriptLink As LinksManager.Link In element.ExternalScripts.Values
+            For Each scriptLink As LinksManager.Link In element.ExternalScripts
                 scriptLink.IDElement = element.ID
                 If Not scriptLink.IsEmpty(Nothing) Then
                     LinksPage.Links.Add(scriptLink)

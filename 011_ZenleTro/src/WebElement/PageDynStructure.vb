@@ -1424,7 +1424,7 @@ AndAlso IsPageDynamic(allElements, True)) Then
             For Each act As IDAUnit In l
                 ' thisEl is excluded, so an item never conflicts with its own name. Names are read
                 ' with False here but with True in DynFindByName.
-                If (act(False) = name AndAlso Not act.Equals(thisEl)) Then
+                If (act.Name(False) = name AndAlso Not act.Equals(thisEl)) Then
                     prefPassed = False
                     Exit For
                 End If
@@ -1445,7 +1445,7 @@ AndAlso IsPageDynamic(allElements, True)) Then
 
         '' found list, try to find the searched action
         For Each act As IDAUnit In l
-            If (act(True) = pName) Then Return act
+            If (act.Name(True) = pName) Then Return act
         Next
 
         '' was nothing
@@ -1765,7 +1765,7 @@ AndAlso IsPageDynamic(allElements, True)) Then
 
         For Each item As IDAUnit In list
             '' do not save values from the reusable containers
-            If (item(True).StartsWith("B:")) Then Continue For
+            If (item.Name(True).StartsWith("B:")) Then Continue For
 
             newList.Add(item)
         Next

@@ -107,6 +107,8 @@ namespace DevExpress.XtraEditors
         public string ToolTip { get { return Core.ToolTip; } set { Core.ToolTip = value; Core.SetTips(Core.ToolTipController); } }
         public bool AutoSizeInLayoutControl { get; set; }
         public bool IsModified { get { return Modified; } set { Modified = value; } }
+        /// <summary>Whether the editor or one of its parts has the keyboard focus.</summary>
+        public bool EditorContainsFocus { get { return ContainsFocus; } }
         public virtual string EditorTypeName { get { return "TextEdit"; } }
 
         public event EventHandler EditValueChanged;

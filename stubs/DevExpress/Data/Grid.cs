@@ -457,6 +457,8 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void LayoutChanged() { if (_grid != null) _grid.ApplyView(); }
         public void BeginUpdate() { if (_grid != null) _grid.BeginUpdate(); }
         public void EndUpdate() { if (_grid != null) _grid.EndUpdate(); }
+        /// <summary>Commits the cell being edited.</summary>
+        public void CloseEditor() { if (_grid != null) _grid.EndEdit(); }
     }
 
     /// <summary>A view with columns over the grid's rows; a row handle is the displayed row's index.</summary>
@@ -644,7 +646,6 @@ namespace DevExpress.XtraGrid.Views.Base
 
         public void ShowEditor() { if (GridControl != null) GridControl.BeginEdit(true); }
         public void HideEditor() { if (GridControl != null) GridControl.CancelEdit(); }
-        public void CloseEditor() { if (GridControl != null) GridControl.EndEdit(); }
         public bool PostEditor() { return GridControl == null || GridControl.EndEdit(); }
         public void UpdateCurrentRow() { if (GridControl != null) GridControl.EndEdit(); }
         public void MoveFirst() { FocusedRowHandle = 0; }

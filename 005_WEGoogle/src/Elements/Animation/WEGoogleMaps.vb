@@ -5,6 +5,8 @@ Imports zenleTro.WebElement.Common.Attributes
 Imports zenleTro.WebElement.Elements.Attributes
 Imports System.ComponentModel
 Imports WEGoogle.Ressource.localizable
+Imports LocalizableCatAtt = WEGoogle.Ressource.localizable.LocalizableCatAtt
+Imports LocalizableNameAtt = WEGoogle.Ressource.localizable.LocalizableNameAtt
 Imports WEGoogle.WEGoogle.Editors.Form
 Imports WEGoogle.WEGoogle.Editors.Converter
 

@@ -6,6 +6,8 @@ Imports zenleTro.WebElement.Elements.Attributes
 Imports zenleTro.WebElement.Elements
 Imports System.ComponentModel
 Imports WEGoogle.Ressource.localizable
+Imports LocalizableCatAtt = WEGoogle.Ressource.localizable.LocalizableCatAtt
+Imports LocalizableNameAtt = WEGoogle.Ressource.localizable.LocalizableNameAtt
 Imports WEGoogle.WEGoogle.Editors.Converter
 
 Namespace Elements.Stats
@@ -80,7 +82,8 @@ Namespace Elements.Stats
                 Case Page.EnuTypeRenderMode.Export
                     ' The element ID names the block, and Script goes into the head exactly as
                     ' typed.
-                    blocJs = New ScriptBlock(Me.ID, EnuScriptType.Javascript, Me.Script, EnuScriptPosition.Head)
+                    blocJs = New ScriptBlock(Me.ID, EnuScriptType.Javascript, EnuScriptPosition.Head)
+                    blocJs.Code.SetValue(Me.Script, Nothing)
                     AddBlockScripts(blocJs)
                     ' The base call sits inside the View case, so it runs only in that mode.
                     MyBase.OnPageBeforeRender(mode)

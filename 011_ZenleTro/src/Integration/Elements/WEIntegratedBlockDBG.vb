@@ -43,7 +43,7 @@ Public Class WEIntegratedBlockDBG
         ' The block is looked up by its short ID first, then by its full ID, in both cases on the
         ' first page's current variant.
         If (block Is Nothing) Then
-            block = CurrentFrmPageEdit.PageConnection.Page(0).CurrentVariant.Blocks.GetBlockByFullID(blockID)
+            block = CurrentFrmPageEdit.PageConnection.Page.IntegratedPage(0).CurrentVariant.Blocks.GetBlockByFullID(blockID)
         End If
         If (block Is Nothing) Then
             Return False
@@ -181,7 +181,7 @@ Public Class WEIntegratedBlockDBG
 
     Private Sub UpdateStyleZones()
         Dim l As New List(Of WebElement.StylesManager.ConfigStylesZone)(Me.ConfigStyleZones.Values)
-        UpdateConfigStylesZones(l, False)
+        StylesSkin.SetConfig(Me, l, False)
     End Sub
 
 
@@ -316,7 +316,7 @@ Public Class WEIntegratedBlockDBG
     End Function
 
     Private Shared Function _GetBlock(blockID As String) As Parsed.Block
-        Return CurrentFrmPageEdit.PageConnection.Page(0).CurrentVariant.Blocks.GetBlockByID(blockID)
+        Return CurrentFrmPageEdit.PageConnection.Page.IntegratedPage(0).CurrentVariant.Blocks.GetBlockByID(blockID)
     End Function
 
     ''' <summary>

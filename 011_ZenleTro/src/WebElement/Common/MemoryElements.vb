@@ -137,6 +137,40 @@ Namespace WebElement.Common
                 _ElementInfo = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' True when the element type is marked Obsolete: pages that hold it still load, but the
+        ''' tool box no longer offers it.
+        ''' </summary>
+        Friend ReadOnly Property Obsolete As Boolean
+            Get
+                Return _Type IsNot Nothing AndAlso _Type.IsDefined(GetType(ObsoleteAttribute), True)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Generic elements are the types derived from GElement, loaded from the site's DLLs (see
+        ''' MemoryElements.RemoveAllGeneric).
+        ''' </summary>
+        Friend ReadOnly Property IsGeneric As Boolean
+            Get
+                Return _Type IsNot Nothing AndAlso _Type.BaseType IsNot Nothing AndAlso _Type.BaseType.Name.Equals("GElement")
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' A generic element installed for the first time gets a "&lt;dll&gt;.new" marker file
+        ''' beside its DLL (FrmPageView); it stays new until the element is first added to a page.
+        ''' </summary>
+        Friend ReadOnly Property IsNew As Boolean
+            Get
+                Return Not String.IsNullOrEmpty(_DLLFile) AndAlso OEIO.File.Exists(_DLLFile & ".new", False, False) = OESuccess.Yes
+            End Get
+        End Property
+
+        Friend Sub DeleteNewFile()
+            If IsNew Then OEIO.File.Delete(_DLLFile & ".new", True, True)
+        End Sub
     End Class
 
 

@@ -894,7 +894,7 @@ Namespace WebElement.DataType
 
             Sub New(element As Elements.ElementBase, originPath As String, destinationFolderLink As LinksManager.Link, Optional culture As String = Nothing)
                 Dim originFileNameNoExt As String = Path.GetFileOrFolderName(originPath, False)
-                Tools.Path.InvalideChar(originFileNameNoExt)
+                Tools.Path.InvalideChar(originFileNameNoExt, True)
                 Dim extension As String = Path.GetFileExtention(originPath)
                 ' The title is the source file name with its extension.
                 Title.SetValue(originFileNameNoExt & extension, culture)

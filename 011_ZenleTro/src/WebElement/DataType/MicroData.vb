@@ -11,6 +11,15 @@ Namespace WebElement.DataType
         ''' </summary>
         Dim _Data As Dictionary(Of String, String)
         ''' <summary>
+        ''' The item's properties, name to value (for example "name" to "Acme").
+        ''' </summary>
+        Public ReadOnly Property Data As Dictionary(Of String, String)
+            Get
+                If _Data Is Nothing Then _Data = New Dictionary(Of String, String)
+                Return _Data
+            End Get
+        End Property
+        ''' <summary>
         ''' To string
         ''' </summary>
         Public Overrides Function ToString() As String

@@ -76,7 +76,7 @@ Namespace WebElement.HtAccess
             For Each Cde As HtCommand In ListHtCde
                 If Cde Is Nothing OrElse Cde.Delete Then Continue For
                 If Cde.Type = EnuType.Security Then
-                    pPath = DirectCast(Cde, HtCdePwdProtect).Path.GetBaseLink
+                    pPath = DirectCast(Cde, HtCdePwdProtect).Path.GetSitePath
                     If pPath.Equals(Path) Then Return ListHtCde.IndexOf(Cde)
 
                 End If
@@ -126,7 +126,7 @@ Namespace WebElement.HtAccess
             Return -1
         End Function
         ''' <summary>
-        ''' Writes every .htaccess file under LocalRootPath and the password files, and fills the
+        ''' Writes every .htaccess file under GlobalConfiguration.LocalRootPath and the password files, and fills the
         ''' upload and delete lists. With CompleteUpload every written file is listed for upload;
         ''' otherwise only files holding a command with IsUpdate set. Delete and IsUpdate flags are
         ''' left as they are; CleanHtAccess resets them.
@@ -163,7 +163,7 @@ Namespace WebElement.HtAccess
                 If CodeHt.Type = EnuType.Security Then
                     HtProtect = DirectCast(CodeHt, HtCdePwdProtect)
 
-                    Path = HtProtect.Path.GetBaseLink
+                    Path = HtProtect.Path.GetSitePath
                     ' A folder protection goes in that folder's .htaccess, a page protection in
                     ' the one of the page's parent folder. The folder is empty for the site root
                     ' and for pages with no parent folder.
@@ -204,13 +204,13 @@ Namespace WebElement.HtAccess
 
                 ' A failed write stops the whole save. Files already written stay on disk, and the
                 ' lists keep what was added so far.
-                If Not WriteHtAccess(CombinePath(LocalRootPath, Path, "/"c), htContent) Then Return False
+                If Not WriteHtAccess(CombinePath(GlobalConfiguration.LocalRootPath, Path, "/"c), htContent) Then Return False
                 ListHtAccessRendered.Add(Path)
                
 
                 If IsUpdate Or CompleteUpload Then
-                    WorkingSystem.CreateListingFolder(ListHtFileToUpload, Path)
-                    ListHtFileToUpload.Add(New InfoFile(Path, CombinePath(LocalRootPath, Path, "/"c)))
+                    GlobalConfiguration.WorkingSystem.CreateListingFolder(ListHtFileToUpload, Path)
+                    ListHtFileToUpload.Add(New InfoFile(Path, CombinePath(GlobalConfiguration.LocalRootPath, Path, "/"c)))
                 End If
             Next
 
@@ -278,8 +278,84 @@ Namespace WebElement.HtAccess
             Return Nothing
         End Function
 
+        ''' <summary>
+        ''' Default command of a project: the response headers that keep browsers from caching pages
+        ''' and from falling back to an old rendering mode. Added once; an equal command already
+        ''' there is kept. The free-script repair wraps the headers in IfModule when rendered.
+        ''' </summary>
+        Friend Sub CreateDefaultCde()
+            Dim script As String = String.Join(vbNewLine, {
+                "Header set Cache-Control ""private, max-age=0, must-revalidate""",
+                "Header set X-UA-Compatible ""IE=8; IE=9; IE=10"""})
+            For Each Cde As HtCommand In ListHtCde
+                If Cde Is Nothing OrElse Cde.Delete OrElse Cde.Type <> EnuType.FreeScript Then Continue For
+                If DirectCast(Cde, HtCdeFreeScript).FreeScript.Contains("Header set Cache-Control") Then Return
+            Next
+            AddHtCommand(New HtCdeFreeScript(script))
+        End Sub
+
+        ''' <summary>
+        ''' The access rules of the open project; Nothing when no project is open.
+        ''' </summary>
+        Private Shared Function ProjectHtAccess() As HtAccess
+            If GlobalConfiguration Is Nothing Then Return Nothing
+            Return GlobalConfiguration.HtAccess
+        End Function
+
+        ''' <summary>
+        ''' A deleted page loses its protection, without asking: the command is flagged Delete, so
+        ''' the next save removes it from the .htaccess files.
+        ''' </summary>
+        Friend Shared Sub DeleteSecurePage(ByVal pagePath As String)
+            Dim ht As HtAccess = ProjectHtAccess()
+            If ht Is Nothing Then Exit Sub
+            Dim i As Integer = ht.ContainHtPwdProtectCde(pagePath)
+            If i < 0 Then Exit Sub
+            ht.ListHtCde(i).Delete = True
+        End Sub
+
+        ''' <summary>
+        ''' A renamed or moved page keeps its protection: the command's link points to the new
+        ''' data path (for the given culture, Nothing for all).
+        ''' </summary>
+        Friend Shared Sub MoveSecurePage(ByVal oldPagePath As String, ByVal newPagePath As String, ByVal culture As String)
+            Dim ht As HtAccess = ProjectHtAccess()
+            If ht Is Nothing Then Exit Sub
+            Dim i As Integer = ht.ContainHtPwdProtectCde(oldPagePath)
+            If i < 0 Then Exit Sub
+            Dim cde As HtCdePwdProtect = DirectCast(ht.ListHtCde(i), HtCdePwdProtect)
+            cde.Path.UpdateLink(LinksManager.Link.EnuLinkType.AutoPage, newPagePath, culture)
+            cde.IsUpdate = True
+        End Sub
+
+        ''' <summary>
+        ''' Protections of the renamed folder and of everything below it follow the new folder
+        ''' path. For example, "docs" renamed "papers" moves "docs/a.dat" to "papers/a.dat".
+        ''' </summary>
+        Friend Shared Sub OnRenameFolder(ByVal oldFolderPath As String, ByVal newFolderPath As String)
+            Dim ht As HtAccess = ProjectHtAccess()
+            If ht Is Nothing Then Exit Sub
+            Dim oldFolder As String = LinksManager.LinksMap.FormatPath(oldFolderPath)
+            Dim newFolder As String = LinksManager.LinksMap.FormatPath(newFolderPath)
+            If String.IsNullOrEmpty(oldFolder) Then Exit Sub
+            For Each cde As HtCommand In ht.ListHtCde
+                If cde Is Nothing OrElse cde.Delete OrElse cde.Type <> EnuType.Security Then Continue For
+                Dim protect As HtCdePwdProtect = DirectCast(cde, HtCdePwdProtect)
+                Dim path As String = LinksManager.LinksMap.FormatPath(protect.Path.GetSitePath)
+                If String.Equals(path, oldFolder, StringComparison.OrdinalIgnoreCase) Then
+                    path = newFolder
+                ElseIf path.StartsWith(oldFolder & "/", StringComparison.OrdinalIgnoreCase) Then
+                    path = CombinePath(newFolder, path.Substring(oldFolder.Length + 1), "/"c)
+                Else
+                    Continue For
+                End If
+                protect.Path.UpdateLink(LinksManager.Link.EnuLinkType.AutoPage, path, Nothing)
+                protect.IsUpdate = True
+            Next
+        End Sub
+
         Private Function SaveFolderRender(ByVal htcde As HtCdePwdProtect, ByVal path As String, ByRef ListHtFileToUpload As List(Of InfoFile), ByRef ListHtFileExist As List(Of String), ByVal CompleteUpload As Boolean) As Boolean
-            Dim localPath As String = CombinePath(LocalRootPath, path, "\"c)
+            Dim localPath As String = CombinePath(GlobalConfiguration.LocalRootPath, path, "\"c)
             localPath = CombinePath(localPath, ".htaccess", "\"c)
             Dim relative As String
 
@@ -290,8 +366,8 @@ Namespace WebElement.HtAccess
 
             relative = CombinePath(path, ".htaccess", "/"c)
             If htcde.IsUpdate Or CompleteUpload Then
-                WorkingSystem.CreateListingFolder(ListHtFileToUpload, relative)
-                ListHtFileToUpload.Add(New InfoFile(relative, CombinePath(LocalRootPath, relative, "/"c)))
+                GlobalConfiguration.WorkingSystem.CreateListingFolder(ListHtFileToUpload, relative)
+                ListHtFileToUpload.Add(New InfoFile(relative, CombinePath(GlobalConfiguration.LocalRootPath, relative, "/"c)))
             End If
 
             ListHtFileExist.Add(relative)
@@ -343,7 +419,7 @@ Namespace WebElement.HtAccess
                 ' HtCdePwdProtect.RenderUser, e.g. Id "7" gives ".htpasswd_7" at the site root.
                 Path = String.Concat(".htpasswd", "_", Ht.Id)
                 If Ht.IsUpdate Or CompleteUpload Then
-                    ListHtFileToUpload.Add(New InfoFile(Path, CombinePath(LocalRootPath, Path, "/"c)))
+                    ListHtFileToUpload.Add(New InfoFile(Path, CombinePath(GlobalConfiguration.LocalRootPath, Path, "/"c)))
                 End If
                 ListHtFileExist.Add(Path)
             Next

@@ -1365,6 +1365,9 @@ Public Class Link
         ''' <summary>S'il s'agit d'un lien vers la page courrante</summary>
         CurrentPage = 18
 
+        ''' <summary>Older link to a page by its HTML path; turned into an AutoPage link to the page's .dat when the links map loads</summary>
+        PageEquivalent = 19
+
         ''' <summary>S'il s'agit d'un lien vers une Page #Cutsom Page</summary>
         CustomPage = 13
         ''' <summary>S'il s'agit d'un lien de type Image pour un montage dans la bibliothèque images</summary>
@@ -1420,6 +1423,49 @@ Public Class Link
     End Enum
 
 #End Region
+
+
+    ''' <summary>
+    ''' Binds a file made of the given bytes as the link's source in the culture (element plug-ins
+    ''' store the files they make this way). An unchanged path returns at once without writing
+    ''' anything, and an empty extension is accepted.
+    ''' </summary>
+    Public Sub CreateLinkByResX(ByVal LinkType As EnuLinkType, ByVal Bin As Byte(), ByVal LinkPath As String, Optional ByVal Culture As String = Nothing)
+
+        Me.LocalizableSitePath.Items.OnDeserialization(Nothing)
+
+        If LinkPath = Me.LocalizableSitePath.GetValue(Culture) Then
+            Return
+        End If
+
+        Dim Extension As String = OEIO.Path.GetExtension(LinkPath, True, True)
+        Dim SourcePath As String = Tools.Path.GetTempFile(Extension, Tools.Path.EnuTempFolder.LinkFile)
+
+        ' On a failed write the link is left untouched.
+        Try
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(SourcePath))
+            IO.File.WriteAllBytes(SourcePath, Bin)
+        Catch ex As Exception
+            OEBug.Capture(ex, True, True, "")
+            Return
+        End Try
+
+        Me.LocalizableSitePath.SetValue(LinkPath, Culture)
+        Me.LocalizableSourcePath.SetValue(SourcePath, Culture)
+        Me.SetLinkType(LinkType, Culture)
+
+        'size
+        Me.UpdateFileSize()
+
+    End Sub
+
+    ''' <summary>
+    ''' Binds the picture as the link's automatic resource (for plug-in classes that are not
+    ''' elements; elements use ElementBase.LinkCreateAutoRessourceByBitmap).
+    ''' </summary>
+    Public Sub CreateLinkByResX(ByVal linkType As EnuLinkType, ByVal bitmap As Bitmap, ByVal linkPath As String, Optional ByVal culture As String = Nothing)
+        CreateAutoRessourceByBitmap(linkType, bitmap, linkPath, culture)
+    End Sub
 
 End Class
 End Namespace

@@ -629,36 +629,6 @@ Namespace WebElement.LinksManager
         End Sub
 
         ''' <summary>
-        ''' Unlike the Bitmap overload, an unchanged path returns at once without writing anything,
-        ''' and an empty extension is accepted.
-        ''' </summary>
-        Public Sub CreateLinkByResX(ByVal LinkType As EnuLinkType, ByVal Bin As Byte(), ByVal LinkPath As String, Optional ByVal Culture As String = Nothing)
-
-            Me.LocalizableSitePath.Items.OnDeserialization(Nothing)
-
-            If LinkPath = Me.LocalizableSitePath.GetValue(Culture) Then
-                Return
-            End If
-
-            Dim Extension As String = OEIO.Path.GetExtension(LinkPath, True, True)
-            Dim SourcePath As String = Path.CombinePath(Tools.Path.GetTempDirectory(), OEIO.Path.GetRandomFileName(True, True) + Extension, "/")
-
-
-            ' On a failed write the link is left untouched.
-            If OEIO.StreamWriter.WriteBytes(SourcePath, Bin, False, True, True) <> OESuccess.Yes Then
-                Return
-            End If
-
-            Me.LocalizableSitePath.SetValue(LinkPath, Culture)
-            Me.LocalizableSourcePath.SetValue(SourcePath, Culture)
-            Me.SetLinkType(LinkType, Culture)
-
-            'size
-            Me.UpdateFileSize()
-
-        End Sub
-
-        ''' <summary>
         ''' Applies a rename of a file or folder to every culture whose site path it covers. An
         ''' empty NewPath maps matching entries to an empty path.
         ''' </summary>

@@ -57,7 +57,7 @@ Namespace WebElement.LinksManager
                         End Using
 
                     Case EnuBinType.TextFile
-                        Using fs As FileStream = File.Create(filePath)
+                        Using fs As FileStream = IO.File.Create(filePath)
                             fs.Write(_BinSource, 0, _BinSource.Length)
                             fs.Close()
                         End Using

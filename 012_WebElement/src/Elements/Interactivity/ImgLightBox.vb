@@ -29,7 +29,7 @@ Namespace Elements.Interactivity
 		''' zoom.
 		''' </summary>
 		<LocalizableCatAtt(LocalizableCatAtt.EnumWECategory.settings), _
-		   ConfigSelectIDElement("WEImage", ConfigSelectIDElement.TypeFilterAuthorized.ExactCategory, True), _
+		   ConfigSelectIDElement("WEImage", ConfigSelectIDElement.TypeFilterAuthorized.allowed, True), _
 		   Editor(GetType(UITypeSelectIDElement), GetType(System.Drawing.Design.UITypeEditor)), _
 		   TypeConverter(GetType(TConvElementID)), _
 		   LocalizableNameAtt("_N128"), _
@@ -51,8 +51,8 @@ Namespace Elements.Interactivity
 		 TypeConverter(GetType(TConvLinkFile)), _
 		 Editor(GetType(UITypeLinkFile), GetType(System.Drawing.Design.UITypeEditor)), _
 		 LocalizableCatAtt(LocalizableCatAtt.EnumWECategory.settings), _
-		 ConfigBiblio(True, False, False, False), _
-		 EditListOf.ShowColumn(GetType(DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit), 80, 80) > _
+		 ConfigBiblio(True, False, False, False, False), _
+		 EditListOf.ShowColumn(EditListOf.ShowColumn.EnuRepositoryType.RepositoryItemPicture, 80, 80) > _
 		   Property ZoomLink As Link
 			Set(ByVal value As Link)
 				' The size is copied before the field is stored, so assigning Nothing fails here
@@ -66,7 +66,7 @@ Namespace Elements.Interactivity
 				' ZoomHeight stay 0 until a link is assigned.
 				If _ZoomLink Is Nothing Then
 					_ZoomLink = New Link
-					_ZoomLink.CreateLinkByResX(Link.EnuLinkType.ImageRessource, My.Resources.Resources.ImageDefault, "WEFiles/Image/ImageDefault.png")
+					_ZoomLink.CreateLinkByResX(Link.EnuLinkType.ElementImage, My.Resources.Resources.ImageDefault, "WEFiles/Image/ImageDefault.png")
 				End If
 
 				Return _ZoomLink

@@ -5,6 +5,8 @@ Imports zenleTro.WebElement.Common
 Imports zenleTro.WebElement.Elements
 Imports zenleTro.WebElement.Common.Attributes
 Imports WebElement.Ressource.localizable
+Imports LocalizableCatAtt = WebElement.Ressource.localizable.LocalizableCatAtt
+Imports LocalizableNameAtt = WebElement.Ressource.localizable.LocalizableNameAtt
 
 Namespace Elements.Interactivity
 
@@ -24,7 +26,7 @@ Namespace Elements.Interactivity
 
 
         Private _CodeBlock As zenleTro.WebElement.DataType.CodeBlock
-        <PageUpdateMode(PageUpdateMode.EnuUpdateMode.PartialRefresh)> _
+        <PageUpdateMode(PageUpdateMode.EnuUpdateMode.Element)> _
         <LocalizableCatAtt(LocalizableCatAtt.EnumWECategory.Edition)> _
         <ComponentModel.Editor(GetType(zenleTro.WebElement.Editors.UITypeCodeBlock), GetType(Drawing.Design.UITypeEditor))> _
         <LocalizableDescAtt("_D115")> _

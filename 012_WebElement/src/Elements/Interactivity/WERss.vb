@@ -7,6 +7,8 @@ Imports zenleTro.WebElement.Editors.EditListOfCommon
 Imports zenleTro.WebElement.DataType.WERss
 Imports zenleTro.WebElement.ElementWECommon.Interactivity.Forms.FrmRss
 Imports WebElement.Ressource.localizable
+Imports LocalizableCatAtt = WebElement.Ressource.localizable.LocalizableCatAtt
+Imports LocalizableNameAtt = WebElement.Ressource.localizable.LocalizableNameAtt
 Imports System.ComponentModel
 
 Namespace Elements.Interactivity
@@ -24,7 +26,7 @@ Public Class WERss
     Private _RssMeta As MetaRSS
 
     <Editor(GetType(zenleTro.WebElement.Editors.UITypeEditListOf), GetType(System.Drawing.Design.UITypeEditor)), _
-        PageUpdateMode(PageUpdateMode.EnuUpdateMode.StyleProperty), _
+        PageUpdateMode(PageUpdateMode.EnuUpdateMode.ElementWithCss), _
         LocalizableCatAtt(LocalizableCatAtt.EnumWECategory.Edition), _
         LocalizableNameAtt("_N206"), LocalizableDescAtt("_D206")> _
     Public Property RssArticleGenrator() As RssListArticle
@@ -37,7 +39,7 @@ Public Class WERss
             _RssArticleGenrator = value
             ' Every assignment rebuilds the whole feed and rewrites the link data. It reads the
             ' property back instead of value, so assigning Nothing produces a feed with no items.
-            RssUrl.CreateLinkByResX(LinksManager.Link.EnuLinkType.Data, Me.Validate(RssArticleGenrator, RssMeta), Path, Page.Culture)
+            RssUrl.CreateLinkByResX(LinksManager.Link.EnuLinkType.OtherScript, Me.Validate(RssArticleGenrator, RssMeta), Path, Page.Culture)
         End Set
     End Property
 
@@ -50,7 +52,7 @@ Public Class WERss
         End Get
     End Property
 
-    <PageUpdateMode(PageUpdateMode.EnuUpdateMode.StyleProperty), _
+    <PageUpdateMode(PageUpdateMode.EnuUpdateMode.ElementWithCss), _
     LocalizableCatAtt(LocalizableCatAtt.EnumWECategory.Edition), _
     TypeConverter(GetType(zenleTro.WebElement.Editors.Converter.TConvLinkFile)), _
     LocalizableNameAtt("_N019"), LocalizableDescAtt("_D200")> _

@@ -22,5 +22,16 @@ Public NotInheritable Class ServerAnalyzer
     Public Shared Sub SendRequestPhpInfo()
     End Sub
 
+    ''' <summary>
+    ''' Turns on GZip compression for the site: the mod_deflate directives are added to the project's
+    ''' .htaccess, which is saved.
+    ''' </summary>
+    Public Shared Sub EnableGZipInHtAccess()
+        Dim script As String = "<IfModule mod_deflate.c>" & vbLf &
+            "AddOutputFilterByType DEFLATE text/html text/plain text/xml text/css application/javascript application/x-javascript" & vbLf &
+            "</IfModule>"
+        Global.ZenleTro.Tools.Various.AddHtAccessCommand(New Global.ZenleTro.WebElement.HtAccess.HtCdeFreeScript(script))
+    End Sub
+
 End Class
 End Namespace

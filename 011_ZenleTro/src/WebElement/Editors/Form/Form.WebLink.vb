@@ -241,6 +241,32 @@ Partial Public Class FrmSelectLink
         TreeList.EndUnboundLoad()
         _IsLoading = False
     End Sub
+
+    ''' <summary>
+    ''' Adds the anchors of the page being edited under its node, so a link can point to one of
+    ''' them (AffectSelectedLink reads the anchor name from BaseName). Other pages are not opened
+    ''' just to list their anchors. On the page of the current link, the anchor it names becomes
+    ''' the focused node.
+    ''' </summary>
+    Private Sub AnchorLoadChildNode(pageNode As TreeListNode, filePath As String, isLinkPage As Boolean)
+        If BaseForm.CurrentFrmPageEdit Is Nothing OrElse BaseForm.CurrentFrmPageEdit.PageConnection Is Nothing Then Return
+        Dim page As WebElement.Page = BaseForm.CurrentFrmPageEdit.PageConnection.Page
+        If page Is Nothing OrElse Not String.Equals(LinksManager.LinksMap.FormatPath(page.DataPagePath), LinksManager.LinksMap.FormatPath(filePath), StringComparison.OrdinalIgnoreCase) Then Return
+
+        Dim linkAnchor As String = SelectedLink.Anchor.GetValue(_CurrentPageCulture)
+        For Each anchorName As String In page.Anchors.Keys
+            Dim row As String() = {
+                anchorName,
+                "",
+                anchorName,
+                "",
+                CType(EnuTypeNode.Anchor, String)}
+            Dim anchorNode As TreeListNode = TreeList.AppendNode(row, pageNode)
+            anchorNode.ImageIndex = 1
+            anchorNode.SelectImageIndex = 1
+            If isLinkPage AndAlso String.Equals(anchorName, linkAnchor) Then _CurrentFocusedNode = anchorNode
+        Next
+    End Sub
 #End Region
 
     Private Sub AffectSelectedLink(node As TreeListNode)
@@ -700,6 +726,170 @@ Partial Public Class FrmSelectLink
         End Select
     End Function
 
+    Friend Sub SetDisplayTargetLink()
+        Dim _TargetLink As DataType.LinkTarget = SelectedLink.Target
+        Select Case _TargetLink.Target
+            Case "_top"
+                RadioGroupTarget.SelectedIndex = 0
+            Case "_blank"
+                RadioGroupTarget.SelectedIndex = 1
+            ' Setting index 2 fires RadioGroupTarget_SelectedIndexChanged, which resets Top and
+            ' Left to -1. The spin values must therefore be assigned after the index, or the
+            ' stored position is lost.
+            Case "_popup"
+                RadioGroupTarget.SelectedIndex = 2
+                SpinEditWidth.Value = _TargetLink.PopupWidth
+                SpinEditHeight.Value = _TargetLink.PopupHeight
+                SpinEditTop.Value = _TargetLink.PopupTop
+                SpinEditLeft.Value = _TargetLink.PopupLeft
+
+                ' A negative position means automatic placement. The spin handlers also set these
+                ' boxes, and the explicit assignment keeps the two consistent.
+                If _TargetLink.PopupTop < 0 Then
+                    CheckEditTopAuto.Checked = True
+                Else
+                    CheckEditTopAuto.Checked = False
+                End If
+
+                If _TargetLink.PopupLeft < 0 Then
+                    CheckEditLeftAuto.Checked = True
+                Else
+                    CheckEditLeftAuto.Checked = False
+                End If
+
+                ' Option indexes 0 to 6 follow the designer item order: resizable, toolbar,
+                ' location, directories, status, menubar, scrollbars. GetTargetLink reads the same
+                ' indexes.
+                If _TargetLink.PopupResizable Then
+                    CheckedListBoxOptions.Items(0).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(0).CheckState = CheckState.Unchecked
+                End If
+                If _TargetLink.PopupToolbar Then
+                    CheckedListBoxOptions.Items(1).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(1).CheckState = CheckState.Unchecked
+                End If
+                If _TargetLink.PopupLocation Then
+                    CheckedListBoxOptions.Items(2).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(2).CheckState = CheckState.Unchecked
+                End If
+                If _TargetLink.PopupDirectories Then
+                    CheckedListBoxOptions.Items(3).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(3).CheckState = CheckState.Unchecked
+                End If
+                If _TargetLink.PopupStatus Then
+                    CheckedListBoxOptions.Items(4).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(4).CheckState = CheckState.Unchecked
+                End If
+                If _TargetLink.PopupMenubar Then
+                    CheckedListBoxOptions.Items(5).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(5).CheckState = CheckState.Unchecked
+                End If
+                If _TargetLink.PopupScrollbars Then
+                    CheckedListBoxOptions.Items(6).CheckState = CheckState.Checked
+                Else
+                    CheckedListBoxOptions.Items(6).CheckState = CheckState.Unchecked
+                End If
+        End Select
+    End Sub
+
+    Private Sub RadioGroupTarget_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioGroupTarget.SelectedIndexChanged
+        ' Entering popup mode always starts with automatic position (-1) for top and left.
+        If RadioGroupTarget.SelectedIndex = 2 Then
+            GroupePopup.Enabled = True
+            SpinEditTop.Value = -1
+            SpinEditLeft.Value = -1
+        Else
+            GroupePopup.Enabled = False
+        End If
+    End Sub
+
+#Region "SpinEditTop"
+    Private Sub SpinEditTop_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SpinEditTop.EditValueChanged
+        ' -1 is the automatic-position value. This handler and CheckEditTopAuto_CheckedChanged set
+        ' each other, and the chain stops once the value no longer changes.
+        If SpinEditTop.Value < 0 Then
+            SpinEditTop.Enabled = False
+            CheckEditTopAuto.Checked = True
+        Else
+            SpinEditTop.Enabled = True
+            CheckEditTopAuto.Checked = False
+        End If
+    End Sub
+#End Region
+
+#Region "SpinEditLeft"
+    Private Sub SpinEditLeft_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SpinEditLeft.EditValueChanged
+        If SpinEditLeft.Value < 0 Then
+            SpinEditLeft.Enabled = False
+            CheckEditLeftAuto.Checked = True
+        Else
+            SpinEditLeft.Enabled = True
+            CheckEditLeftAuto.Checked = False
+        End If
+    End Sub
+#End Region
+
+#Region "CheckEditTopAuto"
+    Private Sub CheckEditTopAuto_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckEditTopAuto.CheckedChanged
+        If CheckEditTopAuto.Checked Then
+            SpinEditTop.Value = -1
+        Else
+            ' Unchecking only replaces the automatic -1 with 0. A real position already typed in
+            ' is kept.
+            If SpinEditTop.Value = -1 Then
+                SpinEditTop.Value = 0
+            End If
+        End If
+    End Sub
+#End Region
+
+#Region "CheckEditTopLeft"
+    Private Sub CheckEditLeftAuto_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckEditLeftAuto.CheckedChanged
+        If CheckEditLeftAuto.Checked Then
+            SpinEditLeft.Value = -1
+        Else
+            ' Same rule as for Top: only -1 becomes 0.
+            If SpinEditLeft.Value = -1 Then SpinEditLeft.Value = 0
+        End If
+    End Sub
+#End Region
+
+#End Region
+
+#End Region
+
+#Region "Buttons"
+
+#Region "Ok"
+
+    ''' <summary>
+    ''' Callers must test for DialogResult.Yes, not OK. The target is copied from the Target tab
+    ''' before closing, so it is the only place the popup settings reach the link.
+    ''' </summary>
+    Private Sub ReturnOk()
+        Me.DialogResult = Windows.Forms.DialogResult.Yes
+        _SelectedLink.Target = GetTargetLink()
+        Me.Close()
+    End Sub
+    Private Sub ButtonOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonOk.Click
+
+        ReturnOk()
+    End Sub
+
+#End Region
+
+#Region "Cancel"
+
+    Private Sub ButtonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonCancel.Click
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
 #End Region
 
 #End Region

@@ -131,7 +131,7 @@ Public Class FrmHtmlLink
 
         ' Only Yes counts as a pick; any other result leaves the current link and preview as they
         ' were.
-        If BaseForm.CurrentFrmLibrary.ShowDialog = Windows.Forms.DialogResult.Yes Then
+        If BaseForm.CurrentFrmLibrary.ShowDialog(zenleTro.Forms.FrmLibrary.EnuOpenMode.SelectLink) = Windows.Forms.DialogResult.Yes Then
             Dim link As New LinksManager.Link
             link.UpdateLink(BaseForm.CurrentFrmLibrary.LinkType, BaseForm.CurrentFrmLibrary.LinkValue, "DEFAULT")
             ImageEdit.Tag = link

@@ -31,9 +31,9 @@ Public Class FrmSelectIDElement
             If item.IsXBody = False Then
                 Dim itbItem As New ComboBoxItem(item.Name & " (" & item.ID & ")", item.ID)
 
-                ' A TypeFilter other than None makes Filter an include list; with None, Filter
+                ' TypeFilter allowed makes Filter an include list; with notAllowed, Filter
                 ' names the elements to leave out.
-                If configSelectIDElement.TypeFilter <> TypeFilterSelect.None Then
+                If configSelectIDElement.TypeFilter <> ConfigSelectIDElement.TypeFilterAuthorized.notAllowed Then
                     If configSelectIDElement.Filter.Contains(item.UniqueName) Then
                         ListBoxFrm.Items.Add(itbItem)
                     End If

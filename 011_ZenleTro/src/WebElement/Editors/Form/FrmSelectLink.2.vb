@@ -276,6 +276,33 @@ ExitOfSub:
 
     End Sub
 
+    ''' <summary>
+    ''' One item per active language in BSILangue; picking one edits the link of that culture.
+    ''' </summary>
+    Private Sub LoadBSILangue()
+        BSILangue.ClearLinks()
+        For Each objlanguage As Language In GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
+            Dim item As New DevExpress.XtraBars.BarButtonItem(BMToolBar, objlanguage.Name)
+            item.Tag = objlanguage
+            item.Glyph = objlanguage.FlagImageSrc
+            AddHandler item.ItemClick, AddressOf BSILangueItem_ItemClick
+            BSILangue.AddItem(item)
+            If objlanguage.Code.ToUpper.Equals(_CurrentPageCulture) Then
+                BSILangue.Caption = objlanguage.Name
+                BSILangue.Glyph = objlanguage.FlagImageSrc
+            End If
+        Next
+    End Sub
+
+    Private Sub BSILangueItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+        Dim objlanguage As Language = CType(e.Item.Tag, Language)
+        If objlanguage.Code.ToUpper.Equals(_CurrentPageCulture) Then Return
+        _CurrentPageCulture = objlanguage.Code.ToUpper
+        BSILangue.Caption = objlanguage.Name
+        BSILangue.Glyph = objlanguage.FlagImageSrc
+        LoadData()
+    End Sub
+
 #End Region
 
 #Region "TREELIST"

@@ -19,7 +19,7 @@ Friend NotInheritable Class FrmValidator
         _Culture = Culture
         FixeSize = True
         ' The panel that is not used is hidden and the form is shortened to match.
-        If _Validator.ElementTypeValue = DataType.Validator.TypeValueToValidate.Texte Then
+        If _Validator.ElementTypeValue = DataType.Validator.TypeValueToValidate.Text Then
             LayoutControlItemBool.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             Me.Height -= 60
             LoadListBoxRules()

@@ -3,6 +3,8 @@ Imports System.ComponentModel.Design
 Imports System.Drawing.Design
 Imports System.Windows.Forms.Design
 Imports zenleTro.Serialization
+Imports zenleTro.WebElement.ElementWECommon.Community.Forms
+Imports zenleTro.WebElement.ElementWECommon.Community.Forms.FrmShareBar
 
 Namespace Elements.Community.Editors
 

@@ -29,7 +29,7 @@ Namespace Elements.Interactivity.Editors
                 If service IsNot Nothing Then
                     Dim LocalizableString As zenleTro.WebElement.DataType.LocalizableString
                     LocalizableString = CType(zenleTro.Serialization.Clone(value), zenleTro.WebElement.DataType.LocalizableString)
-                    Dim MyForm As New Elements.Interactivity.Form.FrmPayPal(LocalizableString, zenleTro.WebElement.Utils.GetPageCultureContext(context))
+                    Dim MyForm As New zenleTro.WebElement.ElementWECommon.Interactivity.Forms.FrmPayPal(LocalizableString, zenleTro.WebElement.Utils.GetPageCultureContext(context))
                     ' Only OK replaces the value, and it is replaced with the form's Script, not
                     ' the edited clone.
                     If service.ShowDialog(MyForm) = DialogResult.OK Then

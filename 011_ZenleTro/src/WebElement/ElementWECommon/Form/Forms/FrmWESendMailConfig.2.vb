@@ -343,17 +343,17 @@ Partial Public Class FrmWESendMailConfig
 
         ' An empty list hides its whole summary row instead of showing a blank label.
         If String.IsNullOrEmpty(CopieEmailList) Then
-            LayoutControlCopieEmail.Visibility = Utils.LayoutVisibility.Never
+            LayoutControlCopieEmail.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         Else
             LblCopieEmail.Text = CopieEmailList
-            LayoutControlCopieEmail.Visibility = Utils.LayoutVisibility.Always
+            LayoutControlCopieEmail.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         End If
 
         If String.IsNullOrEmpty(HiddenCopieiEmailList) Then
-            LayoutControlCopieHidden.Visibility = Utils.LayoutVisibility.Never
+            LayoutControlCopieHidden.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         Else
             LblHiddencopieEmail.Text = HiddenCopieiEmailList
-            LayoutControlCopieHidden.Visibility = Utils.LayoutVisibility.Always
+            LayoutControlCopieHidden.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         End If
 
 
@@ -373,25 +373,25 @@ Partial Public Class FrmWESendMailConfig
                 LblReceiptSubject.Text = TE_ReceiptHeader.Text
             End If
 
-            LayoutControlReceiptEmail.Visibility = Utils.LayoutVisibility.Always
-            LayoutControlReceiptMsg.Visibility = Utils.LayoutVisibility.Always
-            LayoutControlReceiptSubject.Visibility = Utils.LayoutVisibility.Always
+            LayoutControlReceiptEmail.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
+            LayoutControlReceiptMsg.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
+            LayoutControlReceiptSubject.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         Else
 
             LblReceipt.Text = My.Resources.Text.WECommonLocalizable._0149
-            LayoutControlReceiptEmail.Visibility = Utils.LayoutVisibility.Never
-            LayoutControlReceiptMsg.Visibility = Utils.LayoutVisibility.Never
-            LayoutControlReceiptSubject.Visibility = Utils.LayoutVisibility.Never
+            LayoutControlReceiptEmail.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            LayoutControlReceiptMsg.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            LayoutControlReceiptSubject.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         End If
 
 
         ' Any value other than "Page" is treated as message mode, so only the "Page" choice shows
         ' the redirect URLs.
         If RadioTypeResponse.EditValue <> "Page" Then
-            LayoutControlMsgNo.Visibility = Utils.LayoutVisibility.Always
-            LayoutControlMsgOk.Visibility = Utils.LayoutVisibility.Always
-            LayoutControlUlrNo.Visibility = Utils.LayoutVisibility.Never
-            LayoutControlUrlOk.Visibility = Utils.LayoutVisibility.Never
+            LayoutControlMsgNo.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
+            LayoutControlMsgOk.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
+            LayoutControlUlrNo.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            LayoutControlUrlOk.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
 
             If MemoEditOk.Text.Length > 50 Then
                 LblMsgOk.Text = MemoEditOk.Text.Substring(0, 50) & "..."
@@ -405,10 +405,10 @@ Partial Public Class FrmWESendMailConfig
                 LblMsgNo.Text = MemoEditError.Text
             End If
         Else
-            LayoutControlMsgNo.Visibility = Utils.LayoutVisibility.Never
-            LayoutControlMsgOk.Visibility = Utils.LayoutVisibility.Never
-            LayoutControlUlrNo.Visibility = Utils.LayoutVisibility.Always
-            LayoutControlUrlOk.Visibility = Utils.LayoutVisibility.Always
+            LayoutControlMsgNo.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            LayoutControlMsgOk.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+            LayoutControlUlrNo.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
+            LayoutControlUrlOk.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
 
             LblUrlOk.Text = BtnEdit_OkLink.Text
             LblUlrNo.Text = BtnEdit_ErrorLink.Text

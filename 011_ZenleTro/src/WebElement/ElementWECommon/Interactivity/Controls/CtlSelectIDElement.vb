@@ -105,7 +105,7 @@ Public Class CtlSelectIDElement
         ' appended after them.
         If element.UniqueName.Equals("WEImage") Then
 
-            Dim configResizer As New Tools.Picture.PictureResizeConfig(New Size(48, 48), Tools.Enu.EnuPriorityImageResize.hauteur, False, False)
+            Dim configResizer As New Tools.Picture.PictureResizeConfig(New Size(48, 48), Tools.Enu.EnuPriorityImageResize.Vertical, False, False)
             Dim oBitmapImg As OBitmap
             Dim p = DirectCast(element.ReflectElementPropertyByName("ImageLink"), LinksManager.Link)
 

@@ -24,7 +24,7 @@ Partial Class FrmLightBox1
         Me.WizardControl1 = New DevExpress.XtraWizard.WizardControl()
         Me.FirstPage = New DevExpress.XtraWizard.WelcomeWizardPage()
         Me.LayoutControl2 = New DevExpress.XtraLayout.LayoutControl()
-        Me.Ctl_IDE1 = New WebElement.Elements.Interactivity.CtlSelectIDElement()
+        Me.Ctl_IDE1 = New zenleTro.WebElement.ElementWECommon.Interactivity.Controls.CtlSelectIDElement()
         Me.LayoutControlGroup2 = New DevExpress.XtraLayout.LayoutControlGroup()
         Me.LayoutControlItem4 = New DevExpress.XtraLayout.LayoutControlItem()
         Me.SecondPage = New DevExpress.XtraWizard.CompletionWizardPage()
@@ -330,7 +330,7 @@ Partial Class FrmLightBox1
     Friend WithEvents SimpleButton1 As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents EmptySpaceItem3 As DevExpress.XtraLayout.EmptySpaceItem
-    Friend WithEvents Ctl_IDE1 As WebElement.Elements.Interactivity.CtlSelectIDElement
+    Friend WithEvents Ctl_IDE1 As zenleTro.WebElement.ElementWECommon.Interactivity.Controls.CtlSelectIDElement
     Friend WithEvents LayoutControlItem4 As DevExpress.XtraLayout.LayoutControlItem
 End Class
 End Namespace

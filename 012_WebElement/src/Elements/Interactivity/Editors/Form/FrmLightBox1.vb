@@ -3,6 +3,7 @@ Imports zenleTro.Modules
 Imports zenleTro.WebElement
 Imports zenleTro.WebElement.Common.Attributes
 Imports zenleTro.WebElement.Elements
+Imports ConfigSelectIDElement = zenleTro.WebElement.ElementWECommon.Interactivity.Controls.CtlSelectIDElement.ConfigSelectIDElement
 
 Namespace Elements.Interactivity.Editors.Form
     Public Class FrmLightBox1
@@ -160,7 +161,7 @@ Namespace Elements.Interactivity.Editors.Form
             Size.Height = PictureBox1.Height
             Size.Width = PictureBox1.Width
             ' The preview is scaled to the PictureBox size, giving width priority.
-            Dim confPhoto As New zenleTro.Tools.Picture.PictureResizeConfig(Size, zenleTro.Tools.Enu.EnuPriorityImageResize.Width, False, False)
+            Dim confPhoto As New zenleTro.Tools.Picture.PictureResizeConfig(Size, zenleTro.Tools.Enu.EnuPriorityImageResize.Horizontal, False, False)
             Dim Img As zenleTro.OBitmap = Element.OpenBitmap(Element.GetLinkIOPath(IOpath, "Current"), confPhoto, "DEFAULT")
             PictureBox1.Image = Img.Bitmap
             Me.ImgLightBox.ZoomLink = IOpath
@@ -176,7 +177,7 @@ Namespace Elements.Interactivity.Editors.Form
             _ImgLightBox.URL = link
 
             ' TE_Link is read-only, so this is the only place its text is set.
-            TE_Link.Text = Element.GetLink(link, "Current", False)
+            TE_Link.Text = Element.GetLink(link, "Current")
         End If
 
 

@@ -235,7 +235,7 @@ Public Class FrmVideo
         cfg = New Attributes.ConfigBiblio(False, False, True, False, False, __GetFormatExtensions(index))
         link = Tools.Frm.GetLibrary(cfg, _Culture, link)
         If (link IsNot Nothing) Then
-            link.SetLinkType(Link.EnuLinkType.Pointer, _Culture)
+            link.SetLinkType(Link.EnuLinkType.BiblioVideo, _Culture)
             Me.Link(index) = link
             ' Tag is set to -1 around the text change so the EditValueChanged handler sees a
             ' negative index and ignores this programmatic update. It is then restored to the slot
@@ -295,10 +295,10 @@ Public Class FrmVideo
         If String.IsNullOrEmpty(_GetTextBox(index).Text) Then
             link = Nothing
         Else
-            Dim ltt As Link.EnuLinkType = Link.EnuLinkType.Pointer
-            ' PointerHttp is chosen only when the link already held for the slot starts with
-            ' "http". A brand-new link is always Pointer.
-            If CBFreeLink.Checked AndAlso link IsNot Nothing AndAlso link.GetSitePath(_Culture).ToLower.IndexOf("http") = 0 Then ltt = Link.EnuLinkType.PointerHttp
+            Dim ltt As Link.EnuLinkType = Link.EnuLinkType.BiblioVideo
+            ' FreeUrl is chosen only when the link already held for the slot starts with
+            ' "http". A brand-new link is always BiblioVideo.
+            If CBFreeLink.Checked AndAlso link IsNot Nothing AndAlso link.GetSitePath(_Culture).ToLower.IndexOf("http") = 0 Then ltt = Link.EnuLinkType.FreeUrl
             If link Is Nothing Then link = New Link
             link.UpdateLink(ltt, curr, _Culture)
             Me.Link(index) = link

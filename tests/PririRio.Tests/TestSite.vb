@@ -1,0 +1,68 @@
+Imports zenleTro.WebElement.LinksManager
+
+''' <summary>
+''' A small site in a temporary folder, as zenleTro leaves it for the analyser: one .htm file (and its .dat) a page
+''' and the links map (Common/Linkmap.cfg) written with zenleTro's serializer. Open hands it to the
+''' analyser the way zenleTro's open-project message does and waits for the analysis to end.
+''' </summary>
+Friend NotInheritable Class TestSite
+
+    Friend ReadOnly Path As String
+    Friend ReadOnly Serial As String
+
+    Friend Sub New(ByVal pages As Dictionary(Of String, String), Optional ByVal files As Dictionary(Of String, Byte()) = Nothing)
+        Serial = "P" & Guid.NewGuid().ToString("N")
+        Path = IO.Path.Combine(IO.Path.GetTempPath(), "PririRioTest_" & Serial)
+        Directory.CreateDirectory(IO.Path.Combine(Path, "Common"))
+        Dim lm As New LinksMap()
+        Dim lp As Dictionary(Of String, LinksPage) = DirectCast(lm.LinksPages, Dictionary(Of String, LinksPage))
+        For Each p In pages
+            File.WriteAllText(IO.Path.Combine(Path, p.Key & ".htm"), p.Value)
+            ' zenleTro's page data file: the analyser only looks whether it is there.
+            File.WriteAllBytes(IO.Path.Combine(Path, p.Key & ".dat"), New Byte() {})
+            lp.Add(p.Key & ".dat", New LinksPage(p.Key & ".dat", PageSerial(p.Key)))
+        Next
+        If files IsNot Nothing Then
+            For Each f In files
+                Dim full As String = IO.Path.Combine(Path, f.Key)
+                Directory.CreateDirectory(IO.Path.GetDirectoryName(full))
+                File.WriteAllBytes(full, f.Value)
+            Next
+        End If
+        zenleTro.Serialization.SerializeFileEx(lm, IO.Path.Combine(Path, "Common", "Linkmap.cfg"), True)
+    End Sub
+
+    Friend Function PageSerial(ByVal page As String) As String
+        Return Serial & "_" & page
+    End Function
+
+    ''' <summary>Sends the open-project request and waits until the analysis has ended.</summary>
+    Friend Sub Open()
+        Dim r As New zenleTro.OEWinDial.RData(zenleTro.OEWinDial.EnuActionType.GLProjectOpen)
+        r.Param.Add("Serial", Serial)
+        r.Param.Add("Path", Path)
+        r.Param.Add("Cultures", "DEFAULT")
+        r.Param.Add("CultureDefLang", "EN")
+        Global.PririRio.OECOM.Execute(r)
+        Dim proj As Global.PririRio.OEProject = Global.PririRio.OECOM.FindProjectBySerial(Serial)
+        Assert.NotNull(proj)
+        Dim limit As Date = Date.Now.AddMinutes(2)
+        While Global.PririRio.OECOM.AnalyzeController(proj).IsBusy AndAlso Date.Now < limit
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.False(Global.PririRio.OECOM.AnalyzeController(proj).IsBusy, "analysis still running")
+    End Sub
+
+    ''' <summary>The result items stored for the page (all cultures), as zenleTro reads them.</summary>
+    Friend Function Items(ByVal page As String) As List(Of zenleTro.PririRio.TResultItem)
+        Using db As New zenleTro.PririRio.DBResults(Path)
+            Dim tp As zenleTro.PririRio.TPage = db.TPageFindBySerialAndCulture(PageSerial(page), "ALL")
+            Assert.NotNull(tp)
+            Dim res As List(Of zenleTro.PririRio.TResult) = Nothing
+            Dim itms As List(Of zenleTro.PririRio.TResultItem) = Nothing
+            Assert.True(db.GetLastResultsForTPage(tp, res, itms))
+            Return itms
+        End Using
+    End Function
+
+End Class
