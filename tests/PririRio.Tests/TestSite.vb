@@ -13,7 +13,7 @@ Friend NotInheritable Class TestSite
     Friend Sub New(ByVal pages As Dictionary(Of String, String), Optional ByVal files As Dictionary(Of String, Byte()) = Nothing)
         Serial = "P" & Guid.NewGuid().ToString("N")
         Path = IO.Path.Combine(IO.Path.GetTempPath(), "PririRioTest_" & Serial)
-        Directory.CreateDirectory(IO.Path.Combine(Path, "Common"))
+        Directory.CreateDirectory(IO.Path.Combine(Path, "Common", "GL"))
         Dim lm As New LinksMap()
         Dim lp As Dictionary(Of String, LinksPage) = DirectCast(lm.LinksPages, Dictionary(Of String, LinksPage))
         For Each p In pages

@@ -934,7 +934,10 @@ Namespace Tools
         ''' the join gives Nothing.
         ''' </summary>
         Public Shared Function CombinePath(leftPath As String, rightPath As String, Optional slashConverter As Char = "/") As String
+            ' A left path rooted at "/" (an absolute path off Windows) keeps its root.
+            Dim isRooted As Boolean = leftPath IsNot Nothing AndAlso leftPath.StartsWith("/")
             leftPath = FormatPath(leftPath)
+            If isRooted Then leftPath = "/" & leftPath
             rightPath = FormatPath(rightPath)
             Dim combinedPath As String = OEIO.Path.Combine(leftPath, rightPath, True)
             If combinedPath Is Nothing Then
