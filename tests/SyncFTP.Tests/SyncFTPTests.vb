@@ -60,6 +60,31 @@ Public Class SyncFTPTests
     End Sub
 
     <Fact>
+    Public Sub ReadsBackTheFilesTableZenleTroWrites()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "syncftp-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Try
+            Dim file As String = Path.Combine(dir, "Upload.xml")
+            Dim ftp As New ZenleTro.WebSite.Connection.FTPConnection(ZenleTro.WebSite.Config.ConnectionUsage.Online)
+            Dim written As DataTable = ftp.CreateFtpDataTable()
+            ftp.AddFtpDataTableRow(written, Path.Combine(dir, "index.htm"), "index.htm", "Add", 12)
+            ftp.AddFtpDataTableRow(written, "", "old/page.htm", "DeleteFile")
+            Assert.True(ftp.SaveFtpDataTable(written, file))
+
+            Common.TableFiles = New DataTable()
+            Common.TableFiles.ReadXml(file)
+            Dim rows As DataRow() = Common.TableFiles.Select("", "Index")
+            Assert.Equal(2, rows.Length)
+            Assert.Equal("Add", rows(0)("Command"))
+            Assert.Equal("index.htm", rows(0)("Path"))
+            Assert.Equal("DeleteFile", rows(1)("Command"))
+            Assert.False(CBool(rows(1)("Success")))
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TransferStopsWithTheLicenceError()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "syncftp-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)

@@ -122,8 +122,9 @@ Public Class WEPluginsTests
 
         GetType(ElementBase).GetMethod("OnPageBeforeRender", Flags).Invoke(analytics, {Page.EnuTypeRenderMode.Export})
         Dim manager As Object = GetType(Page).GetProperty("ScriptManager", Flags).GetValue(page)
-        Dim blocks = CType(manager.GetType().GetProperty("ScriptBlocks").GetValue(manager), Dictionary(Of EnuScriptPosition, Dictionary(Of EnuScriptType, Dictionary(Of String, ScriptBlock))))
-        Dim block As ScriptBlock = blocks(EnuScriptPosition.Head)(EnuScriptType.Javascript)(analytics.ID)
+        Dim blocks As Object = manager.GetType().GetProperty("ScriptBlocks", Flags).GetValue(manager)
+        Dim headScripts As IEnumerable = CType(blocks(EnuScriptPosition.Head)(EnuScriptType.Javascript).Values, IEnumerable)
+        Dim block As ScriptBlock = headScripts.Cast(Of ScriptBlock)().Single(Function(b) b.KeyName = analytics.ID)
         Assert.Contains("UA-123456-7", block.Code.GetValue(Nothing))
     End Sub
 
