@@ -13,7 +13,10 @@ Friend NotInheritable Class TestSite
     Friend Sub New(ByVal pages As Dictionary(Of String, String), Optional ByVal files As Dictionary(Of String, Byte()) = Nothing)
         Serial = "P" & Guid.NewGuid().ToString("N")
         Path = IO.Path.Combine(IO.Path.GetTempPath(), "PririRioTest_" & Serial)
+        ' As a new site made from zenleTro's default model: its results database's schema script.
         Directory.CreateDirectory(IO.Path.Combine(Path, "Common", "GL"))
+        File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Models", "Default", "Common", "GL", "Results.update"),
+                  IO.Path.Combine(Path, "Common", "GL", "Results.update"))
         Dim lm As New LinksMap()
         Dim lp As Dictionary(Of String, LinksPage) = DirectCast(lm.LinksPages, Dictionary(Of String, LinksPage))
         For Each p In pages
@@ -36,8 +39,15 @@ Friend NotInheritable Class TestSite
         Return Serial & "_" & page
     End Function
 
-    ''' <summary>Sends the open-project request and waits until the analysis has ended.</summary>
+    ''' <summary>
+    ''' Does what zenleTro does when it opens a project (its results database made or brought up to
+    ''' date, then the open-project request sent), and waits until the analysis has ended.
+    ''' </summary>
     Friend Sub Open()
+        Using db As New zenleTro.PririRio.DBResults(Path)
+            db.OpenConn(False, True)
+            GetType(zenleTro.PririRio.DBResults).GetMethod("CreateOrUpdate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(db, Nothing)
+        End Using
         Dim r As New zenleTro.OEWinDial.RData(zenleTro.OEWinDial.EnuActionType.GLProjectOpen)
         r.Param.Add("Serial", Serial)
         r.Param.Add("Path", Path)
@@ -56,6 +66,7 @@ Friend NotInheritable Class TestSite
     ''' <summary>The result items stored for the page (all cultures), as zenleTro reads them.</summary>
     Friend Function Items(ByVal page As String) As List(Of zenleTro.PririRio.TResultItem)
         Using db As New zenleTro.PririRio.DBResults(Path)
+            db.OpenConn()
             Dim tp As zenleTro.PririRio.TPage = db.TPageFindBySerialAndCulture(PageSerial(page), "ALL")
             Assert.NotNull(tp)
             Dim res As List(Of zenleTro.PririRio.TResult) = Nothing
