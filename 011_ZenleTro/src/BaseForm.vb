@@ -12,9 +12,18 @@ Module BaseForm
     Friend _CurrentFrmPageView As Forms.FrmPageView
 
     ''' <summary>
-    ''' The main window, set by its Load handler.
+    ''' The main window, set by its Load handler; before that, the framework's main form (its
+    ''' default instance), which start-up already skins.
     ''' </summary>
+    Private _CurrentFrmMain As Forms.FrmMain
     Friend Property CurrentFrmMain As Forms.FrmMain
+        Get
+            Return If(_CurrentFrmMain, My.Forms.FrmMain)
+        End Get
+        Set(value As Forms.FrmMain)
+            _CurrentFrmMain = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' The project dialogs are made on first use and made again once disposed, so every caller

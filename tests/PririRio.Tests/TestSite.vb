@@ -1,16 +1,16 @@
 Imports zenleTro.WebElement.LinksManager
 
 ''' <summary>
-''' A small site in a temporary folder, as zenleTro leaves it for the analyser: one .htm file (and its .dat) a page
-''' and the links map (Common/Linkmap.cfg) written with zenleTro's serializer. Open hands it to the
-''' analyser the way zenleTro's open-project message does and waits for the analysis to end.
+''' A small site in a temporary folder, as zenleTro leaves it for the analyser: one .htm file (and
+''' its .dat) a page and the links map (Common/Linkmap.cfg) written with zenleTro's serializer. Open
+''' hands it to the analyser the way zenleTro's open-project message does and waits for the end.
 ''' </summary>
 Friend NotInheritable Class TestSite
 
     Friend ReadOnly Path As String
     Friend ReadOnly Serial As String
 
-    Friend Sub New(ByVal pages As Dictionary(Of String, String), Optional ByVal files As Dictionary(Of String, Byte()) = Nothing)
+    Friend Sub New(ByVal pages As Dictionary(Of String, String), Optional ByVal files As Dictionary(Of String, Byte()) = Nothing, Optional ByVal webSiteUrl As String = Nothing)
         Serial = "P" & Guid.NewGuid().ToString("N")
         Path = IO.Path.Combine(IO.Path.GetTempPath(), "PririRioTest_" & Serial)
         ' As a new site made from zenleTro's default model: its results database's schema script.
@@ -33,6 +33,12 @@ Friend NotInheritable Class TestSite
             Next
         End If
         zenleTro.Serialization.SerializeFileEx(lm, IO.Path.Combine(Path, "Common", "Linkmap.cfg"), True)
+        If webSiteUrl IsNot Nothing Then
+            ' The address set in zenleTro's upload settings.
+            Dim cnf As zenleTro.PririRio.Config = zenleTro.PririRio.Config.Load(Path)
+            cnf.WebSiteUrl = webSiteUrl
+            cnf.Save()
+        End If
     End Sub
 
     Friend Function PageSerial(ByVal page As String) As String
@@ -63,11 +69,14 @@ Friend NotInheritable Class TestSite
         Assert.False(Global.PririRio.OECOM.AnalyzeController(proj).IsBusy, "analysis still running")
     End Sub
 
-    ''' <summary>The result items stored for the page (all cultures), as zenleTro reads them.</summary>
+    ''' <summary>
+    ''' The result items stored for the page (Nothing: for the whole project), as zenleTro reads them
+    ''' for its results panel.
+    ''' </summary>
     Friend Function Items(ByVal page As String) As List(Of zenleTro.PririRio.TResultItem)
         Using db As New zenleTro.PririRio.DBResults(Path)
             db.OpenConn()
-            Dim tp As zenleTro.PririRio.TPage = db.TPageFindBySerialAndCulture(PageSerial(page), "ALL")
+            Dim tp As zenleTro.PririRio.TPage = db.TPageFindBySerialAndCulture(If(page Is Nothing, "ALL", PageSerial(page)), "ALL")
             Assert.NotNull(tp)
             Dim res As List(Of zenleTro.PririRio.TResult) = Nothing
             Dim itms As List(Of zenleTro.PririRio.TResultItem) = Nothing

@@ -531,7 +531,7 @@ Namespace DataItems
                                 val = val.Substring(val.LastIndexOf("/") + 1)
                                 'Primer: <script type="text/javascript" src="jquery-1.7.js"></script>
                                 'Primer: <script type="text/javascript" src="jQuery-1.7.33.js?v=2.1.1"></script>
-                                If GLTools.RegExpDict.RX(GLTools.RegExpDict.EnuRegExp.JQueryFileName).IsMatch(val) Then cJQuery += 1
+                                If GLTools.RegExpDict.RX(GLTools.RegExpDict.EnuRegExp.JQueryFileName).IsMatch("/" & val) Then cJQuery += 1
                             End If
                         End If
                     End If

@@ -85,7 +85,7 @@ Namespace DataItems
 
         ''' <summary>
         ''' The data item of this full ID, made on first request; the text after the first dot is its
-        ''' target. Nothing for an unknown cID.
+        ''' target (project items have none). Nothing for an unknown cID.
         ''' </summary>
         Default Friend ReadOnly Property Item(ByVal fullID As String) As DataItemBase
             Get
@@ -102,6 +102,8 @@ Namespace DataItems
                     Dim t As Type = Nothing
                     If Not DataItemTypes.TryGetValue(shortID, t) Then Return Nothing
                     di = CType(Activator.CreateInstance(t, True), DataItemBase)
+                    ' An item of the whole project is one item, whatever page target it is asked with.
+                    If target <> "" AndAlso Not di.IsPageSpecific() Then Return Item(shortID)
                     di.TargetID = target
                     DataItems(fullID) = di
                 End If

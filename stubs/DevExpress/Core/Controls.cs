@@ -203,7 +203,7 @@ namespace DevExpress.XtraEditors
                 base.Items.Clear();
                 foreach (CheckedListBoxItem i in _items) base.Items.Add(i, i.CheckState);
                 base.EndUpdate();
-                if (sel < base.Items.Count) SelectedIndex = sel;
+                if (sel < base.Items.Count && SelectionMode != SelectionMode.None) SelectedIndex = sel;
                 if (top < base.Items.Count) TopIndex = top;
             }
             finally { _filling = false; }
