@@ -59,7 +59,7 @@ Public Class Common
         End Try
 
         If result Is Nothing OrElse result.GData Is Nothing OrElse result.GData.Length = 0 Then Return Nothing
-        Dim data = TryCast(zenleTro.Serialization.DeserializeFromByteArray(result.GData), GData)
+        Dim data = TryCast(zenleTro.Serialization.DeserializeFromByteArray(result.GData, Nothing, True), GData)
         If data Is Nothing Then Return Nothing
 
         ' The styles model bytes are not serialized with GData: they are stored beside it.

@@ -177,9 +177,11 @@ namespace DevExpress.Utils.Drawing
 namespace DevExpress.Utils.VisualEffects
 {
     /// <summary>Keeps the owner control; adorners are not drawn.</summary>
-    public class AdornerUIManager : Component
+    public class AdornerUIManager : Component, ISupportInitialize
     {
         public AdornerUIManager() { }
+        public void BeginInit() { }
+        public void EndInit() { }
         public AdornerUIManager(IContainer container) { container?.Add(this); }
         public Control Owner { get; set; }
     }

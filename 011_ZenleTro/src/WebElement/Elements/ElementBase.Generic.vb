@@ -23,7 +23,7 @@ Namespace WebElement.Elements
             Dim man As New System.Resources.ResourceManager("Data", CurrentAssembly)
             Dim data As Byte() = TryCast(man.GetObject("GDataObject"), Byte())
             If data Is Nothing OrElse data.Length = 0 Then Exit Sub
-            OnOpenGData(Serialization.DeserializeFromByteArray(data))
+            OnOpenGData(Serialization.DeserializeFromByteArray(data, Nothing, True))
         End Sub
 
         ''' <summary>
