@@ -42,7 +42,8 @@ Public Class ElementEditorTests
             Dim renderMethod As MethodInfo = GetType(Elements.ElementBase).GetMethod("Render", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {GetType(zenleTro.WebElement.Common.HtmlWriter)}, Nothing)
             renderMethod.Invoke(element, {writer})
         End Using
-        Return sw.ToString()
+        ' The writer indents the template's lines; the layout whitespace after each tag is dropped.
+        Return Text.RegularExpressions.Regex.Replace(sw.ToString(), ">\s+", ">")
     End Function
 
     <Fact>
