@@ -59,7 +59,8 @@ Friend NotInheritable Class OEBug
         For Each e As OEException In _LastException
             ErrorMsg &= FormatExToString(e.Stamp, e.Exception) & vbNewLine & "InfosParams : " & e.InfosParams
             ' After the loop, the dialog gets the method and source of the most recent exception.
-            MethodeName = e.Exception.TargetSite.ToString
+            ' An exception made but never thrown (a captured report) has no TargetSite.
+            If e.Exception.TargetSite IsNot Nothing Then MethodeName = e.Exception.TargetSite.ToString
             ClassName = e.Exception.Source
         Next
         ' Clearing the list and the flag means the next dialog lists only new exceptions.
@@ -347,7 +348,7 @@ Friend NotInheritable Class OELog : Implements IDisposable
     Private Shared Sub Clear(ByVal BaseFolder As String)
         'supp fichier log de + de 3 mois :
         Dim d As New OEIO.DirectoryInfo(BaseFolder, True, True)
-        If d.IsValide() <> OESuccess.Yes Then Exit Sub
+        If d.Exists(True, True) <> OESuccess.Yes Then Exit Sub
         For Each f As OEIO.FileInfo In d.GetFiles("*.log", IO.SearchOption.TopDirectoryOnly, True, True)
             ' DateDiff counts month boundaries crossed. A file last written in January is kept
             ' through April and deleted from May, since 4 is greater than 3.

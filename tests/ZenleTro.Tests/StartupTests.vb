@@ -1,28 +1,28 @@
+Imports DevExpress.XtraBars.Ribbon
 Imports ZenleTro
 
+''' <summary>
+''' The program's own start: ProgramFixture runs OEApplication.Startup with XDG_DATA_HOME in a temp
+''' folder, then shows the main form as the application framework does, so that its Load runs.
+''' </summary>
+<Collection("Program")>
 Public Class StartupTests
+    Private ReadOnly Fx As ProgramFixture
+    Public Sub New(fx As ProgramFixture)
+        Me.Fx = fx
+    End Sub
 
-    ''' <summary>
-    ''' The program's own start (OEApplication.Startup), then its main form, shown as the
-    ''' application framework shows it so that its Load runs.
-    ''' </summary>
     <Fact>
     Public Sub StartupOpensTheMainWindowWithItsRibbonAndWritesTheSettings()
-        Dim dataHome As String = Path.Combine(Path.GetTempPath(), "zenletro-" & Guid.NewGuid().ToString("N"))
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dataHome)
-        Try
-            Assert.True(OEApplication.Startup())
-            Dim frm As Forms.FrmMain = Global.ZenleTro.My.MyProject.Forms.FrmMain
-            frm.Show()
-            Assert.Same(frm, BaseForm.CurrentFrmMain)
-            Assert.Equal({"RPSite", "RPPage", "RPSelection", "RPStyles"}, frm.Ribbon.Pages.Cast(Of DevExpress.XtraBars.Ribbon.RibbonPage).Select(Function(p) p.Name).ToArray())
-            Dim settings As String = Path.Combine(dataHome, "zenleTro", "1-21-0")
-            Assert.True(Directory.Exists(settings))
-            Assert.True(File.Exists(Path.Combine(settings, "Config", "Config.cfg")))
-            frm.Close()
-        Finally
-            Directory.Delete(dataHome, True)
-        End Try
+        Assert.Same(Global.ZenleTro.My.MyProject.Forms.FrmMain, Fx.Main)
+        Assert.True(Fx.Main.Visible)
+        ' Load titles the window with the name and version.
+        Assert.StartsWith("zenleTro 1.21", Fx.Main.Text)
+        Assert.Equal({"RPSite", "RPPage", "RPSelection", "RPStyles"}, Fx.Main.Ribbon.Pages.Cast(Of RibbonPage).Select(Function(p) p.Name).ToArray())
+        Assert.True(Fx.Main.RPSite.Visible)
+        Dim settings As String = Path.Combine(Fx.Temp, "data", "zenleTro", "1-21-0")
+        Assert.True(Directory.Exists(settings))
+        Assert.True(File.Exists(Path.Combine(settings, "Config", "Config.cfg")))
     End Sub
 
 End Class

@@ -698,7 +698,10 @@ Namespace Tools
         End Function
 
         Friend Shared Function GetParentDirectory(path As String) As String
-            Return FormatPath(OEIO.Path.GetDirectoryName(path))
+            Dim parent As String = FormatPath(OEIO.Path.GetDirectoryName(path))
+            ' FormatPath drops a leading "/": an absolute path of a system rooted at "/" keeps it.
+            If path.StartsWith("/") AndAlso IO.Directory.Exists("/" & parent) Then Return "/" & parent
+            Return parent
         End Function
 
         ''' <summary>

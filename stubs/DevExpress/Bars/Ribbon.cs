@@ -363,8 +363,9 @@ namespace DevExpress.XtraBars.Ribbon
         public RibbonPageGroup()
         {
             box = new GroupBox { AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink, Padding = new Padding(2), Tag = this };
-            strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.Fill, AutoSize = true, CanOverflow = false, BackColor = Color.Transparent };
+            strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.None, AutoSize = true, CanOverflow = false };
             strip.RenderMode = ToolStripRenderMode.System;
+            strip.Location = box.DisplayRectangle.Location;
             box.Controls.Add(strip);
             itemLinks = new RibbonPageGroupItemLinkCollection(Rebuild);
             Name = "";

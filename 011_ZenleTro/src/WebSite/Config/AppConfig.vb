@@ -791,7 +791,7 @@ Namespace WebSite.Config
 
         Friend Property OnlineConn() As BrilavikConnection
             Get
-                If _OnlineConn Is Nothing Then OnlineConn = New FTPConnection(ConnectionUsage.Online)
+                If _OnlineConn Is Nothing Then _OnlineConn = New FTPConnection(ConnectionUsage.Online)
                 Return Me._OnlineConn
             End Get
             Set(value As BrilavikConnection)

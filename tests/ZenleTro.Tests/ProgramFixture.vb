@@ -1,0 +1,110 @@
+Imports ZenleTro
+
+' One program per test run: the tests drive the same started zenleTro one after the other.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts zenleTro once (OEApplication.Startup, then the main form and its Load), with its settings in a
+''' temp folder, and creates one website project through the new-project wizard for the jobs that work
+''' on a project. Message boxes are answered with their first button, as a user would.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public ReadOnly Temp As String = Path.Combine(Path.GetTempPath(), "zenletro-jobs-" & Guid.NewGuid().ToString("N"))
+    Friend ReadOnly Property Main As Forms.FrmMain
+    ''' <summary>The texts of the message boxes answered so far.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Private _ProjectRoot As String
+
+    Public Sub New()
+        Directory.CreateDirectory(Temp)
+        If LogFile IsNot Nothing Then AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, e) Log("EXC " & e.Exception.GetType().Name & ": " & e.Exception.Message & vbLf & e.Exception.StackTrace & vbLf)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Temp, "data"))
+        If Not BaseForm.CurrentFrmMain.Visible Then
+            If Not OEApplication.Startup() Then Throw New InvalidOperationException("zenleTro did not start")
+            Global.ZenleTro.My.MyProject.Forms.FrmMain.Show()
+        End If
+        Main = BaseForm.CurrentFrmMain
+    End Sub
+
+    ''' <summary>
+    ''' Runs an action while a timer on this thread answers each message box (first button) and calls
+    ''' onTick for the dialogs the action opens (the modal loops pump the timer).
+    ''' </summary>
+    Public Sub Drive(action As Action, Optional onTick As Action = Nothing)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   Dim box = TryCast(f, Forms.FrmRichMsgBox)
+                                   If box IsNot Nothing AndAlso box.Visible Then
+                                       Log("MSG " & String.Join(" | ", box.Controls.Cast(Of Control).SelectMany(Function(c) AllTexts(c))) & vbLf)
+                                       Messages.Add(String.Join(" | ", box.Controls.Cast(Of Control).SelectMany(Function(c) AllTexts(c))))
+                                       box.BTN_Ok_Yes.PerformClick()
+                                       Return
+                                   End If
+                               Next
+                               If onTick IsNot Nothing Then onTick()
+                           End Sub
+        t.Start()
+        Try
+            action()
+            Application.DoEvents()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>ZENLETRO_TEST_LOG names a file that gets a trace of the dialogs and exceptions (for debugging a test).</summary>
+    Private Shared ReadOnly LogFile As String = Environment.GetEnvironmentVariable("ZENLETRO_TEST_LOG")
+    Public Shared Sub Log(text As String)
+        If LogFile IsNot Nothing Then File.AppendAllText(LogFile, text)
+    End Sub
+
+    Private Shared Function AllTexts(c As Control) As IEnumerable(Of String)
+        Return {c.Text}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllTexts(x))).Where(Function(s) Not String.IsNullOrEmpty(s))
+    End Function
+
+    ''' <summary>
+    ''' The project made by the new-project wizard (Site > New, solo work, the default model), created
+    ''' on first use; its root folder.
+    ''' </summary>
+    Public Function Project() As String
+        If _ProjectRoot Is Nothing Then _ProjectRoot = CreateProject("Site1")
+        Return _ProjectRoot
+    End Function
+
+    ''' <summary>Site > New: fills the wizard as a user would and goes through to Finish.</summary>
+    Public Function CreateProject(name As String) As String
+        Dim root As String = Path.Combine(Temp, "sites", name)
+        Dim filled As Boolean
+        Drive(Sub() Main.BBIProjectHomeNew.PerformClick(),
+              Sub()
+                  Dim frm = BaseForm.CurrenFrmNewProject
+                  If frm IsNot Nothing AndAlso frm.Visible Then Log("wizard page " & frm.WizardControl1.SelectedPage.Name & vbLf)
+                  If frm Is Nothing OrElse Not frm.Visible Then Return
+                  If Not filled Then
+                      filled = True
+                      frm.TxtProjectName.Text = name
+                      frm.CtliziConLocal1.ChangeTxtPath(root)
+                      frm.RadioWorkType_tmp.SelectedIndex = 0
+                      frm.CheckOpenProject.Checked = True
+                  End If
+                  If frm.WizardControl1.SelectedPage Is frm.PageFinish Then
+                      frm.WizardControl1.PerformFinish()
+                  Else
+                      frm.WizardControl1.SetNextPage()
+                  End If
+              End Sub)
+        Return root
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(Temp, True)
+        Catch
+        End Try
+    End Sub
+
+End Class
