@@ -172,7 +172,7 @@ Friend NotInheritable Class FrmWait
         If (_IsTreadClosing = True) Then Exit Sub
         Try
             If Me.InvokeRequired = True Then
-                Me.Invoke(New Action(AddressOf __ShowForm))
+                Me.BeginInvoke(New Action(AddressOf __ShowForm))
             Else
                 __ShowForm()
             End If
@@ -195,7 +195,7 @@ Friend NotInheritable Class FrmWait
         If (_IsHidden = True) Then Exit Sub
         Try
             If Me.InvokeRequired = True Then
-                Me.Invoke(New Action(AddressOf __HideForm))
+                Me.BeginInvoke(New Action(AddressOf __HideForm))
             Else
                 __HideForm()
             End If

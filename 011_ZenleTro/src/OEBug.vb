@@ -37,6 +37,7 @@ Friend NotInheritable Class OEBug
         ' request in place.
         If IsShowError Then _ShowLastCapture = True
         ' Only the latest capture's stack is kept, and FormatExToString prints it for every entry.
+        System.IO.File.AppendAllText("/tmp/jobA_oebug.log", Ex.ToString() & vbLf)
         _LastEnvStack = Environment.StackTrace
         AddLastCapture(New OEException(Ex, InfosParams))
         If IsLogError Then OEBug.Log(Ex)

@@ -21,10 +21,11 @@ Public Class ProgramFixture
         Directory.CreateDirectory(Temp)
         If LogFile IsNot Nothing Then AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, e) Log("EXC " & e.Exception.GetType().Name & ": " & e.Exception.Message & vbLf & e.Exception.StackTrace & vbLf)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Temp, "data"))
-        If Not BaseForm.CurrentFrmMain.Visible Then
-            If Not OEApplication.Startup() Then Throw New InvalidOperationException("zenleTro did not start")
-            Global.ZenleTro.My.MyProject.Forms.FrmMain.Show()
-        End If
+        If Not OEApplication.Startup() Then Throw New InvalidOperationException("zenleTro did not start")
+        Global.ZenleTro.My.MyProject.Forms.FrmMain.Show()
+        ' The site's expert setting "disable the analyser": the messages to PririRio go through user32
+        ' FindWindow, which does not exist here. New sites take the expert settings in force.
+        Tools.Common.ExpertSiteConfig = New WebSite.Config.SiteConfig.SiteConfigExpert(String.Empty, True, New WebSite.Config.Type.ConfigSendMail, True) With {.DisablePririRio = True}
         Main = BaseForm.CurrentFrmMain
     End Sub
 
@@ -34,6 +35,7 @@ Public Class ProgramFixture
     ''' </summary>
     Public Sub Drive(action As Action, Optional onTick As Action = Nothing)
         Dim t As New Timer With {.Interval = 50}
+        Dim busy As Boolean
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                    Dim box = TryCast(f, Forms.FrmRichMsgBox)
@@ -44,7 +46,25 @@ Public Class ProgramFixture
                                        Return
                                    End If
                                Next
-                               If onTick IsNot Nothing Then onTick()
+                               If LogFile IsNot Nothing Then
+                                   Dim lst = CType(GetType(OEBug).GetField("_LastException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IList)
+                                   For Each oe In lst
+                                       Dim ex As Exception = oe.Exception
+                                       Log("CAPTURED " & ex.GetType().Name & ": " & ex.Message & vbLf & ex.StackTrace & vbLf)
+                                   Next
+                                   lst.Clear()
+                               End If
+                               ' Posted, so that a dialog the step opens runs its own loop outside this tick.
+                               If onTick IsNot Nothing AndAlso Not busy Then
+                                   busy = True
+                                   Main.BeginInvoke(Sub()
+                                                        Try
+                                                            onTick()
+                                                        Finally
+                                                            busy = False
+                                                        End Try
+                                                    End Sub)
+                               End If
                            End Sub
         t.Start()
         Try
@@ -77,7 +97,9 @@ Public Class ProgramFixture
 
     ''' <summary>Site > New: fills the wizard as a user would and goes through to Finish.</summary>
     Public Function CreateProject(name As String) As String
-        Dim root As String = Path.Combine(Temp, "sites", name)
+        ' The user picks a folder inside an existing one (a path off Windows only keeps its root "/" when
+        ' its parent exists: Tools.Path.GetParentDirectory).
+        Dim root As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Temp, "sites")).FullName, name)
         Dim filled As Boolean
         Drive(Sub() Main.BBIProjectHomeNew.PerformClick(),
               Sub()

@@ -336,7 +336,7 @@ Namespace Controls
             _ElementTable.Columns.Add(STR_TLCol_Type)
             _ElementTable.Columns.Add(STR_TLCol_NodeType, Type.GetType("System.Int32"))
             _ElementTable.Columns.Add(STR_TLCol_Zindex, Type.GetType("System.Int32"))
-            _ElementTable.Columns.Add(STR_TLCol_Element, Type.GetType("zenleTro.WebElement.Elements.ElementBase"))
+            _ElementTable.Columns.Add(STR_TLCol_Element, GetType(WebElement.Elements.ElementBase))
             _ElementTable.Columns.Add(STR_IsVisible, Type.GetType("System.Boolean"))
             _ElementTable.Columns.Add(STR_IsDisplay, Type.GetType("System.Boolean"))
             _ElementTable.Columns.Add(STR_TLCol_Icone, Type.GetType("System.Int32"))

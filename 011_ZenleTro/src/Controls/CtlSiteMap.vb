@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class CtlSiteMap
     ''' autorisations
     ''' </summary>
     ''' <remarks></remarks>
-    Private _ErreurSerial As List(Of String)
+    Private ReadOnly _ErreurSerial As New List(Of String)
     ''' <summary>
     ''' Boolean fields start as False, so each right stays denied until code sets it to True.
     ''' </summary>
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class CtlSiteMap
     Private _TemplateNode As TreeListNode
 
     Private _InvalidCharsInStructure As Boolean
-    Private _InvalidNamesList As Object
+    Private ReadOnly _InvalidNamesList As New List(Of String)
 
     Private __IsUpdatingNode As Boolean
 

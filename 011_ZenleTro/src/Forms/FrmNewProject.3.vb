@@ -430,6 +430,15 @@ Partial Friend NotInheritable Class FrmNewProject
             OError.ShowUserError("01 5 4 16", "", "", "")
             Exit Sub
         End If
+        ' An empty trash and lock configuration, which opening the project reads.
+        Dim TempGarbageConn As New ZenleTro.WebSite.Config.Garbage.GarbageConfigConn(Me._TempGlobalConf.LocalRootPath, New ZenleTro.WebSite.Config.Garbage.Garbage)
+        TempGarbageConn.Save()
+        Dim TempLockConn As New ZenleTro.WebSite.Config.Lock.LockConfigConn(Me._TempGlobalConf.LocalRootPath, New ZenleTro.WebSite.Config.Lock.LockConfig)
+        If Not TempLockConn.Save() Then
+            CancelCreateProject()
+            OError.ShowUserError("01 5 4 15", "", "", "")
+            Exit Sub
+        End If
 
         If Me._TempGlobalConf.WorkType = WorkType.TeamWork Then
             ' 1 install le site sync 

@@ -148,7 +148,16 @@ Namespace WebElement
             End Set
         End Property
 
+        ' The editor showing the page is not saved with it.
+        <NonSerialized> Private _ParentFrmPageEdit As Forms.FrmPageEdit
         <Browsable(False)> Friend Property ParentFrmPageEdit As Forms.FrmPageEdit
+            Get
+                Return _ParentFrmPageEdit
+            End Get
+            Set(value As Forms.FrmPageEdit)
+                _ParentFrmPageEdit = value
+            End Set
+        End Property
 
         <Browsable(False)> Public ReadOnly Property CultureTrueCode As String
             Get

@@ -357,6 +357,7 @@ Namespace WebSite.Config
                 _VersionProject = Now
             End If
             _LocalRootPath = rootPath
+            _WorkType = projectWorkType
 
             Dim localWorkConnection As Connection.LocalConnection
 

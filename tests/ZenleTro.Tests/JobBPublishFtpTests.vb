@@ -1,0 +1,50 @@
+Imports ZenleTro
+Imports ZenleTro.WebSite.Connection
+
+''' <summary>
+''' J2 publish by FTP: Site > Publication > FTP (Upload.OnlineUpload). A new site's first upload is
+''' the complete automatic one (set by the project's upgrade at creation); the program writes the
+''' site to the staging folder, the FTP files table, and starts SyncFTP.exe with the account.
+''' </summary>
+<Collection("Program")>
+Public Class JobBPublishFtpTests
+    Private ReadOnly Fx As ProgramFixture
+    Public Sub New(fx As ProgramFixture)
+        Me.Fx = fx
+    End Sub
+
+    <Fact>
+    Public Sub UploadWritesTheFilesTableAndStartsSyncFtpWithTheAccount()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "pub")
+        ' The site's FTP account, as the connection settings hold it (this machine, no server).
+        Dim ftp = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, FTPConnection)
+        ftp.HostName = "localhost"
+        ftp.UserName = "user"
+        ftp.Password = "secret"
+        ftp.DefaultFolder = "/www"
+        ftp.WebSiteUrl = "http://localhost/"
+        Fx.Drive(Sub() WebSite.UIAction.Upload.OnlineUpload(False))
+
+        Dim sync As Process = Nothing, cmd As String = Nothing
+        For Each p In Process.GetProcesses()
+            Try
+                Dim line As String = File.ReadAllText($"/proc/{p.Id}/cmdline").Replace(vbNullChar, " ")
+                If line.Contains("SyncFTP.exe") AndAlso line.Contains(root) Then sync = p : cmd = line
+            Catch
+            End Try
+        Next
+        Try
+            Assert.NotNull(sync)
+            Dim table As String = Path.Combine(root, "Common", "DataFileSyncFtp.xml")
+            Assert.Contains($"-DataFilesPath={table} ", cmd)
+            Assert.Contains("-Hostname=localhost -Username=user -Password=secret ", cmd)
+            Assert.Contains("-ServerFolder=/www ", cmd)
+            Dim rows = ftp.OpenFtpDataTable(table).Rows.Cast(Of DataRow)()
+            Assert.Contains(rows, Function(r) r("Path").ToString() = "pub.htm" AndAlso r("Command").ToString() = "Add")
+        Finally
+            ' SyncFTP waits at its licence message: it is ended by its process id.
+            If sync IsNot Nothing Then sync.Kill()
+        End Try
+    End Sub
+End Class
