@@ -37,7 +37,6 @@ Friend NotInheritable Class OEBug
         ' request in place.
         If IsShowError Then _ShowLastCapture = True
         ' Only the latest capture's stack is kept, and FormatExToString prints it for every entry.
-        System.IO.File.AppendAllText("/tmp/jobA_oebug.log", Ex.ToString() & vbLf)
         _LastEnvStack = Environment.StackTrace
         AddLastCapture(New OEException(Ex, InfosParams))
         If IsLogError Then OEBug.Log(Ex)
@@ -300,6 +299,8 @@ Friend NotInheritable Class OELog : Implements IDisposable
                 isClosed = True
             Else
                 rep = Path.CombinePath(Tools.Common.GlobalConfiguration.LocalRootPath, Tools.Path.GetStructurePath(Enu.StructureType.LogProject, "", ""), "/"c)
+                ' A project being opened logs before its Common\LOG folder is made.
+                If OEIO.Directory.Exists(rep, True, True) = OESuccess.No Then OEIO.Directory.CreateDirectory(rep, True, True)
             End If
 
             Dim fp As String = Path.CombinePath(rep, FileName, "/"c)

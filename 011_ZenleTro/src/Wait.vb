@@ -89,10 +89,18 @@ Public Class Wait
     Public Shared Property UserStop As Boolean
 
     ''' <summary>
-    ''' Makes the wait window on its own thread and returns once it can take calls.
+    ''' Makes the wait window and returns once it can take calls. On Windows it runs on its own
+    ''' thread, so its stop button answers while a job keeps the main thread busy; under Mono one X
+    ''' connection serves every thread and a second message loop steals the main thread's events,
+    ''' so there it lives on the main thread (the jobs' text updates pump its messages).
     ''' </summary>
     Public Shared Sub Init()
         If _Form IsNot Nothing AndAlso Not _Form.IsDisposed Then Exit Sub
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            _Form = New FrmWait(Tools.Frm.Wait)
+            _Form.Show()
+            Exit Sub
+        End If
         Dim ready As New ManualResetEvent(False)
         _Thread = New Thread(Sub()
                                  _Form = New FrmWait(Tools.Frm.Wait)

@@ -25,8 +25,6 @@ Public Class JobBRenamePageTests
         node.SetValue("ObjectName", "after")
         Dim handler = GetType(Controls.CtlSiteMap).GetMethod("TreeList1_CellValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Fx.Drive(Sub() handler.Invoke(tree, {tree.TreeListSiteMap, New CellValueChangedEventArgs(nameColumn, node, "after")}))
-        Console.WriteLine(String.Join(vbLf, Fx.Messages))
-        Console.WriteLine(String.Join(vbLf, Directory.GetFiles(root)))
         Assert.False(File.Exists(Path.Combine(root, "before.dat")))
         Assert.True(File.Exists(Path.Combine(root, "after.dat")))
         Assert.NotNull(tree.GetNodeByPath("after.dat"))

@@ -1,6 +1,6 @@
 Imports ZenleTro
 
-''' <summary>B1 new website project.</summary>
+''' <summary>B1: Site > New runs the new-project wizard (solo work, the bundled default model).</summary>
 <Collection("Program")>
 Public Class NewProjectTests
     Private ReadOnly Fx As ProgramFixture
@@ -9,12 +9,11 @@ Public Class NewProjectTests
     End Sub
 
     <Fact>
-    Public Sub NewProjectWizardCreatesAndOpensTheSite()
+    Public Sub NewProjectWizardWritesTheSiteFromTheDefaultModel()
         Dim root As String = Fx.Project()
-        Console.WriteLine(String.Join(vbLf, Fx.Messages))
-        For Each f In Directory.GetFiles(Path.Combine(Fx.Temp, "sites"), "*", SearchOption.AllDirectories)
-            Console.WriteLine(f)
+        Assert.True(File.Exists(Path.Combine(root, "Site1.ope")), String.Join(vbLf, Fx.Messages))
+        For Each cfg In {"SiteConfig.cfg", "User.cfg", "Lock.cfg", "Garbage.cfg", Path.Combine("GL", "Results.update")}
+            Assert.True(File.Exists(Path.Combine(root, "Common", cfg)), cfg)
         Next
-        Assert.NotNull(Tools.Common.GlobalConfiguration)
     End Sub
 End Class

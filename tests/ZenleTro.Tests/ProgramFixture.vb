@@ -6,7 +6,8 @@ Imports ZenleTro
 ''' <summary>
 ''' Starts zenleTro once (OEApplication.Startup, then the main form and its Load), with its settings in a
 ''' temp folder, and creates one website project through the new-project wizard for the jobs that work
-''' on a project. Message boxes are answered with their first button, as a user would.
+''' on a project. Message boxes are answered with their first button, as a user would; an error report window is
+''' closed unsent.
 ''' </summary>
 Public Class ProgramFixture
     Implements IDisposable
@@ -19,7 +20,6 @@ Public Class ProgramFixture
 
     Public Sub New()
         Directory.CreateDirectory(Temp)
-        If LogFile IsNot Nothing Then AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, e) Log("EXC " & e.Exception.GetType().Name & ": " & e.Exception.Message & vbLf & e.Exception.StackTrace & vbLf)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Temp, "data"))
         If Not OEApplication.Startup() Then Throw New InvalidOperationException("zenleTro did not start")
         Global.ZenleTro.My.MyProject.Forms.FrmMain.Show()
@@ -40,20 +40,20 @@ Public Class ProgramFixture
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                    Dim box = TryCast(f, Forms.FrmRichMsgBox)
                                    If box IsNot Nothing AndAlso box.Visible Then
-                                       Log("MSG " & String.Join(" | ", box.Controls.Cast(Of Control).SelectMany(Function(c) AllTexts(c))) & vbLf)
                                        Messages.Add(String.Join(" | ", box.Controls.Cast(Of Control).SelectMany(Function(c) AllTexts(c))))
+                                       Log("MSG " & Messages.Last() & vbLf)
                                        box.BTN_Ok_Yes.PerformClick()
                                        Return
                                    End If
+                                   ' The error report window: not sent, its text kept for the test's message.
+                                   Dim bug = TryCast(f, Forms.FrmSendError)
+                                   If bug IsNot Nothing AndAlso bug.Visible Then
+                                       Messages.Add("error report: " & String.Join(" | ", bug.Controls.Cast(Of Control).SelectMany(Function(c) AllTexts(c))))
+                                       Log("BUG " & Messages.Last() & vbLf)
+                                       bug.Btn_NoSend.PerformClick()
+                                       Return
+                                   End If
                                Next
-                               If LogFile IsNot Nothing Then
-                                   Dim lst = CType(GetType(OEBug).GetField("_LastException", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IList)
-                                   For Each oe In lst
-                                       Dim ex As Exception = oe.Exception
-                                       Log("CAPTURED " & ex.GetType().Name & ": " & ex.Message & vbLf & ex.StackTrace & vbLf)
-                                   Next
-                                   lst.Clear()
-                               End If
                                ' Posted, so that a dialog the step opens runs its own loop outside this tick.
                                If onTick IsNot Nothing AndAlso Not busy Then
                                    busy = True
@@ -76,7 +76,7 @@ Public Class ProgramFixture
         End Try
     End Sub
 
-    ''' <summary>ZENLETRO_TEST_LOG names a file that gets a trace of the dialogs and exceptions (for debugging a test).</summary>
+    ''' <summary>ZENLETRO_TEST_LOG names a file that gets a trace of the dialogs answered (for debugging a test).</summary>
     Private Shared ReadOnly LogFile As String = Environment.GetEnvironmentVariable("ZENLETRO_TEST_LOG")
     Public Shared Sub Log(text As String)
         If LogFile IsNot Nothing Then File.AppendAllText(LogFile, text)
@@ -95,7 +95,7 @@ Public Class ProgramFixture
         Return _ProjectRoot
     End Function
 
-    ''' <summary>Site > New: fills the wizard as a user would and goes through to Finish.</summary>
+    ''' <summary>Site > New: fills the wizard as a user would and goes through to Finish ("open the project" unticked).</summary>
     Public Function CreateProject(name As String) As String
         ' The user picks a folder inside an existing one (a path off Windows only keeps its root "/" when
         ' its parent exists: Tools.Path.GetParentDirectory).
@@ -104,14 +104,14 @@ Public Class ProgramFixture
         Drive(Sub() Main.BBIProjectHomeNew.PerformClick(),
               Sub()
                   Dim frm = BaseForm.CurrenFrmNewProject
-                  If frm IsNot Nothing AndAlso frm.Visible Then Log("wizard page " & frm.WizardControl1.SelectedPage.Name & vbLf)
                   If frm Is Nothing OrElse Not frm.Visible Then Return
+                  Log("wizard page " & frm.WizardControl1.SelectedPage.Name & vbLf)
                   If Not filled Then
                       filled = True
                       frm.TxtProjectName.Text = name
                       frm.CtliziConLocal1.ChangeTxtPath(root)
                       frm.RadioWorkType_tmp.SelectedIndex = 0
-                      frm.CheckOpenProject.Checked = True
+                      frm.CheckOpenProject.Checked = False
                   End If
                   If frm.WizardControl1.SelectedPage Is frm.PageFinish Then
                       frm.WizardControl1.PerformFinish()
@@ -120,6 +120,18 @@ Public Class ProgramFixture
                   End If
               End Sub)
         Return root
+    End Function
+
+    ''' <summary>
+    ''' Opens the wizard's project (WebSite.Open, what the open dialog and a .ope on the command line
+    ''' call), unless it is the open one; True when it is open.
+    ''' </summary>
+    Public Function OpenProject() As Boolean
+        Dim root As String = Project()
+        If Tools.Common.GlobalConfiguration IsNot Nothing AndAlso Tools.Common.GlobalConfiguration.SiteName = "Site1" Then Return True
+        Dim ok As Boolean
+        Drive(Sub() ok = WebSite.WebSite.Open(Path.Combine(root, "Site1.ope"), False))
+        Return ok
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
