@@ -354,6 +354,88 @@ Public Class Various
         Return False
     End Function
 
+    Friend Shared Function LiveUpdateBrilavikHostConnexion(ByVal GlobalConf As GlobalConfig, ByRef FTPConnection As FTPConnection, Optional ByVal Force As Boolean = False) As Boolean
+        ' Returns True without any request when the connection is not online, or when it is
+        ' already synced and Force is False.
+        If FTPConnection.IsOnlineConn = False Then Return True
+        If FTPConnection.OnlineConnSync = True And Force = False Then Return True
+
+        Try
+            Dim postdata As String = ExternalUrl.BrilavikHostBaseUrl(True) + "/OEGetConfig.aspx?" + ExternalUrl.BrilavikHostBaseParam(GlobalConf, FTPConnection)
+
+            Dim wc As New System.Net.WebClient()
+            Dim htmlData As String = wc.DownloadString(postdata)
+
+            ' "EMPTY" clears the settings but leaves OnlineConnSync unset, so the next call
+            ' queries again.
+            If htmlData = "EMPTY" Then
+                FTPConnection.DefaultFolder = String.Empty
+                FTPConnection.Password = String.Empty
+                FTPConnection.UserName = String.Empty
+                FTPConnection.HostName = String.Empty
+                FTPConnection.LastUpdate = Date.Now
+                FTPConnection.WebSiteUrl = String.Empty
+                FTPConnection.ListParam.Clear()
+                Return True
+            End If
+
+            Dim iTable As DataTable = New DataTable()
+
+            Dim encoding As New Text.UTF8Encoding()
+            Dim data As Byte() = encoding.GetBytes(htmlData)
+            Using stream = New IO.MemoryStream(data)
+                Dim settings As New System.Xml.XmlReaderSettings()
+                ' A DOCTYPE makes the reader throw, and no external resources are resolved.
+                settings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
+                settings.XmlResolver = Nothing
+                Using reader As System.Xml.XmlReader = System.Xml.XmlReader.Create(stream, settings)
+                    iTable.ReadXml(reader)
+                End Using
+                Dim writer As New IO.StringWriter()
+                iTable.WriteXml(writer)
+
+                ' Each row overwrites the same fields, so the last row wins. With no rows the
+                ' fields stay as they were, but the connection is still marked synced. A missing
+                ' column or a DBNull value throws and ends in False.
+                For Each dr As DataRow In iTable.Rows
+
+                    FTPConnection.IsOnlineConn = True
+                    FTPConnection.DefaultFolder = dr("DefaultFolder")
+
+
+                    FTPConnection.Password = dr("FtpPassword")
+                    FTPConnection.UserName = dr("FtpLogin")
+                    FTPConnection.HostName = dr("FtpServer")
+                    FTPConnection.LastUpdate = dr("LastUpdate")
+                    FTPConnection.WebSiteUrl = dr("WebSiteUrl")
+
+                    ' Checked first so that a repeated sync updates the entry instead of adding it
+                    ' again.
+                    If FTPConnection.ListParam.ContainsKey("RootPath") Then
+                        FTPConnection.ListParam("RootPath") = dr("RootPath")
+                    Else
+                        FTPConnection.ListParam.Add("RootPath", dr("RootPath"))
+                    End If
+
+                    If FTPConnection.ListParam.ContainsKey("PhpVersion") Then
+                        FTPConnection.ListParam("PhpVersion") = dr("PhpVersion")
+                    Else
+                        FTPConnection.ListParam.Add("PhpVersion", dr("PhpVersion"))
+                    End If
+
+                Next
+
+            End Using
+
+            ' Set only after a full parse. On failure, fields already assigned stay changed, the
+            ' flag is left as it was, and a later call retries.
+            FTPConnection.OnlineConnSync = True
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
 
 #End Region
 
