@@ -11,9 +11,6 @@ Friend Module JobBSite
     ''' <summary>The open project's root folder; creates and opens it on first use.</summary>
     Friend Function Open(fx As ProgramFixture) As String
         If _Root IsNot Nothing AndAlso Tools.Common.GlobalConfiguration IsNot Nothing AndAlso Tools.Common.GlobalConfiguration.LocalRootPath = _Root Then Return _Root
-        ' The program's answer "do not start the analyser" (PririRio): its messages go through a
-        ' user32 window lookup, which stops the project's opening here.
-        GetType(PririRio.ProcessTools).GetField("_Disabled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, True)
         Dim parent As String = Path.Combine(fx.Temp, "sitesB")
         Directory.CreateDirectory(parent)
         Dim en As New WebSite.Config.Language("English", "EN", "EN", Flag(Global.ZenleTro.My.Resources.Image.Flag.ResourceManager), Flag(Global.ZenleTro.My.Resources.Image.Flag32.ResourceManager), True, True)

@@ -23,9 +23,6 @@ Public Class ProgramFixture
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Temp, "data"))
         If Not OEApplication.Startup() Then Throw New InvalidOperationException("zenleTro did not start")
         Global.ZenleTro.My.MyProject.Forms.FrmMain.Show()
-        ' The site's expert setting "disable the analyser": the messages to PririRio go through user32
-        ' FindWindow, which does not exist here. New sites take the expert settings in force.
-        Tools.Common.ExpertSiteConfig = New WebSite.Config.SiteConfig.SiteConfigExpert(String.Empty, True, New WebSite.Config.Type.ConfigSendMail, True) With {.DisablePririRio = True}
         Main = BaseForm.CurrentFrmMain
     End Sub
 
