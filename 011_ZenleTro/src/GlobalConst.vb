@@ -30,9 +30,10 @@ Public Module GlobalConst
 	''' <summary> Fonction qui s'assure que toute les valeurs d'un objet soient gérés par le gestionnaire de mémoire</summary>
 	Friend Sub DestroyLocalRefs(obj As Object)
 		' GetFields leaves out private fields of base classes, and value-type fields are never
-		' Nothing, so both are left as they are.
+		' Nothing, so both are left as they are. The fields of the WinForms classes are left too: Mono
+		' declares them internal, not private, and a closing form still reads them after Disposed.
 		For Each prop As Reflection.FieldInfo In obj.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public)
-			If prop.GetValue(obj) IsNot Nothing Then prop.SetValue(obj, Nothing)
+			If prop.DeclaringType.Assembly IsNot GetType(Form).Assembly AndAlso prop.GetValue(obj) IsNot Nothing Then prop.SetValue(obj, Nothing)
 		Next
 	End Sub
 
