@@ -122,6 +122,16 @@ Namespace WebApp
             End Sub
         End Class
 
+        ''' <summary>
+        ''' The vendor's service that gives the program's latest version. It is not reached from here:
+        ''' no version is known (Nothing).
+        ''' </summary>
+        Friend NotInheritable Class Versions
+            Friend Shared Function GetLastVersion() As Version
+                Return Nothing
+            End Function
+        End Class
+
     End Namespace
 
 End Namespace

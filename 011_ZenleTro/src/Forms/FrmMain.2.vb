@@ -567,6 +567,13 @@ Partial Friend NotInheritable Class FrmMain
 
     End Sub
 
+    Private Sub TimerCheckVersion_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerCheckVersion.Tick
+        ' Once per start: the timer is disabled first. An unknown version (Nothing) is no newer one.
+        Me.TimerCheckVersion.Enabled = False
+        Dim lastVersion As Version = WebApp.WebServices.Versions.GetLastVersion()
+        Tools.Common.NewVersionAvailable = lastVersion IsNot Nothing AndAlso lastVersion > Tools.Various.GetOEVersion()
+    End Sub
+
 #End Region
     Private Sub AutoOpenProject()
         If Not String.IsNullOrEmpty(Tools.Common.AutoOpenProject) Then

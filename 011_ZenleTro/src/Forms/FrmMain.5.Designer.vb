@@ -289,6 +289,11 @@ Partial Class FrmMain
         Me.BarButtonItem3.Id = 303
         Me.BarButtonItem3.Name = "BarButtonItem3"
         '
+        'TimerCheckVersion
+        '
+        Me.TimerCheckVersion.Enabled = True
+        Me.TimerCheckVersion.Interval = 3000
+        '
         'TimerError
         '
         Me.TimerError.Enabled = True

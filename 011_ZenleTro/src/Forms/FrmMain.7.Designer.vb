@@ -22,6 +22,7 @@ Partial Class FrmMain
     Friend WithEvents BBIAppSaveAll As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents BBIAppPageRefresh As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents TimerError As Timer
+    Friend WithEvents TimerCheckVersion As System.Windows.Forms.Timer
     Friend WithEvents BSIAppLanguages As DevExpress.XtraBars.BarSubItem
     Friend WithEvents BSIAppLanguagesFR As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents BSIAppLanguagesEN As DevExpress.XtraBars.BarButtonItem

@@ -302,6 +302,7 @@ Partial Class FrmMain
         Me.RibbonPageGroup1 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
         Me.RibbonPageGroup2 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
         Me.BarButtonGroup4 = New DevExpress.XtraBars.BarButtonGroup()
+        Me.TimerCheckVersion = New System.Windows.Forms.Timer(Me.components)
         Me.TimerStart = New System.Windows.Forms.Timer(Me.components)
         Me.BarButtonItem3 = New DevExpress.XtraBars.BarButtonItem()
         Me.TimerError = New System.Windows.Forms.Timer(Me.components)

@@ -8,7 +8,6 @@ Partial Class FrmMain
     Friend WithEvents RepositoryItemRichEditStyleEdit1 As DevExpress.XtraRichEdit.Design.RepositoryItemRichEditStyleEdit
     Friend WithEvents RepositoryItemFontEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemFontEdit
     Friend WithEvents RepositoryItemRichEditFontSizeEdit1 As DevExpress.XtraRichEdit.Design.RepositoryItemRichEditFontSizeEdit
-    Friend WithEvents TimerCheckVersion As System.Windows.Forms.Timer
     Friend WithEvents ThumbnailPageWatcher As System.IO.FileSystemWatcher
     Friend WithEvents BBIElementLinkStyles As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents BBIElementLinkUpdate As DevExpress.XtraBars.BarButtonItem

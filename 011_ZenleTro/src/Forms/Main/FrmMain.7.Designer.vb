@@ -229,7 +229,6 @@ Partial Class FrmMain
         Me.RibbonPageGroup1 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup
         Me.RibbonPageGroup2 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup
         Me.BarButtonGroup4 = New DevExpress.XtraBars.BarButtonGroup
-        Me.TimerCheckVersion = New System.Windows.Forms.Timer(Me.components)
         Me.TimerStart = New System.Windows.Forms.Timer(Me.components)
         Me.ThumbnailPageWatcher = New System.IO.FileSystemWatcher
         Me.BarButtonItem3 = New DevExpress.XtraBars.BarButtonItem
@@ -2168,11 +2167,6 @@ Partial Class FrmMain
         Me.BarButtonGroup4.ItemLinks.Add(Me.BBIElementFontName)
         Me.BarButtonGroup4.ItemLinks.Add(Me.BBIElementFontColor)
         Me.BarButtonGroup4.Name = "BarButtonGroup4"
-        '
-        'TimerCheckVersion
-        '
-        Me.TimerCheckVersion.Enabled = True
-        Me.TimerCheckVersion.Interval = 3000
         '
         'TimerStart
         '
