@@ -759,15 +759,21 @@ namespace DevExpress.XtraBars
         public void AddItem(BarItem item) { itemLinks.Add(item); }
         public void AddItems(BarItem[] items) { itemLinks.AddRange(items); }
 
-        void Rebuild() { foreach (var s in shown) itemLinks.FillInto(s.Items); }
+        void Rebuild() { foreach (var s in shown) { itemLinks.FillInto(s.Items); Fit(s); } }
+
+        /// <summary>The host takes the size of its buttons (a painted strip: a transparent one paints black under Mono).</summary>
+        static void Fit(ToolStrip strip) { var h = strip.Tag as ToolStripControlHost; if (h != null) h.Size = strip.PreferredSize; }
 
         internal override ToolStripItem CreateToolStripItem(BarItemLink link)
         {
-            var strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.None, AutoSize = true, Padding = Padding.Empty, BackColor = Color.Transparent };
+            var strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.None, AutoSize = true, Padding = Padding.Empty, CanOverflow = false };
             strip.RenderMode = ToolStripRenderMode.System;
             shown.Add(strip);
             itemLinks.FillInto(strip.Items);
-            var host = new ToolStripControlHost(strip) { AutoSize = true };
+            var host = new ToolStripControlHost(strip) { AutoSize = false };
+            strip.Tag = host;
+            Fit(strip);
+            strip.LayoutCompleted += (s, e) => Fit(strip);
             host.Disposed += (s, e) => shown.Remove(strip);
             return host;
         }
