@@ -95,4 +95,40 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    ''' <summary>Page > Zoom: each zoom item sets the editor's zoom.</summary>
+    <Fact>
+    Public Sub ZoomItemsSetTheEditorsZoom()
+        Dim frm = OpenTwoTexts("zoom")
+        Dim main = BaseForm.CurrentFrmMain
+        Fx.Drive(Sub() main.PMZoomBBI150.PerformClick())
+        Assert.Equal(150, frm.ZoomValue)
+        Fx.Drive(Sub() main.PMZoomBBI75.PerformClick())
+        Assert.Equal(75, frm.ZoomValue)
+    End Sub
+
+    ''' <summary>
+    ''' Point 8: Page > Grid: the grid's switch and its size editors (in the grid menu); text that is
+    ''' no number leaves the size as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub GridSwitchAndSizeEditorsSetThePagesGrid()
+        Dim frm = OpenTwoTexts("grid")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim page = frm.PageConnection.Page
+        Dim was As Boolean = page.GridActivate
+        Fx.Drive(Sub() main.BBIPageDocumentGridActivate.PerformClick())
+        Assert.NotEqual(was, page.GridActivate)
+        If Not page.GridActivate Then Fx.Drive(Sub() main.BBIPageDocumentGridActivate.PerformClick())
+        Assert.True(main.BEIPageDocumentGridWidth.Enabled)
+        Dim width = DirectCast(main.BEIPageDocumentGridWidth.Editor, DevExpress.XtraEditors.SpinEdit)
+        Fx.Drive(Sub() width.EditValue = 12)
+        Assert.Equal(12, page.GridWidth)
+        Fx.Drive(Sub()
+                     width.Text = "abc"
+                     width.Validate()
+                 End Sub)
+        Assert.Equal(12, page.GridWidth)
+        Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
 End Class

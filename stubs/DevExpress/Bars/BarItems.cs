@@ -881,7 +881,19 @@ namespace DevExpress.XtraBars
             c.Click += (s, e) => RaiseClick(link);
             var host = new ToolStripControlHost(c);
             host.Disposed += (s, e) => editors.Remove(c);
-            if (link.IsLinkInMenu) host.AutoSize = true;
+            if (link.IsLinkInMenu)
+            {
+                host.AutoSize = true;
+                // Mono's drop-down menus don't take a hosted control in: the opened menu is given it.
+                ToolStripDropDown hooked = null;
+                host.OwnerChanged += (s, e) =>
+                {
+                    var dd = host.Owner as ToolStripDropDown;
+                    if (dd == null || dd == hooked) return;
+                    hooked = dd;
+                    dd.Opened += (s2, e2) => { if (host.Owner == dd && c.Parent != dd) dd.Controls.Add(c); };
+                };
+            }
             return host;
         }
 
