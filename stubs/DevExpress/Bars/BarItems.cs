@@ -552,7 +552,14 @@ namespace DevExpress.XtraBars
             {
                 var sb = new ToolStripSplitButton();
                 var dummy = new ToolStripDropDown();
-                dummy.Opening += (s, e) => { e.Cancel = true; ShowDropDown(link); };
+                // Mono opens no empty drop-down from the arrow: its release shows the menu then.
+                bool opened = false;
+                dummy.Opening += (s, e) => { e.Cancel = true; opened = true; ShowDropDown(link); };
+                sb.MouseUp += (s, e) =>
+                {
+                    if (!opened && e.Button == MouseButtons.Left && sb.DropDownButtonBounds.Contains(e.Location)) ShowDropDown(link);
+                    opened = false;
+                };
                 sb.DropDown = dummy;
                 sb.ButtonClick += (s, e) => { if (ActAsDropDown) ShowDropDown(link); else RaiseClick(link); };
                 return sb;
