@@ -131,4 +131,64 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    ''' <summary>Opens the drop-down of a ribbon button from its link (as its arrow does) and clicks the item with that tag.</summary>
+    Private Sub Pick(activator As DevExpress.XtraBars.BarButtonItem, tag As Object)
+        Dim menu = DirectCast(activator.DropDownControl, DevExpress.XtraBars.PopupMenuBase)
+        Fx.Drive(Sub()
+                     menu.ShowPopupFrom(activator.Links(0), Drawing.Point.Empty)
+                     menu.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().First(Function(l) Equals(l.Item.Tag, tag)).Item.PerformClick()
+                     menu.HidePopup()
+                 End Sub)
+    End Sub
+
+    ''' <summary>Font size, background repeat, border style then size, each from its menu, on both elements.</summary>
+    <Fact>
+    Public Sub SizeRepeatAndBorderMenusApplyToBothElements()
+        Dim frm = OpenTwoTexts("menus")
+        Dim main = BaseForm.CurrentFrmMain
+        Pick(main.BBIElementTextFontSize, CssItems.CssEnumConverter.FontSizeToCss(CssItems.CssEnum.FontSize.large))
+        Pick(main.BBIElementBackgroundRepeat, CssItems.CssEnum.Repeat.no_repeat)
+        Pick(main.BBIElementBorderStyle, CssItems.CssEnum.BorderStyle.solid)
+        Pick(main.BBIElementBorderSize, 3)
+        For i = 0 To 1
+            Assert.Equal(CssItems.CssEnumConverter.FontSizeToCss(CssItems.CssEnum.FontSize.large), Zone(frm, i).Font.Size.ToCss)
+            Assert.Equal(CssItems.CssEnum.Repeat.no_repeat, Zone(frm, i).Background.Repeat)
+            Assert.Equal(CssItems.CssEnum.BorderStyle.solid, Zone(frm, i).Border.Style)
+            Assert.Equal("3", Zone(frm, i).Border.Width.Value)
+        Next
+        Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
+    ''' <summary>Opens a gallery drop-down from its ribbon button's link and clicks the first item button that fits.</summary>
+    Private Sub PickInGallery(activator As DevExpress.XtraBars.BarButtonItem, pick As System.Func(Of System.Windows.Forms.Button, Boolean))
+        Dim gallery = DirectCast(activator.DropDownControl, DevExpress.XtraBars.Ribbon.GalleryDropDown)
+        Fx.Drive(Sub()
+                     gallery.ShowPopupFrom(activator.Links(0), Drawing.Point.Empty)
+                     Dim view = gallery.Menu.Items.OfType(Of ToolStripControlHost)().First().Control
+                     Buttons(view).First(Function(b) pick(b)).PerformClick()
+                     gallery.HidePopup()
+                 End Sub)
+    End Sub
+
+    Private Shared Function Buttons(c As Control) As IEnumerable(Of System.Windows.Forms.Button)
+        Return c.Controls.OfType(Of System.Windows.Forms.Button)().Concat(c.Controls.Cast(Of Control)().SelectMany(Function(x) Buttons(x)))
+    End Function
+
+    ''' <summary>The font gallery and the text and background colour galleries, on both elements.</summary>
+    <Fact>
+    Public Sub FontAndColourGalleriesApplyToBothElements()
+        Dim frm = OpenTwoTexts("galleries")
+        Dim main = BaseForm.CurrentFrmMain
+        PickInGallery(main.BBIElementTextFontName, Function(b) b.Text.Contains("Georgia"))
+        Dim first = DirectCast(main.GDDColor.Gallery.Groups(0).Items(0).Tag, Drawing.Color)
+        PickInGallery(main.BBIElementTextFontColor, Function(b) True)
+        PickInGallery(main.BBIElementBackgroundColor, Function(b) True)
+        For i = 0 To 1
+            Assert.Contains("Georgia", Zone(frm, i).Font.Family)
+            Assert.Equal(first.ToArgb(), Zone(frm, i).Color.Color.ToArgb())
+            Assert.Equal(first.ToArgb(), Zone(frm, i).Background.Color.Color.ToArgb())
+        Next
+        Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
 End Class
