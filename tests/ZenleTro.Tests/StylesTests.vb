@@ -191,4 +191,24 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    ''' <summary>Spacing > Margin: a side typed in the spacing panel (left by Tab) sets that margin on both elements.</summary>
+    <Fact>
+    Public Sub SpacingPanelSetsTheMarginOfBothElements()
+        Dim frm = OpenTwoTexts("spacing")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim popup = DirectCast(main.BBIElementSpacingMargin.DropDownControl, DevExpress.XtraBars.PopupControlContainer)
+        Dim panel = popup.Controls.OfType(Of Controls.CtlStyleSpacing)().First()
+        Fx.Drive(Sub()
+                     popup.ShowPopupFrom(main.BBIElementSpacingMargin.Links(0), Drawing.Point.Empty)
+                     panel.SpinTop.Focus()
+                     panel.SpinTop.Text = "7"
+                     panel.SpinBottom.Focus()
+                     popup.HidePopup()
+                 End Sub)
+        For i = 0 To 1
+            Assert.Equal("7", Zone(frm, i).Margin.Top.Value)
+        Next
+        Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
 End Class

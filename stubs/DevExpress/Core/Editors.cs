@@ -810,6 +810,8 @@ namespace DevExpress.XtraEditors
             base.OnKeyPress(e);
         }
         protected override void OnValidating(CancelEventArgs e) { base.OnValidating(e); _properties.RaiseValidating(this, e); }
+        /// <summary>Leaving the editor commits the typed number, as Enter does (Mono's NumericUpDown doesn't on its own).</summary>
+        protected override void OnLeave(EventArgs e) { if (UserEdit) ValidateEditText(); base.OnLeave(e); }
 
         public new void BeginInit() { base.BeginInit(); _properties.BeginInit(); }
         public new void EndInit() { _properties.EndInit(); base.EndInit(); }
