@@ -16,6 +16,8 @@ Friend NotInheritable Class FrmMediaQueries
     Private ReadOnly _BtnOK As New Button
     Private ReadOnly _BtnCancel As New Button
     Private _Queries As List(Of MediaQuery)
+    ''' <summary>True while the fields show the selected query: their changes are not the user's.</summary>
+    Private _Showing As Boolean
 
     Public Sub New()
         Me.Text = "Media queries"
@@ -46,7 +48,6 @@ Friend NotInheritable Class FrmMediaQueries
         _BtnAdd.Text = "+"
         _BtnDelete.Text = "-"
         _BtnOK.Text = "OK"
-        _BtnOK.DialogResult = DialogResult.OK
         _BtnCancel.Text = "Cancel"
         _BtnCancel.DialogResult = DialogResult.Cancel
         Dim buttons As New FlowLayoutPanel With {.FlowDirection = FlowDirection.RightToLeft, .Dock = DockStyle.Bottom, .AutoSize = True}
@@ -91,8 +92,10 @@ Friend NotInheritable Class FrmMediaQueries
 
     Private Sub List_SelectedIndexChanged(sender As Object, e As EventArgs)
         Dim mq = SelectedQuery()
+        _Showing = True
         _TextName.Text = If(mq Is Nothing, "", mq.Name)
         _TextCode.Text = If(mq Is Nothing, "", mq.Code)
+        _Showing = False
         ' DEFAULT has no condition and stays first.
         _TextCode.Enabled = mq IsNot Nothing AndAlso mq.Key <> MediaQueryTools.DefaultKey
         _BtnDelete.Enabled = _TextCode.Enabled
@@ -100,7 +103,7 @@ Friend NotInheritable Class FrmMediaQueries
 
     Private Sub Text_Changed(sender As Object, e As EventArgs)
         Dim mq = SelectedQuery()
-        If mq Is Nothing Then Exit Sub
+        If mq Is Nothing OrElse _Showing Then Exit Sub
         mq.Name = _TextName.Text
         If mq.Key <> MediaQueryTools.DefaultKey Then mq.Code = _TextCode.Text
         _List.SelectedItems(0).SubItems(1).Text = mq.Name
@@ -127,6 +130,13 @@ Friend NotInheritable Class FrmMediaQueries
     ''' when the lock or the save fails the dialog stays open.
     ''' </summary>
     Private Sub BtnOK_Click(sender As Object, e As EventArgs)
+        ' A query without a name is refused, as a failed save is: the dialog stays open on it.
+        Dim unnamed = _Queries.FirstOrDefault(Function(q) String.IsNullOrWhiteSpace(q.Name))
+        If unnamed IsNot Nothing Then
+            Modules.ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0095, Modules.ModMsgBox.MsgBoxType.Critique, "")
+            _List.Items(_Queries.IndexOf(unnamed)).Selected = True
+            Exit Sub
+        End If
         Dim config = Tools.Common.GlobalConfiguration
         config.MediaQueries.Clear()
         For Each mq In _Queries
@@ -134,16 +144,16 @@ Friend NotInheritable Class FrmMediaQueries
         Next
         If Not config.WorkingSystem.BeginBlockFileConfig(Tools.Enu.StructureType.ConfigSite, False, True) Then
             OError.ShowUserError("01 5 0 25")
-            Me.DialogResult = DialogResult.None
             Exit Sub
         End If
         If Not config.SaveSiteConfig1(False, Nothing) Then
             OError.ShowUserError("01 5 4 05")
             config.WorkingSystem.EndBlockFileConfig(Tools.Enu.StructureType.ConfigSite, False, False)
-            Me.DialogResult = DialogResult.None
             Exit Sub
         End If
         config.WorkingSystem.EndBlockFileConfig(Tools.Enu.StructureType.ConfigSite, True, True)
+        ' Set here, not by the button: under Mono a button's DialogResult closes the form after its Click.
+        Me.DialogResult = DialogResult.OK
     End Sub
 
 End Class

@@ -211,4 +211,48 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    Private Shared Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    ''' <summary>
+    ''' The editor's media menu > add/modify: a new query left without a name is refused (the dialog
+    ''' stays), named it is saved and listed by the menu at once; chosen, the ribbon writes to it.
+    ''' </summary>
+    <Fact>
+    Public Sub MediaQueryAddedInTheDialogIsListedAndStyled()
+        Dim frm = OpenTwoTexts("media")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim menu = main.PMMediaQuery
+        Dim links = Function() menu.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().ToList()
+        Fx.Drive(Sub() menu.ShowPopupFrom(main.PMPageRespBBIView.Links(0), Drawing.Point.Empty))
+        Dim steps As New Queue(Of Action(Of Form))({
+            Sub(d) All(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "+").PerformClick(),
+            Sub(d) All(d).OfType(Of TextBox)().First().Text = " ",
+            Sub(d) All(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick(),
+            Sub(d) All(d).OfType(Of TextBox)().First().Text = "Tablet",
+            Sub(d) All(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick()})
+        Dim before = Fx.Messages.Count
+        Fx.Drive(Sub() links().Last().Item.PerformClick(),
+                 Sub()
+                     Dim d = Application.OpenForms.OfType(Of FrmMediaQueries)().FirstOrDefault(Function(f) f.Visible)
+                     If d IsNot Nothing AndAlso steps.Count > 0 Then steps.Dequeue()(d)
+                 End Sub)
+        Assert.Contains("The name cannot be empty.", String.Join(" ", Fx.Messages.Skip(before)))
+        Fx.Drive(Sub() menu.ShowPopupFrom(main.PMPageRespBBIView.Links(0), Drawing.Point.Empty))
+        Dim tablet = links().First(Function(l) l.Item.Caption.StartsWith("Tablet"))
+        Fx.Drive(Sub()
+                     tablet.Item.PerformClick()
+                     menu.HidePopup()
+                 End Sub)
+        Dim key = DirectCast(tablet.Item.Tag, WebElement.Common.MediaQuery).Key
+        Assert.Equal(key, frm.MediaKey)
+        ' The reloaded editor's script reports its end, then the click writes to the chosen query.
+        Fx.Drive(Sub() DirectCast(frm.BrowserEditor.BoundObject, PageEditFromJs).EndLoadEditor())
+        Fx.Drive(Sub() main.BBIElementTextFontItalic.PerformClick())
+        Dim zoneStyles = frm.Selected.Elements(0).StylesSkin.GetZone(frm.Selected.ZoneName)
+        Assert.Equal(CssItems.CssEnum.FontStyle.italic, zoneStyles.GetStyles(key, frm.Selected.StyleState).Font.Style)
+        Assert.NotEqual(CssItems.CssEnum.FontStyle.italic, zoneStyles.GetStyles("DEFAULT", frm.Selected.StyleState).Font.Style)
+    End Sub
+
 End Class

@@ -899,6 +899,7 @@ namespace DevExpress.XtraBars
                     if (dd == null || dd == hooked) return;
                     hooked = dd;
                     dd.Opened += (s2, e2) => { if (host.Owner == dd && c.Parent != dd) dd.Controls.Add(c); };
+                    dd.Closed += (s2, e2) => { if (c.Parent == dd) dd.Controls.Remove(c); };
                 };
             }
             return host;
