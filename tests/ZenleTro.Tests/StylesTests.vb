@@ -255,4 +255,63 @@ Public Class StylesTests
         Assert.NotEqual(CssItems.CssEnum.FontStyle.italic, zoneStyles.GetStyles("DEFAULT", frm.Selected.StyleState).Font.Style)
     End Sub
 
+    ''' <summary>
+    ''' Model > Save new: the model dialog refuses an empty name, then saves the site model under the
+    ''' name given, and both elements take it.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveNewStyleModelRefusesAnEmptyNameThenAppliesTheModel()
+        Dim frm = OpenTwoTexts("model")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim before = Fx.Messages.Count
+        Dim named As Boolean
+        Try
+            Fx.Drive(Sub() main.BBIElementModelPlusSaveNew.PerformClick(),
+                     Sub()
+                         Dim d = Application.OpenForms.OfType(Of WebElement.FrmNewModel)().FirstOrDefault(Function(f) f.Visible)
+                         ' Save waits for the model's thumbnail (WebScreenshot, at most 5 s).
+                         If d Is Nothing OrElse Not d.ButtonSave.Enabled Then Return
+                         d.TextFullName.Text = If(Fx.Messages.Count > before, "Blue text", "")
+                         named = d.TextFullName.Text <> ""
+                         d.ButtonSave.PerformClick()
+                     End Sub)
+        Finally
+            For Each p In Process.GetProcesses()
+                Dim cmd As String = ""
+                Try
+                    cmd = File.ReadAllText($"/proc/{p.Id}/cmdline")
+                Catch
+                End Try
+                If cmd.Contains("WebScreenshot.exe") AndAlso cmd.Contains(Fx.Temp) Then p.Kill()
+            Next
+        End Try
+        Assert.True(named)
+        Assert.Contains("enter its name", String.Join(" ", Fx.Messages.Skip(before)))
+        Dim model = frm.Selected.Elements(0).StylesSkin.StylesSkinModel
+        Assert.Equal("Blue text", model.FullName)
+        Assert.True(File.Exists(model.FilePath), model.FilePath)
+        Assert.Equal(model.UniqueName, frm.Selected.Elements(1).StylesSkin.ParentModelName)
+    End Sub
+
+    ''' <summary>Page > Referencement (page properties): the title and keywords typed are the page's after OK.</summary>
+    <Fact>
+    Public Sub PagePropertiesSetTitleAndKeywords()
+        Dim frm = OpenTwoTexts("props")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim filled As Boolean
+        Fx.Drive(Sub() main.BBIPageManagementReferencement.PerformClick(),
+                 Sub()
+                     Dim d = Application.OpenForms.OfType(Of FrmReferencement)().FirstOrDefault(Function(f) f.Visible)
+                     If d Is Nothing OrElse filled Then Return
+                     filled = True
+                     d.Txt_title.Text = "Tea room"
+                     d.txt_keyword.Text = "tea, cake"
+                     d.Btn_Ok.PerformClick()
+                 End Sub)
+        Dim page = frm.PageConnection.Page
+        Assert.Equal("Tea room", page.Title.GetValue(Nothing))
+        Assert.Equal("tea, cake", page.Keywords.GetValue(Nothing))
+        Assert.True(frm.PageUpdated)
+    End Sub
+
 End Class
