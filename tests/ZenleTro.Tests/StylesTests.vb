@@ -314,4 +314,15 @@ Public Class StylesTests
         Assert.True(frm.PageUpdated)
     End Sub
 
+    ''' <summary>Point 9: centring an element that has no width asks to give it its width (Yes centres it).</summary>
+    <Fact>
+    Public Sub CentringAnElementWithoutWidthAsksForItsWidth()
+        Dim frm = OpenTwoTexts("centre")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim before = Fx.Messages.Count
+        Fx.Drive(Sub() main.BCISelectionCenterH.PerformClick())
+        Assert.Contains("no width set", String.Join(" ", Fx.Messages.Skip(before)))
+        Assert.Empty(Fx.Messages.Skip(before).Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
 End Class
