@@ -353,7 +353,8 @@ namespace DevExpress.XtraEditors
         public PopupContainerControl() { Visible = false; }
         public PopupContainerEdit OwnerEdit { get; internal set; }
         public bool AlwaysScrollActiveControlIntoView { get; set; }
-        public RepositoryItemPopupContainerEdit PopupContainerProperties { get { return OwnerEdit?.Properties; } }
+        internal RepositoryItemPopupContainerEdit ShownBy { get; set; }
+        public RepositoryItemPopupContainerEdit PopupContainerProperties { get { return OwnerEdit?.Properties ?? ShownBy; } }
     }
 
     /// <summary>A button edit listing check boxes in its drop-down; EditValue is the checked values joined by the separator.</summary>
@@ -809,6 +810,8 @@ namespace DevExpress.XtraEditors
             base.OnKeyPress(e);
         }
         protected override void OnValidating(CancelEventArgs e) { base.OnValidating(e); _properties.RaiseValidating(this, e); }
+        /// <summary>Leaving the editor commits the typed number, as Enter does (Mono's NumericUpDown doesn't on its own).</summary>
+        protected override void OnLeave(EventArgs e) { if (UserEdit) ValidateEditText(); base.OnLeave(e); }
 
         public new void BeginInit() { base.BeginInit(); _properties.BeginInit(); }
         public new void EndInit() { _properties.EndInit(); base.EndInit(); }
