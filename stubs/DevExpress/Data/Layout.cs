@@ -399,6 +399,7 @@ namespace DevExpress.XtraLayout
         private bool _inLayout;
         private readonly Dictionary<Control, List<PaintOp>> _paint = new Dictionary<Control, List<PaintOp>>();
         private readonly List<KeyValuePair<Rectangle, LayoutGroup>> _expandHeaders = new List<KeyValuePair<Rectangle, LayoutGroup>>();
+        private readonly Dictionary<Control, Size[]> _ownSizes = new Dictionary<Control, Size[]>();
 
         public LayoutControl()
         {
@@ -561,12 +562,17 @@ namespace DevExpress.XtraLayout
             var ctl = lci.Control;
             if (ctl == null) return;
             if (ctl.Parent != host) host.Controls.Add(ctl);
+            Size[] own = null;
             if (!lci.FillControlToClientArea)
             {
-                var s = new Size(Math.Min(ctl.Width, area.Width), Math.Min(ctl.Height, area.Height));
+                // The control keeps its own size (the one it had before it was placed, or one the code gave it since),
+                // cut to the item's area: a smaller area met once doesn't shrink it for good.
+                if (!_ownSizes.TryGetValue(ctl, out own) || ctl.Size != own[1]) { own = new[] { ctl.Size, Size.Empty }; _ownSizes[ctl] = own; }
+                var s = new Size(Math.Min(own[0].Width, area.Width), Math.Min(own[0].Height, area.Height));
                 area = AlignRect(area, s, lci.ControlAlignment);
             }
             ctl.Bounds = area;
+            if (own != null) own[1] = ctl.Size;
             ctl.Visible = true;
         }
 
