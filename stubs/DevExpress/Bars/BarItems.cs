@@ -768,6 +768,8 @@ namespace DevExpress.XtraBars
             shown.Add(strip);
             itemLinks.FillInto(strip.Items);
             var host = new ToolStripControlHost(strip) { AutoSize = true };
+            // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+            GC.SuppressFinalize(host);
             host.Disposed += (s, e) => shown.Remove(strip);
             return host;
         }
@@ -874,6 +876,8 @@ namespace DevExpress.XtraBars
             if (be != null) be.EditValueChanged += onChange; else c.TextChanged += onChange;
             c.Click += (s, e) => RaiseClick(link);
             var host = new ToolStripControlHost(c);
+            // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+            GC.SuppressFinalize(host);
             host.Disposed += (s, e) => editors.Remove(c);
             if (link.IsLinkInMenu) host.AutoSize = true;
             return host;

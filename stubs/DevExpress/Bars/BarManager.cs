@@ -467,6 +467,8 @@ namespace DevExpress.XtraBars
             {
                 homeParent = Parent;
                 host = new ToolStripControlHost(this) { AutoSize = false, Margin = Padding.Empty, Padding = Padding.Empty };
+                // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+                GC.SuppressFinalize(host);
                 dropDown = new ToolStripDropDown { Padding = Padding.Empty, AutoSize = true };
                 dropDown.Items.Add(host);
                 dropDown.Closing += (s, e) =>

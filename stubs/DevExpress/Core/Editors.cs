@@ -291,6 +291,8 @@ namespace DevExpress.XtraEditors
             _dropDown.Items.Clear();
             if (_popupContent.Width < Width) _popupContent.Width = Width;
             var host = new ToolStripControlHost(_popupContent) { Margin = Padding.Empty, Padding = Padding.Empty, AutoSize = false, Size = _popupContent.Size };
+            // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+            GC.SuppressFinalize(host);
             _popupContent.Visible = true;
             _dropDown.Items.Add(host);
             Popup?.Invoke(this, EventArgs.Empty);
@@ -933,7 +935,10 @@ namespace DevExpress.XtraEditors
         public CheckButton() { Appearance = System.Windows.Forms.Appearance.Button; TextAlign = ContentAlignment.MiddleCenter; }
         public int GroupIndex { get; set; } = -1;
         public object StyleController { get; set; }
-        public new object ImageList { get { return _imageList; } set { _imageList = value; base.ImageList = ImageCollection.AsImageList(value); } }
+        public new object ImageList { get { return _imageList; } set { _imageList = value; base.ImageList = ImageCollection.AsImageList(value); ImageIndex = _imageIndex; } }
+        private int _imageIndex = -1;
+        /// <summary>An index past the list's end shows its last image, as the .NET button does (Mono's throws when painting).</summary>
+        public new int ImageIndex { get { return _imageIndex; } set { _imageIndex = value; base.ImageIndex = base.ImageList == null ? value : Math.Min(value, base.ImageList.Images.Count - 1); } }
         private ImageLocation _imageLocation;
         public ImageLocation ImageLocation
         {
