@@ -204,6 +204,8 @@ namespace DevExpress.XtraBars
         protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Fit(); }
         protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); if (!(this is StandaloneBarDockControl)) OuterControls.Arrange(Parent); }
         protected override void OnControlRemoved(ControlEventArgs e) { base.OnControlRemoved(e); Fit(); }
+        // An empty side keeps no room (a panel's default 200 px would squeeze the form's content).
+        protected override void OnDockChanged(EventArgs e) { base.OnDockChanged(e); Fit(); }
     }
 
     /// <summary>Keeps the ribbon and the bar dock controls outermost in their form (docked before dock panels and content).</summary>
