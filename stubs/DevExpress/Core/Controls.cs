@@ -95,7 +95,7 @@ namespace DevExpress.XtraEditors
                 TextRenderer.DrawText(e.Graphics, plain, Font, ClientRectangle, ForeColor, TextFormatFlags.WordBreak);
                 return;
             }
-            if (!string.IsNullOrEmpty(Text) && ClientSize.Height < Font.Height)
+            if (!string.IsNullOrEmpty(Text) && ClientSize.Height < TextRenderer.MeasureText(Text, Font).Height)
             {
                 // A layout cell lower than a line of text: the line is drawn whole (GDI+ drops a line that doesn't fit).
                 TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, ForeColor, TextFormatFlags.VerticalCenter | TextFormatFlags.NoClipping | TextFormatFlags.EndEllipsis);
