@@ -114,16 +114,19 @@ Public Class SiteHomeTests
     <Fact>
     Public Sub LibraryOpensOnTheSiteFilesAndClosesByItsCloseBox()
         Assert.True(Fx.OpenProject(), String.Join(vbLf, Fx.Messages))
-        Dim seen As Forms.FrmLibrary = Nothing
+        Dim seen As Forms.FrmLibrary = Nothing, folder As String = Nothing
         Fx.Drive(Sub() Fx.Main.BBIProjectPagesRessources.PerformClick(),
                  Sub()
                      Dim frm = BaseForm.CurrentFrmLibrary
                      If frm Is Nothing OrElse Not frm.Visible OrElse seen IsNot Nothing Then Return
                      seen = frm
+                     ' The tab shown first (pictures) lists its folder of the site.
+                     folder = frm.Label_FolderPath.Text
                      ' The window's close box (a window manager's close request): FormClosing exports the library's changes.
                      frm.Close()
                  End Sub)
         Assert.NotNull(seen)
+        Assert.Equal("Files/Image", folder)
         Assert.False(seen.Visible)
     End Sub
 End Class

@@ -226,7 +226,16 @@ namespace DevExpress.XtraTab
             SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(old, cur));
         }
 
-        protected override void OnCreateControl() { base.OnCreateControl(); _prev = SelectedTabPage; }
+        protected override void OnCreateControl()
+        {
+            base.OnCreateControl();
+            // The page shown first counts as selected then (from none), once its form has loaded: its
+            // SelectedPageChanged handler fills it, as for a page chosen later.
+            var cur = SelectedTabPage;
+            _prev = cur;
+            if (cur != null && SelectedPageChanged != null)
+                BeginInvoke((Action)(() => { if (!IsDisposed && _prev == cur && SelectedTabPage == cur) SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(null, cur)); }));
+        }
 
         public void BeginInit() { }
         public void EndInit() { _prev = SelectedTabPage; }
