@@ -40,7 +40,10 @@ Namespace WebSite.SiteMap
 
         Friend Property FullFilePath() As String
             Get
-                Return zenleTro.Tools.Path.FormatPath(_FullFilePath)
+                ' FormatPath drops a leading "/": the full path of a system rooted at "/" keeps it.
+                Dim path As String = zenleTro.Tools.Path.FormatPath(_FullFilePath)
+                If Not String.IsNullOrEmpty(path) AndAlso _FullFilePath.StartsWith("/") Then Return "/" & path
+                Return path
             End Get
             Set(ByVal value As String)
                 _FullFilePath = value
