@@ -129,4 +129,36 @@ Public Class SiteHomeTests
         Assert.Equal("Files/Image", folder)
         Assert.False(seen.Visible)
     End Sub
+    <Fact>
+    Public Sub FavIconIsPickedFromTheLibraryAndAPictureOfAnotherTypeIsRefused()
+        Dim root As String = Fx.Project()
+        Assert.True(Fx.OpenProject(), String.Join(vbLf, Fx.Messages))
+        Dim other As String = Path.Combine(root, "Files", "Other")
+        Directory.CreateDirectory(other)
+        Using bmp As New Drawing.Bitmap(16, 16)
+            bmp.Save(Path.Combine(other, "fav.ico"), Drawing.Imaging.ImageFormat.Png)
+            bmp.Save(Path.Combine(other, "pic.png"), Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim before As Integer = Fx.Messages.Count, clicks As Integer
+        Fx.Drive(Sub() Fx.Main.BBIProjectFavIcon.PerformClick(),
+                 Sub()
+                     Dim frm = BaseForm.CurrentFrmLibrary
+                     If frm Is Nothing OrElse Not frm.Visible Then Return
+                     clicks += 1
+                     ' First a picture of another type (refused, the library stays open), then the icon.
+                     frm.TextEditLinkValue.Text = If(clicks = 1, "Files/Other/pic.png", "Files/Other/fav.ico")
+                     frm.ButtonSelect.PerformClick()
+                 End Sub)
+        Assert.Contains(Fx.Messages.Skip(before), Function(m) m.Contains("This file type cannot be linked here."))
+        Assert.True(File.Exists(Path.Combine(root, "favicon.oe.ico")), String.Join(vbLf, Fx.Messages.Skip(before)))
+    End Sub
+
+    <Fact>
+    Public Sub LibraryFileDialogFiltersAreAccepted()
+        Using dlg As New OpenFileDialog
+            For Each kind In {Tools.Enu.FilesMapType.Image, Tools.Enu.FilesMapType.Video, Tools.Enu.FilesMapType.Audio, Tools.Enu.FilesMapType.Flash}
+                dlg.Filter = WebSite.SiteMap.FilesMap.GetListExtensionFileDialog(kind)
+            Next
+        End Using
+    End Sub
 End Class
