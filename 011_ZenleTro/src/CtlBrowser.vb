@@ -5,7 +5,7 @@ Public Class CtlBrowser
 
     Private _BrowserControl As WebView
     Private _BrowserControlHandler As BrowserControlHandler
-    Private _BrowserSettings As BrowserSettings
+    Private _BrowserSettings As CefSharp.BrowserSettings
     Private _IsWebBrowserContextMenuEnabled As Boolean = True
     Private _ShortcutsEnabled As Boolean = True
     Private _PageCacheDisabled As Boolean
@@ -244,7 +244,18 @@ Public Class CtlBrowser
                 End If
         End Select
     End Sub
+    ''' <summary>Mono repaints an enabled change (a modal dialog opening or closing) through Refresh, where .NET invalidates: that repaint reloads no page.</summary>
+    Private _EnabledChanging As Boolean
+    Protected Overrides Sub OnEnabledChanged(e As EventArgs)
+        _EnabledChanging = True
+        Try
+            MyBase.OnEnabledChanged(e)
+        Finally
+            _EnabledChanging = False
+        End Try
+    End Sub
     Public Overrides Sub Refresh()
+        If _EnabledChanging Then MyBase.Refresh() : Return
         Try
             _BrowserControl.Reload(True)
         Catch ex As Exception
