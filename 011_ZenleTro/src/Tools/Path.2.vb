@@ -591,7 +591,7 @@ Namespace Tools
             If Not formatName.Contains("{0}") Then
                 formatName &= "{0}"
             End If
-            Dim newFolderName As String = String.Format(formatName, "")
+            Dim newFolderName As String = String.Format(formatName, "").Trim
             Dim newFolderPath As String = CombinePath(parentRoot, newFolderName)
             If connection.Exist(newFolderPath) <> OESuccess.Yes Then
                 Return newFolderName

@@ -79,6 +79,23 @@ namespace DevExpress.XtraEditors
         public DefaultBoolean AllowFormGlass { get; set; }
         public DefaultBoolean AllowFormSkin { get; set; }
         public bool AllowMdiBar { get; set; }
+
+        // A modal form closed by setting its DialogResult closes with CloseReason.None in WinForms, UserClosing being the
+        // close box or Close() (WM_CLOSE); Mono says UserClosing for both: the form's FormClosing gets None there.
+        private bool _inWmClose;
+        protected override void WndProc(ref Message m)
+        {
+            if (m.Msg != 0x10) { base.WndProc(ref m); return; }
+            _inWmClose = true;
+            try { base.WndProc(ref m); } finally { _inWmClose = false; }
+        }
+        protected override void OnFormClosing(FormClosingEventArgs e)
+        {
+            if (!Modal || _inWmClose || e.CloseReason != CloseReason.UserClosing || DialogResult == DialogResult.None) { base.OnFormClosing(e); return; }
+            var byResult = new FormClosingEventArgs(CloseReason.None, e.Cancel);
+            base.OnFormClosing(byResult);
+            e.Cancel = byResult.Cancel;
+        }
     }
 
     /// <summary>A user control with an appearance and a look-and-feel.</summary>

@@ -112,7 +112,18 @@ namespace DevExpress.XtraGrid
         public void EndInit() { if (_updateCount > 0) _updateCount--; ApplyView(); }
         public void BeginUpdate() { _updateCount++; }
         public void EndUpdate() { if (_updateCount > 0) _updateCount--; ApplyView(); }
-        public void RefreshDataSource() { var cm = CurrencyManagerOf(); if (cm != null) cm.Refresh(); ApplyView(); }
+        /// <summary>
+        /// Shows the data source's current rows. A list that tells its changes (a DataTable's view, a BindingList) has
+        /// already passed them to the rows, so the grid is only repainted: Mono's CurrencyManager.Refresh moves the current
+        /// row before the DataGridView has its rows again (ArgumentOutOfRange on the first row of an empty table).
+        /// </summary>
+        public void RefreshDataSource()
+        {
+            var cm = CurrencyManagerOf();
+            if (cm != null && cm.List is IBindingList) Invalidate();
+            else if (cm != null) cm.Refresh();
+            ApplyView();
+        }
 
         internal CurrencyManager CurrencyManagerOf()
         {

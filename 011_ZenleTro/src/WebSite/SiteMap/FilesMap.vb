@@ -40,6 +40,8 @@ Namespace WebSite.SiteMap
 
         Friend Property FullFilePath() As String
             Get
+                ' An absolute path off Windows keeps its root "/", which FormatPath trims.
+                If _FullFilePath IsNot Nothing AndAlso _FullFilePath.StartsWith("/") Then Return "/" & zenleTro.Tools.Path.FormatPath(_FullFilePath)
                 Return zenleTro.Tools.Path.FormatPath(_FullFilePath)
             End Get
             Set(ByVal value As String)

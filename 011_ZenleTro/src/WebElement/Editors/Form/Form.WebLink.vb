@@ -727,7 +727,8 @@ Partial Public Class FrmSelectLink
     End Function
 
     Friend Sub SetDisplayTargetLink()
-        Dim _TargetLink As DataType.LinkTarget = SelectedLink.Target
+        ' Link.Target reports "_top", like no target, as Nothing.
+        Dim _TargetLink As DataType.LinkTarget = If(SelectedLink.Target, New DataType.LinkTarget)
         Select Case _TargetLink.Target
             Case "_top"
                 RadioGroupTarget.SelectedIndex = 0
