@@ -81,7 +81,8 @@ namespace DevExpress.XtraEditors
         public bool AllowMdiBar { get; set; }
 
         // A modal form closed by setting its DialogResult closes with CloseReason.None in WinForms, UserClosing being the
-        // close box or Close() (WM_CLOSE); Mono says UserClosing for both: the form's FormClosing gets None there.
+        // close box or Close() (WM_CLOSE); Mono says UserClosing for both: the form's FormClosing gets None there. A form
+        // disposed by its code raises no FormClosing in WinForms; Mono's modal loop raises it after the Dispose.
         private bool _inWmClose;
         protected override void WndProc(ref Message m)
         {
@@ -91,6 +92,7 @@ namespace DevExpress.XtraEditors
         }
         protected override void OnFormClosing(FormClosingEventArgs e)
         {
+            if (IsDisposed && !_inWmClose) return;
             if (!Modal || _inWmClose || e.CloseReason != CloseReason.UserClosing || DialogResult == DialogResult.None) { base.OnFormClosing(e); return; }
             var byResult = new FormClosingEventArgs(CloseReason.None, e.Cancel);
             base.OnFormClosing(byResult);

@@ -88,7 +88,8 @@ Namespace WebElement.HtAccess
         Friend Overrides Function Render() As String
             Dim _Folder As String = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).DefaultFolder
             Dim _WebSiteUrl As String = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection).WebSiteUrl
-            If _WebSiteUrl.EndsWith("/") = False Then
+            ' A site without its web address (see FrmHtRedirect) redirects from the host's root.
+            If Not String.IsNullOrEmpty(_WebSiteUrl) AndAlso _WebSiteUrl.EndsWith("/") = False Then
                 _WebSiteUrl &= "/"
             End If
             Dim sudURL As String = OdlUrl.GetLink
