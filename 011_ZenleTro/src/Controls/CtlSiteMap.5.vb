@@ -670,16 +670,16 @@ Partial Friend NotInheritable Class CtlSiteMap
                 BBIDuplicateToTemplate.Enabled = False
             End If
 
-            ' With no typed node, delete and duplicate stay disabled whatever the rights say.
-            If _selectedTypeNode = OENode.none Then
+            ' The root can be neither deleted nor duplicated, whatever the rights say.
+            If _selectedTypeNode = OENode.OERoot Then
 
                 BarBtn_Delete.Enabled = False
                 BarSubDuplicate.Enabled = False
                 BarBtn_DuplicateToTemplate.Enabled = False
             End If
 
-            ' Adding is possible only under a folder or a node of type none.
-            If _selectedTypeNode <> OENode.UserNodeFolder AndAlso _selectedTypeNode <> OENode.none Then
+            ' Adding is possible only under a folder or the root.
+            If _selectedTypeNode <> OENode.UserNodeFolder AndAlso _selectedTypeNode <> OENode.OERoot Then
                 BarSubAdd.Enabled = False
             End If
         End If
