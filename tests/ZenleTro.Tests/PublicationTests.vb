@@ -1,0 +1,66 @@
+Imports ZenleTro
+
+''' <summary>
+''' J3 publish into a local folder and K1 .htaccess rules, from the Site ribbon's items: the rules added
+''' through FrmHtMain, FrmHtAdd and FrmHtErrorDoc are written into the published .htaccess.
+''' </summary>
+<Collection("Program")>
+Public Class PublicationTests
+    Private ReadOnly Fx As ProgramFixture
+    Public Sub New(fx As ProgramFixture)
+        Me.Fx = fx
+    End Sub
+
+    ''' <summary>
+    ''' Site > Pages > .htaccess: adds an error page rule through the dialogs and saves. Each click is posted,
+    ''' so that the dialog it opens runs its own loop outside the step.
+    ''' </summary>
+    Private Sub AddErrorPageRule(url As String)
+        Dim stage As Integer
+        Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
+                 Sub()
+                     Dim doc = Application.OpenForms.OfType(Of Forms.FrmHtErrorDoc)().FirstOrDefault(Function(f) f.Visible)
+                     Dim add = Application.OpenForms.OfType(Of Forms.FrmHtAdd)().FirstOrDefault(Function(f) f.Visible)
+                     Dim main = Application.OpenForms.OfType(Of Forms.FrmHtMain)().FirstOrDefault(Function(f) f.Visible)
+                     If doc IsNot Nothing AndAlso stage = 2 Then
+                         stage = 3
+                         doc.TxtUrl.Text = url
+                         doc.BeginInvoke(Sub() doc.BtnOk.PerformClick())
+                     ElseIf doc Is Nothing AndAlso add IsNot Nothing AndAlso stage = 1 Then
+                         stage = 2
+                         add.BeginInvoke(Sub() add.BtnAdd.PerformClick())
+                     ElseIf doc Is Nothing AndAlso add Is Nothing AndAlso main IsNot Nothing Then
+                         If stage = 0 Then
+                             stage = 1
+                             main.BeginInvoke(Sub() main.BtnAdd.PerformClick())
+                         ElseIf stage = 3 Then
+                             stage = 4
+                             main.BeginInvoke(Sub() main.BtnOk.PerformClick())
+                         End If
+                     End If
+                 End Sub)
+        Assert.Equal(4, stage)
+    End Sub
+
+    <Fact>
+    Public Sub LocalPublicationWritesTheSiteAndItsHtaccessRules()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "local")
+        AddErrorPageRule("http://localhost/missing.htm")
+        Fx.Messages.Clear()
+        Fx.Drive(Sub() Fx.Main.BBIProjetLocalPublication.PerformClick())
+        Dim target As String = Tools.Common.Upload_TempDirectoryPath
+        Try
+            Assert.DoesNotContain(Fx.Messages, Function(m) m.StartsWith("error report"))
+            Assert.Equal(Path.GetFileName(root) & "_Upload", Path.GetFileName(target))
+            Assert.False(Directory.Exists(target & " "))
+            ' The pages are written again for the publication (their style sheet gets a new version stamp).
+            Assert.Contains("local.css", File.ReadAllText(Path.Combine(target, "local.htm")))
+            Assert.True(File.Exists(Path.Combine(target, "sitemap.xml")))
+            Assert.True(Directory.Exists(Path.Combine(target, "Files", "Other")))
+            Assert.Contains("ErrorDocument 404 http://localhost/missing.htm", File.ReadAllText(Path.Combine(target, ".htaccess")))
+        Finally
+            Directory.Delete(target, True)
+        End Try
+    End Sub
+End Class

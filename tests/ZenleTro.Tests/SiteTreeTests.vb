@@ -1,0 +1,75 @@
+Imports ZenleTro
+
+''' <summary>
+''' The site tree's add and duplicate jobs (C1, C2, C8), driven through its buttons and dialogs as a user
+''' clicks them, and the tree's toolbar state on the root.
+''' </summary>
+<Collection("Program")>
+Public Class SiteTreeTests
+    Private ReadOnly Fx As ProgramFixture
+    Public Sub New(fx As ProgramFixture)
+        Me.Fx = fx
+    End Sub
+
+    ''' <summary>Clicks a tree button, fills the dialog of type T once with fill, then saves the open pages (Site > Pages > Save all).</summary>
+    Private Sub AddThroughDialog(Of T As Form)(button As DevExpress.XtraBars.BarItem, fill As Action(Of T))
+        Dim answered As Boolean
+        Fx.Drive(Sub() button.PerformClick(),
+                 Sub()
+                     Dim frm = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                     If frm Is Nothing OrElse Not frm.Visible OrElse answered Then Return
+                     answered = True
+                     fill(frm)
+                 End Sub)
+        Assert.True(answered)
+        Fx.Drive(Sub() Fx.Main.BBIProjectPagesSaveAll.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub AddPageOnTheRootMakesThePage()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.Focus()
+        AddThroughDialog(Of Forms.FrmCreatePage)(JobBSite.SiteTree().BarBtnItem_addFile,
+                                                 Sub(frm)
+                                                     frm.Txt_PageFileName.Text = "news"
+                                                     frm.Btn_Ok.PerformClick()
+                                                 End Sub)
+        Assert.True(File.Exists(Path.Combine(root, "news.dat")))
+        Assert.True(File.Exists(Path.Combine(root, "news.htm")))
+    End Sub
+
+    <Fact>
+    Public Sub AddTemplateMakesItInTheTemplatesFolder()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.Focus()
+        AddThroughDialog(Of Forms.FrmCreateTemplatePage)(JobBSite.SiteTree().BarBtnItem_Template,
+                                                         Sub(frm)
+                                                             frm.Txt_TemplateFileName.Text = "layout"
+                                                             frm.Btn_Ok.PerformClick()
+                                                         End Sub)
+        Assert.True(File.Exists(Path.Combine(root, "Templates", "layout.tdat")))
+    End Sub
+
+    <Fact>
+    Public Sub DuplicatePageMakesACopyBesideIt()
+        Dim root As String = JobBSite.Open(Fx)
+        Dim page As String = JobBSite.NewPage(Fx, "orig")
+        Dim tree = JobBSite.SiteTree()
+        JobBSite.Focus(page)
+        Fx.Drive(Sub() tree.BBIDuplicate.PerformClick())
+        Dim copies = Directory.GetFiles(root, "*orig.dat").Where(Function(f) Path.GetFileName(f) <> "orig.dat").ToList()
+        Assert.Single(copies)
+        Assert.NotNull(tree.GetNodeByPath(Path.GetFileName(copies(0))))
+    End Sub
+
+    <Fact>
+    Public Sub RootTakesTheAddMenuButNotDelete()
+        JobBSite.Open(Fx)
+        Dim tree = JobBSite.SiteTree()
+        JobBSite.Focus(JobBSite.NewPage(Fx, "any"))
+        JobBSite.Focus()
+        Assert.True(tree.BarSubAdd.Enabled)
+        Assert.False(tree.BarBtn_Delete.Enabled)
+        Assert.False(tree.BarSubDuplicate.Enabled)
+    End Sub
+End Class
