@@ -63,4 +63,44 @@ Public Class PublicationTests
             Directory.Delete(target, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub FtpPublicationFromTheUploadDialogStartsSyncFtp()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "ftp")
+        Dim ftp = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, WebSite.Connection.FTPConnection)
+        ftp.HostName = "localhost"
+        ftp.UserName = "user"
+        ftp.Password = "secret"
+        ftp.DefaultFolder = "/www"
+        ftp.WebSiteUrl = "http://localhost/"
+        ' A new site's first upload is the automatic complete one; the next ones ask through FrmUpload.
+        Fx.Drive(Sub() WebSite.UIAction.Upload.OnlineUpload(False))
+        KillSyncFtp(root)
+        Dim answered As Boolean
+        Fx.Messages.Clear()
+        Fx.Drive(Sub() Fx.Main.BBIProjectPublicationFtp.PerformClick(),
+                 Sub()
+                     Dim frm = Application.OpenForms.OfType(Of Forms.FrmUpload)().FirstOrDefault(Function(f) f.Visible)
+                     If frm Is Nothing OrElse answered Then Return
+                     answered = True
+                     frm.BeginInvoke(Sub() frm.BtnOk.PerformClick())
+                 End Sub)
+        Assert.True(answered)
+        Assert.Empty(Fx.Messages)
+        Assert.True(KillSyncFtp(root))
+    End Sub
+
+    ''' <summary>Ends the SyncFTP.exe started for the site (it waits at its licence message); True when there was one.</summary>
+    Private Shared Function KillSyncFtp(root As String) As Boolean
+        Dim found As Boolean
+        For Each p In Process.GetProcesses()
+            Try
+                Dim line As String = File.ReadAllText($"/proc/{p.Id}/cmdline")
+                If line.Contains("SyncFTP.exe") AndAlso line.Contains(root) Then p.Kill() : found = True
+            Catch
+            End Try
+        Next
+        Return found
+    End Function
 End Class
