@@ -545,7 +545,15 @@ namespace DevExpress.XtraBars
             if (link.IsLinkInMenu)
             {
                 var mi = new ToolStripMenuItem();
-                mi.Click += (s, e) => { if (ActAsDropDown && DropDownControl != null) ShowDropDown(link); else RaiseClick(link); };
+                // The menu is closed before the item's handler runs, as the bar manager does (the handler is posted): a handler that
+                // waits (a dialog, another program) would otherwise keep the menu's pointer grab under Mono, and no window takes a click.
+                mi.Click += (s, e) =>
+                {
+                    if (ActAsDropDown && DropDownControl != null) { ShowDropDown(link); return; }
+                    var owner = mi.Owner;
+                    for (var dd = owner as ToolStripDropDown; dd != null; dd = dd.OwnerItem == null ? null : dd.OwnerItem.Owner as ToolStripDropDown) dd.Close(ToolStripDropDownCloseReason.ItemClicked);
+                    if (owner is ToolStripDropDown && owner.IsHandleCreated) owner.BeginInvoke((Action)(() => RaiseClick(link))); else RaiseClick(link);
+                };
                 return mi;
             }
             if (buttonStyle == BarButtonStyle.DropDown || buttonStyle == BarButtonStyle.CheckDropDown || ActAsDropDown)
