@@ -1,7 +1,7 @@
 Imports ZenleTro
 
 ''' <summary>
-''' The site tree's add and duplicate jobs (C1, C2, C8), driven through its buttons and dialogs as a user
+''' The site tree's add, duplicate and sitemap jobs (C1, C2, C8, I4), driven through its buttons and dialogs as a user
 ''' clicks them, and the tree's toolbar state on the root.
 ''' </summary>
 <Collection("Program")>
@@ -71,5 +71,17 @@ Public Class SiteTreeTests
         Assert.True(tree.BarSubAdd.Enabled)
         Assert.False(tree.BarBtn_Delete.Enabled)
         Assert.False(tree.BarSubDuplicate.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningTheSitemapNodeWritesTheSitemap()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "mapped")
+        Dim sitemap As String = Path.Combine(root, "sitemap.xml")
+        File.Delete(sitemap)
+        Dim tree = JobBSite.SiteTree()
+        tree.TreeListSiteMap.FocusedNode = tree.TreeListSiteMap.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().First(Function(n) n.GetDisplayText("TypeNode") = "SiteMap")
+        Fx.Drive(Sub() tree.PMOpen.PerformClick())
+        Assert.Contains("mapped.htm</loc>", File.ReadAllText(sitemap))
     End Sub
 End Class
