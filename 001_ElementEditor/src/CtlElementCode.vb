@@ -9,8 +9,8 @@ Public Class CtlElementCode
 
     Private Sub CtlRender_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' The editor is only created if LoadData ran before Load. Otherwise _CodeEditBase stays
-        ' Nothing, and ApplyChange, RefreshCode and ShowError would fail on it.
+        ' The editor is only created if LoadData ran before Load. Until the tab is first shown
+        ' _CodeEditBase stays Nothing, and ApplyChange and RefreshCode leave the data as it is.
         If _GData IsNot Nothing Then
             _CodeEditBase = New zenleTro.CtlCodeEditBase
             _CodeEditBase.Dock = DockStyle.Fill
@@ -33,12 +33,14 @@ Public Class CtlElementCode
     Friend Sub ApplyChange()
         ' The editor must commit its pending text first so that SourceCode is current when it is
         ' stored. The changed flag is cleared only after the data holds that text.
+        If _CodeEditBase Is Nothing Then Return
         _CodeEditBase.ApplyChange()
         _GData.SetSourceCode(_CodeEditBase.SourceCode)
         _CodeEditBase.IsChanged = False
     End Sub
 
     Friend Sub RefreshCode()
+        If _CodeEditBase Is Nothing Then Return
         _CodeEditBase.RefreshEditor(True)
     End Sub
 

@@ -26,13 +26,13 @@ Public Class FrmMain
     Private Sub UninstallConfig()
 
         'Delete directory for zenleTro Configuration 
-        Dim directoryForConfig As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "ValdaNix\zenleTro")
+        Dim directoryForConfig As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "zenleTro")
         ' Settings are per user under local application data. Logs are under common application
         ' data, which all users share.
         DeleteFolder(directoryForConfig)
 
         'Delete directory for Logs/Audit
-        Dim directoryForLogs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ValdaNix\zenleTro")
+        Dim directoryForLogs As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "zenleTro")
         DeleteFolder(directoryForLogs)
 
     End Sub

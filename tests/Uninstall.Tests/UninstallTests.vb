@@ -42,7 +42,7 @@ Public Class UninstallTests
     <Fact>
     Public Sub FormRemovesTheSettingsFolderAndLeavesTheRest()
         Dim root As String = Path.Combine(Path.GetTempPath(), "uninstall-" & Guid.NewGuid().ToString("N"))
-        Dim settings As String = Path.Combine(root, "ValdaNix", "zenleTro", "Config")
+        Dim settings As String = Path.Combine(root, "zenleTro", "1-21-0", "Config")
         Dim other As String = Path.Combine(root, "ValdaNix", "OtherProduct")
         Directory.CreateDirectory(settings)
         Directory.CreateDirectory(other)
@@ -56,7 +56,7 @@ Public Class UninstallTests
                 DirectCast(GetType(Uninstall.FrmMain).GetProperty("CheckBox1", flags).GetValue(frm), CheckBox).Checked = True
                 GetType(Uninstall.FrmMain).GetMethod("ButtonOK_Click", flags).Invoke(frm, {frm, EventArgs.Empty})
             End Using
-            Assert.False(Directory.Exists(Path.Combine(root, "ValdaNix", "zenleTro")))
+            Assert.False(Directory.Exists(Path.Combine(root, "zenleTro")))
             Assert.True(Directory.Exists(other))
         Finally
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved)
