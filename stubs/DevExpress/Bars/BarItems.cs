@@ -769,6 +769,8 @@ namespace DevExpress.XtraBars
             itemLinks.FillInto(strip.Items);
             var host = new ToolStripControlHost(strip) { AutoSize = true };
             host.Disposed += (s, e) => shown.Remove(strip);
+            // A host dropped by a rebuild is not disposed; Mono's finalizer would dispose its strip off the UI thread and end the process.
+            GC.SuppressFinalize(host);
             return host;
         }
 

@@ -19,6 +19,7 @@ namespace DevExpress.XtraEditors.Repository
     {
         private int _lock;
         private bool _pending;
+        internal int EventsLocked;
         private bool _readOnly;
         private string _nullText = string.Empty;
 
@@ -79,7 +80,7 @@ namespace DevExpress.XtraEditors.Repository
             return DisplayFormat.GetDisplayText(editValue);
         }
 
-        internal void RaiseEditValueChanged(object sender) { EditValueChanged?.Invoke(sender, EventArgs.Empty); }
+        internal void RaiseEditValueChanged(object sender) { if (EventsLocked == 0) EditValueChanged?.Invoke(sender, EventArgs.Empty); }
         internal bool RaiseEditValueChanging(object sender, ChangingEventArgs e) { EditValueChanging?.Invoke(sender, e); return !e.Cancel; }
         internal void RaiseValidating(object sender, CancelEventArgs e) { Validating?.Invoke(sender, e); }
         internal void RaiseClick(object sender) { Click?.Invoke(sender, EventArgs.Empty); }
@@ -90,8 +91,9 @@ namespace DevExpress.XtraEditors.Repository
         public void EndInit() { if (_lock > 0) _lock--; if (_lock == 0) { _pending = false; PropertiesChanged?.Invoke(this, EventArgs.Empty); } }
         public void BeginUpdate() { BeginInit(); }
         public void EndUpdate() { EndInit(); }
-        public void LockEvents() { _lock++; }
-        public void UnLockEvents() { if (_lock > 0) _lock--; if (_lock == 0 && _pending) { _pending = false; PropertiesChanged?.Invoke(this, EventArgs.Empty); } }
+        // Locks the item's events only: its items and settings still reach the editor.
+        public void LockEvents() { EventsLocked++; }
+        public void UnLockEvents() { if (EventsLocked > 0) EventsLocked--; }
 
         public virtual void Assign(RepositoryItem item)
         {
@@ -173,7 +175,7 @@ namespace DevExpress.XtraEditors.Repository
         public bool Sorted { get; set; }
         public bool AutoComplete { get; set; } = true;
         public event EventHandler SelectedIndexChanged;
-        internal void RaiseSelectedIndexChanged(object sender) { SelectedIndexChanged?.Invoke(sender, EventArgs.Empty); }
+        internal void RaiseSelectedIndexChanged(object sender) { if (EventsLocked == 0) SelectedIndexChanged?.Invoke(sender, EventArgs.Empty); }
         public override string EditorTypeName { get { return "ComboBoxEdit"; } }
         public override Control CreateEditor() { var e = new ComboBoxEdit(); e.UseProperties(this); return e; }
     }

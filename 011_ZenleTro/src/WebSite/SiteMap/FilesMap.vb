@@ -40,6 +40,8 @@ Namespace WebSite.SiteMap
 
         Friend Property FullFilePath() As String
             Get
+                ' FormatPath drops a leading "/": a full path of a system rooted at "/" keeps it.
+                If _FullFilePath IsNot Nothing AndAlso _FullFilePath.StartsWith("/") Then Return "/" & zenleTro.Tools.Path.FormatPath(_FullFilePath)
                 Return zenleTro.Tools.Path.FormatPath(_FullFilePath)
             End Get
             Set(ByVal value As String)
