@@ -699,8 +699,8 @@ Namespace Tools
 
         Friend Shared Function GetParentDirectory(path As String) As String
             Dim parent As String = FormatPath(OEIO.Path.GetDirectoryName(path))
-            ' FormatPath drops a leading "/": an absolute path of a system rooted at "/" keeps it.
-            If path.StartsWith("/") AndAlso IO.Directory.Exists("/" & parent) Then Return "/" & parent
+            ' FormatPath drops a leading "/": a rooted path of a system rooted at "/" (its top folder is there) keeps it.
+            If Not String.IsNullOrEmpty(parent) AndAlso (path.StartsWith("/") OrElse path.StartsWith("\")) AndAlso IO.Directory.Exists("/" & parent.Split("/"c)(0)) Then Return "/" & parent
             Return parent
         End Function
 

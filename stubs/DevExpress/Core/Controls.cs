@@ -41,6 +41,13 @@ namespace DevExpress.XtraEditors
         public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController?.RemoveClientControl(this); _toolTipController = value; value?.AddClientControl(this); if (_superTip != null) ToolTipController.SetSuperTip(this, _superTip); } }
         public SuperToolTip SuperTip { get { return _superTip; } set { _superTip = value; ToolTipController.SetSuperTip(this, value); } }
         public string ToolTip { get { return ToolTipController.GetToolTip(this); } set { ToolTipController.SetToolTip(this, value); } }
+        // Mono paints ImageList.Images[ImageIndex] unchecked; .NET shows the list's last image for an index past its end.
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            var l = base.ImageList;
+            if (l != null && ImageIndex >= l.Images.Count) ImageIndex = l.Images.Count - 1;
+            base.OnPaint(e);
+        }
     }
 
     public class DropDownButton : SimpleButton

@@ -934,6 +934,13 @@ namespace DevExpress.XtraEditors
         public int GroupIndex { get; set; } = -1;
         public object StyleController { get; set; }
         public new object ImageList { get { return _imageList; } set { _imageList = value; base.ImageList = ImageCollection.AsImageList(value); } }
+        // Mono paints ImageList.Images[ImageIndex] unchecked; .NET shows the list's last image for an index past its end.
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            var l = base.ImageList;
+            if (l != null && ImageIndex >= l.Images.Count) ImageIndex = l.Images.Count - 1;
+            base.OnPaint(e);
+        }
         private ImageLocation _imageLocation;
         public ImageLocation ImageLocation
         {
