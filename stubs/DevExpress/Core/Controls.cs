@@ -41,11 +41,12 @@ namespace DevExpress.XtraEditors
         public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController?.RemoveClientControl(this); _toolTipController = value; value?.AddClientControl(this); if (_superTip != null) ToolTipController.SetSuperTip(this, _superTip); } }
         public SuperToolTip SuperTip { get { return _superTip; } set { _superTip = value; ToolTipController.SetSuperTip(this, value); } }
         public string ToolTip { get { return ToolTipController.GetToolTip(this); } set { ToolTipController.SetToolTip(this, value); } }
-        // Mono paints ImageList.Images[ImageIndex] unchecked; .NET shows the list's last image for an index past its end.
+        // Mono paints ImageList.Images[ImageIndex] unchecked (.NET shows none or the last): an index past the list
+        // gets blank images up to it; the index stays, as some forms keep a state in it.
         protected override void OnPaint(PaintEventArgs e)
         {
             var l = base.ImageList;
-            if (l != null && ImageIndex >= l.Images.Count) ImageIndex = l.Images.Count - 1;
+            while (l != null && ImageIndex >= l.Images.Count) l.Images.Add(new Bitmap(l.ImageSize.Width, l.ImageSize.Height));
             base.OnPaint(e);
         }
     }

@@ -934,11 +934,12 @@ namespace DevExpress.XtraEditors
         public int GroupIndex { get; set; } = -1;
         public object StyleController { get; set; }
         public new object ImageList { get { return _imageList; } set { _imageList = value; base.ImageList = ImageCollection.AsImageList(value); } }
-        // Mono paints ImageList.Images[ImageIndex] unchecked; .NET shows the list's last image for an index past its end.
+        // Mono paints ImageList.Images[ImageIndex] unchecked (.NET shows none or the last): an index past the list
+        // gets blank images up to it; the index stays, as some forms keep a state in it.
         protected override void OnPaint(PaintEventArgs e)
         {
             var l = base.ImageList;
-            if (l != null && ImageIndex >= l.Images.Count) ImageIndex = l.Images.Count - 1;
+            while (l != null && ImageIndex >= l.Images.Count) l.Images.Add(new Bitmap(l.ImageSize.Width, l.ImageSize.Height));
             base.OnPaint(e);
         }
         private ImageLocation _imageLocation;
