@@ -1,5 +1,8 @@
 Imports ElementGeneric
 
+' The editor's window and its element (ElementEditor.Common.GData) are shared: the tests run one after the other.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>R4 save: a new element with two properties, saved by the Save button while its Element code tab was never shown.</summary>
 Public Class ElementEditorSaveTests
 
@@ -18,21 +21,21 @@ Public Class ElementEditorSaveTests
         Dim target As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ee-save-" & Guid.NewGuid.ToString("N"))).FullName, "WESaved.dll")
         ElementEditor.PathCommon.DllPath = target
 
-        Using main As New ElementEditor.Main()
-            main.Show()
-            main.LoadData()
-            main.TabControl.SelectedTab = main.TabPageInfos
-            ' The editor's message boxes ("saved") are answered as a user would.
-            Dim t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                       If f.GetType().Name = "MessageBoxForm" Then f.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            main.BtnSave.PerformClick()
-            t.Stop()
-        End Using
+        Dim main As New ElementEditor.Main()
+        main.Show()
+        main.LoadData()
+        main.TabControl.SelectedTab = main.TabPageInfos
+        ' The editor's message boxes ("saved") are answered as a user would.
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If f.GetType().Name = "MessageBoxForm" Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        main.BtnSave.PerformClick()
+        t.Stop()
+        main.Hide()
 
         Assert.True(File.Exists(target))
         Dim back As GData = ElementGeneric.Common.ExtractDllData(target)
