@@ -1870,6 +1870,9 @@ Quit:
         Me.Text = CreateFormTitle(False)
         HiddenElementLoad()
         OpenBarTitle()
+
+        ' The panel layout kept for the page editors comes back when the first editor opens.
+        If Tools.Frm.GetAllOpenPageEdit.Count = 1 Then BaseForm.CurrentFrmMain.RestaureDockManagerState()
     End Sub
 
     ''' <summary>

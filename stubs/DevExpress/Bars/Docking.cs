@@ -273,6 +273,8 @@ namespace DevExpress.XtraBars.Docking
                 var ac = e.GetAttribute("ActiveChild");
                 if (!string.IsNullOrEmpty(ac) && panels[ac] != null && panels[ac].ParentPanel == p) p.ActiveChild = panels[ac];
             }
+            // The panels inside a container are laid out again within it (stacked or as tabs).
+            foreach (DockPanel p in panels) if (p.ParentPanel == null) p.Arrange();
         }
 
         static int Int(XmlElement e, string name)
@@ -460,6 +462,9 @@ namespace DevExpress.XtraBars.Docking
             {
                 if (visibility == value) return;
                 visibility = value;
+                // Showing a panel that stands in a hidden container shows the container too.
+                var parent = ParentPanel;
+                if (value != DockVisibility.Hidden && parent != null && parent.visibility == DockVisibility.Hidden) parent.Visibility = DockVisibility.Visible;
                 ApplyVisibility();
                 var h = VisibilityChanged; if (h != null) h(this, new DockPanelEventArgs(this));
                 var m = DockManager; if (m != null) m.RaiseVisibilityChanged(this);

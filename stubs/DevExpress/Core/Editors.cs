@@ -353,7 +353,8 @@ namespace DevExpress.XtraEditors
         public PopupContainerControl() { Visible = false; }
         public PopupContainerEdit OwnerEdit { get; internal set; }
         public bool AlwaysScrollActiveControlIntoView { get; set; }
-        public RepositoryItemPopupContainerEdit PopupContainerProperties { get { return OwnerEdit?.Properties; } }
+        internal RepositoryItemPopupContainerEdit ShownBy { get; set; }
+        public RepositoryItemPopupContainerEdit PopupContainerProperties { get { return OwnerEdit?.Properties ?? ShownBy; } }
     }
 
     /// <summary>A button edit listing check boxes in its drop-down; EditValue is the checked values joined by the separator.</summary>

@@ -216,7 +216,13 @@ namespace DevExpress.XtraEditors.Repository
 
     public class RepositoryItemPopupContainerEdit : RepositoryItemPopupBase
     {
-        public PopupContainerControl PopupControl { get; set; }
+        PopupContainerControl popupControl;
+        /// <summary>The panel shown as the drop-down; it learns the properties that show it (its PopupContainerProperties).</summary>
+        public PopupContainerControl PopupControl
+        {
+            get { return popupControl; }
+            set { popupControl = value; if (value != null) value.ShownBy = this; }
+        }
         public override string EditorTypeName { get { return "PopupContainerEdit"; } }
         public override Control CreateEditor() { var e = new PopupContainerEdit(); e.UseProperties(this); return e; }
     }
