@@ -643,6 +643,8 @@ namespace DevExpress.XtraTreeList
                 index = Math.Max(0, Math.Min(index, owner.Items.Count));
                 owner.Items.Insert(index, node);
                 if (node.Visible) (newParent == null ? base.Nodes : newParent.View.Nodes).Insert(ViewIndex(node), node.View);
+                // A moved node keeps its focus.
+                if (node == _focused && node.Visible) SelectedNode = node.View;
             }
             finally { _syncing--; }
         }
@@ -883,6 +885,7 @@ namespace DevExpress.XtraTreeList
         protected override void OnBeforeSelect(TreeViewCancelEventArgs e)
         {
             base.OnBeforeSelect(e);
+            if (_syncing > 0) return;
             var node = e.Node == null ? null : e.Node.Tag as TreeListNode;
             if (node == null || node == _focused) return;
             var args = new BeforeFocusNodeEventArgs(_focused, node);
@@ -894,6 +897,8 @@ namespace DevExpress.XtraTreeList
         protected override void OnAfterSelect(TreeViewEventArgs e)
         {
             base.OnAfterSelect(e);
+            // A node moved or removed by the code changes no focus.
+            if (_syncing > 0) return;
             var node = e.Node == null ? null : e.Node.Tag as TreeListNode;
             bool multi = OptionsSelection.MultiSelect && (ModifierKeys & (Keys.Control | Keys.Shift)) != 0 && e.Action != TreeViewAction.Unknown;
             if (multi && node != null)

@@ -654,7 +654,7 @@ Namespace WebElement.StylesManager
 
             For Each styles In StylesMedia.GetMedia("DEFAULT", False)
                 cssValue = styles.Value.ToCssRtf(element.Page,
-                                                 String.Concat("DEFAULT|", Config.Name, "|", styles.Key),
+                                                 String.Concat("DEFAULT|", Config.Name, "|", styles.Key.ToString()),
                                                  disableLink)
                 AppendCssRtf(builder, cssValue, styles.Key)
             Next

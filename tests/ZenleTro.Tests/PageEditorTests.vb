@@ -1,0 +1,112 @@
+Imports ZenleTro
+
+''' <summary>The page editor's jobs on its Page and Selection ribbons, its keys and its toolbox.</summary>
+<Collection("Program")>
+Public Class PageEditorTests
+    Private ReadOnly Fx As ProgramFixture
+    Public Sub New(fx As ProgramFixture)
+        Me.Fx = fx
+    End Sub
+
+    <Fact>
+    Public Sub OpenPageShowsItsPanelsAndToolbox()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "opened")
+        Dim main = BaseForm.CurrentFrmMain
+        Assert.True(main.DockPanelSite.Visible AndAlso main.DockPanelSite.Width > 0)
+        Assert.True(main.DockPaneElements.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible)
+        Assert.True(main.CtldXSiteMap.TreeListSiteMap.Width > 0)
+        Dim shown = main.CtlToolsBox.NavBarControl.Items.Cast(Of DevExpress.XtraNavBar.NavBarItem).Select(Function(i) i.Name.Split("."c).Last()).ToList()
+        Assert.Superset(New HashSet(Of String)({"WEText", "WECodeBlock"}), New HashSet(Of String)(shown))
+        Assert.True(main.CtlToolsBox.NavBarControl.Height > 0)
+        Assert.False(pe.BrowserEditor.IsLoading)
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
+    <Fact>
+    Public Sub DropDuplicateDeleteUndoRedo()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "edits")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Dim b = PageEditorSite.Drop(Fx, pe, "WEText")
+        PageEditorSite.SelectIds(Fx, pe, a, b)
+        Assert.Equal(2, pe.Selected.Elements.Count)
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBISelectionElementDuplicate.PerformClick())
+        Assert.Equal(4, PageEditorSite.ContentIds(pe).Count)
+        PageEditorSite.SelectIds(Fx, pe, a)
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBISelectionElementDelete.PerformClick())
+        Assert.DoesNotContain(a, PageEditorSite.ContentIds(pe))
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIAppUndo.PerformClick())
+        Assert.Contains(a, PageEditorSite.ContentIds(pe))
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIAppRedo.PerformClick())
+        Assert.DoesNotContain(a, PageEditorSite.ContentIds(pe))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
+    <Fact>
+    Public Sub CopyPasteCutLockZOrderSize()
+        Dim main = BaseForm.CurrentFrmMain
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "clipboard")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Dim b = PageEditorSite.Drop(Fx, pe, "WEText")
+        PageEditorSite.SelectIds(Fx, pe, a)
+        Fx.Drive(Sub() main.BBIElementClipboardCopy.PerformClick())
+        Fx.Drive(Sub() main.BBIElementClipboardPaste.PerformClick())
+        Assert.Equal(3, PageEditorSite.ContentIds(pe).Count)
+        PageEditorSite.SelectIds(Fx, pe, b)
+        Fx.Drive(Sub() main.BBIElementClipboardCut.PerformClick())
+        Assert.DoesNotContain(b, PageEditorSite.ContentIds(pe))
+        PageEditorSite.SelectIds(Fx, pe, a)
+        Fx.Drive(Sub() main.BBISelectionElementLock.PerformClick())
+        Assert.True(pe.PageConnection.Page.FindElementByID(a).Locked)
+        Fx.Drive(Sub() main.BBISelectionElementLock.PerformClick())
+        Assert.False(pe.PageConnection.Page.FindElementByID(a).Locked)
+        Dim z = pe.PageConnection.Page.FindElementByID(a).Zindex
+        Fx.Drive(Sub() main.BBISelectionSupFirst.PerformClick())
+        Assert.True(pe.PageConnection.Page.FindElementByID(a).Zindex > z)
+        Fx.Drive(Sub()
+                     CType(main.BBISizeWidth.Links(0), DevExpress.XtraBars.BarButtonItemLink).ShowPopup()
+                     main.PMElemSizeBCI100Percent.PerformClick()
+                     main.PMElemSize.HidePopup()
+                 End Sub)
+        Assert.Equal("100%", pe.PageConnection.Page.FindElementByID(a).StylesSkin.BaseDiv(pe.MediaKey).Width.ToCss())
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
+    <Fact>
+    Public Sub SaveByKeyThenReopenHasTheElement()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "saved")
+        Dim root = Tools.Common.GlobalConfiguration.LocalRootPath
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Dim html = File.ReadAllText(Path.Combine(root, "saved.htm"))
+        ' Ctrl+S pressed in the page's view.
+        Dim view = pe.BrowserEditor.Controls.OfType(Of CefSharp.WinForms.WebView)().Single()
+        Fx.Drive(Sub()
+                     GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {New KeyEventArgs(Keys.Control Or Keys.S)})
+                     Dim until = Date.Now.AddSeconds(10)
+                     While pe.PageUpdated AndAlso Date.Now < until
+                         Application.DoEvents()
+                     End While
+                 End Sub)
+        Assert.False(pe.PageUpdated)
+        Assert.NotEqual(html, File.ReadAllText(Path.Combine(root, "saved.htm")))
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""))
+        JobBSite.Focus("saved.dat")
+        Fx.Drive(Sub() JobBSite.SiteTree().PMOpen.PerformClick())
+        Assert.NotNull(BaseForm.CurrentFrmPageEdit.PageConnection.Page.FindElementByID(a))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
+    <Fact>
+    Public Sub RefreshSourceViewAndDuplicateToTemplate()
+        Dim main = BaseForm.CurrentFrmMain
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "totemplate")
+        Fx.Drive(Sub() main.BBIPageDocumentRefresh.PerformClick())
+        Fx.Drive(Sub() main.BBIPageManagementSource.PerformClick())
+        Assert.Equal(DevExpress.XtraBars.Docking.DockVisibility.Visible, main.DockPanelCode.Visibility)
+        Fx.Drive(Sub() main.BBIPageManagementSource.PerformClick())
+        Dim root = Tools.Common.GlobalConfiguration.LocalRootPath
+        Fx.Drive(Sub() main.BBIDuplicateToTemplate.PerformClick())
+        Assert.NotEmpty(Directory.GetFiles(Path.Combine(root, "Templates"), "*totemplate*.tdat"))
+        Assert.False(File.Exists(Path.Combine(root, "totemplate.dat")))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+End Class
