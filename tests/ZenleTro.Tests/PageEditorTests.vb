@@ -3,9 +3,15 @@ Imports ZenleTro
 ''' <summary>The page editor's jobs on its Page and Selection ribbons, its keys and its toolbox.</summary>
 <Collection("Program")>
 Public Class PageEditorTests
+    Implements IDisposable
     Private ReadOnly Fx As ProgramFixture
     Public Sub New(fx As ProgramFixture)
         Me.Fx = fx
+    End Sub
+
+    ''' <summary>Each job's pages are closed after it (saved when asked), as the next job finds the program.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.CloseAll())
     End Sub
 
     <Fact>
