@@ -115,4 +115,25 @@ Public Class PageEditorTests
         Assert.False(File.Exists(Path.Combine(root, "totemplate.dat")))
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
+
+    <Fact>
+    Public Sub ElementMapSelectsDeletesAndUndoes()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "mapped")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        PageEditorSite.Drop(Fx, pe, "WEText")
+        Dim map = pe.ControlElementMap
+        Assert.Contains(map, BaseForm.CurrentFrmMain.DockPanelElementMap.ControlContainer.Controls.Cast(Of Control))
+        Dim node = AllNodes(map.TL_ElementMap.Nodes).First(Function(n) n.GetDisplayText("TLCol_ID") = a)
+        Fx.Drive(Sub() map.TL_ElementMap.FocusedNode = node)
+        Assert.Equal({a}, pe.Selected.Elements.Select(Function(el) el.ID))
+        Fx.Drive(Sub() map.BBI_delete.PerformClick())
+        Assert.DoesNotContain(a, PageEditorSite.ContentIds(pe))
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIAppUndo.PerformClick())
+        Assert.Contains(a, PageEditorSite.ContentIds(pe))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
+    Private Shared Function AllNodes(nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
+        Return nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
+    End Function
 End Class

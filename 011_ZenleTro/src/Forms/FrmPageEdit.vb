@@ -2447,6 +2447,10 @@ Quit:
 
         If BrowserEditor Is Nothing OrElse _IsClosing Then Exit Sub
 
+        ' The element map of the page in front shows in the element map panel, over its "no page" label.
+        BaseForm.CurrentFrmMain.DockPanelElementMap.ControlContainer.Controls.Add(_ElementMap)
+        _ElementMap.BringToFront()
+
         If _IsLoaded AndAlso _LoadAsync Then
             _LoadAsync = False
             BaseForm.CurrentFrmPageEdit = Me

@@ -914,11 +914,12 @@ namespace DevExpress.XtraTreeList
         {
             var old = _focused;
             _focused = node;
+            // As in DevExpress, the focus moves (FocusedNodeChanged) before the selection follows it.
+            if (old != node && FocusedNodeChanged != null) FocusedNodeChanged(this, new FocusedNodeChangedEventArgs(old, node));
             if (resetSelection) { Selection.Clear(); if (node != null) Selection.Add(node); }
             if (old != null) RefreshNode(old);
             if (node != null) RefreshNode(node);
             if (old == node) return;
-            if (FocusedNodeChanged != null) FocusedNodeChanged(this, new FocusedNodeChangedEventArgs(old, node));
             if (AfterFocusNode != null && node != null) AfterFocusNode(this, new NodeEventArgs(node));
         }
 
