@@ -552,7 +552,14 @@ namespace DevExpress.XtraBars
             {
                 var sb = new ToolStripSplitButton();
                 var dummy = new ToolStripDropDown();
-                dummy.Opening += (s, e) => { e.Cancel = true; ShowDropDown(link); };
+                // Mono opens no empty drop-down from the arrow: its release shows the menu then.
+                bool opened = false;
+                dummy.Opening += (s, e) => { e.Cancel = true; opened = true; ShowDropDown(link); };
+                sb.MouseUp += (s, e) =>
+                {
+                    if (!opened && e.Button == MouseButtons.Left && sb.DropDownButtonBounds.Contains(e.Location)) ShowDropDown(link);
+                    opened = false;
+                };
                 sb.DropDown = dummy;
                 sb.ButtonClick += (s, e) => { if (ActAsDropDown) ShowDropDown(link); else RaiseClick(link); };
                 return sb;
@@ -759,15 +766,23 @@ namespace DevExpress.XtraBars
         public void AddItem(BarItem item) { itemLinks.Add(item); }
         public void AddItems(BarItem[] items) { itemLinks.AddRange(items); }
 
-        void Rebuild() { foreach (var s in shown) itemLinks.FillInto(s.Items); }
+        void Rebuild() { foreach (var s in shown) { itemLinks.FillInto(s.Items); Fit(s); } }
+
+        /// <summary>The host takes the size of its buttons (a painted strip: a transparent one paints black under Mono).</summary>
+        static void Fit(ToolStrip strip) { var h = strip.Tag as ToolStripControlHost; if (h != null) h.Size = strip.PreferredSize; }
 
         internal override ToolStripItem CreateToolStripItem(BarItemLink link)
         {
-            var strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.None, AutoSize = true, Padding = Padding.Empty, BackColor = Color.Transparent };
+            var strip = new ToolStrip { GripStyle = ToolStripGripStyle.Hidden, Dock = DockStyle.None, AutoSize = true, Padding = Padding.Empty, CanOverflow = false };
             strip.RenderMode = ToolStripRenderMode.System;
             shown.Add(strip);
             itemLinks.FillInto(strip.Items);
-            var host = new ToolStripControlHost(strip) { AutoSize = true };
+            var host = new ToolStripControlHost(strip) { AutoSize = false };
+            // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+            GC.SuppressFinalize(host);
+            strip.Tag = host;
+            Fit(strip);
+            strip.LayoutCompleted += (s, e) => Fit(strip);
             host.Disposed += (s, e) => shown.Remove(strip);
             return host;
         }
@@ -874,8 +889,23 @@ namespace DevExpress.XtraBars
             if (be != null) be.EditValueChanged += onChange; else c.TextChanged += onChange;
             c.Click += (s, e) => RaiseClick(link);
             var host = new ToolStripControlHost(c);
+            // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+            GC.SuppressFinalize(host);
             host.Disposed += (s, e) => editors.Remove(c);
-            if (link.IsLinkInMenu) host.AutoSize = true;
+            if (link.IsLinkInMenu)
+            {
+                host.AutoSize = true;
+                // Mono's drop-down menus don't take a hosted control in: the opened menu is given it.
+                ToolStripDropDown hooked = null;
+                host.OwnerChanged += (s, e) =>
+                {
+                    var dd = host.Owner as ToolStripDropDown;
+                    if (dd == null || dd == hooked) return;
+                    hooked = dd;
+                    dd.Opened += (s2, e2) => { if (host.Owner == dd && c.Parent != dd) dd.Controls.Add(c); };
+                    dd.Closed += (s2, e2) => { if (c.Parent == dd) dd.Controls.Remove(c); };
+                };
+            }
             return host;
         }
 

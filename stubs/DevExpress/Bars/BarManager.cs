@@ -206,6 +206,8 @@ namespace DevExpress.XtraBars
         protected override void OnDockChanged(EventArgs e) { base.OnDockChanged(e); Fit(); }
         protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); if (!(this is StandaloneBarDockControl)) OuterControls.Arrange(Parent); }
         protected override void OnControlRemoved(ControlEventArgs e) { base.OnControlRemoved(e); Fit(); }
+        // An empty side keeps no room (a panel's default 200 px would squeeze the form's content).
+        protected override void OnDockChanged(EventArgs e) { base.OnDockChanged(e); Fit(); }
     }
 
     /// <summary>Keeps the ribbon and the bar dock controls outermost in their form (docked before dock panels and content).</summary>
@@ -469,6 +471,8 @@ namespace DevExpress.XtraBars
             {
                 homeParent = Parent;
                 host = new ToolStripControlHost(this) { AutoSize = false, Margin = Padding.Empty, Padding = Padding.Empty };
+                // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
+                GC.SuppressFinalize(host);
                 dropDown = new ToolStripDropDown { Padding = Padding.Empty, AutoSize = true };
                 dropDown.Items.Add(host);
                 dropDown.Closing += (s, e) =>
