@@ -202,8 +202,6 @@ namespace DevExpress.XtraBars
         }
 
         protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Fit(); }
-        // A side that holds no bar takes no room.
-        protected override void OnDockChanged(EventArgs e) { base.OnDockChanged(e); Fit(); }
         protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); if (!(this is StandaloneBarDockControl)) OuterControls.Arrange(Parent); }
         protected override void OnControlRemoved(ControlEventArgs e) { base.OnControlRemoved(e); Fit(); }
         // An empty side keeps no room (a panel's default 200 px would squeeze the form's content).
