@@ -136,4 +136,20 @@ Public Class PageEditorTests
     Private Shared Function AllNodes(nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
         Return nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
     End Function
+
+    <Fact>
+    Public Sub TemplateMenuFollowsTheOpenPageAndChangesItsTemplate()
+        Dim main = BaseForm.CurrentFrmMain
+        PageEditorSite.OpenNewPage(Fx, "layout")
+        Fx.Drive(Sub() main.BBIDuplicateToTemplate.PerformClick())
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "usestemplate")
+        Dim item = main.PMTemplate.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) CStr(i.Tag).Contains("layout"))
+        Fx.Drive(Sub() CType(item, DevExpress.XtraBars.BarButtonItem).Down = True)
+        Assert.Contains("layout", pe.PageConnection.Page.PageTemplateLink.GetSitePath(Nothing))
+        Assert.Equal(item.Caption, main.BBIPageTemplateOpen.Caption)
+        PageEditorSite.OpenNewPage(Fx, "notemplate")
+        Dim down = main.PMTemplate.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) CType(l.Item, DevExpress.XtraBars.BarButtonItem)).Single(Function(i) i.Down)
+        Assert.Equal("", CStr(down.Tag))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
 End Class

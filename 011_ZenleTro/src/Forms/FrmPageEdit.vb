@@ -2461,6 +2461,8 @@ Quit:
             ' A browser with no Url yet gets no selection activation.
             If Not String.IsNullOrEmpty(BrowserEditor.Url) Then
                 ActivateSelectedElements(True)
+                ' The Page ribbon (template, language, scripts...) follows the page in front.
+                RibbonCore.RPPage.All.StartSelect()
                 UpdateBBISnapShootState()
                 UpdateBarTitle()
                 BaseForm.CurrentFrmMain.CtldXSiteMap.AssignmentFocusNode(DataPagePath)
