@@ -1870,6 +1870,9 @@ Quit:
         Me.Text = CreateFormTitle(False)
         HiddenElementLoad()
         OpenBarTitle()
+
+        ' The panel layout kept for the page editors comes back when the first editor opens.
+        If Tools.Frm.GetAllOpenPageEdit.Count = 1 Then BaseForm.CurrentFrmMain.RestaureDockManagerState()
     End Sub
 
     ''' <summary>
@@ -2444,6 +2447,10 @@ Quit:
 
         If BrowserEditor Is Nothing OrElse _IsClosing Then Exit Sub
 
+        ' The element map of the page in front shows in the element map panel, over its "no page" label.
+        BaseForm.CurrentFrmMain.DockPanelElementMap.ControlContainer.Controls.Add(_ElementMap)
+        _ElementMap.BringToFront()
+
         If _IsLoaded AndAlso _LoadAsync Then
             _LoadAsync = False
             BaseForm.CurrentFrmPageEdit = Me
@@ -2454,6 +2461,8 @@ Quit:
             ' A browser with no Url yet gets no selection activation.
             If Not String.IsNullOrEmpty(BrowserEditor.Url) Then
                 ActivateSelectedElements(True)
+                ' The Page ribbon (template, language, scripts...) follows the page in front.
+                RibbonCore.RPPage.All.StartSelect()
                 UpdateBBISnapShootState()
                 UpdateBarTitle()
                 BaseForm.CurrentFrmMain.CtldXSiteMap.AssignmentFocusNode(DataPagePath)
