@@ -219,10 +219,10 @@ Namespace Controls
 
         Private Function GetElemIconIndex(ByVal name As String, ByVal icon As Bitmap) As Integer
             ' An element type's toolbox icon is added once under its unique name and reused after
-            ' that.
+            ' that. The map keeps a copy: the element disposes its own icon with itself.
             Dim index As Integer = SkinsImages16.IndexByName(name)
             If index < 0 Then
-                SkinsImages16.AddImage(icon, name)
+                SkinsImages16.AddImage(If(icon Is Nothing, Nothing, icon.Clone()), name)
                 Return SkinsImages16.IndexByName(name)
             Else
                 Return index
