@@ -358,7 +358,7 @@ Friend NotInheritable Class CtlToolsBox
             If Tools.Common.GlobalConfiguration Is Nothing Then
                 .Arguments = Tools.Common.ApplicationConfig.Culture
             Else
-                .Arguments = Tools.Common.ApplicationConfig.Culture & " """ & OEIO.Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, "Common\Elements\", True, True)
+                .Arguments = Tools.Common.ApplicationConfig.Culture & " """ & OEIO.Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, "Common\Elements", True, True) & """"
             End If
         End With
         obj.Start()
