@@ -16,6 +16,8 @@ Public Class ServerScriptsTests
     <Fact>
     Public Sub BodySelectedFillsTheMenuThatMakesThePagePhp()
         Dim pe = PageEditorSite.OpenNewPage(Fx, "dynamic")
+        ' Emptied, so that only the body's selection fills it again.
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.ClearAllItemInPopupMenu(BaseForm.CurrentFrmMain.PMListServerScripts))
         PageEditorSite.SelectIds(Fx, pe, "XBody")
         Assert.True(pe.Selected.Elements(0).IsXBody)
         Dim php = BaseForm.CurrentFrmMain.PMListServerScripts.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).Single(Function(i) CType(i.Tag, WebElement.Page.EnuServerSiteScripting) = WebElement.Page.EnuServerSiteScripting.Php)
