@@ -37,7 +37,7 @@ Friend NotInheritable Class OEBug
         ' request in place.
         If IsShowError Then _ShowLastCapture = True
         ' Only the latest capture's stack is kept, and FormatExToString prints it for every entry.
-        _LastEnvStack = Environment.StackTrace
+        _LastEnvStack = New Diagnostics.StackTrace(False).ToString()
         AddLastCapture(New OEException(Ex, InfosParams))
         If IsLogError Then OEBug.Log(Ex)
     End Sub
@@ -189,19 +189,19 @@ Friend NotInheritable Class OEBug
         ''' </summary>
         Public Sub New()
             _Stamp = Now
-            _OETrace = Environment.StackTrace
+            _OETrace = New Diagnostics.StackTrace(False).ToString()
         End Sub
 
         Public Sub New(ByVal Exception As Exception)
             _Exception = Exception
             _Stamp = Now
-            _OETrace = Environment.StackTrace
+            _OETrace = New Diagnostics.StackTrace(False).ToString()
         End Sub
 
         Public Sub New(ByVal Exception As Exception, ByVal InfosParams As String)
             _Exception = Exception
             _Stamp = Now
-            _OETrace = Environment.StackTrace
+            _OETrace = New Diagnostics.StackTrace(False).ToString()
             _InfosParams = InfosParams
         End Sub
 

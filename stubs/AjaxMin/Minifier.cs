@@ -1,6 +1,6 @@
 // Stand-in for AjaxMin (Microsoft.Ajax.Utilities.Minifier, not served here): MinifyJavaScript and MinifyStyleSheet
-// hand the code on to NUglify. Code NUglify reports errors in is not minified: an exception tells why, and the
-// callers then keep the code they had.
+// hand the code on to NUglify. Code NUglify reports errors in is not minified: it comes back as it was, as AjaxMin
+// keeps its errors in its error list and throws none.
 using System;
 using System.Linq;
 using NUglify;
@@ -11,18 +11,18 @@ namespace Microsoft.Ajax.Utilities
     {
         public string MinifyJavaScript(string source)
         {
-            return Take(Uglify.Js(source ?? ""), "JavaScript");
+            return Take(Uglify.Js(source ?? ""), source);
         }
 
         public string MinifyStyleSheet(string source)
         {
-            return Take(Uglify.Css(source ?? ""), "style sheet");
+            return Take(Uglify.Css(source ?? ""), source);
         }
 
-        private static string Take(UglifyResult result, string what)
+        private static string Take(UglifyResult result, string source)
         {
             if (result.HasErrors)
-                throw new FormatException("The " + what + " could not be minified: " + string.Join("; ", result.Errors.Where(e => e.IsError).Select(e => e.ToString())));
+                return source ?? "";
             return result.Code ?? "";
         }
     }
