@@ -1,0 +1,88 @@
+Imports ZenleTro
+
+''' <summary>The page editor's jobs of the Page ribbon's management group and the Selection ribbon's size menu.</summary>
+<Collection("Program")>
+Public Class PageRibbonTests
+    Implements IDisposable
+    Private ReadOnly Fx As ProgramFixture
+    Public Sub New(fx As ProgramFixture)
+        Me.Fx = fx
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.CloseAll())
+    End Sub
+
+    <Fact>
+    Public Sub SizeAutoMakesTheWidthAuto()
+        Dim main = BaseForm.CurrentFrmMain
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "sizeauto")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        PageEditorSite.SelectIds(Fx, pe, a)
+        Fx.Drive(Sub()
+                     CType(main.BBISizeWidth.Links(0), DevExpress.XtraBars.BarButtonItemLink).ShowPopup()
+                     main.PMElemSizeBCIAuto.PerformClick()
+                     main.PMElemSize.HidePopup()
+                 End Sub)
+        Assert.Equal("auto", pe.PageConnection.Page.FindElementByID(a).StylesSkin.BaseDiv(pe.MediaKey).Width.ToCss())
+        Assert.True(main.PMElemSizeBCIAuto.Checked)
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
+    ''' <summary>A second language, as the settings' language tab adds it (then reloads the menu), for one page.</summary>
+    <Fact>
+    Public Sub LanguageMenuChangesThePagesLanguage()
+        Dim main = BaseForm.CurrentFrmMain
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "language")
+        Dim langs = Tools.Common.GlobalConfiguration.ListLanguage
+        Dim en = langs.GetDefaultLanguage()
+        langs.AddLanguage("Deutsch", "DE", en.FlagImageSrc, en.FlagImageSrc32)
+        Try
+            Fx.Drive(Sub() Forms.RibbonCore.RPPage.PMLanguage.Reload(main.BBIPageManagementLanguage))
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, main.BBIPageManagementLanguage.Visibility)
+            Fx.Drive(Sub()
+                         CType(main.BBIPageManagementLanguage.Links(0), DevExpress.XtraBars.BarButtonItemLink).ShowPopup()
+                         main.PMLanguage.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Single(Function(l) l.Item.Caption = "Deutsch").Item.PerformClick()
+                         main.PMLanguage.HidePopup()
+                     End Sub)
+            Assert.Equal("DE", pe.PageConnection.Page.Culture)
+            Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+        Finally
+            langs.ListLanguage.Remove(langs.GetLanguage("DE"))
+            Fx.Drive(Sub() Forms.RibbonCore.RPPage.PMLanguage.Reload(main.BBIPageManagementLanguage))
+        End Try
+    End Sub
+
+    ''' <summary>The page body's Hover state made bold, then saved: the page's style sheet keeps the rule its minifier can't read, and no error report opens.</summary>
+    <Fact>
+    Public Sub PageBodyHoverBoldIsSaved()
+        Dim main = BaseForm.CurrentFrmMain
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "bodyhover")
+        Dim captured = OEBug.LastException.Count
+        Dim hover = main.PMStylesZonesStates.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).First(Function(l) CType(l.Item.Tag, WebElement.StylesManager.StylesZone.EnuStyleState) = WebElement.StylesManager.StylesZone.EnuStyleState.Over)
+        Fx.Drive(Sub() hover.Item.PerformClick())
+        Fx.Drive(Sub() main.BBIElementTextFontBold.PerformClick())
+        Fx.Drive(Sub() main.BBIPageDocumentSave.PerformClick())
+        Assert.Contains("font-weight:bold", File.ReadAllText(Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, "bodyhover.css")))
+        Assert.Equal(captured, OEBug.LastException.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SectionsDialogSetsTheHeadersHeight()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "sections")
+        Dim closed As Boolean
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIPageManagementSections.PerformClick(),
+                 Sub()
+                     Dim d = Application.OpenForms.OfType(Of Forms.FrmPageSection)().FirstOrDefault(Function(f) f.Visible)
+                     If d Is Nothing OrElse closed Then Return
+                     closed = True
+                     d.CtlSectionEdit.TabControl.SelectedTabPage = d.CtlSectionEdit.TabPageTop
+                     d.CtlSectionEdit.CtlSectionDataTop.SPSize.EditValue = 80
+                     d.Btn_Close.PerformClick()
+                 End Sub)
+        Dim top = pe.PageConnection.Page.XBody.SectionsMedia.GetSectionsData("DEFAULT").GetSectionData(WebElement.Common.SectionsData.EnuPanelName.Top)
+        Assert.Equal("80px", top.CssSize().ToCss())
+        Assert.True(pe.PageUpdated)
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+End Class
