@@ -134,6 +134,7 @@ namespace DevExpress.XtraEditors
         }
 
         protected override void OnLayout(LayoutEventArgs levent) { base.OnLayout(levent); LayoutPanels(); }
+        protected override void OnVisibleChanged(EventArgs e) { base.OnVisibleChanged(e); if (Visible) LayoutPanels(); }
 
         protected override void OnPaint(PaintEventArgs e)
         {
