@@ -28,14 +28,7 @@ Public Class JobBPreviewTests
         Finally
             ' The program closes the server at exit through a window message (user32, not here):
             ' the server started for this project is ended by its process id.
-            For Each p In Process.GetProcesses()
-                Dim cmd As String = ""
-                Try
-                    cmd = File.ReadAllText($"/proc/{p.Id}/cmdline")
-                Catch
-                End Try
-                If cmd.Contains("torlaVio.exe") AndAlso cmd.Contains(root) Then p.Kill()
-            Next
+            ProgramFixture.EndProcesses("torlaVio.exe", root)
         End Try
     End Sub
 End Class

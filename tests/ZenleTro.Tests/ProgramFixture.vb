@@ -131,6 +131,22 @@ Public Class ProgramFixture
         Return ok
     End Function
 
+    ''' <summary>
+    ''' Ends the processes the program started whose command line names exe and part (the program would close
+    ''' them by window messages, or they wait for ever here); True when there was one.
+    ''' </summary>
+    Public Shared Function EndProcesses(exe As String, part As String) As Boolean
+        Dim found As Boolean
+        For Each p In Process.GetProcesses()
+            Try
+                Dim line As String = File.ReadAllText($"/proc/{p.Id}/cmdline")
+                If line.Contains(exe) AndAlso line.Contains(part) Then p.Kill() : found = True
+            Catch
+            End Try
+        Next
+        Return found
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
             Directory.Delete(Temp, True)

@@ -76,7 +76,7 @@ Public Class PublicationTests
         ftp.WebSiteUrl = "http://localhost/"
         ' A new site's first upload is the automatic complete one; the next ones ask through FrmUpload.
         Fx.Drive(Sub() WebSite.UIAction.Upload.OnlineUpload(False))
-        KillSyncFtp(root)
+        ProgramFixture.EndProcesses("SyncFTP.exe", root)
         Dim answered As Boolean
         Fx.Messages.Clear()
         Fx.Drive(Sub() Fx.Main.BBIProjectPublicationFtp.PerformClick(),
@@ -88,19 +88,8 @@ Public Class PublicationTests
                  End Sub)
         Assert.True(answered)
         Assert.Empty(Fx.Messages)
-        Assert.True(KillSyncFtp(root))
+        ' The SyncFTP.exe started for the site waits at its licence message.
+        Assert.True(ProgramFixture.EndProcesses("SyncFTP.exe", root))
     End Sub
 
-    ''' <summary>Ends the SyncFTP.exe started for the site (it waits at its licence message); True when there was one.</summary>
-    Private Shared Function KillSyncFtp(root As String) As Boolean
-        Dim found As Boolean
-        For Each p In Process.GetProcesses()
-            Try
-                Dim line As String = File.ReadAllText($"/proc/{p.Id}/cmdline")
-                If line.Contains("SyncFTP.exe") AndAlso line.Contains(root) Then p.Kill() : found = True
-            Catch
-            End Try
-        Next
-        Return found
-    End Function
 End Class

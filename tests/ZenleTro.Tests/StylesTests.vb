@@ -276,14 +276,7 @@ Public Class StylesTests
                          d.ButtonSave.PerformClick()
                      End Sub)
         Finally
-            For Each p In Process.GetProcesses()
-                Dim cmd As String = ""
-                Try
-                    cmd = File.ReadAllText($"/proc/{p.Id}/cmdline")
-                Catch
-                End Try
-                If cmd.Contains("WebScreenshot.exe") AndAlso cmd.Contains(Fx.Temp) Then p.Kill()
-            Next
+            ProgramFixture.EndProcesses("WebScreenshot.exe", Fx.Temp)
         End Try
         Assert.True(named)
         Assert.Contains("enter its name", String.Join(" ", Fx.Messages.Skip(before)))
