@@ -58,7 +58,7 @@ namespace DevExpress.XtraTabbedMdi
             {
                 if (syncing || tabs.SelectedTab == null) return;
                 var p = (XtraMdiTabPage)tabs.SelectedTab.Tag;
-                if (p.MdiChild != null && !p.MdiChild.IsDisposed) p.MdiChild.Activate();
+                if (p.MdiChild != null && !p.MdiChild.IsDisposed) Activate(p.MdiChild);
                 if (Selected != null) Selected(p);
             };
             tabs.MouseUp += (s, e) =>
@@ -104,6 +104,7 @@ namespace DevExpress.XtraTabbedMdi
                 page = new XtraMdiTabPage(child);
                 pages.list.Add(page);
                 child.FormClosed += (s, a) => Remove(page);
+                child.Disposed += (s, a) => Remove(page); // Mono disposes a form closed from its own FormClosing with no FormClosed
                 child.TextChanged += (s, a) => page.Text = child.Text;
                 syncing = true;
                 try { tabs.TabPages.Add(page.tab); } finally { syncing = false; }
@@ -122,6 +123,22 @@ namespace DevExpress.XtraTabbedMdi
             try { tabs.TabPages.Remove(page.tab); } finally { syncing = false; }
             tabs.Visible = pages.Count > 0;
             if (Removed != null) Removed(page);
+            // The document that comes to the front after a close is activated, as its tab is.
+            if (parent != null && parent.IsHandleCreated)
+                parent.BeginInvoke((Action)(() => { var next = parent.IsDisposed ? null : parent.ActiveMdiChild; if (next != null && !next.IsDisposed) Activate(next); }));
+        }
+
+        // A document brought to the front gets its Activated event, as in DevExpress; Mono raises none
+        // for a child that takes the focus it remembers, or that is left in front by a close.
+        static void Activate(Form child)
+        {
+            bool raised = false;
+            EventHandler seen = (s, e) => raised = true;
+            child.Activated += seen;
+            if (child.WindowState != FormWindowState.Maximized) child.WindowState = FormWindowState.Maximized;
+            child.Activate();
+            child.Activated -= seen;
+            if (!raised) typeof(Form).GetMethod("OnActivated", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(child, new object[] { EventArgs.Empty });
         }
     }
 
