@@ -100,6 +100,13 @@ namespace CefSharp.WinForms
         public void ShowDevTools() { }
         public void CloseDevTools() { }
 
+        // A click in the view gives it the keyboard, as the browser's own window takes it (Mono's Control does not).
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            Focus();
+            base.OnMouseDown(e);
+        }
+
         protected override void OnKeyDown(KeyEventArgs e)
         {
             base.OnKeyDown(e);

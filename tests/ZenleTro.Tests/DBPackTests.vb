@@ -54,14 +54,17 @@ Public Class DBPackTests
 
         ' Ctrl+Alt+P with nothing selected: the whole structure (Yes); OK without a name is refused, then a name and category.
         Dim names As New Queue(Of String)({"", "Basket"})
+        Dim okInside As Boolean
         Fx.Drive(Sub() PressKey(editor, Keys.P, 3),
                  Sub()
                      Dim info = Visible(Of DB.DBForm.FrmDBEditPackInfo)()
                      If info Is Nothing OrElse names.Count = 0 Then Return
+                     okInside = info.ClientRectangle.Contains(info.RectangleToClient(info.BOk.Parent.RectangleToScreen(info.BOk.Bounds)))
                      info.TName.Text = names.Dequeue()
                      info.TCategory.Text = "Shop"
                      info.BeginInvoke(Sub() info.BOk.PerformClick())
                  End Sub)
+        Assert.True(okInside, "the dialog's OK lies outside it")
         Assert.Contains(Fx.Messages, Function(m) m.Contains(Global.ZenleTro.My.Resources.Text.Other._0199))
         Dim pk = Path.Combine(DB.Packs.DBPackManager.DefaultPackFolder().Replace("\", "/"), "User/Shop/Basket.pk1")
         Dim stored = DB.Packs.DBPackStored.LoadFromFile(pk, False)
