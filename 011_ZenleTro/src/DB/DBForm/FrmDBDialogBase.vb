@@ -40,6 +40,8 @@ Namespace DB.DBForm
         End Function
 
         Protected Function ShowModal(parentForm As Object) As Boolean
+            ' A last row takes the room left, so each row keeps its control's height.
+            Grid.RowCount += 1 : Grid.RowStyles.Add(New RowStyle(SizeType.Percent, 100))
             Return ShowDialog(TryCast(parentForm, IWin32Window)) = DialogResult.OK
         End Function
 

@@ -153,7 +153,7 @@ Public Class FrmDBStructureEditor
     Private Sub _ShowActions()
         If _Ready Then
             If DynS IsNot Nothing AndAlso DBElem.WEDynamic.DBFunctionalityActivated Then
-                DBFillLists.FillTreeDBActions(TLMain, DynS)
+                DBFillLists.FillTreeDBActions(TLMain, DynS, True)
             End If
         End If
     End Sub
