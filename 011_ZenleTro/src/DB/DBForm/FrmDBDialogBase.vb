@@ -62,5 +62,16 @@ Namespace DB.DBForm
             Return cb
         End Function
 
+        ''' <summary>
+        ''' The source ID for a combo's text: a text that names no source becomes a constant of the
+        ''' page (a text, or a number for a numeric type).
+        ''' </summary>
+        Protected Shared Function SourceID(ds As PageDynStructure, text As String, type As DB.DBSrc.EnuDBType) As String
+            If S0(text) OrElse ds.DynGetSrcContainer(text) IsNot Nothing Then Return text
+            If type = DB.DBSrc.EnuDBType.tLocalizable Then Return CtlDBTreeSrc.AddNewConstantSrc(ds.DynConstContainer, type, Nothing, Nothing, Nothing, Nothing, New DataType.LocalizableString(text), True, True)
+            If type = DB.DBSrc.EnuDBType.tText OrElse IsNumeric(text) Then Return CtlDBTreeSrc.AddNewConstantSrc(ds.DynConstContainer, type, Nothing, Nothing, Nothing, Nothing, text, True, True)
+            Return text
+        End Function
+
     End Class
 End Namespace

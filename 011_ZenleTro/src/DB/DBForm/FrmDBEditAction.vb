@@ -105,7 +105,7 @@ Namespace DB.DBForm
                 Dim current As Object = _Action.GetParams(kv.Key)
                 If TypeOf current Is DBValue Then
                     Dim v As DBValue = DirectCast(current, DBValue)
-                    If Not StringEqual(v.GetFullSrcID(), kv.Value.Text) AndAlso S1(kv.Value.Text) Then v.SetBySrcID(kv.Value.Text, v.Type)
+                    If Not StringEqual(v.GetFullSrcID(), kv.Value.Text) AndAlso S1(kv.Value.Text) Then v.SetBySrcID(SourceID(_DynS, kv.Value.Text, v.Type), v.Type)
                 ElseIf TypeOf kv.Value Is CheckBox Then
                     _Action.SetParam(kv.Key, DirectCast(kv.Value, CheckBox).Checked)
                 Else

@@ -128,13 +128,15 @@ Namespace DB.DBForm
                 If S1(_Right.Text) AndAlso (rv Is Nothing OrElse Not StringEqual(rv.GetFullSrcID(), _Right.Text)) Then
                     Dim t As EnuDBType = If(f.ValueLeft Is Nothing, EnuDBType.tText, f.ValueLeft.Type)
                     Dim v As New DBValue(_Expr.DynS, t)
-                    v.SetBySrcID(_Right.Text, t)
+                    v.SetBySrcID(SourceID(_Expr.DynS, _Right.Text, t), t)
                     f.SetRightAsDBValue(v)
                 End If
             Else
                 Dim c As DBCondition = DirectCast(_Expr, DBCondition)
-                If S1(_Left.Text) Then c.SetLeftBySourceID(_Left.Text, If(c.ValueLeft Is Nothing, EnuDBType.tText, c.ValueLeft.Type))
-                If S1(_Right.Text) Then c.SetRightBySourceID(_Right.Text, If(c.ValueRight Is Nothing, EnuDBType.tText, c.ValueRight.Type))
+                Dim lt As EnuDBType = If(c.ValueLeft Is Nothing, EnuDBType.tText, c.ValueLeft.Type)
+                Dim rt As EnuDBType = If(c.ValueRight Is Nothing, EnuDBType.tText, c.ValueRight.Type)
+                If S1(_Left.Text) Then c.SetLeftBySourceID(SourceID(c.DynS, _Left.Text, lt), lt)
+                If S1(_Right.Text) Then c.SetRightBySourceID(SourceID(c.DynS, _Right.Text, rt), rt)
             End If
         End Sub
 

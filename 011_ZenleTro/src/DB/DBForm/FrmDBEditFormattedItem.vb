@@ -77,7 +77,7 @@ Namespace DB.DBForm
         Private Sub _AddValue()
             If S0(_NewValue.Text) Then Exit Sub
             Dim v As New DBValue(_DynS)
-            v.SetBySrcID(_NewValue.Text)
+            v.SetBySrcID(SourceID(_DynS, _NewValue.Text, v.Type))
             _UsedValues.Add(v)
             _FillValues()
             _Values.SelectedIndex = _Values.Items.Count - 1
