@@ -100,6 +100,13 @@ namespace CefSharp.WinForms
         public void ShowDevTools() { }
         public void CloseDevTools() { }
 
+        // A click gives the view the keyboard, as Chromium's window takes it.
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            Focus();
+            base.OnMouseDown(e);
+        }
+
         protected override void OnKeyDown(KeyEventArgs e)
         {
             base.OnKeyDown(e);
