@@ -45,6 +45,19 @@ Namespace Elements.Interactivity
             End Set
         End Property
 
+        <NonSerialized()> Private _ScriptBlock As ScriptBlock
+        ''' <summary>
+        ''' The block the page's code panel edits: it holds the same code as CodeBlock.
+        ''' </summary>
+        <ComponentModel.Browsable(False)>
+        Public ReadOnly Property ScriptBlock As ScriptBlock
+            Get
+                If _ScriptBlock Is Nothing Then _ScriptBlock = New ScriptBlock(ID, EnuScriptType.Html)
+                _ScriptBlock.Code = CodeBlock.Code
+                Return _ScriptBlock
+            End Get
+        End Property
+
 
 #End Region
 

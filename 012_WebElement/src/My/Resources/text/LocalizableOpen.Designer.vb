@@ -79,5 +79,11 @@ Namespace My.Resources.text
                 Return ResourceManager.GetString("_0335", resourceCulture)
             End Get
         End Property
+
+        Friend Shared ReadOnly Property ScriptHidden() As String
+            Get
+                Return ResourceManager.GetString("ScriptHidden", resourceCulture)
+            End Get
+        End Property
     End Class
 End Namespace
