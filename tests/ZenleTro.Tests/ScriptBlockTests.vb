@@ -100,4 +100,25 @@ Public Class ScriptBlockTests
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
 
+    ''' <summary>
+    ''' A script block dropped from the toolbox: its script-block property opens (as the editor's script
+    ''' opens a new element's) and shows the block in the code panel.
+    ''' </summary>
+    <Fact>
+    Public Sub ScriptBlockPropertyShowsTheBlockInTheCodePanel()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "blockproperty")
+        Tools.Common.ToolsBoxDragData = Tools.Common.MemoryElements.ElementsItems.First(Function(i) i.Type.Name = "WEScriptHidden").Type.FullName
+        Fx.Drive(Sub()
+                     PageEditorSite.Script(pe).AddElementByToolsBox("XBody", "Content", -1, -1, -1, 20, 20)
+                     Dim until = Date.Now.AddSeconds(5)
+                     While Not pe.CtlCodePageEditor.Activated AndAlso Date.Now < until
+                         Application.DoEvents()
+                     End While
+                 End Sub)
+        Dim id = pe.PageConnection.Page.GetElementsCache(False).Single(Function(e) e.UniqueName = "WEScriptHidden").ID
+        Assert.True(BaseForm.CurrentFrmMain.DockPanelCode.Contains(pe.CtlCodePageEditor))
+        Assert.Equal(id, pe.CtlCodePageEditor.Controls.OfType(Of CtlCodeEdit)().Single(Function(c) c.Visible).ElementID)
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
 End Class

@@ -271,11 +271,12 @@ Namespace WebElement.Editors
                     If TypeOf (context.Instance) Is WebElement.Elements.ElementBase AndAlso BaseForm.CurrentFrmPageEdit IsNot Nothing Then ' Context page in Code
                         Dim eleName As String = CType(context.Instance, WebElement.Elements.ElementBase).UniqueName
                         If eleName = "WECodeBlock" OrElse eleName = "WEScriptHidden" Then
-                            ' The code dock is made visible first, so the editor activated below
-                            ' can be seen.
+                            ' The code dock is made visible first, holding this page's code
+                            ' editor, so the editor activated below can be seen.
                             If (BaseForm.CurrentFrmMain.DockPanelCode.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden) Then
                                 BaseForm.CurrentFrmMain.DockPanelCode.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
                             End If
+                            BaseForm.LoadDockPanelCode()
                             BaseForm.CurrentFrmPageEdit.CtlCodePageEditor.Activate(CType(context.Instance, WebElement.Elements.ElementBase).ID)
                             ' The property value is returned unchanged. Edits happen in the code
                             ' editor, not through the grid.
