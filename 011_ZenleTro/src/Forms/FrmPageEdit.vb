@@ -2463,6 +2463,8 @@ Quit:
                 ActivateSelectedElements(True)
                 ' The Page ribbon (template, language, scripts...) follows the page in front.
                 RibbonCore.RPPage.All.StartSelect()
+                ' The open code panel shows the code of the page in front, as the element map does.
+                If BaseForm.CurrentFrmMain.DockPanelCode.Visibility = Docking.DockVisibility.Visible Then BaseForm.LoadDockPanelCode()
                 UpdateBBISnapShootState()
                 UpdateBarTitle()
                 BaseForm.CurrentFrmMain.CtldXSiteMap.AssignmentFocusNode(DataPagePath)

@@ -676,7 +676,7 @@ namespace DevExpress.XtraBars.Docking
             {
                 var bp = b.Properties;
                 if (!bp.Visible) continue;
-                var btn = new Button { Text = bp.Image == null ? bp.Caption : "", Image = bp.Image, AutoSize = true, FlatStyle = FlatStyle.Flat, Height = 18, Margin = Padding.Empty };
+                var btn = new Button { Text = bp.Image == null || bp.UseCaption ? bp.Caption : "", Image = bp.Image, AutoSize = true, FlatStyle = FlatStyle.Flat, Height = 18, Margin = Padding.Empty };
                 btn.FlatAppearance.BorderSize = 0;
                 var button = b;
                 btn.Click += (s, e) => { var h = CustomButtonClick; if (h != null) h(this, new ButtonEventArgs(button)); };
