@@ -750,6 +750,19 @@ namespace DevExpress.XtraBars.Docking
             originalSize = Size;
             var m = DockManager; if (m != null) m.RaiseEndSizing(this);
         }
+
+        // A root panel given a height at the top or bottom takes at most the room left by the bars, tabs and panels docked beside it, as in DevExpress.
+        protected override void SetBoundsCore(int x, int y, int width, int height, BoundsSpecified specified)
+        {
+            if ((specified & BoundsSpecified.Height) != 0 && ParentPanel == null && Parent != null && Parent.ClientSize.Height > 0 && (dock == DockingStyle.Top || dock == DockingStyle.Bottom))
+            {
+                int room = Parent.DisplayRectangle.Height;
+                foreach (Control c in Parent.Controls)
+                    if (c != this && c.Visible && (c.Dock == DockStyle.Top || c.Dock == DockStyle.Bottom)) room -= c.Height;
+                height = Math.Min(height, Math.Max(room, Grip * 4));
+            }
+            base.SetBoundsCore(x, y, width, height, specified);
+        }
     }
 }
 
