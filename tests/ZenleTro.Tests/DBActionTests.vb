@@ -193,4 +193,35 @@ Public Class DBActionTests
         Assert.Contains("""Bye""", text)
     End Sub
 
+    <Fact>
+    Public Sub DeleteRemovesTheRowsOfItsFilter()
+        Dim ds As WebElement.PageDynStructure = Nothing
+        Dim column As String = Nothing
+        ' A table with a column (Sources view), a filter on it, then a delete action given that filter.
+        Dim var = Run("delete", {Function(s)
+                                     column = DB.DBSrc.DBDatabase.MainDB.NewTable("stock", True).AddSText("code").Columns(0).OEFullName()
+                                     Return s.DynFilters
+                                 End Function, Function(s) s.DynActions, Function(s) s.DynEvents},
+                      Function(f)
+                          Dim choice = TryCast(f, DB.DBForm.FrmDBInputChoice)
+                          If choice IsNot Nothing Then
+                              AllControls(choice).OfType(Of ComboBox).Single().SelectedItem = "Delete"
+                          ElseIf TypeOf f Is DB.DBForm.FrmDBEditBoolExpr Then
+                              Field(f, "Name:").Text = "ByCode"
+                              CType(Field(f, "Left:"), ComboBox).SelectedItem = column
+                              Field(f, "Right:").Text = "old"
+                          ElseIf TypeOf f Is DB.DBForm.FrmDBEditAction Then
+                              CType(Field(f, "Filter:"), ComboBox).SelectedItem = "ByCode"
+                          Else
+                              Return False
+                          End If
+                          Click(f, "OK")
+                          Return True
+                      End Function, ds)
+        Dim del = ds.DynActions.OfType(Of DB.Actions.DBADelete).Single()
+        Assert.Equal("ByCode", del.Filter.Name)
+        ' The filter's comparison takes its right value (the operators from ftNULL on take none).
+        Assert.Contains("code` = ?)", File.ReadAllText(var))
+    End Sub
+
 End Class

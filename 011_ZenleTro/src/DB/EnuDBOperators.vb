@@ -1,20 +1,22 @@
 Namespace DB
     ''' <summary>
-    ''' Comparison of a condition or filter (DynBoolExprBase.ComparisonTypeToStr prints it).
+    ''' Comparison of a condition or filter (DynBoolExprBase.ComparisonTypeToStr prints it). From
+    ''' ftNULL (100) on, an operator takes no right operand (DBFilter, DBCondition); a new
+    ''' expression compares with ftEqual.
     ''' </summary>
     Public Enum EnuDBCompareOperator
-        ftNULL = 0
-        ftEqual = 1
-        ftEqualSHA = 2
-        ftNotEqual = 3
-        ftLess = 4
-        ftLessOrEq = 5
-        ftMore = 6
-        ftMoreOrEq = 7
-        ftLIKE = 8
-        ftLIKE_NULL = 9
-        ftIsNull = 10
-        ftIsTrue = 11
+        ftEqual = 0
+        ftEqualSHA = 1
+        ftNotEqual = 2
+        ftLess = 3
+        ftLessOrEq = 4
+        ftMore = 5
+        ftMoreOrEq = 6
+        ftLIKE = 7
+        ftLIKE_NULL = 8
+        ftNULL = 100
+        ftIsNull = 101
+        ftIsTrue = 102
     End Enum
 
     ''' <summary>

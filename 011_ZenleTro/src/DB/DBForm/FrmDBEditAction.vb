@@ -18,6 +18,7 @@ Namespace DB.DBForm
         Private ReadOnly _Name As New TextBox
         Private ReadOnly _Condition As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         Private ReadOnly _ConditionNot As New CheckBox With {.Text = "NOT"}
+        Private ReadOnly _Filter As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         Private ReadOnly _ParamControls As New Dictionary(Of String, Control)
 
         ''' <summary>
@@ -79,6 +80,15 @@ Namespace DB.DBForm
             _Condition.SelectedItem = If(action.Condition Is Nothing, "", action.Condition.Name(False))
             AddRow("Condition:", _Condition)
             AddRow("", _ConditionNot).Checked = action.ConditionNOT
+            ' A data action (delete, modify) acts on the rows its filter selects.
+            If TypeOf action Is DBActionDataBase Then
+                _Filter.Items.Add("")
+                For Each f In DynBoolExprBase.GetTopLevelExpressions(ds.DynFilters)
+                    _Filter.Items.Add(f.Name(False))
+                Next
+                _Filter.SelectedItem = If(action.Filter Is Nothing, "", action.Filter.Name(False))
+                AddRow("Filter:", _Filter)
+            End If
             For Each kv In action.GetParams
                 Dim caption As String = CStr(action(kv.Key))
                 If S0(caption) Then caption = kv.Key
@@ -101,6 +111,10 @@ Namespace DB.DBForm
             Dim cName As String = CStr(_Condition.SelectedItem)
             _Action.Condition = If(S0(cName), Nothing, TryCast(PageDynStructure.DynFindByName(cName, _DynS.DynConditions), DBCondition))
             _Action.ConditionNOT = _ConditionNot.Checked
+            Dim fName As String = CStr(_Filter.SelectedItem)
+            If _Filter.Parent IsNot Nothing AndAlso fName <> If(_Action.Filter Is Nothing, "", _Action.Filter.Name(False)) Then
+                _Action.Filter = If(S0(fName), Nothing, TryCast(PageDynStructure.DynFindByName(fName, _DynS.DynFilters), DBFilter))
+            End If
             For Each kv In _ParamControls
                 Dim current As Object = _Action.GetParams(kv.Key)
                 If TypeOf current Is DBValue Then
