@@ -220,8 +220,11 @@ Public Class DBActionTests
                       End Function, ds)
         Dim del = ds.DynActions.OfType(Of DB.Actions.DBADelete).Single()
         Assert.Equal("ByCode", del.Filter.Name)
-        ' The filter's comparison takes its right value (the operators from ftNULL on take none).
-        Assert.Contains("code` = ?)", File.ReadAllText(var))
+        ' The filter's comparison takes its right value (the operators from ftNULL on take none),
+        ' linked to the page's value that the PHP reads at run time.
+        Dim text = File.ReadAllText(var)
+        Assert.Contains("code` = ?)", text)
+        Assert.Contains("__VAL", text)
     End Sub
 
 End Class

@@ -1,12 +1,14 @@
 Namespace DB.Exchange
     ''' <summary>
-    ''' What SQL and values are generated for: the PHP request itself, the editor preview, or the variable files.
+    ''' What SQL and values are generated for: the variable files (a request's values linked to the
+    ''' page's values, the default), a request with its values written in, or, from
+    ''' gmEnuVisualisation on, the editor preview (sources by name).
     ''' </summary>
     Public Enum EnuDBGenerateMode
-        gmDirectSQL = 0
-        gmVisualise = 1
+        gmForVarFiles = 0
+        gmDirectSQL = 1
         gmEnuVisualisation = 2
-        gmForVarFiles = 3
+        gmVisualise = 3
     End Enum
 
     ''' <summary>
