@@ -110,6 +110,7 @@ namespace DevExpress.XtraTabbedMdi
                 try { tabs.TabPages.Add(page.tab); } finally { syncing = false; }
                 tabs.Visible = true;
                 if (child.WindowState != FormWindowState.Maximized) child.WindowState = FormWindowState.Maximized;
+                parent.BeginInvoke((Action)(() => { if (!child.IsDisposed) { child.WindowState = FormWindowState.Normal; child.WindowState = FormWindowState.Maximized; } })); // Mono leaves a document opened with no other one at its normal bounds, with a title bar, while it reads Maximized
                 if (Added != null) Added(page);
             }
             syncing = true;
