@@ -227,4 +227,35 @@ Public Class DBActionTests
         Assert.Contains("__VAL", text)
     End Sub
 
+    <Fact>
+    Public Sub ModifyInsertsItsColumnValues()
+        Dim ds As WebElement.PageDynStructure = Nothing
+        Dim cols As List(Of DB.DBSrc.DBColumn) = Nothing
+        ' A table with two columns (and its key), then an insert action (no filter) given a value for each.
+        Dim var = Run("modify", {Function(s)
+                                     Dim t = DB.DBSrc.DBDatabase.MainDB.NewTable("goods", True)
+                                     t.AddSInt("qty") : t.AddSText("title")
+                                     cols = t.Sources.SelectMany(Function(x) x.Columns).Where(Function(c) Not c.IsPrimaryID).ToList()
+                                     Return s.DynActions
+                                 End Function, Function(s) s.DynEvents},
+                      Function(f)
+                          Dim choice = TryCast(f, DB.DBForm.FrmDBInputChoice)
+                          If choice IsNot Nothing Then
+                              AllControls(choice).OfType(Of ComboBox).Single().SelectedItem = "Modify"
+                          ElseIf TypeOf f Is DB.DBForm.FrmDBEditAction Then
+                              Field(f, cols(0).OEFullName() & ":").Text = "3"
+                              Field(f, cols(1).OEFullName() & ":").Text = "AutoVals.PageName"
+                          Else
+                              Return False
+                          End If
+                          Click(f, "OK")
+                          Return True
+                      End Function, ds)
+        Dim modify = ds.DynActions.OfType(Of DB.Actions.DBAModify).Single()
+        Assert.True(modify.IsModeInsert())
+        Dim text = File.ReadAllText(var)
+        Assert.Contains("INSERT INTO", text)
+        Assert.Contains("qty`,`title`) VALUES(", text)
+    End Sub
+
 End Class

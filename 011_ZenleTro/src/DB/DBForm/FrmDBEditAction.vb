@@ -20,6 +20,7 @@ Namespace DB.DBForm
         Private ReadOnly _ConditionNot As New CheckBox With {.Text = "NOT"}
         Private ReadOnly _Filter As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         Private ReadOnly _ParamControls As New Dictionary(Of String, Control)
+        Private ReadOnly _ColumnControls As New Dictionary(Of DB.DBSrc.DBColumn, Control)
 
         ''' <summary>
         ''' Without an action, the user picks a type and a new action is added to ds. Returns the
@@ -89,6 +90,16 @@ Namespace DB.DBForm
                 _Filter.SelectedItem = If(action.Filter Is Nothing, "", action.Filter.Name(False))
                 AddRow("Filter:", _Filter)
             End If
+            ' An insert/update writes the columns given a value (their tables follow); with a
+            ' filter it updates the rows the filter selects, else it inserts a row. Keys are never written.
+            If TypeOf action Is DBAModify Then
+                Dim items = DirectCast(action, DBAModify).SQLModify().ColumnItems
+                For Each col In DB.DBSrc.DBDatabase.MainDB.GetAllColumns()
+                    If col.IsPrimaryID Then Continue For
+                    Dim ci = DBSQLColumnItem.FindByColumn(col, items)
+                    _ColumnControls(col) = AddRow(col.OEFullName() & ":", SourceCombo(ds, If(ci Is Nothing OrElse ci.SourceValue Is Nothing, "", ci.SourceValue.GetFullSrcID())))
+                Next
+            End If
             For Each kv In action.GetParams
                 Dim caption As String = CStr(action(kv.Key))
                 If S0(caption) Then caption = kv.Key
@@ -124,6 +135,17 @@ Namespace DB.DBForm
                     _Action.SetParam(kv.Key, DirectCast(kv.Value, CheckBox).Checked)
                 Else
                     _Action.SetParam(kv.Key, kv.Value.Text)
+                End If
+            Next
+            For Each kv In _ColumnControls
+                Dim modify = DirectCast(_Action, DBAModify)
+                Dim ci = DBSQLColumnItem.FindByColumn(kv.Key, modify.SQLModify().ColumnItems)
+                Dim current As String = If(ci Is Nothing OrElse ci.SourceValue Is Nothing, "", ci.SourceValue.GetFullSrcID())
+                If StringEqual(current, kv.Value.Text) Then Continue For
+                If S0(kv.Value.Text) Then
+                    modify.DisposeDBColumnItem(ci)
+                Else
+                    modify.AddOrRelinkColumnBySrcID(kv.Key, SourceID(_DynS, kv.Value.Text, kv.Key.SType))
                 End If
             Next
         End Sub
