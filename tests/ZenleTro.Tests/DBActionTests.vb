@@ -18,10 +18,6 @@ Public Class DBActionTests
         Fx.Drive(Sub() WebSite.UIAction.PageEdit.CloseAll())
     End Sub
 
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     Private Shared Function Nodes(ns As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
         Return ns.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
     End Function
@@ -53,9 +49,8 @@ Public Class DBActionTests
         Fx.Drive(Sub() php.Down = True)
         Dim s = editor.PageConnection.Page.DB
         ds = s
-        Dim key = GetType(Forms.FrmPageEdit).GetMethod("WebBrowser_BrowserKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim todo As New Queue(Of Func(Of WebElement.PageDynStructure, Object))(steps)
-        Fx.Drive(Sub() key.Invoke(editor, {editor.BrowserEditor, New CefSharp.BrowserKeyEventArgs(0, Keys.D, 3)}),
+        Fx.Drive(Sub() PageEditorSite.PressKey(editor, Keys.D, 3),
                  Sub()
                      Dim forms = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList()
                      Dim frm = forms.OfType(Of DB.DBForm.FrmDBStructureEditor).FirstOrDefault()
@@ -70,7 +65,7 @@ Public Class DBActionTests
                      frm.BeginInvoke(Sub() GetType(DB.DBForm.FrmDBStructureEditor).GetMethod("TLMain_DoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm.TLMain, EventArgs.Empty}))
                  End Sub)
         Assert.Empty(todo)
-        Fx.Drive(Sub() key.Invoke(editor, {editor.BrowserEditor, New CefSharp.BrowserKeyEventArgs(0, Keys.S, 2)}))
+        Fx.Drive(Sub() PageEditorSite.PressKey(editor, Keys.S, 2))
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
         Return Path.Combine(root, page & "(var).php")
     End Function

@@ -17,11 +17,6 @@ Public Class DBPackTests
         Fx.Drive(Sub() WebSite.UIAction.PageEdit.CloseAll())
     End Sub
 
-    ''' <summary>A key of the page editor, as its browser hands it on (the editor reads Modifiers 1 as Alt, 2 as Ctrl).</summary>
-    Private Shared Sub PressKey(editor As Forms.FrmPageEdit, key As Keys, modifiers As Integer)
-        GetType(Forms.FrmPageEdit).GetMethod("WebBrowser_BrowserKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(editor, {editor.BrowserEditor, New CefSharp.BrowserKeyEventArgs(0, key, modifiers)})
-    End Sub
-
     Private Shared Function Visible(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
     End Function

@@ -12,11 +12,6 @@ Public Class DBStructureTests
         Me.Fx = fx
     End Sub
 
-    ''' <summary>A key of the page editor, as its browser hands it on (Modifiers: 1 Alt, 2 Ctrl).</summary>
-    Private Shared Sub PressKey(editor As Forms.FrmPageEdit, key As Keys, modifiers As Integer)
-        GetType(Forms.FrmPageEdit).GetMethod("WebBrowser_BrowserKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(editor, {editor.BrowserEditor, New CefSharp.BrowserKeyEventArgs(0, key, modifiers)})
-    End Sub
-
     Private Shared Function AddNode(tree As DevExpress.XtraTreeList.TreeList, parentTag As Object) As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
         Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
@@ -26,10 +21,6 @@ Public Class DBStructureTests
                                                                              End Sub
         walk(tree.Nodes)
         Return all.First(Function(n) n.Tag Is Nothing AndAlso n.ParentNode IsNot Nothing AndAlso n.ParentNode.Tag Is parentTag AndAlso n.GetDisplayText(0) = DB.DBForm.DBFillLists.AddNodeName)
-    End Function
-
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
     <Fact>

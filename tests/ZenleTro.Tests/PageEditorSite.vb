@@ -39,6 +39,16 @@ Friend Module PageEditorSite
         Return pe.PageConnection.Page.XBody.Templates("Content").Elements.Select(Function(el) el.ID).ToList()
     End Function
 
+    ''' <summary>A key of the page editor, as its browser hands it on (Modifiers: 1 Alt, 2 Ctrl).</summary>
+    Friend Sub PressKey(editor As Forms.FrmPageEdit, key As Keys, modifiers As Integer)
+        GetType(Forms.FrmPageEdit).GetMethod("WebBrowser_BrowserKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(editor, {editor.BrowserEditor, New CefSharp.BrowserKeyEventArgs(0, key, modifiers)})
+    End Sub
+
+    ''' <summary>A control and every control within it.</summary>
+    Friend Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
     Friend Function ErrorReports(fx As ProgramFixture) As String
         Return String.Join(vbLf, fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Function

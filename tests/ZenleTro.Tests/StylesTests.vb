@@ -211,10 +211,6 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
-    Private Shared Function All(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
-    End Function
-
     ''' <summary>
     ''' The editor's media menu > add/modify: a new query left without a name is refused (the dialog
     ''' stays), named it is saved and listed by the menu at once; chosen, the ribbon writes to it.
@@ -227,11 +223,11 @@ Public Class StylesTests
         Dim links = Function() menu.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().ToList()
         Fx.Drive(Sub() menu.ShowPopupFrom(main.PMPageRespBBIView.Links(0), Drawing.Point.Empty))
         Dim steps As New Queue(Of Action(Of Form))({
-            Sub(d) All(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "+").PerformClick(),
-            Sub(d) All(d).OfType(Of TextBox)().First().Text = " ",
-            Sub(d) All(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick(),
-            Sub(d) All(d).OfType(Of TextBox)().First().Text = "Tablet",
-            Sub(d) All(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick()})
+            Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "+").PerformClick(),
+            Sub(d) AllControls(d).OfType(Of TextBox)().First().Text = " ",
+            Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick(),
+            Sub(d) AllControls(d).OfType(Of TextBox)().First().Text = "Tablet",
+            Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick()})
         Dim before = Fx.Messages.Count
         Fx.Drive(Sub() links().Last().Item.PerformClick(),
                  Sub()
