@@ -52,6 +52,11 @@ Namespace DB.DBForm
             Return action
         End Function
 
+        ''' <summary>The source a modify's column item takes its value from ("" without one).</summary>
+        Private Shared Function ColumnSrcID(ci As DBSQLColumnItem) As String
+            Return If(ci Is Nothing OrElse ci.SourceValue Is Nothing, "", ci.SourceValue.GetFullSrcID())
+        End Function
+
         Private Shared Function NewAction(typeName As String, ds As PageDynStructure) As DBActionBase
             Select Case typeName
                 Case "Get" : Return New DBAGet(ds)
@@ -96,8 +101,7 @@ Namespace DB.DBForm
                 Dim items = DirectCast(action, DBAModify).SQLModify().ColumnItems
                 For Each col In DB.DBSrc.DBDatabase.MainDB.GetAllColumns()
                     If col.IsPrimaryID Then Continue For
-                    Dim ci = DBSQLColumnItem.FindByColumn(col, items)
-                    _ColumnControls(col) = AddRow(col.OEFullName() & ":", SourceCombo(ds, If(ci Is Nothing OrElse ci.SourceValue Is Nothing, "", ci.SourceValue.GetFullSrcID())))
+                    _ColumnControls(col) = AddRow(col.OEFullName() & ":", SourceCombo(ds, ColumnSrcID(DBSQLColumnItem.FindByColumn(col, items))))
                 Next
             End If
             For Each kv In action.GetParams
@@ -140,8 +144,7 @@ Namespace DB.DBForm
             For Each kv In _ColumnControls
                 Dim modify = DirectCast(_Action, DBAModify)
                 Dim ci = DBSQLColumnItem.FindByColumn(kv.Key, modify.SQLModify().ColumnItems)
-                Dim current As String = If(ci Is Nothing OrElse ci.SourceValue Is Nothing, "", ci.SourceValue.GetFullSrcID())
-                If StringEqual(current, kv.Value.Text) Then Continue For
+                If StringEqual(ColumnSrcID(ci), kv.Value.Text) Then Continue For
                 If S0(kv.Value.Text) Then
                     modify.DisposeDBColumnItem(ci)
                 Else
