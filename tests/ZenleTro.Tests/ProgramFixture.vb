@@ -107,7 +107,6 @@ Public Class ProgramFixture
                       filled = True
                       frm.TxtProjectName.Text = name
                       frm.CtliziConLocal1.ChangeTxtPath(root)
-                      frm.RadioWorkType_tmp.SelectedIndex = 0
                       frm.CheckOpenProject.Checked = False
                   End If
                   If frm.WizardControl1.SelectedPage Is frm.PageFinish Then

@@ -2,7 +2,7 @@ Imports ZenleTro
 
 ''' <summary>
 ''' The Site ribbon's Home and Management jobs as a user runs them: the new-project wizard (its
-''' folder, its work-type pictures, its checks), the trash and the library.
+''' folder, its work-type picture, its checks), the trash and the library.
 ''' </summary>
 <Collection("Program")>
 Public Class SiteHomeTests
@@ -50,30 +50,6 @@ Public Class SiteHomeTests
         Assert.True(File.Exists(Path.Combine(root, "Solo One.ope")), String.Join(vbLf, Fx.Messages))
         Assert.Contains(Fx.Messages.Skip(before), Function(m) m.Contains("The project has been created."))
         Assert.Empty(Directory.GetDirectories(Environment.CurrentDirectory, "-*"))
-    End Sub
-
-    <Fact>
-    Public Sub TeamWorkPictureLeadsToThePasswordPageWhichRefusesAnEmptyPassword()
-        Dim before As Integer = Fx.Messages.Count
-        Dim page As String = Nothing
-        RunWizard(Sub(frm)
-                      frm.TxtProjectName.Text = "Team One"
-                      frm.CtliziConLocal1.ChangeTxtPath(Path.Combine(Fx.Temp, "team", "Team One"))
-                      frm.PctUsers.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.PctUsers, {EventArgs.Empty})
-                      Assert.Equal("TeamWork", frm.RadioWorkType_tmp.EditValue)
-                      Assert.False(frm.RadioWithPassWord.Enabled)
-                  End Sub,
-                  Function(frm)
-                      ' Next on the password page with nothing typed: the wizard stays there.
-                      If frm.WizardControl1.SelectedPage IsNot frm.PagePassWord Then Return False
-                      If page IsNot Nothing Then Return True
-                      page = frm.WizardControl1.SelectedPage.Name
-                      Return False
-                  End Function)
-        Dim said = Fx.Messages.Skip(before).ToList()
-        Assert.Equal("PagePassWord", page)
-        Assert.Contains(said, Function(m) m.Contains("Do you want to create a team project?"))
-        Assert.Contains(said, Function(m) m.Contains("The password is missing.") AndAlso m.Contains("The answer to the security question is missing."))
     End Sub
 
     <Fact>

@@ -499,6 +499,7 @@ Partial Class FrmNewProject
         Me.LayoutControlItem2.Size = New System.Drawing.Size(542, 28)
         Me.LayoutControlItem2.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
         Me.LayoutControlItem2.TextSize = New System.Drawing.Size(97, 13)
+        Me.LayoutControlItem2.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         '
         'LayoutControlItem3
         '
@@ -591,6 +592,7 @@ Partial Class FrmNewProject
         Me.LayoutControlItem35.TextSize = New System.Drawing.Size(0, 0)
         Me.LayoutControlItem35.TextToControlDistance = 0
         Me.LayoutControlItem35.TextVisible = False
+        Me.LayoutControlItem35.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         '
         'LayoutControlItem5
         '
@@ -619,6 +621,7 @@ Partial Class FrmNewProject
         Me.LayoutControlItem8.TextSize = New System.Drawing.Size(0, 0)
         Me.LayoutControlItem8.TextToControlDistance = 0
         Me.LayoutControlItem8.TextVisible = False
+        Me.LayoutControlItem8.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         '
         'LayoutControlItem9
         '
@@ -695,7 +698,6 @@ Partial Class FrmNewProject
         Me.LayoutControlItem24.Name = "LayoutControlItem24"
         Me.LayoutControlItem24.Size = New System.Drawing.Size(542, 27)
         Me.LayoutControlItem24.TextSize = New System.Drawing.Size(97, 13)
-        Me.LayoutControlItem24.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         '
         'LayoutControlItem28
         '
@@ -707,7 +709,6 @@ Partial Class FrmNewProject
         Me.LayoutControlItem28.TextSize = New System.Drawing.Size(0, 0)
         Me.LayoutControlItem28.TextToControlDistance = 0
         Me.LayoutControlItem28.TextVisible = False
-        Me.LayoutControlItem28.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         '
         'EmptySpaceItem6
         '
