@@ -118,6 +118,9 @@ Module BaseForm
             ' Setting an editor clears the viewer, so the two are never current at the same
             ' time.
             _CurrentFrmPageView = Nothing
+            ' Selection is started only for a real editor. Setting Nothing just reloads the
+            ' ribbon pages.
+            If _CurrentFrmPageEdit IsNot Nothing Then Forms.RibbonCore.RPPage.All.StartSelect()
             ' The ribbon tabs and side panels follow the new editor; Nothing hides the page tabs.
             CurrentFrmMain.LoadCurrentSelection()
         End Set

@@ -1,6 +1,6 @@
 Imports ZenleTro
 
-''' <summary>Page > Server scripts: the menu of the page's server language, filled when the page's body is selected.</summary>
+''' <summary>Page > Server scripts: the menu of the page's server language, filled when the page's editor becomes the current one.</summary>
 <Collection("Program")>
 Public Class ServerScriptsTests
     Implements IDisposable
@@ -14,12 +14,10 @@ Public Class ServerScriptsTests
     End Sub
 
     <Fact>
-    Public Sub BodySelectedFillsTheMenuThatMakesThePagePhp()
-        Dim pe = PageEditorSite.OpenNewPage(Fx, "dynamic")
-        ' Emptied, so that only the body's selection fills it again.
+    Public Sub OpenedPageFillsTheMenuThatMakesThePagePhp()
+        ' Emptied, so that only the opening of the page fills it again.
         Fx.Drive(Sub() BaseForm.CurrentFrmMain.ClearAllItemInPopupMenu(BaseForm.CurrentFrmMain.PMListServerScripts))
-        PageEditorSite.SelectIds(Fx, pe, "XBody")
-        Assert.True(pe.Selected.Elements(0).IsXBody)
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "dynamic")
         Dim php = BaseForm.CurrentFrmMain.PMListServerScripts.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).Single(Function(i) CType(i.Tag, WebElement.Page.EnuServerSiteScripting) = WebElement.Page.EnuServerSiteScripting.Php)
         Fx.Drive(Sub() CType(php, DevExpress.XtraBars.BarButtonItem).Down = True)
         Assert.Equal(WebElement.Page.EnuServerSiteScripting.Php, pe.PageConnection.Page.ServerSiteScripting)

@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class FrmMain
                 ' Elements(0) is safe here because the Count = 0 case was handled above.
                 If CurrentFrmPageEdit.Selected.Elements(0).IsXBody Then
                     Ribbon.SelectedPage = RPPage
-                    RibbonCore.RPPage.All.StartSelect()
+                    RibbonCore.RPPage.RPGStyles.StartSelect()
                 ElseIf CurrentFrmPageEdit.Selected.DisabledStyles And CurrentFrmPageEdit.Selected.IsTextEditRange = False Then
                     RPStyles.Visible = False
                     Ribbon.SelectedPage = RPSelection

@@ -2461,8 +2461,6 @@ Quit:
             ' A browser with no Url yet gets no selection activation.
             If Not String.IsNullOrEmpty(BrowserEditor.Url) Then
                 ActivateSelectedElements(True)
-                ' The Page ribbon (template, language, scripts...) follows the page in front.
-                RibbonCore.RPPage.All.StartSelect()
                 ' The open code panel shows the code of the page in front, as the element map does.
                 If BaseForm.CurrentFrmMain.DockPanelCode.Visibility = Docking.DockVisibility.Visible Then BaseForm.LoadDockPanelCode()
                 UpdateBBISnapShootState()
