@@ -101,10 +101,9 @@ Module BaseForm
     Friend Sub LoadDockPanelCode()
         If _CurrentFrmPageEdit Is Nothing Then Exit Sub
         Dim codeEditor As Controls.CtlCodePageEditor = _CurrentFrmPageEdit.CtlCodePageEditor
-        ' The editor goes into the panel's client area, so the panel keeps its caption and header buttons.
-        If Not CurrentFrmMain.DockPanelCode.ControlContainer.Controls.Contains(codeEditor) Then
-            CurrentFrmMain.DockPanelCode.ControlContainer.Controls.Clear()
-            CurrentFrmMain.DockPanelCode.ControlContainer.Controls.Add(codeEditor)
+        If Not CurrentFrmMain.DockPanelCode.Controls.Contains(codeEditor) Then
+            CurrentFrmMain.DockPanelCode.Controls.Clear()
+            CurrentFrmMain.DockPanelCode.Controls.Add(codeEditor)
         End If
         codeEditor.Activate()
     End Sub

@@ -572,7 +572,19 @@ namespace DevExpress.XtraBars.Docking
                 var m = DockManager;
                 if (m != null) { m.Register(p); if (!m.IsInitializing) Arrange(); }
             }
-            else if (e.Control is ControlContainer) e.Control.BringToFront();
+            else if (e.Control != header) e.Control.BringToFront();
+        }
+
+        // The caption bar and its header buttons belong to the panel itself: a Clear of its Controls keeps them.
+        protected override ControlCollection CreateControlsInstance() { return new PanelControls(this); }
+        class PanelControls : ControlCollection
+        {
+            public PanelControls(DockPanel owner) : base(owner) { }
+            public override void Clear()
+            {
+                var header = ((DockPanel)Owner).header;
+                for (int i = Count - 1; i >= 0; i--) if (this[i] != header) Remove(this[i]);
+            }
         }
 
         protected override void OnParentChanged(EventArgs e)
