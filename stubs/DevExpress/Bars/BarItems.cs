@@ -792,8 +792,6 @@ namespace DevExpress.XtraBars
             Fit(strip);
             strip.LayoutCompleted += (s, e) => Fit(strip);
             host.Disposed += (s, e) => shown.Remove(strip);
-            // A host dropped by a rebuild is not disposed; Mono's finalizer would dispose its strip off the UI thread and end the process.
-            GC.SuppressFinalize(host);
             return host;
         }
 

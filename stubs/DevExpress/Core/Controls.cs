@@ -32,7 +32,10 @@ namespace DevExpress.XtraEditors
         public BorderStyles ButtonStyle { get; set; }
         public bool AutoWidthInLayoutControl { get; set; }
         public bool AllowFocus { get { return TabStop; } set { TabStop = value; SetStyle(ControlStyles.Selectable, value); } }
-        public new object ImageList { get { return _imageList; } set { _imageList = value; base.ImageList = ImageCollection.AsImageList(value); } }
+        public new object ImageList { get { return _imageList; } set { _imageList = value; base.ImageList = ImageCollection.AsImageList(value); ImageIndex = _imageIndex; } }
+        private int _imageIndex = -1;
+        /// <summary>An index past the list's end shows its last image, as the .NET button does (Mono's throws when painting); the index stays, as some forms keep a state in it.</summary>
+        public new int ImageIndex { get { return _imageIndex; } set { _imageIndex = value; base.ImageIndex = base.ImageList == null ? value : Math.Min(value, base.ImageList.Images.Count - 1); } }
         public ImageLocation ImageLocation
         {
             get { return _imageLocation; }
@@ -41,14 +44,6 @@ namespace DevExpress.XtraEditors
         public ToolTipController ToolTipController { get { return _toolTipController ?? ToolTipController.DefaultController; } set { _toolTipController?.RemoveClientControl(this); _toolTipController = value; value?.AddClientControl(this); if (_superTip != null) ToolTipController.SetSuperTip(this, _superTip); } }
         public SuperToolTip SuperTip { get { return _superTip; } set { _superTip = value; ToolTipController.SetSuperTip(this, value); } }
         public string ToolTip { get { return ToolTipController.GetToolTip(this); } set { ToolTipController.SetToolTip(this, value); } }
-        // Mono paints ImageList.Images[ImageIndex] unchecked (.NET shows none or the last): an index past the list
-        // gets blank images up to it; the index stays, as some forms keep a state in it.
-        protected override void OnPaint(PaintEventArgs e)
-        {
-            var l = base.ImageList;
-            while (l != null && ImageIndex >= l.Images.Count) l.Images.Add(new Bitmap(l.ImageSize.Width, l.ImageSize.Height));
-            base.OnPaint(e);
-        }
     }
 
     public class DropDownButton : SimpleButton
