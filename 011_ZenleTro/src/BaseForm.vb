@@ -101,10 +101,9 @@ Module BaseForm
     Friend Sub LoadDockPanelCode()
         If _CurrentFrmPageEdit Is Nothing Then Exit Sub
         Dim codeEditor As Controls.CtlCodePageEditor = _CurrentFrmPageEdit.CtlCodePageEditor
-        ' The editor goes into the panel's client area, so the panel keeps its caption and header buttons.
-        If Not CurrentFrmMain.DockPanelCode.ControlContainer.Controls.Contains(codeEditor) Then
-            CurrentFrmMain.DockPanelCode.ControlContainer.Controls.Clear()
-            CurrentFrmMain.DockPanelCode.ControlContainer.Controls.Add(codeEditor)
+        If Not CurrentFrmMain.DockPanelCode.Controls.Contains(codeEditor) Then
+            CurrentFrmMain.DockPanelCode.Controls.Clear()
+            CurrentFrmMain.DockPanelCode.Controls.Add(codeEditor)
         End If
         codeEditor.Activate()
     End Sub
@@ -118,6 +117,9 @@ Module BaseForm
             ' Setting an editor clears the viewer, so the two are never current at the same
             ' time.
             _CurrentFrmPageView = Nothing
+            ' Selection is started only for a real editor. Setting Nothing just reloads the
+            ' ribbon pages.
+            If _CurrentFrmPageEdit IsNot Nothing Then Forms.RibbonCore.RPPage.All.StartSelect()
             ' The ribbon tabs and side panels follow the new editor; Nothing hides the page tabs.
             CurrentFrmMain.LoadCurrentSelection()
         End Set
