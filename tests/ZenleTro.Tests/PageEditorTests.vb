@@ -101,6 +101,23 @@ Public Class PageEditorTests
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
 
+    ''' <summary>Closing a changed page asks whether to save it: Yes writes the page, No leaves it as it was.</summary>
+    <Fact>
+    Public Sub CloseQuestionSavesOnYesOnly()
+        Dim root = Tools.Common.GlobalConfiguration.LocalRootPath
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "closeyes")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""))
+        Assert.Contains(a, File.ReadAllText(Path.Combine(root, "closeyes.htm")))
+        pe = PageEditorSite.OpenNewPage(Fx, "closeno")
+        Dim html = File.ReadAllText(Path.Combine(root, "closeno.htm"))
+        PageEditorSite.Drop(Fx, pe, "WEText")
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""), answer:=Function(box) CType(box, Forms.FrmRichMsgBox).BTN_No)
+        Assert.DoesNotContain(pe, Tools.Frm.GetAllOpenPageEdit())
+        Assert.Equal(html, File.ReadAllText(Path.Combine(root, "closeno.htm")))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
+
     <Fact>
     Public Sub RefreshSourceViewAndDuplicateToTemplate()
         Dim main = BaseForm.CurrentFrmMain

@@ -27,10 +27,10 @@ Public Class ProgramFixture
     End Sub
 
     ''' <summary>
-    ''' Runs an action while a timer on this thread answers each message box (first button) and calls
-    ''' onTick for the dialogs the action opens (the modal loops pump the timer).
+    ''' Runs an action while a timer on this thread answers each message box (first button, or the one answer picks) and
+    ''' calls onTick for the dialogs the action opens (the modal loops pump the timer).
     ''' </summary>
-    Public Sub Drive(action As Action, Optional onTick As Action = Nothing)
+    Public Sub Drive(action As Action, Optional onTick As Action = Nothing, Optional answer As Func(Of Form, Button) = Nothing)
         Dim t As New Timer With {.Interval = 50}
         Dim busy As Boolean
         AddHandler t.Tick, Sub()
@@ -39,7 +39,7 @@ Public Class ProgramFixture
                                    If box IsNot Nothing AndAlso box.Visible Then
                                        Messages.Add(String.Join(" | ", box.Controls.Cast(Of Control).SelectMany(Function(c) AllTexts(c))))
                                        Log("MSG " & Messages.Last() & vbLf)
-                                       box.BTN_Ok_Yes.PerformClick()
+                                       Call If(answer Is Nothing, box.BTN_Ok_Yes, answer(box)).PerformClick()
                                        Return
                                    End If
                                    ' The error report window: not sent, its text kept for the test's message.
