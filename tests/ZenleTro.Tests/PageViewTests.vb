@@ -64,7 +64,11 @@ Public Class PageViewTests
         End Try
     End Sub
 
-    ''' <summary>The page a tab brings to the front, or that closing the page from the site tree leaves in front, is the one the ribbon and the element map work on.</summary>
+    ''' <summary>
+    ''' The page a tab brings to the front, that an open from the site tree brings to the front when it is already open, or
+    ''' that closing the page from the site tree leaves in front, is the active document, filling the tab area, and the one
+    ''' the ribbon and the element map work on.
+    ''' </summary>
     <Fact>
     Public Sub TabsInFrontOwnTheElementMap()
         Dim main = BaseForm.CurrentFrmMain
@@ -73,13 +77,18 @@ Public Class PageViewTests
         Dim pa = PageEditorSite.OpenNewPage(Fx, "taba")
         Dim pb = PageEditorSite.OpenNewPage(Fx, "tabb")
         Dim strip = main.Controls.OfType(Of TabControl)().Single()
+        Dim area = main.Controls.OfType(Of MdiClient)().Single()
         Dim inFront = Sub(pe As Forms.FrmPageEdit)
                           Assert.Same(pe, BaseForm.CurrentFrmPageEdit)
+                          Assert.Same(pe, main.ActiveMdiChild)
+                          Assert.Equal(FormWindowState.Maximized, pe.WindowState)
+                          Assert.Equal(area.ClientSize, pe.ClientSize)
                           Assert.Same(pe.ControlElementMap, main.DockPanelElementMap.ControlContainer.Controls(0))
                       End Sub
         Fx.Drive(Sub() strip.SelectedTab = strip.TabPages.Cast(Of TabPage).First(Function(t) t.Text.StartsWith("taba")))
         inFront(pa)
-        Fx.Drive(Sub() strip.SelectedTab = strip.TabPages.Cast(Of TabPage).First(Function(t) t.Text.StartsWith("tabb")))
+        JobBSite.Focus(pb.DataPagePath)
+        Fx.Drive(Sub() JobBSite.SiteTree().PMOpen.PerformClick())
         inFront(pb)
         JobBSite.Focus(pb.DataPagePath)
         Fx.Drive(Sub() JobBSite.SiteTree().PMClose.PerformClick())

@@ -106,11 +106,12 @@ namespace DevExpress.XtraTabbedMdi
                 child.FormClosed += (s, a) => Remove(page);
                 child.Disposed += (s, a) => Remove(page); // Mono disposes a form closed from its own FormClosing with no FormClosed
                 child.TextChanged += (s, a) => page.Text = child.Text;
+                // A document that takes the focus (Form.Focus(), as the site tree's open of a page already open calls) comes to the front as by its tab.
+                child.GotFocus += (s, a) => { if (parent != null && parent.ActiveMdiChild != child && !child.IsDisposed) SelectedPage = page; };
                 syncing = true;
                 try { tabs.TabPages.Add(page.tab); } finally { syncing = false; }
                 tabs.Visible = true;
-                if (child.WindowState != FormWindowState.Maximized) child.WindowState = FormWindowState.Maximized;
-                parent.BeginInvoke((Action)(() => { if (!child.IsDisposed) { child.WindowState = FormWindowState.Normal; child.WindowState = FormWindowState.Maximized; } })); // Mono leaves a document opened with no other one at its normal bounds, with a title bar, while it reads Maximized
+                Fill(child);
                 if (Added != null) Added(page);
             }
             syncing = true;
@@ -131,15 +132,24 @@ namespace DevExpress.XtraTabbedMdi
 
         // A document brought to the front gets its Activated event, as in DevExpress; Mono raises none
         // for a child that takes the focus it remembers, or that is left in front by a close.
-        static void Activate(Form child)
+        void Activate(Form child)
         {
             bool raised = false;
             EventHandler seen = (s, e) => raised = true;
             child.Activated += seen;
-            if (child.WindowState != FormWindowState.Maximized) child.WindowState = FormWindowState.Maximized;
+            Fill(child);
             child.Activate();
             child.Activated -= seen;
             if (!raised) typeof(Form).GetMethod("OnActivated", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(child, new object[] { EventArgs.Empty });
+        }
+
+        // In DevExpress's tabbed MDI every document fills the tab area, with no title bar. Mono draws a document brought to the
+        // front (by its tab, by a close, or opened new) at its normal bounds with its title bar, while WindowState reads Maximized:
+        // it is maximized, and once Mono has shown it, set Normal and Maximized again, which draws it maximized.
+        void Fill(Form child)
+        {
+            if (child.WindowState != FormWindowState.Maximized) child.WindowState = FormWindowState.Maximized;
+            parent.BeginInvoke((Action)(() => { if (!child.IsDisposed && parent.ActiveMdiChild == child) { child.WindowState = FormWindowState.Normal; child.WindowState = FormWindowState.Maximized; } }));
         }
     }
 
