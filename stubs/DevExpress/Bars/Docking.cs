@@ -421,6 +421,9 @@ namespace DevExpress.XtraBars.Docking
             set
             {
                 dock = value;
+                // A panel inside a container is placed by the container (Arrange); given the whole container here, as a restored
+                // layout's Dock="Fill" did, Mono's late notice of that size outlived the container's stacking and hid its other panels.
+                if (ParentPanel != null) return;
                 switch (value)
                 {
                     case DockingStyle.Left: base.Dock = DockStyle.Left; break;
