@@ -285,6 +285,8 @@ namespace DevExpress.XtraTreeList
         private BorderStyles _borderStyle = BorderStyles.Default;
         private TreeListViewInfo _viewInfo;
         private TreeListNode _editNode;
+        private TreeListNode _postedNode; // the node whose edited value CellValueChanged handlers may still cancel
+        private object[] _postedOldValues;
         private bool _focusCancelled;
 
         public TreeList()
@@ -1047,10 +1049,12 @@ namespace DevExpress.XtraTreeList
         public void CancelCurrentEdit()
         {
             if (_editNode != null && _editNode.View.IsEditing) _editNode.View.EndEdit(true);
+            if (_postedNode != null) { _postedNode.SetValues(_postedOldValues); if (_postedNode.TreeList != null) RefreshNode(_postedNode); _postedNode = null; }
         }
 
         public void EndCurrentEdit()
         {
+            _postedNode = null;
             if (_editNode != null && _editNode.View.IsEditing) _editNode.View.EndEdit(false);
         }
 
@@ -1073,8 +1077,13 @@ namespace DevExpress.XtraTreeList
                 var col = EditColumn();
                 var args = new CellValueChangedEventArgs(col, node, e.Label);
                 if (CellValueChanging != null) CellValueChanging(this, args);
+                // As in DevExpress, the node's edit lasts while CellValueChanged runs: CancelCurrentEdit takes back
+                // every value set on the node since the editor opened, EndCurrentEdit keeps them.
+                _postedOldValues = (object[])node.Values.Clone();
+                _postedNode = node;
                 node.SetValue(col == null ? (object)0 : col, args.Value);
-                if (CellValueChanged != null) CellValueChanged(this, new CellValueChangedEventArgs(col, node, args.Value));
+                try { if (CellValueChanged != null) CellValueChanged(this, new CellValueChangedEventArgs(col, node, args.Value)); }
+                finally { _postedNode = null; }
             }
             if (IsHandleCreated) BeginInvoke((MethodInvoker)(() => RefreshNode(node)));
             else RefreshNode(node);
