@@ -141,7 +141,7 @@ namespace DevExpress.XtraGrid
         internal void ApplyView()
         {
             var view = _mainView as ColumnView;
-            if (view == null || _updateCount > 0) return;
+            if (view == null || _updateCount > 0 || _addingPictures) return;
             var gv = view as GridView;
             bool editable = view.OptionsBehavior.Editable;
             ReadOnly = !editable;
@@ -162,6 +162,14 @@ namespace DevExpress.XtraGrid
             }
             AllowUserToAddRows = editable && view.OptionsBehavior.AllowAddRows != DefaultBoolean.False && view.OptionsBehavior.AllowAddRows != DefaultBoolean.Default;
             AllowUserToDeleteRows = editable && view.OptionsBehavior.AllowDeleteRows == DefaultBoolean.True;
+            // Mono's DataGridView makes no column for a byte[] field, which DevExpress's grid shows as a picture.
+            var cm = CurrencyManagerOf();
+            var table = cm == null ? null : cm.List is System.Data.DataView ? ((System.Data.DataView)cm.List).Table : null;
+            _addingPictures = true; // each Add binds the grid again (Mono remakes its own columns after the added ones)
+            foreach (GridColumn c in view.Columns)
+                if (table != null && !string.IsNullOrEmpty(c.FieldName) && table.Columns.Contains(c.FieldName) && table.Columns[c.FieldName].DataType == typeof(byte[]) && !HasBoundColumn(c.FieldName))
+                    Columns.Add(new DataGridViewImageColumn { DataPropertyName = c.FieldName, Name = c.FieldName });
+            _addingPictures = false;
             if (Columns.Count == 0) return;
             bool haveColumns = view.Columns.Count > 0;
             int order = 0;
@@ -189,6 +197,22 @@ namespace DevExpress.XtraGrid
             }
             shown.Sort((a, b) => a.Key.CompareTo(b.Key));
             foreach (var kv in shown) kv.Value.DisplayIndex = Math.Min(order++, Columns.Count - 1);
+        }
+
+        protected override void OnCellFormatting(DataGridViewCellFormattingEventArgs e)
+        {
+            base.OnCellFormatting(e);
+            // An empty picture cell stays blank (Mono's image cell throws on DBNull and draws a cross for null).
+            if (e.ColumnIndex >= 0 && Columns[e.ColumnIndex] is DataGridViewImageColumn && (e.Value == null || e.Value is DBNull)) { e.Value = _noPicture; e.FormattingApplied = true; }
+        }
+
+        private static readonly Bitmap _noPicture = new Bitmap(1, 1);
+        private bool _addingPictures;
+
+        private bool HasBoundColumn(string field)
+        {
+            foreach (DataGridViewColumn dc in Columns) if (dc.DataPropertyName == field) return true;
+            return false;
         }
 
         protected override void OnDataError(bool displayErrorDialogIfNoHandler, DataGridViewDataErrorEventArgs e)
