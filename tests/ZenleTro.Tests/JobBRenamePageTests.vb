@@ -32,4 +32,24 @@ Public Class JobBRenamePageTests
         Assert.Contains(map.LinksPagesValues, Function(p) p.DataPagePath = "after.dat")
         Assert.DoesNotContain(map.LinksPagesValues, Function(p) p.DataPagePath = "before.dat")
     End Sub
+
+    <Fact>
+    Public Sub RenameToATakenNameIsRefusedAndTheNodeKeepsItsName()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "taken")
+        Dim page As String = JobBSite.NewPage(Fx, "kept")
+        Dim tree = JobBSite.SiteTree()
+        Dim node = JobBSite.Focus(page)
+        tree.TreeListSiteMap.FocusedColumn = tree.TreeListSiteMap.Columns.ColumnByName("ObjectName")
+        Fx.Drive(Sub() tree.PMRename.PerformClick())
+        ' The name typed in the in-place editor; ending the edit raises CellValueChanged, whose
+        ' refusal cancels the edit.
+        Fx.Drive(Sub()
+                     tree.TreeListSiteMap.Controls.OfType(Of TextBox)().Single().Text = "taken"
+                     tree.TreeListSiteMap.EndCurrentEdit()
+                 End Sub)
+        Assert.Contains(Fx.Messages, Function(m) m.Contains(Global.ZenleTro.My.Resources.Text.BrilavikError.Err_012010))
+        Assert.Equal("kept", tree.GetNode_Name(node))
+        Assert.True(File.Exists(Path.Combine(root, "kept.dat")))
+    End Sub
 End Class
