@@ -152,4 +152,42 @@ Public Class PageEditorTests
         Assert.Equal("", CStr(down.Tag))
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
+    ''' <summary>
+    ''' Styles > Link on a selected text: the link dialog's filter box keeps the pages whose name holds its text, a
+    ''' page is chosen, the tool bar opens the Target page and a new window is chosen; OK puts the link in the
+    ''' text, and the saved page holds it.
+    ''' </summary>
+    <Fact>
+    Public Sub LinkDialogFiltersPagesAndSetsTheTarget()
+        JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "linkdest")
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "linkfrom")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Fx.Drive(Sub() PageEditorSite.Script(pe).SelectElements(Newtonsoft.Json.JsonConvert.SerializeObject({a}), "BaseDiv", "Text", ""))
+        Dim shown As List(Of String) = Nothing, above, onTarget As Boolean
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.PMTextBBICreateLink.PerformClick(),
+                 Sub()
+                     Dim d = Application.OpenForms.OfType(Of WebElement.Editors.Form.FrmSelectLink)().FirstOrDefault(Function(f) f.Visible)
+                     If d Is Nothing OrElse shown IsNot Nothing Then Return
+                     Try
+                         above = d.TEFilter.Visible AndAlso d.TEFilter.Bottom <= d.TreeList.Top
+                         d.TEFilter.Text = "link"
+                         shown = AllNodes(d.TreeList.Nodes).Where(Function(n) n.Visible AndAlso n.Nodes.Count = 0).Select(Function(n) n.GetDisplayText(0)).ToList()
+                         d.TreeList.FocusedNode = AllNodes(d.TreeList.Nodes).First(Function(n) n.GetDisplayText(0) = "linkdest")
+                         d.Bar2.Strip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Target").PerformClick()
+                         onTarget = d.TabControlLink.SelectedTabPage Is d.Tab_Target
+                         d.RadioGroupTarget.SelectedIndex = 1
+                     Finally
+                         d.ButtonOk.PerformClick()
+                     End Try
+                 End Sub)
+        Assert.Equal({"linkdest", "linkfrom"}, shown.OrderBy(Function(n) n))
+        Assert.True(above AndAlso onTarget)
+        Dim link = pe.PageConnection.Page.FindElementByID(a).Properties("Text").Links.Values.Single()
+        Assert.Contains("linkdest", link.GetSitePath(Nothing))
+        Assert.Equal("_blank", link.Target.Target)
+        Fx.Drive(Sub() Assert.True(WebSite.UIAction.PageEdit.Save(pe)))
+        Assert.Contains("_blank", File.ReadAllText(Directory.GetFiles(Tools.Common.GlobalConfiguration.LocalRootPath, "linkfrom.dat", SearchOption.AllDirectories).Single()))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
 End Class

@@ -233,8 +233,9 @@ Namespace WebElement.Elements
             Return PropertyValue(propertyName)
         End Function
 
-        Friend Function Properties(propertyName As String) As Object
-            Return PropertyValue(propertyName)
+        ''' <summary>A text property (the link commands' target), or Nothing.</summary>
+        Friend Function Properties(propertyName As String) As DataType.LocalizableHtml
+            Return TryCast(PropertyValue(propertyName), DataType.LocalizableHtml)
         End Function
 
 #End Region

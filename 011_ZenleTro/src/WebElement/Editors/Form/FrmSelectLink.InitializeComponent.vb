@@ -1,7 +1,7 @@
 Namespace WebElement.Editors.Form
     ' Builds the controls that FrmSelectLink.Designer.vb declares (that designer file holds no
-    ' InitializeComponent): layout as in the form's earlier designer, plus the advanced tab, the
-    ' filter box, the tree's columns and the handlers of the tab buttons and the filter.
+    ' InitializeComponent), laid out as their names pair them (each page's layout root and items,
+    ' the form's tool bar and layout), and the handlers of the tab buttons and the filter.
     Partial Class FrmSelectLink
 
         <System.Diagnostics.DebuggerStepThrough()>
@@ -118,48 +118,48 @@ Namespace WebElement.Editors.Form
             Me.BaseName.Name = "BaseName"
             Me.FullName.Name = "FullName"
             Me.TypeNode.Name = "TypeNode"
+            ' The link page: the filter box above the tree of the site's pages, the language of a page link,
+            ' then an address outside the site (its protocol and its text).
+            Me.LayoutControlGroup1.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem10, Me.LayoutControlItem4, Me.LayoutControlItem1, Me.LayoutLanguage, Me.LayoutAuto, Me.LayoutControlItem3, Me.LayoutControlItem5, Me.LayoutTextEditExterneLink})
             Me.LayoutControlGroup1.Location = New System.Drawing.Point(0, 0)
             Me.LayoutControlGroup1.Name = "Root"
-            Me.LayoutControlGroup1.Size = New System.Drawing.Size(357, 461)
-            Me.LayoutControlItem7.Location = New System.Drawing.Point(0, 414)
-            Me.LayoutControlItem7.Name = "LayoutControlItem7"
-            Me.LayoutControlItem7.Size = New System.Drawing.Size(341, 37)
-            Me.LayoutControlGroup2.Location = New System.Drawing.Point(0, 0)
-            Me.LayoutControlGroup2.Name = "LayoutControlGroup2"
-            Me.LayoutControlGroup2.Size = New System.Drawing.Size(341, 295)
-            Me.LayoutControlItem4.Control = Me.LabelConsigne
-            Me.LayoutControlItem4.Location = New System.Drawing.Point(0, 47)
-            Me.LayoutControlItem4.Name = "LayoutControlItem4"
-            Me.LayoutControlItem4.Size = New System.Drawing.Size(329, 24)
-            Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 71)
-            Me.LayoutControlItem1.Name = "LayoutControlItem1"
-            Me.LayoutControlItem1.Size = New System.Drawing.Size(329, 192)
-            Me.LayoutControlItem6.Control = Me.DDL_languageListe
-            Me.LayoutControlItem6.Location = New System.Drawing.Point(0, 20)
-            Me.LayoutControlItem6.Name = "LayoutControlItem6"
-            Me.LayoutControlItem6.Size = New System.Drawing.Size(229, 23)
-            Me.LayoutControlItem9.Control = Me.AutoCultureCheck
-            Me.LayoutControlItem9.Location = New System.Drawing.Point(229, 20)
-            Me.LayoutControlItem9.Name = "LayoutControlItem9"
-            Me.LayoutControlItem9.Size = New System.Drawing.Size(100, 23)
-            Me.LayoutControlGroup3.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem3, Me.LayoutControlItem8, Me.LayoutControlItem10, Me.LayoutTextEditExterneLink})
-            Me.LayoutControlGroup3.Location = New System.Drawing.Point(0, 295)
-            Me.LayoutControlGroup3.Name = "LayoutControlGroup3"
-            Me.LayoutControlGroup3.Size = New System.Drawing.Size(341, 115)
-            Me.LayoutControlItem3.Control = Me.LabelControl1
-            Me.LayoutControlItem3.Location = New System.Drawing.Point(0, 0)
-            Me.LayoutControlItem3.Name = "LayoutControlItem3"
-            Me.LayoutControlItem3.Size = New System.Drawing.Size(307, 25)
-            Me.LayoutControlItem8.Location = New System.Drawing.Point(307, 0)
-            Me.LayoutControlItem8.Name = "LayoutControlItem8"
-            Me.LayoutControlItem8.Size = New System.Drawing.Size(22, 25)
-            Me.LayoutControlItem10.Location = New System.Drawing.Point(0, 49)
+            Me.LayoutControlGroup1.Size = New System.Drawing.Size(356, 408)
+            Me.LayoutControlItem10.Control = Me.TEFilter
+            Me.LayoutControlItem10.Location = New System.Drawing.Point(0, 0)
             Me.LayoutControlItem10.Name = "LayoutControlItem10"
-            Me.LayoutControlItem10.Size = New System.Drawing.Size(329, 24)
+            Me.LayoutControlItem10.Size = New System.Drawing.Size(356, 26)
+            Me.LayoutControlItem10.Text = "Filter"
+            Me.LayoutControlItem4.Control = Me.LabelConsigne
+            Me.LayoutControlItem4.Location = New System.Drawing.Point(0, 26)
+            Me.LayoutControlItem4.Name = "LayoutControlItem4"
+            Me.LayoutControlItem4.Size = New System.Drawing.Size(356, 20)
+            Me.LayoutControlItem1.Location = New System.Drawing.Point(0, 46)
+            Me.LayoutControlItem1.Name = "LayoutControlItem1"
+            Me.LayoutControlItem1.Size = New System.Drawing.Size(356, 290)
+            Me.LayoutLanguage.Control = Me.DDL_languageListe
+            Me.LayoutLanguage.Location = New System.Drawing.Point(0, 336)
+            Me.LayoutLanguage.Name = "LayoutLanguage"
+            Me.LayoutLanguage.Size = New System.Drawing.Size(256, 26)
+            Me.LayoutLanguage.Text = "Language"
+            Me.LayoutAuto.Control = Me.AutoCultureCheck
+            Me.LayoutAuto.Location = New System.Drawing.Point(256, 336)
+            Me.LayoutAuto.Name = "LayoutAuto"
+            Me.LayoutAuto.Size = New System.Drawing.Size(100, 26)
+            Me.LayoutControlItem3.Control = Me.LabelControl1
+            Me.LayoutControlItem3.Location = New System.Drawing.Point(0, 362)
+            Me.LayoutControlItem3.Name = "LayoutControlItem3"
+            Me.LayoutControlItem3.Size = New System.Drawing.Size(356, 20)
+            Me.LayoutControlItem5.Control = Me.DDBFreeUrlType
+            Me.LayoutControlItem5.Location = New System.Drawing.Point(0, 382)
+            Me.LayoutControlItem5.Name = "LayoutControlItem5"
+            Me.LayoutControlItem5.Size = New System.Drawing.Size(90, 26)
             Me.LayoutTextEditExterneLink.Control = Me.TextEditExterneLink
-            Me.LayoutTextEditExterneLink.Location = New System.Drawing.Point(0, 25)
+            Me.LayoutTextEditExterneLink.Location = New System.Drawing.Point(90, 382)
             Me.LayoutTextEditExterneLink.Name = "LayoutTextEditExterneLink"
-            Me.LayoutTextEditExterneLink.Size = New System.Drawing.Size(329, 24)
+            Me.LayoutTextEditExterneLink.Size = New System.Drawing.Size(266, 26)
+            Me.LabelConsigne.Text = "Choose the page the link opens:"
+            Me.LabelControl1.Text = "Or an address outside the site:"
+            Me.AutoCultureCheck.Properties.Caption = "Auto"
             Me.Tab_Target.Controls.Add(Me.LayoutControl2)
             Me.Tab_Target.Name = "Tab_Target"
             Me.LayoutControl2.Controls.Add(Me.CheckEditLeftAuto)
@@ -246,19 +246,33 @@ Namespace WebElement.Editors.Form
             Me.LayoutControl3.Dock = System.Windows.Forms.DockStyle.Fill
             Me.LayoutControl3.Controls.Add(Me.CBEAttrRel)
             Me.CBEAttrRel.Name = "CBEAttrRel"
-            Me.TabControlLink.Location = New System.Drawing.Point(0, 0)
-            Me.TabControlLink.Size = New System.Drawing.Size(364, 490)
-            Me.TabControlLink.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
+            ' The advanced page: the link's rel attribute.
+            Me.LayoutControl3.Root = Me.LayoutControlGroup2
+            Me.LayoutControlGroup2.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem2, Me.EmptySpaceItem3})
+            Me.LayoutControlGroup2.Name = "Root"
+            Me.LayoutControlGroup2.Size = New System.Drawing.Size(356, 408)
+            Me.LayoutControlItem2.Control = Me.CBEAttrRel
+            Me.LayoutControlItem2.Location = New System.Drawing.Point(0, 0)
+            Me.LayoutControlItem2.Name = "LayoutControlItem2"
+            Me.LayoutControlItem2.Size = New System.Drawing.Size(356, 26)
+            Me.LayoutControlItem2.Text = "rel"
+            Me.EmptySpaceItem3.Location = New System.Drawing.Point(0, 26)
+            Me.EmptySpaceItem3.Name = "EmptySpaceItem3"
+            Me.EmptySpaceItem3.Size = New System.Drawing.Size(356, 382)
+            ' The target page: the window the link opens in, and the popup's size, place and options.
+            Me.RadioGroupTarget.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem("_top", "Same window"), New DevExpress.XtraEditors.Controls.RadioGroupItem("_blank", "New window"), New DevExpress.XtraEditors.Controls.RadioGroupItem("_popup", "Popup window")})
+            Me.CheckedListBoxOptions.Items.AddRange(New DevExpress.XtraEditors.Controls.CheckedListBoxItem() {New DevExpress.XtraEditors.Controls.CheckedListBoxItem("resizable", "Resizable"), New DevExpress.XtraEditors.Controls.CheckedListBoxItem("toolbar", "Tool bar"), New DevExpress.XtraEditors.Controls.CheckedListBoxItem("location", "Address bar"), New DevExpress.XtraEditors.Controls.CheckedListBoxItem("directories", "Directories"), New DevExpress.XtraEditors.Controls.CheckedListBoxItem("status", "Status bar"), New DevExpress.XtraEditors.Controls.CheckedListBoxItem("menubar", "Menu bar"), New DevExpress.XtraEditors.Controls.CheckedListBoxItem("scrollbars", "Scroll bars")})
+            Me.GroupePopup.Text = "Popup window"
+            Me.LayoutControlItem12.Text = "Width"
+            Me.LayoutControlItem13.Text = "Height"
+            Me.LayoutControlItem14.Text = "Top"
+            Me.LayoutControlItem15.Text = "Left"
+            Me.CheckEditTopAuto.Properties.Caption = "Auto"
+            Me.CheckEditLeftAuto.Properties.Caption = "Auto"
             Me.ButtonOk.Text = "OK"
             Me.ButtonOk.DialogResult = System.Windows.Forms.DialogResult.OK
-            Me.ButtonOk.Location = New System.Drawing.Point(196, 496)
-            Me.ButtonOk.Size = New System.Drawing.Size(80, 24)
-            Me.ButtonOk.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
             Me.ButtonCancel.Text = "Cancel"
             Me.ButtonCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-            Me.ButtonCancel.Location = New System.Drawing.Point(280, 496)
-            Me.ButtonCancel.Size = New System.Drawing.Size(80, 24)
-            Me.ButtonCancel.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
             Me.BMPopUp.Form = Me
             Me.DDBFreeUrlType.DropDownControl = Me.PMProtocol
             Me.PMProtocol.Manager = Me.BMPopUp
@@ -266,9 +280,48 @@ Namespace WebElement.Editors.Form
             Me.AcceptButton = Me.ButtonOk
             Me.CancelButton = Me.ButtonCancel
             Me.ClientSize = New System.Drawing.Size(364, 526)
-            Me.Controls.Add(Me.TabControlLink)
-            Me.Controls.Add(Me.ButtonOk)
-            Me.Controls.Add(Me.ButtonCancel)
+            ' The form: its tool bar (the three pages, whose tab headers are hidden, and the language) above
+            ' the pages, then the link they make and the buttons.
+            Me.BMToolBar.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.Bar2})
+            Me.BarDockControl1.Dock = System.Windows.Forms.DockStyle.Top
+            Me.BMToolBar.DockControls.Add(Me.BarDockControl1)
+            Me.BMToolBar.Form = Me
+            Me.BMToolBar.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BBIOpenTabLink, Me.BBIOpenTabWindow, Me.BBIOpenTabAdv, Me.BSILangue})
+            Me.Bar2.BarName = "Tools"
+            Me.Bar2.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+            Me.Bar2.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BBIOpenTabLink), New DevExpress.XtraBars.LinkPersistInfo(Me.BBIOpenTabWindow), New DevExpress.XtraBars.LinkPersistInfo(Me.BBIOpenTabAdv), New DevExpress.XtraBars.LinkPersistInfo(Me.BSILangue)})
+            Me.BBIOpenTabLink.Caption = "Link"
+            Me.BBIOpenTabWindow.Caption = "Target"
+            Me.BBIOpenTabAdv.Caption = "Advanced"
+            Me.LayoutControl4.Dock = System.Windows.Forms.DockStyle.Fill
+            Me.LayoutControl4.Name = "LayoutControl4"
+            Me.LayoutControl4.Root = Me.LayoutControlGroup3
+            Me.LayoutControlGroup3.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.LayoutControlItem6, Me.LayoutControlItem9, Me.EmptySpaceItem2, Me.LayoutControlItem7, Me.LayoutControlItem8})
+            Me.LayoutControlGroup3.Name = "Root"
+            Me.LayoutControlGroup3.Size = New System.Drawing.Size(364, 501)
+            Me.LayoutControlItem6.Control = Me.TabControlLink
+            Me.LayoutControlItem6.Location = New System.Drawing.Point(0, 0)
+            Me.LayoutControlItem6.Name = "LayoutControlItem6"
+            Me.LayoutControlItem6.Size = New System.Drawing.Size(364, 443)
+            Me.LayoutControlItem9.Control = Me.TEResult
+            Me.LayoutControlItem9.Location = New System.Drawing.Point(0, 443)
+            Me.LayoutControlItem9.Name = "LayoutControlItem9"
+            Me.LayoutControlItem9.Size = New System.Drawing.Size(364, 26)
+            Me.LayoutControlItem9.Text = "Link"
+            Me.EmptySpaceItem2.Location = New System.Drawing.Point(0, 469)
+            Me.EmptySpaceItem2.Name = "EmptySpaceItem2"
+            Me.EmptySpaceItem2.Size = New System.Drawing.Size(196, 32)
+            Me.LayoutControlItem7.Control = Me.ButtonOk
+            Me.LayoutControlItem7.Location = New System.Drawing.Point(196, 469)
+            Me.LayoutControlItem7.Name = "LayoutControlItem7"
+            Me.LayoutControlItem7.Size = New System.Drawing.Size(84, 32)
+            Me.LayoutControlItem8.Control = Me.ButtonCancel
+            Me.LayoutControlItem8.Location = New System.Drawing.Point(280, 469)
+            Me.LayoutControlItem8.Name = "LayoutControlItem8"
+            Me.LayoutControlItem8.Size = New System.Drawing.Size(84, 32)
+            Me.TEResult.Properties.ReadOnly = True
+            Me.Controls.Add(Me.LayoutControl4)
+            Me.Controls.Add(Me.BarDockControl1)
             Me.Name = "FrmSelectLink"
             Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         End Sub
