@@ -60,6 +60,8 @@ namespace DevExpress.XtraEditors
             base.OnClick(e);
             var menu = DropDownControl as ContextMenuStrip;
             if (menu != null) menu.Show(this, new Point(0, Height));
+            var popup = DropDownControl as DevExpress.XtraBars.IDXDropDownControl;
+            if (popup != null) popup.ShowPopupFrom(null, PointToScreen(new Point(0, Height)));
         }
     }
 

@@ -66,6 +66,9 @@ namespace DevExpress.XtraEditors
 
         protected virtual RepositoryItemTextEdit CreateRepositoryItem() { return new RepositoryItemTextEdit(); }
 
+        // A click in the text is taken by DevExpress's inner text box: the edit itself reports no mouse capture change.
+        protected override void OnMouseCaptureChanged(EventArgs e) { }
+
         internal void UseProperties(RepositoryItem item)
         {
             if (_properties != null) { _properties.PropertiesChanged -= Properties_Changed; }

@@ -277,6 +277,18 @@ Namespace WebElement.Editors.Form
             Me.DDBFreeUrlType.DropDownControl = Me.PMProtocol
             Me.PMProtocol.Manager = Me.BMPopUp
             Me.PMProtocol.AddItems(New DevExpress.XtraBars.BarItem() {Me.FreeUrlTypeLocal, Me.FreeUrlTypeHttp, Me.FreeUrlTypeHttps, Me.FreeUrlTypeMail, Me.FreeUrlTypeJS})
+            ' The protocols of an outside address: captions and prefixes as SelectAndRemoveFreeUrlType names them.
+            Me.DDBFreeUrlType.Text = "LOCAL :"
+            Me.FreeUrlTypeLocal.Caption = "LOCAL :"
+            Me.FreeUrlTypeLocal.Tag = ""
+            Me.FreeUrlTypeHttp.Caption = "HTTP :"
+            Me.FreeUrlTypeHttp.Tag = "http://"
+            Me.FreeUrlTypeHttps.Caption = "HTTPS :"
+            Me.FreeUrlTypeHttps.Tag = "https://"
+            Me.FreeUrlTypeMail.Caption = "MAIL :"
+            Me.FreeUrlTypeMail.Tag = "mailto:"
+            Me.FreeUrlTypeJS.Caption = "JS :"
+            Me.FreeUrlTypeJS.Tag = "javascript:"
             Me.AcceptButton = Me.ButtonOk
             Me.CancelButton = Me.ButtonCancel
             Me.ClientSize = New System.Drawing.Size(364, 526)
@@ -293,6 +305,8 @@ Namespace WebElement.Editors.Form
             Me.BBIOpenTabLink.Caption = "Link"
             Me.BBIOpenTabWindow.Caption = "Target"
             Me.BBIOpenTabAdv.Caption = "Advanced"
+            Me.BSILangue.Caption = "Language"
+            Me.BSILangue.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
             Me.LayoutControl4.Dock = System.Windows.Forms.DockStyle.Fill
             Me.LayoutControl4.Name = "LayoutControl4"
             Me.LayoutControl4.Root = Me.LayoutControlGroup3
