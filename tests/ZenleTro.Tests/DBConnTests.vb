@@ -45,6 +45,5 @@ Public Class DBConnTests
         Assert.Contains("'engine'" & vbTab & "=> 'MySQL'", online)
         Assert.Contains("=> 'db.example.test'", online)
         Assert.Contains("=> 'secret'", online)
-        Assert.Contains("function oe_db_connect()", php)
     End Sub
 End Class

@@ -15,16 +15,3 @@ $oeDBConnections = array(
 /*__CONNECTION_LOCAL_END*/
 	),
 );
-
-// Opens the connection in force (PDO): the local one when the site is served from this computer,
-// the online one otherwise; null when that connection is not set.
-function oe_db_connect() {
-	global $oeDBConnections;
-	$host = isset($_SERVER['SERVER_NAME']) ? $_SERVER['SERVER_NAME'] : 'localhost';
-	$c = $oeDBConnections[in_array($host, array('localhost', '127.0.0.1')) ? 'local' : 'online'];
-	if (isset($c['not_set'])) return null;
-	if ($c['engine'] == 'SQLite') {
-		return new PDO('sqlite:' . dirname(__FILE__) . '/../../../' . $c['dbname']);
-	}
-	return new PDO('mysql:host=' . $c['server'] . ';port=' . $c['port'] . ';dbname=' . $c['dbname'], $c['user'], $c['pw']);
-}
