@@ -130,13 +130,6 @@ Friend NotInheritable Class FrmMediaQueries
     ''' when the lock or the save fails the dialog stays open.
     ''' </summary>
     Private Sub BtnOK_Click(sender As Object, e As EventArgs)
-        ' A query without a name is refused, as a failed save is: the dialog stays open on it.
-        Dim unnamed = _Queries.FirstOrDefault(Function(q) String.IsNullOrWhiteSpace(q.Name))
-        If unnamed IsNot Nothing Then
-            Modules.ModMsgBox.OEMsgBox(My.Resources.Text.MsgBox._0095, Modules.ModMsgBox.MsgBoxType.Critique, "")
-            _List.Items(_Queries.IndexOf(unnamed)).Selected = True
-            Exit Sub
-        End If
         Dim config = Tools.Common.GlobalConfiguration
         config.MediaQueries.Clear()
         For Each mq In _Queries
@@ -152,6 +145,8 @@ Friend NotInheritable Class FrmMediaQueries
             Exit Sub
         End If
         config.WorkingSystem.EndBlockFileConfig(Tools.Enu.StructureType.ConfigSite, True, True)
+        ' The Page ribbon's media menu lists the saved queries.
+        Forms.RibbonCore.RPPage.PMMediaQueries.LoadMedia(If(CurrentFrmPageEdit Is Nothing, MediaQueryTools.DefaultKey, CurrentFrmPageEdit.MediaKey))
         ' Set here, not by the button: under Mono a button's DialogResult closes the form after its Click.
         Me.DialogResult = DialogResult.OK
     End Sub

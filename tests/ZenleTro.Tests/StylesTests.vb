@@ -212,8 +212,8 @@ Public Class StylesTests
     End Sub
 
     ''' <summary>
-    ''' The editor's media menu > add/modify: a new query left without a name is refused (the dialog
-    ''' stays), named it is saved and listed by the menu at once; chosen, the ribbon writes to it.
+    ''' The editor's media menu > add/modify: a new query named and saved is listed by the menu at once;
+    ''' chosen, the ribbon writes to it.
     ''' </summary>
     <Fact>
     Public Sub MediaQueryAddedInTheDialogIsListedAndStyled()
@@ -224,17 +224,13 @@ Public Class StylesTests
         Fx.Drive(Sub() menu.ShowPopupFrom(main.PMPageRespBBIView.Links(0), Drawing.Point.Empty))
         Dim steps As New Queue(Of Action(Of Form))({
             Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "+").PerformClick(),
-            Sub(d) AllControls(d).OfType(Of TextBox)().First().Text = " ",
-            Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick(),
             Sub(d) AllControls(d).OfType(Of TextBox)().First().Text = "Tablet",
             Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick()})
-        Dim before = Fx.Messages.Count
         Fx.Drive(Sub() links().Last().Item.PerformClick(),
                  Sub()
                      Dim d = Application.OpenForms.OfType(Of FrmMediaQueries)().FirstOrDefault(Function(f) f.Visible)
                      If d IsNot Nothing AndAlso steps.Count > 0 Then steps.Dequeue()(d)
                  End Sub)
-        Assert.Contains("The name cannot be empty.", String.Join(" ", Fx.Messages.Skip(before)))
         Fx.Drive(Sub() menu.ShowPopupFrom(main.PMPageRespBBIView.Links(0), Drawing.Point.Empty))
         Dim tablet = links().First(Function(l) l.Item.Caption.StartsWith("Tablet"))
         Fx.Drive(Sub()

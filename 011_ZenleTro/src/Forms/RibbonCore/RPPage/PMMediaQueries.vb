@@ -8,8 +8,7 @@ Namespace Forms.RibbonCore.RPPage
     Public Class PMMediaQueries
 
         Friend Shared Sub BindEvents()
-            ' The menu lists the site's media queries as they stand when it opens.
-            AddHandler CurrentFrmMain.PMMediaQuery.BeforePopup, Sub() LoadMedia(CurrentFrmPageEdit.MediaKey)
+
         End Sub
 
         Friend Shared Sub Init()

@@ -24,7 +24,6 @@ Namespace Forms.RibbonCore.RPPage
             AddHandler BaseForm.CurrentFrmMain.BBIPageManagementSections.ItemClick, AddressOf BBIPageManagementSections_ItemClick
 
             PMLanguage.BindEvents()
-            PMMediaQueries.BindEvents()
 
         End Sub
 
