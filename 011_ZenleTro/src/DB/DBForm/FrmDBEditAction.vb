@@ -17,7 +17,7 @@ Namespace DB.DBForm
         Private ReadOnly _DynS As PageDynStructure
         Private ReadOnly _Name As New TextBox
         Private ReadOnly _Condition As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
-        Private ReadOnly _ConditionNot As New CheckBox With {.Text = "NOT"}
+        Private ReadOnly _ConditionNot As New CheckBox With {.Text = My.Resources.Text.Other._0341}
         Private ReadOnly _Filter As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
         Private ReadOnly _ParamControls As New Dictionary(Of String, Control)
         Private ReadOnly _ColumnControls As New Dictionary(Of DB.DBSrc.DBColumn, Control)
@@ -32,7 +32,7 @@ Namespace DB.DBForm
             If isNew Then
                 Dim typeName As String = ActionTypes(0)
                 If Not FrmDBInputChoice.Input(parentForm, typeName, False, New List(Of String)(ActionTypes), Nothing,
-                                              FrmDBInputChoice.EnuType.Text, ActionTypes(0), "Type:", "New action", False) Then Return Nothing
+                                              FrmDBInputChoice.EnuType.Text, ActionTypes(0), My.Resources.Text.Other._0106 & ":", My.Resources.Text.Other._0342, False) Then Return Nothing
                 action = NewAction(typeName, ds)
                 If action Is Nothing Then Return Nothing
             End If
@@ -75,16 +75,16 @@ Namespace DB.DBForm
         End Function
 
         Private Sub New(ds As PageDynStructure, action As DBActionBase)
-            MyBase.New("Action: " & action.Type, 520, 420)
+            MyBase.New(My.Resources.Text.Other._0343 & ": " & action.Type, 520, 420)
             _DynS = ds
             _Action = action
-            AddRow("Name:", _Name).Text = action.Name(False)
+            AddRow(My.Resources.Text.Other._0105 & ":", _Name).Text = action.Name(False)
             _Condition.Items.Add("")
             For Each c In ds.DynConditions
                 _Condition.Items.Add(c.Name(False))
             Next
             _Condition.SelectedItem = If(action.Condition Is Nothing, "", action.Condition.Name(False))
-            AddRow("Condition:", _Condition)
+            AddRow(My.Resources.Text.Other._0110 & ":", _Condition)
             AddRow("", _ConditionNot).Checked = action.ConditionNOT
             ' A data action (delete, modify) acts on the rows its filter selects.
             If TypeOf action Is DBActionDataBase Then
@@ -93,7 +93,7 @@ Namespace DB.DBForm
                     _Filter.Items.Add(f.Name(False))
                 Next
                 _Filter.SelectedItem = If(action.Filter Is Nothing, "", action.Filter.Name(False))
-                AddRow("Filter:", _Filter)
+                AddRow(My.Resources.Text.Other._0340 & ":", _Filter)
             End If
             ' An insert/update writes the columns given a value (their tables follow); with a
             ' filter it updates the rows the filter selects, else it inserts a row. Keys are never written.

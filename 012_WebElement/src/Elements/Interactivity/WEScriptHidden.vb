@@ -31,7 +31,7 @@ Namespace Elements.Interactivity
         End Sub
 
         Protected Overrides Sub OnOpen()
-            ElementInfo.UserInfos.CurrentCaption = My.Resources.text.LocalizableOpen.ScriptHidden
+            ElementInfo.UserInfos.CurrentCaption = My.Resources.text.LocalizableOpen._0336
             ElementInfo.Version = New Version(1, 0)
             ElementInfo.Group = ElementInfo.EnuGroup.Script
             ElementInfo.UserInfos.CurrentGroup = "NBGroupScript"

@@ -2073,5 +2073,29 @@ Namespace My.Resources.Text
             End Get
         End Property
 
+        Friend Shared ReadOnly Property _0340() As String
+            Get
+                Return ResourceManager.GetString("_0340", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0341() As String
+            Get
+                Return ResourceManager.GetString("_0341", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0342() As String
+            Get
+                Return ResourceManager.GetString("_0342", resourceCulture)
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property _0343() As String
+            Get
+                Return ResourceManager.GetString("_0343", resourceCulture)
+            End Get
+        End Property
+
     End Class
 End Namespace

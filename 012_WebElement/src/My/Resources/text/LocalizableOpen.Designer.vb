@@ -80,9 +80,9 @@ Namespace My.Resources.text
             End Get
         End Property
 
-        Friend Shared ReadOnly Property ScriptHidden() As String
+        Friend Shared ReadOnly Property _0336() As String
             Get
-                Return ResourceManager.GetString("ScriptHidden", resourceCulture)
+                Return ResourceManager.GetString("_0336", resourceCulture)
             End Get
         End Property
     End Class
