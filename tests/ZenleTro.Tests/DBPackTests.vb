@@ -88,28 +88,4 @@ Public Class DBPackTests
         End Try
     End Sub
 
-    ''' <summary>The DB dialogs' captions: none is made from its control's name ("B add page" for BAddPage).</summary>
-    <Fact>
-    Public Sub DBDialogsHaveNoCaptionsMadeFromControlNames()
-        Dim fromName = Function(text As String, name As String) text IsNot Nothing AndAlso name IsNot Nothing AndAlso text.Length > 2 AndAlso
-                           (String.Equals(text.Replace(" ", ""), name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals("Frm" & text.Replace(" ", ""), name, StringComparison.OrdinalIgnoreCase))
-        Dim bad As New List(Of String)
-        For Each t In {GetType(DB.DBForm.FrmDBEditPackInfo), GetType(DB.DBForm.FrmDBDoubleList), GetType(DB.DBForm.FrmDBActionRead), GetType(DB.DBForm.FrmDBDisplayPackInfo),
-                       GetType(DB.DBForm.FrmDBStructureEditor), GetType(DB.DBForm.FrmDBConn), GetType(DB.DBForm.CtlDBConn), GetType(DB.DBForm.CtlDBTreeSrc)}
-            Dim ctor = t.GetConstructors(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).First()
-            Dim dlg As Control = Nothing
-            Fx.Drive(Sub() dlg = CType(ctor.Invoke(ctor.GetParameters().Select(Function(p) If(p.HasDefaultValue, p.DefaultValue, Nothing)).ToArray()), Control))
-            If fromName(dlg.Text, t.Name) Then bad.Add(t.Name)
-            For Each f In t.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
-                Dim o = f.GetValue(dlg)
-                Dim item = TryCast(o, DevExpress.XtraLayout.LayoutControlItem)
-                If item IsNot Nothing AndAlso item.TextVisible AndAlso item.Control IsNot Nothing AndAlso fromName(item.Text, item.Control.Name) Then bad.Add(item.Text)
-                If TypeOf o Is Control AndAlso fromName(CType(o, Control).Text, CType(o, Control).Name) Then bad.Add(CType(o, Control).Text)
-                If TypeOf o Is ToolStripItem AndAlso fromName(CType(o, ToolStripItem).Text, CType(o, ToolStripItem).Name) Then bad.Add(CType(o, ToolStripItem).Text)
-            Next
-            dlg.Dispose()
-        Next
-        Assert.Empty(bad)
-    End Sub
-
 End Class

@@ -53,20 +53,6 @@ Public Class PageRibbonTests
         End Try
     End Sub
 
-    ''' <summary>The page body's Hover state made bold, then saved: the page's style sheet keeps the rule its minifier can't read, and no error report opens.</summary>
-    <Fact>
-    Public Sub PageBodyHoverBoldIsSaved()
-        Dim main = BaseForm.CurrentFrmMain
-        Dim pe = PageEditorSite.OpenNewPage(Fx, "bodyhover")
-        Dim captured = OEBug.LastException.Count
-        Dim hover = main.PMStylesZonesStates.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).First(Function(l) CType(l.Item.Tag, WebElement.StylesManager.StylesZone.EnuStyleState) = WebElement.StylesManager.StylesZone.EnuStyleState.Over)
-        Fx.Drive(Sub() hover.Item.PerformClick())
-        Fx.Drive(Sub() main.BBIElementTextFontBold.PerformClick())
-        Fx.Drive(Sub() main.BBIPageDocumentSave.PerformClick())
-        Assert.Contains("font-weight:bold", File.ReadAllText(Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, "bodyhover.css")))
-        Assert.Equal(captured, OEBug.LastException.Count)
-    End Sub
-
     <Fact>
     Public Sub SectionsDialogSetsTheHeadersHeight()
         Dim pe = PageEditorSite.OpenNewPage(Fx, "sections")

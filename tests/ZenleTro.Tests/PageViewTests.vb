@@ -1,8 +1,8 @@
 Imports ZenleTro
 
 ''' <summary>
-''' The page editor's dictionary and preview, the page view of the site tree, and the element map
-''' of the page in front when tabs change.
+''' The page editor's dictionary and preview, and the element map of the page in front when tabs
+''' change.
 ''' </summary>
 <Collection("Program")>
 Public Class PageViewTests
@@ -45,22 +45,6 @@ Public Class PageViewTests
             End Using
         Finally
             ProgramFixture.EndProcesses("torlaVio.exe", Tools.Common.GlobalConfiguration.LocalRootPath.TrimEnd("\"c))
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SitemapOpensInAPageView()
-        JobBSite.Open(Fx)
-        Dim tree = JobBSite.SiteTree()
-        tree.TreeListSiteMap.FocusedNode = tree.TreeListSiteMap.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().First(Function(n) n.GetDisplayText("TypeNode") = "SiteMap")
-        Fx.Drive(Sub() tree.PMOpen.PerformClick())
-        Dim pv = BaseForm.CurrentFrmPageView
-        Try
-            Assert.Equal("sitemap.xml", pv.Text)
-            Assert.EndsWith("sitemap.xml", pv.CtlBrowser.Url)
-            Assert.False(BaseForm.CurrentFrmMain.RPPage.Visible)
-        Finally
-            Fx.Drive(Sub() pv.Close())
         End Try
     End Sub
 

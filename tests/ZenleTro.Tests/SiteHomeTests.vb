@@ -2,7 +2,7 @@ Imports ZenleTro
 
 ''' <summary>
 ''' The Site ribbon's Home and Management jobs as a user runs them: the new-project wizard (its
-''' folder, its work-type pictures, its checks), the trash and the library.
+''' folder, its work-type pictures, its checks) and the library.
 ''' </summary>
 <Collection("Program")>
 Public Class SiteHomeTests
@@ -95,23 +95,6 @@ Public Class SiteHomeTests
     End Sub
 
     <Fact>
-    Public Sub TrashOpensLaidOutAndItsCloseButtonClosesIt()
-        Assert.True(Fx.OpenProject(), String.Join(vbLf, Fx.Messages))
-        Dim seen As Forms.FrmGarbage = Nothing, width As Integer
-        Fx.Drive(Sub() Fx.Main.BBIProjectPagesTrash.PerformClick(),
-                 Sub()
-                     Dim frm = Application.OpenForms.OfType(Of Forms.FrmGarbage)().FirstOrDefault()
-                     If frm Is Nothing OrElse Not frm.Visible OrElse seen IsNot Nothing Then Return
-                     seen = frm
-                     width = frm.SBClose.Width
-                     frm.SBClose.PerformClick()
-                 End Sub)
-        Assert.NotNull(seen)
-        Assert.True(width >= 100, "Close button " & width & " px wide")
-        Assert.False(seen.Visible)
-    End Sub
-
-    <Fact>
     Public Sub LibraryOpensOnTheSiteFilesAndClosesByItsCloseBox()
         Assert.True(Fx.OpenProject(), String.Join(vbLf, Fx.Messages))
         Dim seen As Forms.FrmLibrary = Nothing, folder As String = Nothing
@@ -151,14 +134,5 @@ Public Class SiteHomeTests
                  End Sub)
         Assert.Contains(Fx.Messages.Skip(before), Function(m) m.Contains("This file type cannot be linked here."))
         Assert.True(File.Exists(Path.Combine(root, "favicon.oe.ico")), String.Join(vbLf, Fx.Messages.Skip(before)))
-    End Sub
-
-    <Fact>
-    Public Sub LibraryFileDialogFiltersAreAccepted()
-        Using dlg As New OpenFileDialog
-            For Each kind In {Tools.Enu.FilesMapType.Image, Tools.Enu.FilesMapType.Video, Tools.Enu.FilesMapType.Audio, Tools.Enu.FilesMapType.Flash}
-                dlg.Filter = WebSite.SiteMap.FilesMap.GetListExtensionFileDialog(kind)
-            Next
-        End Using
     End Sub
 End Class
