@@ -18,10 +18,6 @@ Public Class DBActionTests
         Fx.Drive(Sub() WebSite.UIAction.PageEdit.CloseAll())
     End Sub
 
-    Private Shared Function Nodes(ns As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
-        Return ns.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
-    End Function
-
     ''' <summary>The control beside a label of a dialog's grid.</summary>
     Private Shared Function Field(dlg As Form, label As String) As Control
         Dim l = AllControls(dlg).OfType(Of Label).First(Function(x) x.Text.StartsWith(label))
@@ -58,7 +54,7 @@ Public Class DBActionTests
                      If forms.Last() IsNot frm Then Return
                      If todo.Count = 0 Then frm.Close() : Return
                      Dim tag = todo.Dequeue()(s)
-                     Dim all = Nodes(frm.TLMain.Nodes)
+                     Dim all = AllNodes(frm.TLMain.Nodes)
                      ' An array names the item's own node, anything else the add node below the node it tags.
                      frm.TLMain.FocusedNode = If(TypeOf tag Is Object(), all.First(Function(n) n.Tag Is CType(tag, Object())(0)), all.First(Function(n) n.Tag Is Nothing AndAlso n.ParentNode IsNot Nothing AndAlso n.ParentNode.Tag Is tag))
                      ' Posted: the dialog the double-click opens runs its own loop after this tick.

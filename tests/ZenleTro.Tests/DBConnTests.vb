@@ -8,20 +8,11 @@ Public Class DBConnTests
         Me.Fx = fx
     End Sub
 
-    Private Shared Function FindNode(nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes, typeName As String) As DevExpress.XtraTreeList.Nodes.TreeListNode
-        For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In nodes
-            If CStr(n.GetValue(9)) = typeName Then Return n
-            Dim found = FindNode(n.Nodes, typeName)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
     <Fact>
     Public Sub ConnectionDialogWritesSqlLoginForSQLiteAndMySql()
         Dim root As String = JobBSite.Open(Fx)
         Dim tree = JobBSite.SiteTree()
-        tree.TreeListSiteMap.FocusedNode = FindNode(tree.TreeListSiteMap.Nodes, "DBConn")
+        tree.TreeListSiteMap.FocusedNode = AllNodes(tree.TreeListSiteMap.Nodes).First(Function(n) CStr(n.GetValue(9)) = "DBConn")
         Dim done As Boolean
         Fx.Drive(Sub() tree.PMOpen.PerformClick(),
                  Sub()

@@ -13,14 +13,7 @@ Public Class DBStructureTests
     End Sub
 
     Private Shared Function AddNode(tree As DevExpress.XtraTreeList.TreeList, parentTag As Object) As DevExpress.XtraTreeList.Nodes.TreeListNode
-        Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
-        Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
-                                                                                 For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In ns
-                                                                                     all.Add(n) : walk(n.Nodes)
-                                                                                 Next
-                                                                             End Sub
-        walk(tree.Nodes)
-        Return all.First(Function(n) n.Tag Is Nothing AndAlso n.ParentNode IsNot Nothing AndAlso n.ParentNode.Tag Is parentTag AndAlso n.GetDisplayText(0) = DB.DBForm.DBFillLists.AddNodeName)
+        Return AllNodes(tree.Nodes).First(Function(n) n.Tag Is Nothing AndAlso n.ParentNode IsNot Nothing AndAlso n.ParentNode.Tag Is parentTag AndAlso n.GetDisplayText(0) = DB.DBForm.DBFillLists.AddNodeName)
     End Function
 
     <Fact>

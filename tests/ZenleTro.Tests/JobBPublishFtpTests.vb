@@ -26,25 +26,14 @@ Public Class JobBPublishFtpTests
         ftp.WebSiteUrl = "http://localhost/"
         Fx.Drive(Sub() WebSite.UIAction.Upload.OnlineUpload(False))
 
-        Dim sync As Process = Nothing, cmd As String = Nothing
-        For Each p In Process.GetProcesses()
-            Try
-                Dim line As String = File.ReadAllText($"/proc/{p.Id}/cmdline").Replace(vbNullChar, " ")
-                If line.Contains("SyncFTP.exe") AndAlso line.Contains(root) Then sync = p : cmd = line
-            Catch
-            End Try
-        Next
-        Try
-            Assert.NotNull(sync)
-            Dim table As String = Path.Combine(root, "Common", "DataFileSyncFtp.xml")
-            Assert.Contains($"-DataFilesPath={table} ", cmd)
-            Assert.Contains("-Hostname=localhost -Username=user -Password=secret ", cmd)
-            Assert.Contains("-ServerFolder=/www ", cmd)
-            Dim rows = ftp.OpenFtpDataTable(table).Rows.Cast(Of DataRow)()
-            Assert.Contains(rows, Function(r) r("Path").ToString() = "pub.htm" AndAlso r("Command").ToString() = "Add")
-        Finally
-            ' SyncFTP waits at its licence message: it is ended by its process id.
-            If sync IsNot Nothing Then sync.Kill()
-        End Try
+        ' SyncFTP waits at its licence message: it is ended, its command line kept.
+        Dim cmd As String = Nothing
+        Assert.True(ProgramFixture.EndProcesses("SyncFTP.exe", root, cmd))
+        Dim table As String = Path.Combine(root, "Common", "DataFileSyncFtp.xml")
+        Assert.Contains($"-DataFilesPath={table} ", cmd)
+        Assert.Contains("-Hostname=localhost -Username=user -Password=secret ", cmd)
+        Assert.Contains("-ServerFolder=/www ", cmd)
+        Dim rows = ftp.OpenFtpDataTable(table).Rows.Cast(Of DataRow)()
+        Assert.Contains(rows, Function(r) r("Path").ToString() = "pub.htm" AndAlso r("Command").ToString() = "Add")
     End Sub
 End Class

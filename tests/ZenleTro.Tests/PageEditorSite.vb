@@ -49,6 +49,11 @@ Friend Module PageEditorSite
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
+    ''' <summary>Tree nodes and every node below them.</summary>
+    Friend Function AllNodes(nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
+        Return nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
+    End Function
+
     Friend Function ErrorReports(fx As ProgramFixture) As String
         Return String.Join(vbLf, fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Function

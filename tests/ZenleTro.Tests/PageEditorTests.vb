@@ -133,10 +133,6 @@ Public Class PageEditorTests
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
 
-    Private Shared Function AllNodes(nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
-        Return nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
-    End Function
-
     <Fact>
     Public Sub TemplateMenuFollowsTheOpenPageAndChangesItsTemplate()
         Dim main = BaseForm.CurrentFrmMain

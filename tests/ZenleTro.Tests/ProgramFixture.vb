@@ -133,14 +133,14 @@ Public Class ProgramFixture
 
     ''' <summary>
     ''' Ends the processes the program started whose command line names exe and part (the program would close
-    ''' them by window messages, or they wait for ever here); True when there was one.
+    ''' them by window messages, or they wait for ever here); True when there was one, whose command line is cmd.
     ''' </summary>
-    Public Shared Function EndProcesses(exe As String, part As String) As Boolean
+    Public Shared Function EndProcesses(exe As String, part As String, Optional ByRef cmd As String = Nothing) As Boolean
         Dim found As Boolean
         For Each p In Process.GetProcesses()
             Try
                 Dim line As String = File.ReadAllText($"/proc/{p.Id}/cmdline")
-                If line.Contains(exe) AndAlso line.Contains(part) Then p.Kill() : found = True
+                If line.Contains(exe) AndAlso line.Contains(part) Then p.Kill() : found = True : cmd = line.Replace(vbNullChar, " ")
             Catch
             End Try
         Next
