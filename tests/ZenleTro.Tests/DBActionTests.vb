@@ -253,4 +253,36 @@ Public Class DBActionTests
         Assert.Contains("qty`,`title`) VALUES(", text)
     End Sub
 
+    <Fact>
+    Public Sub NewGetSelectsItsTickedColumns()
+        Dim ds As WebElement.PageDynStructure = Nothing
+        Dim cols As List(Of DB.DBSrc.DBColumn) = Nothing
+        ' A table with two columns (and its key), then a new Get given the two columns, its sort order left as it is.
+        Dim var = Run("get", {Function(s)
+                                  Dim t = DB.DBSrc.DBDatabase.MainDB.NewTable("books", True)
+                                  t.AddSText("author") : t.AddSInt("pages")
+                                  cols = t.Sources.SelectMany(Function(x) x.Columns).Where(Function(c) Not c.IsPrimaryID).ToList()
+                                  Return s.DynActions
+                              End Function, Function(s) s.DynEvents},
+                      Function(f)
+                          Dim choice = TryCast(f, DB.DBForm.FrmDBInputChoice)
+                          If choice IsNot Nothing Then
+                              AllControls(choice).OfType(Of ComboBox).Single().SelectedItem = "Get"
+                          ElseIf TypeOf f Is DB.DBForm.FrmDBEditAction Then
+                              CType(Field(f, cols(0).OEFullName() & ":"), CheckBox).Checked = True
+                              CType(Field(f, cols(1).OEFullName() & ":"), CheckBox).Checked = True
+                          ElseIf Not TypeOf f Is DB.DBForm.FrmDBActionRead Then
+                              Return False
+                          End If
+                          Click(f, "OK")
+                          Return True
+                      End Function, ds)
+        Dim get1 = ds.DynActions.OfType(Of DB.Actions.DBAGet).Single()
+        Assert.Equal(2, get1.SQLGet.SQLItems.Count)
+        Dim text = File.ReadAllText(var)
+        Assert.Contains("SELECT", text)
+        Assert.Contains("author`", text)
+        Assert.Contains("pages`", text)
+    End Sub
+
 End Class

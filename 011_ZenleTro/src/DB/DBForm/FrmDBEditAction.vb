@@ -36,15 +36,15 @@ Namespace DB.DBForm
                 action = NewAction(typeName, ds)
                 If action Is Nothing Then Return Nothing
             End If
-            Dim ok As Boolean
-            If TypeOf action Is DBAGet Then
-                ok = FrmDBActionRead.OpenDialog(parentForm, DirectCast(action, DBAGet))
-            Else
+            Dim ok As Boolean = True
+            ' A new Get is first given its columns (and filter), then its sort order in FrmDBActionRead.
+            If isNew OrElse Not TypeOf action Is DBAGet Then
                 Using f As New FrmDBEditAction(ds, action)
                     ok = f.ShowModal(parentForm)
                     If ok Then f.Apply()
                 End Using
             End If
+            If ok AndAlso TypeOf action Is DBAGet Then ok = FrmDBActionRead.OpenDialog(parentForm, DirectCast(action, DBAGet))
             If Not ok AndAlso isNew Then
                 action.Dispose()
                 Return Nothing
@@ -97,9 +97,11 @@ Namespace DB.DBForm
             End If
             ' An insert/update writes the columns given a value (their tables follow); with a
             ' filter it updates the rows the filter selects, else it inserts a row. Keys are never written.
-            If TypeOf action Is DBAModify Then
-                Dim items = DirectCast(action, DBAModify).SQLModify().ColumnItems
+            ' A Get reads the ticked columns, keys too.
+            If TypeOf action Is DBAModify OrElse TypeOf action Is DBAGet Then
+                Dim items = If(TypeOf action Is DBAGet, Nothing, DirectCast(action, DBAModify).SQLModify().ColumnItems)
                 For Each col In DB.DBSrc.DBDatabase.MainDB.GetAllColumns()
+                    If items Is Nothing Then _ColumnControls(col) = AddRow(col.OEFullName() & ":", New CheckBox) : Continue For
                     If col.IsPrimaryID Then Continue For
                     _ColumnControls(col) = AddRow(col.OEFullName() & ":", SourceCombo(ds, ColumnSrcID(DBSQLColumnItem.FindByColumn(col, items))))
                 Next
@@ -142,6 +144,10 @@ Namespace DB.DBForm
                 End If
             Next
             For Each kv In _ColumnControls
+                If TypeOf _Action Is DBAGet Then
+                    If DirectCast(kv.Value, CheckBox).Checked Then DirectCast(_Action, DBAGet).AddColumn(kv.Key)
+                    Continue For
+                End If
                 Dim modify = DirectCast(_Action, DBAModify)
                 Dim ci = DBSQLColumnItem.FindByColumn(kv.Key, modify.SQLModify().ColumnItems)
                 If StringEqual(ColumnSrcID(ci), kv.Value.Text) Then Continue For
