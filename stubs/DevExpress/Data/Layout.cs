@@ -572,6 +572,11 @@ namespace DevExpress.XtraLayout
                 area = AlignRect(area, s, lci.ControlAlignment);
             }
             ctl.Bounds = area;
+            // An auto-sized control wider than its item (Mono's AutoSize label grows to the right) takes the room of an
+            // empty space item just before it on its row, as DevExpress widens such an item into it.
+            if (ctl.AutoSize && ctl.Width > area.Width && lci.Parent != null)
+                foreach (BaseLayoutItem e in lci.Parent.Items)
+                    if (e is EmptySpaceItem && e.Location.Y == lci.Location.Y && e.Location.X + e.Width == lci.Location.X) ctl.Left = area.Right - Math.Min(ctl.Width, area.Width + e.Width);
             if (own != null) own[1] = ctl.Size;
             ctl.Visible = true;
         }
