@@ -55,6 +55,8 @@ namespace DevExpress.XtraRichEdit
     {
         private readonly List<Hyperlink> _links = new List<Hyperlink>();
         private static readonly Regex FieldLink = new Regex("HYPERLINK\\s+\"(?<uri>[^\"]*)\".*?\\\\fldrslt\\s*(?<text>(\\{[^{}]*\\}|[^{}])*)", RegexOptions.Singleline);
+        // A whole HYPERLINK field, replaced by its result group: WinForms' RichTextBox under Mono drops a field's text.
+        private static readonly Regex Field = new Regex("\\{\\\\field\\s*\\{\\\\\\*\\\\fldinst\\s+HYPERLINK[^{}]*\\}\\s*\\{\\\\fldrslt\\s*(?<text>(\\{[^{}]*\\}|[^{}])*)\\}\\s*\\}");
 
         public RichEditControl() { DetectUrls = false; }
 
@@ -76,7 +78,7 @@ namespace DevExpress.XtraRichEdit
                     string text = Regex.Replace(m.Groups["text"].Value, "\\\\[a-z]+-?\\d* ?|[{}]", "").Trim();
                     _links.Add(new Hyperlink(m.Groups["uri"].Value, text));
                 }
-                if (rtf.StartsWith("{\\rtf", StringComparison.Ordinal)) Rtf = rtf; else Text = rtf;
+                if (rtf.StartsWith("{\\rtf", StringComparison.Ordinal)) Rtf = Field.Replace(rtf, "{${text}}"); else Text = rtf;
             }
         }
 

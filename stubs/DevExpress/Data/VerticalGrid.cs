@@ -279,8 +279,15 @@ namespace DevExpress.XtraVerticalGrid
         public BaseRow GetRowByFieldName(string fieldName)
         {
             foreach (var g in AllItems(RootItem()))
-                if (g.PropertyDescriptor != null && g.PropertyDescriptor.Name == fieldName) return RowOf(g);
+                if (g.PropertyDescriptor != null && PathOf(g) == fieldName) return RowOf(g);
             return null;
+        }
+
+        // A nested property's field name is its path from the top property ("Font.Weight"), as in DevExpress.
+        private static string PathOf(GridItem g)
+        {
+            var p = g.Parent;
+            return p == null || p.PropertyDescriptor == null ? g.PropertyDescriptor.Name : PathOf(p) + "." + g.PropertyDescriptor.Name;
         }
 
         public PropertyDescriptor GetPropertyDescriptor(BaseRow row) { return row == null ? null : row.Item.PropertyDescriptor; }
