@@ -133,6 +133,32 @@ Public Class PageEditorTests
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
 
+    ''' <summary>
+    ''' The Property panel closed, the Selection ribbon leaves the Elements panel in front; a click on its tab, as the
+    ''' docking stand-in gets it, gives the panel the focus and its GotFocus brings the Page ribbon forward.
+    ''' </summary>
+    <Fact>
+    Public Sub ClickOnTheElementsPanelBringsThePageRibbon()
+        Dim main = BaseForm.CurrentFrmMain
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "elementsfocus")
+        PageEditorSite.Drop(Fx, pe, "WEText")
+        Dim tabs = PageEditorSite.AllControls(main.PanelContainerSelect).OfType(Of TabControl).First()
+        Fx.Drive(Sub()
+                     main.DockPanelProperty.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
+                     main.Ribbon.SelectedPage = main.RPPage
+                     main.Ribbon.SelectedPage = main.RPSelection
+                 End Sub)
+        Try
+            Assert.Same(main.DockPaneElements, tabs.SelectedTab.Tag)
+            Dim r = tabs.GetTabRect(tabs.SelectedIndex)
+            Dim onMouseDown = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Fx.Drive(Sub() onMouseDown.Invoke(tabs, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0)}))
+            Assert.Same(main.RPPage, main.Ribbon.SelectedPage)
+        Finally
+            Fx.Drive(Sub() main.DockPanelProperty.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible)
+        End Try
+    End Sub
+
     Private Shared Function AllNodes(nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes) As IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
         Return nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
     End Function

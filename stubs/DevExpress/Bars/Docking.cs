@@ -345,6 +345,7 @@ namespace DevExpress.XtraBars.Docking
             header.Controls.Add(caption);
             header.Controls.Add(headerButtons);
             Controls.Add(header);
+            caption.MouseDown += (s, e) => Focus();
             caption.MouseDown += (s, e) => { if (manager != null) manager.ActivePanel = this; };
         }
 
@@ -603,7 +604,7 @@ namespace DevExpress.XtraBars.Docking
             {
                 if (tabs == null)
                 {
-                    tabs = new TabControl { Dock = DockStyle.Fill };
+                    tabs = new PanelTabs { Dock = DockStyle.Fill };
                     tabs.Alignment = TabsPosition == TabsPosition.Top ? TabAlignment.Top : TabAlignment.Bottom;
                     tabs.SelectedIndexChanged += (s, e) =>
                     {
@@ -762,6 +763,16 @@ namespace DevExpress.XtraBars.Docking
                 height = Math.Min(height, Math.Max(room, Grip * 4));
             }
             base.SetBoundsCore(x, y, width, height, specified);
+        }
+
+        // A click on a tab gives its panel the focus (a hidden one can't take it: the tab's change activates it).
+        class PanelTabs : TabControl
+        {
+            protected override void OnMouseDown(MouseEventArgs e)
+            {
+                for (int i = 0; i < TabCount; i++) if (GetTabRect(i).Contains(e.Location)) ((DockPanel)TabPages[i].Tag).Focus();
+                base.OnMouseDown(e);
+            }
         }
     }
 }
