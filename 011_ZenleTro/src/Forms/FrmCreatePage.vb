@@ -13,16 +13,14 @@ Namespace Forms
 Friend NotInheritable Class FrmCreatePage
 
     Private _WebPageName As String
-    Private _rootPath As String = Tools.Path.GetStructurePath(Tools.Enu.StructureType.Data, "", "")
+    Private _rootPath As String
     Private _SectionsMedia As New SectionsMedia
 
     Public Sub New(Optional ByVal rootPath As String = "")
         InitializeComponent()
 
-        ' An empty rootPath keeps the pages folder as the root.
-        If Not String.IsNullOrEmpty(rootPath) Then
-            _rootPath = rootPath
-        End If
+        ' An empty rootPath is the site's root, where its pages are.
+        _rootPath = rootPath
         _WebPageName = Tools.File.SearchFileName(_rootPath, Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection, "page", ".dat")
         _WebPageName = Tools.Path.GetFileOrFolderName(_WebPageName, False).TrimEnd
         DisplayData()

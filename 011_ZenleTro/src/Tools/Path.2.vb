@@ -937,8 +937,12 @@ Namespace Tools
         ''' the join gives Nothing.
         ''' </summary>
         Public Shared Function CombinePath(leftPath As String, rightPath As String, Optional slashConverter As Char = "/") As String
-            ' A left path rooted at "/" (an absolute path off Windows) keeps its root.
-            Dim isRooted As Boolean = leftPath IsNot Nothing AndAlso leftPath.StartsWith("/")
+            ' A left path rooted at "/" or "\" (an absolute path off Windows, whatever slashConverter wrote it) keeps its root.
+            Dim isRooted As Boolean = leftPath IsNot Nothing AndAlso (leftPath.StartsWith("/") OrElse leftPath.StartsWith("\"))
+            ' A rooted right path already under the rooted left one (a full path, which IO.Path.Combine keeps as it
+            ' is on Windows) is not joined again; any other leading slash on the right is trimmed, as before.
+            If isRooted AndAlso rightPath IsNot Nothing AndAlso (rightPath.StartsWith("/") OrElse rightPath.StartsWith("\")) AndAlso
+                (FormatPath(rightPath) & "/").StartsWith(FormatPath(leftPath) & "/") Then leftPath = "/"
             leftPath = FormatPath(leftPath)
             If isRooted Then leftPath = "/" & leftPath
             rightPath = FormatPath(rightPath)

@@ -246,7 +246,8 @@ Friend NotInheritable Class LinksMap
         If linksMapConnection.LinksMap Is Nothing Then Return Nothing
         ' Unlike UpdateAllLinksMap, the delete runs before the renames, so deleteFolderPath must
         ' use the old naming.
-        Dim result = linksMapConnection.LinksMap.DeleteFolder(deleteFolderPath)
+        ' An empty path (no earlier copy in the trash) deletes nothing, as in DeletePage_and_RenamePage.
+        Dim result = If(String.IsNullOrEmpty(deleteFolderPath), New List(Of LinkAction), linksMapConnection.LinksMap.DeleteFolder(deleteFolderPath))
 
         For Each kvp As KeyValuePair(Of String, String) In listRenameLinkFolder
             Dim oldPath = kvp.Key
