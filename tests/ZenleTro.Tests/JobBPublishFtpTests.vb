@@ -47,4 +47,26 @@ Public Class JobBPublishFtpTests
             If sync IsNot Nothing Then sync.Kill()
         End Try
     End Sub
+
+    ''' <summary>The host-parameter upload (site settings' host parameters, FTPConnection.GetParam) queues a rooted local path.</summary>
+    <Fact>
+    Public Sub HostParameterUploadQueuesARootedPath()
+        Dim root As String = JobBSite.Open(Fx)
+        Dim ftp = CType(Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection, FTPConnection)
+        ftp.HostName = "localhost"
+        ftp.WebSiteUrl = "http://localhost/"
+        ' GetParam waits for SyncFTP.exe, which stops at its licence message: it is ended once started.
+        Dim killer As New Threading.Thread(Sub()
+                                               For i = 1 To 600
+                                                   If ProgramFixture.EndProcesses("SyncFTP.exe", root) Then Exit For
+                                                   Threading.Thread.Sleep(100)
+                                               Next
+                                           End Sub)
+        killer.Start()
+        Fx.Drive(Sub() ftp.GetParam())
+        killer.Join()
+        Dim local As String = ftp.OpenFtpDataTable(String.Empty).Rows(0)("LocalPath").ToString()
+        Assert.EndsWith("hostGetParam.php", local)
+        Assert.True(Path.IsPathRooted(local.Replace("\"c, "/"c)), local)
+    End Sub
 End Class

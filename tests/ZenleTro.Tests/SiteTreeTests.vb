@@ -39,6 +39,40 @@ Public Class SiteTreeTests
     End Sub
 
     <Fact>
+    Public Sub NewPageOnTheRootRefusesATakenName()
+        Dim root As String = JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "taken")
+        Dim before As Date = File.GetLastWriteTimeUtc(Path.Combine(root, "taken.dat"))
+        JobBSite.Focus()
+        Fx.Messages.Clear()
+        Dim result As DialogResult
+        AddThroughDialog(Of Forms.FrmCreatePage)(JobBSite.SiteTree().BarBtnItem_addFile,
+                                                 Sub(frm)
+                                                     frm.Txt_PageFileName.Text = "taken"
+                                                     frm.Btn_Ok.PerformClick()
+                                                     result = frm.DialogResult
+                                                     frm.Btn_Cancel.PerformClick()
+                                                 End Sub)
+        Assert.Single(Fx.Messages)
+        Assert.NotEqual(DialogResult.OK, result)
+        Assert.Equal(before, File.GetLastWriteTimeUtc(Path.Combine(root, "taken.dat")))
+    End Sub
+
+    ''' <summary>A folder with no earlier copy in the trash is deleted from the tree; the other pages stay in the links map.</summary>
+    <Fact>
+    Public Sub DeleteFolderKeepsTheOtherPagesInTheLinksMap()
+        Dim root As String = JobBSite.Open(Fx)
+        Dim page As String = JobBSite.NewPage(Fx, "stays")
+        Dim folder As String = "gone" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Directory.CreateDirectory(Path.Combine(root, folder))
+        Fx.Drive(Sub() JobBSite.SiteTree().Refresh())
+        JobBSite.Focus(folder)
+        Fx.Drive(Sub() JobBSite.SiteTree().BarBtn_Delete.PerformClick())
+        Assert.False(Directory.Exists(Path.Combine(root, folder)))
+        Assert.NotNull(New WebElement.LinksManager.LinksMapConnection(False).LinksMap.FindLinksPage(page))
+    End Sub
+
+    <Fact>
     Public Sub AddTemplateMakesItInTheTemplatesFolder()
         Dim root As String = JobBSite.Open(Fx)
         JobBSite.Focus()
