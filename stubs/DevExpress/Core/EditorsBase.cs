@@ -90,9 +90,18 @@ namespace DevExpress.XtraEditors
             _inWmClose = true;
             try { base.WndProc(ref m); } finally { _inWmClose = false; }
         }
+        // WinForms ends the modal loop of a form its code disposes and gives the input back to the windows that loop
+        // disabled; Mono ends the loop but leaves them disabled. A modal form disposed while shown ends its loop first,
+        // through its DialogResult, with no FormClosing, as in WinForms.
+        private bool _endingModal;
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Modal && Visible && !IsDisposed && DialogResult == DialogResult.None) { _endingModal = true; DialogResult = DialogResult.Cancel; }
+            base.Dispose(disposing);
+        }
         protected override void OnFormClosing(FormClosingEventArgs e)
         {
-            if (IsDisposed && !_inWmClose) return;
+            if (_endingModal || (IsDisposed && !_inWmClose)) return;
             if (!Modal || _inWmClose || e.CloseReason != CloseReason.UserClosing || DialogResult == DialogResult.None) { base.OnFormClosing(e); return; }
             var byResult = new FormClosingEventArgs(CloseReason.None, e.Cancel);
             base.OnFormClosing(byResult);
