@@ -93,7 +93,10 @@ Friend NotInheritable Class FrmCreatePage
         ' The generated default name skips both the character check and the duplicate check.
         If _WebPageName <> newName Then
             Various.BrilavikValidChar(newName, False)
-            If Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.FileNameExist(Tools.Path.CombinePath(_rootPath, newName.Trim & ".dat", "/"c), False) = OESuccess.Yes Then
+            ' Taken as SearchFileName takes it: on the connection, or by an open page not yet saved.
+            Dim newPath As String = Tools.Path.CombinePath(_rootPath, newName.Trim & ".dat", "/"c)
+            If Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection.FileNameExist(newPath, False) = OESuccess.Yes _
+                OrElse Tools.Frm.FindFrmPageEdit(newPath) IsNot Nothing Then
                 OError.ShowUserError("01 2 0 13", "", "", "")
                 Txt_PageFileName.Text = ""
                 Exit Sub
