@@ -194,7 +194,8 @@ Public Class PageEditorTests
     ''' <summary>
     ''' Styles > Link on a selected text: the link dialog's filter box keeps the pages whose name holds its text, a
     ''' page is chosen, the tool bar opens the Target page and a new window is chosen; OK puts the link in the
-    ''' text, and the saved page holds it.
+    ''' text, and the saved page holds it. The text is selected with the Property panel in front (the Selection
+    ''' ribbon left open), whose element list, filled again, must not take the text selection back.
     ''' </summary>
     <Fact>
     Public Sub LinkDialogFiltersPagesAndSetsTheTarget()
@@ -202,6 +203,7 @@ Public Class PageEditorTests
         JobBSite.NewPage(Fx, "linkdest")
         Dim pe = PageEditorSite.OpenNewPage(Fx, "linkfrom")
         Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.Ribbon.SelectedPage = BaseForm.CurrentFrmMain.RPSelection)
         Fx.Drive(Sub() PageEditorSite.Script(pe).SelectElements(Newtonsoft.Json.JsonConvert.SerializeObject({a}), "BaseDiv", "Text", ""))
         Dim shown As List(Of String) = Nothing, above, onTarget As Boolean
         Fx.Drive(Sub() BaseForm.CurrentFrmMain.PMTextBBICreateLink.PerformClick(),

@@ -584,9 +584,12 @@ namespace DevExpress.XtraEditors
             }
         }
 
+        // As in DevExpress, text set in code becomes the edit value, and SelectedItem is the edit value (that text, not the item it names).
+        public override string Text { get { return base.Text; } set { if (value != base.Text) EditValue = value; } }
+
         public new object SelectedItem
         {
-            get { return base.SelectedItem; }
+            get { var i = base.SelectedItem; return i != null && !Equals(ItemValue(i), _editValue) ? _editValue : i; }
             set { int i = IndexOfValue(value); if (i < 0 && value != null) i = base.Items.IndexOf(value); SelectedIndex = i; }
         }
 
@@ -616,9 +619,11 @@ namespace DevExpress.XtraEditors
                 return;
             }
             _lastIndex = SelectedIndex;
+            bool changed = !Equals(nv, _editValue);
+            _editValue = nv;
             base.OnSelectedIndexChanged(e);
             _properties.RaiseSelectedIndexChanged(this);
-            if (!Equals(nv, _editValue)) { _editValue = nv; OnEditValueChanged(); }
+            if (changed) OnEditValueChanged();
         }
 
         protected override void OnTextChanged(EventArgs e)
