@@ -289,7 +289,6 @@ Namespace WebElement.Editors.Form
             Me.FreeUrlTypeMail.Tag = "mailto:"
             Me.FreeUrlTypeJS.Caption = "JS :"
             Me.FreeUrlTypeJS.Tag = "javascript:"
-            Me.AcceptButton = Me.ButtonOk
             Me.CancelButton = Me.ButtonCancel
             Me.ClientSize = New System.Drawing.Size(364, 526)
             ' The form: its tool bar (the three pages, whose tab headers are hidden, and the language) above
