@@ -931,6 +931,8 @@ Public NotInheritable Class FrmOptimizeImage
     ''' Convertie l'image spécifiée pour un format spécifié
     ''' </summary>
     Private Function ConvertImage(ByVal source As String, ByVal dest As String, ByVal imgFormat As EnuImageFormat) As Boolean
+        ' System.Drawing writes the path as given: its separators are made this platform's, as the tools get them.
+        dest = dest.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
         Try
             Dim originalBmp As New Bitmap(source)
             Select Case imgFormat

@@ -58,4 +58,27 @@ Public Class JobBOptimiseImageTests
         Assert.Matches("\(-[0-9]+%\)", shown)
         Assert.True(New FileInfo(jpg).Length < before, String.Join(vbLf, Fx.Messages))
     End Sub
+
+    <Fact>
+    Public Sub JpegExportedAsPngIsReplacedByThePng()
+        Dim jpg As String = Path.Combine(JobBSite.Open(Fx), "Files", "export.jpg")
+        Using bmp As New Drawing.Bitmap(64, 48)
+            bmp.Save(jpg, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim opt As FrmOptimizeImage = Tools.Frm.GetFrmOptimizeImage(), clicked As Boolean
+        ' Opened on one picture as the page analyser's optimiser tool opens it; the toolbar's PNG, then OK (Yes).
+        Fx.Drive(Sub() If opt.EditFile(jpg) Then opt.ShowDialog(),
+                 Sub()
+                     If Not opt.Visible Then Return
+                     If clicked Then opt.SBCancel.PerformClick() : Return
+                     clicked = True
+                     opt.BBIPNG.PerformClick()
+                     opt.SBOK.PerformClick()
+                 End Sub)
+        Dim head(3) As Byte
+        Using s = File.OpenRead(jpg)
+            s.Read(head, 0, 4)
+        End Using
+        Assert.True(head.SequenceEqual(New Byte() {&H89, &H50, &H4E, &H47}), String.Join(vbLf, Fx.Messages))
+    End Sub
 End Class
