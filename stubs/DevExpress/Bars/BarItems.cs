@@ -914,6 +914,8 @@ namespace DevExpress.XtraBars
                     dd.Closed += (s2, e2) => { if (c.Parent == dd) dd.Controls.Remove(c); };
                 };
             }
+            // On a bar the editor keeps its width (Mono's host takes the editor's preferred width, none for a text box).
+            else c.MinimumSize = new Size(c.Width, 0);
             return host;
         }
 

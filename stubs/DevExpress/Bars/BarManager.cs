@@ -112,7 +112,13 @@ namespace DevExpress.XtraBars
         public Control Form
         {
             get { return form; }
-            set { form = value; PlaceBars(); }
+            set { form = value; PlaceBars(); if (value != null) value.VisibleChanged += CloseOverflows; }
+        }
+
+        // A bar's overflow menu closes with its form (Mono leaves a drop-down open when the form that opened it hides).
+        void CloseOverflows(object sender, EventArgs e)
+        {
+            if (!((Control)sender).Visible) foreach (Bar b in bars) b.Strip.OverflowButton.HideDropDown();
         }
 
         public BarItemLink HighlightedLink { get { return highlighted; } }
@@ -306,6 +312,8 @@ namespace DevExpress.XtraBars
         {
             barControl.SuspendLayout();
             itemLinks.FillInto(barControl.Items);
+            // The width its items need (not the strip's default 100 px): Mono's flow layout keeps each item where this lays it.
+            barControl.Width = Math.Max(barControl.Width, barControl.PreferredSize.Width);
             barControl.ResumeLayout();
             var dc = barControl.Parent as BarDockControl; if (dc != null) dc.Fit();
         }
