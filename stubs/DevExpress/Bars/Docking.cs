@@ -643,20 +643,14 @@ namespace DevExpress.XtraBars.Docking
             {
                 bool vertical = dock != DockingStyle.Top && dock != DockingStyle.Bottom;
                 int n = children.Count;
-                int each = Math.Max(40, (vertical ? ClientSize.Height : ClientSize.Width) / Math.Max(1, n));
                 for (int i = 0; i < n; i++)
                 {
                     var c = children[i];
                     if (c.Parent != this) Controls.Add(c);
-                    if (i == n - 1) c.base_Dock(DockStyle.Fill);
-                    else
-                    {
-                        c.base_Dock(vertical ? DockStyle.Top : DockStyle.Left);
-                        if (vertical) c.Height = c.originalSize.Height > 0 ? c.originalSize.Height : each;
-                        else c.Width = c.originalSize.Width > 0 ? c.originalSize.Width : each;
-                    }
+                    c.base_Dock(i == n - 1 ? DockStyle.Fill : vertical ? DockStyle.Top : DockStyle.Left);
                     c.Visible = c.visibility != DockVisibility.Hidden;
                 }
+                Share();
                 for (int i = n - 1; i >= 0; i--) children[i].SendToBack();
                 for (int i = 0; i < n; i++) if (children[i].Dock != DockingStyle.Fill) children[i].BringToFront();
                 children[n - 1].BringToFront();
@@ -666,6 +660,26 @@ namespace DevExpress.XtraBars.Docking
         }
 
         void base_Dock(DockStyle d) { base.Dock = d; Padding = Padding.Empty; }
+
+        // Stacked panels share their container's length in proportion to their sizes (designed or saved), as in DevExpress,
+        // and again each time the container is resized; the last one fills what the others leave.
+        void Share()
+        {
+            var children = ChildPanels();
+            if (tabbed || children.Count < 2) return;
+            bool vertical = dock != DockingStyle.Top && dock != DockingStyle.Bottom;
+            Func<DockPanel, int> size = c => Math.Max(1, vertical ? (c.OriginalSize.Height > 0 ? c.OriginalSize.Height : c.Height) : (c.OriginalSize.Width > 0 ? c.OriginalSize.Width : c.Width));
+            int room = vertical ? DisplayRectangle.Height : DisplayRectangle.Width, sum = 0;
+            foreach (var c in children) sum += size(c);
+            for (int i = 0; i < children.Count - 1; i++)
+                if (vertical) children[i].Height = room * size(children[i]) / sum; else children[i].Width = room * size(children[i]) / sum;
+        }
+
+        protected override void OnResize(EventArgs e)
+        {
+            base.OnResize(e);
+            Share();
+        }
 
         internal void ShowTab(DockPanel child, bool show)
         {
