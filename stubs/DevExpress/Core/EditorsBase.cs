@@ -88,7 +88,28 @@ namespace DevExpress.XtraEditors
         {
             if (m.Msg != 0x10) { base.WndProc(ref m); return; }
             _inWmClose = true;
-            try { base.WndProc(ref m); } finally { _inWmClose = false; }
+            try
+            {
+                var active = ActiveForm;
+                if (IsMdiChild && !Modal && (!Enabled || (active != null && active != this && active.Modal))) CloseUnderModal();
+                else base.WndProc(ref m);
+            }
+            finally { _inWmClose = false; }
+        }
+        // WinForms closes a document its code closes while a modal form is shown (the page editors that a maintenance job of the
+        // modal preferences closes); Mono ignores that WM_CLOSE, for a form disabled by the modal loop or with a modal form
+        // active, and the document stayed open with its tab. It closes here as Mono closes a form otherwise: closing events,
+        // then Dispose.
+        private void CloseUnderModal()
+        {
+            var cancel = new CancelEventArgs();
+            OnClosing(cancel);
+            var closing = new FormClosingEventArgs(CloseReason.UserClosing, cancel.Cancel);
+            OnFormClosing(closing);
+            if (closing.Cancel) return;
+            OnClosed(EventArgs.Empty);
+            OnFormClosed(new FormClosedEventArgs(CloseReason.UserClosing));
+            Dispose();
         }
         // WinForms ends the modal loop of a form its code disposes and gives the input back to the windows that loop
         // disabled; Mono ends the loop but leaves them disabled. A modal form disposed while shown ends its loop first,
