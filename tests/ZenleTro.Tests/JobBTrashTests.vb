@@ -2,7 +2,7 @@ Imports ZenleTro
 
 ''' <summary>
 ''' The recent projects list (its paths are stored with backslashes) and the trash with two pages
-''' (restore one, empty).
+''' (restore one, empty), and a page restored beside its own copy.
 ''' </summary>
 <Collection("Program")>
 Public Class JobBTrashTests
@@ -46,5 +46,29 @@ Public Class JobBTrashTests
         Assert.True(File.Exists(Path.Combine(root, pages(0))), String.Join(vbLf, Fx.Messages))
         Assert.False(File.Exists(Path.Combine(root, pages(1))))
         Assert.Empty(Directory.GetFileSystemEntries(Path.Combine(root, "Garbage"), "*", SearchOption.AllDirectories).Where(Function(f) f.Contains("trash")))
+    End Sub
+
+    ''' <summary>A page restored beside a page of its name comes back as its copy, in the site tree and the links map.</summary>
+    <Fact>
+    Public Sub TrashRestoresAPageBesideItsOwnCopy()
+        JobBSite.Open(Fx)
+        Dim tree = JobBSite.SiteTree()
+        JobBSite.Focus(JobBSite.NewPage(Fx, "twin"))
+        Fx.Drive(Sub() tree.BarBtn_Delete.PerformClick())
+        JobBSite.NewPage(Fx, "twin")
+        Dim done As Boolean
+        Fx.Drive(Sub() Fx.Main.BBIProjectPagesTrash.PerformClick(),
+                 Sub()
+                     Dim frm = Application.OpenForms.OfType(Of Forms.FrmGarbage)().FirstOrDefault()
+                     If frm Is Nothing OrElse Not frm.Visible Then Return
+                     ' A close that threw leaves the trash open: ended here, so the test fails instead of waiting.
+                     If done Then frm.Dispose() : Return
+                     done = True
+                     frm.TreeListGarbage.FocusedNode = frm.TreeListGarbage.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().First(Function(n) CStr(n.GetValue(frm.NameObject)) = "twin")
+                     frm.BarButtonItemRestore.PerformClick()
+                     frm.SBClose.PerformClick()
+                 End Sub)
+        Assert.NotNull(New WebElement.LinksManager.LinksMapConnection(False).LinksMap.FindLinksPage("Copy of twin.dat"))
+        Assert.NotNull(tree.GetNodeByPath("Copy of twin.dat"))
     End Sub
 End Class

@@ -367,7 +367,7 @@ Friend NotInheritable Class FrmGarbage
                 _FolderRestoreOldNewPath.Add(GarbagePath, RestorePath)
                 WebSite.UIAction.LinksMap.Add_MAJLinkMapAction(_PageRestoreOldNewPath, _FolderRestoreOldNewPath, ActionList2, GarbagePath, RestorePath)
             Else
-                _PageRestoreOldNewPath.Add(GarbagePath, selectedElement.OldPath)
+                _PageRestoreOldNewPath.Add(GarbagePath, RestorePath)
             End If
 
             GarbageList.Remove(selectedElement.IdentifiantName)
