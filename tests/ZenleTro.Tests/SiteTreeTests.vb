@@ -58,6 +58,27 @@ Public Class SiteTreeTests
         Assert.Equal(before, File.GetLastWriteTimeUtc(Path.Combine(root, "taken.dat")))
     End Sub
 
+    ''' <summary>New page in a folder holding page.dat offers a free name (a hung search ends when the timer deletes page.dat).</summary>
+    <Fact>
+    Public Sub NewPageInAFolderHoldingPageOffersAFreeName()
+        Dim root As String = JobBSite.Open(Fx)
+        Dim folder As String = "pages" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim taken As String = Path.Combine(root, folder, "page.dat")
+        Directory.CreateDirectory(Path.GetDirectoryName(taken))
+        File.WriteAllText(taken, "")
+        Fx.Drive(Sub() JobBSite.SiteTree().Refresh())
+        JobBSite.Focus(folder)
+        Dim offered As String = Nothing
+        Using New Threading.Timer(Sub() File.Delete(taken), Nothing, 20000, Threading.Timeout.Infinite)
+            AddThroughDialog(Of Forms.FrmCreatePage)(JobBSite.SiteTree().BarBtnItem_addFile,
+                                                     Sub(frm)
+                                                         offered = frm.Txt_PageFileName.Text
+                                                         frm.Btn_Cancel.PerformClick()
+                                                     End Sub)
+        End Using
+        Assert.Equal("page (1)", offered)
+    End Sub
+
     ''' <summary>A folder with no earlier copy in the trash is deleted from the tree; the other pages stay in the links map.</summary>
     <Fact>
     Public Sub DeleteFolderKeepsTheOtherPagesInTheLinksMap()

@@ -21,7 +21,7 @@ Friend NotInheritable Class FrmCreatePage
 
         ' An empty rootPath is the site's root, where its pages are.
         _rootPath = rootPath
-        _WebPageName = Tools.File.SearchFileName(_rootPath, Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection, "page", ".dat")
+        _WebPageName = Tools.File.SearchFileName(_rootPath, Tools.Common.GlobalConfiguration.WorkingSystem.WorkConnection, "page {0}", ".dat")
         _WebPageName = Tools.Path.GetFileOrFolderName(_WebPageName, False).TrimEnd
         DisplayData()
         LoadCBEXbodySize()
