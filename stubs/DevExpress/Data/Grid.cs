@@ -436,7 +436,7 @@ namespace DevExpress.XtraGrid.Views.Base
 
     public class ColumnViewOptionsBehavior
     {
-        public ColumnViewOptionsBehavior() { Editable = true; }
+        public ColumnViewOptionsBehavior() { Editable = true; AllowAddRows = AllowDeleteRows = DefaultBoolean.Default; }
         public bool Editable { get; set; }
         public EditorShowMode EditorShowMode { get; set; }
         public DefaultBoolean AllowAddRows { get; set; }
