@@ -1,6 +1,7 @@
 // Stand-in for DevExpress (not available here): XtraLayout (LayoutControl, groups, items, tabbed groups), mapped onto WinForms.
-// Each item's control is placed at the item's Location and Size (scaled when the control is resized), captions,
-// group frames and separators are painted by the host; tabbed groups become a TabControl.
+// Each item's control is placed at the item's Location and Size (scaled when the control is resized; a hidden item takes
+// no room, and no item less than its least height, the layout scrolling instead), captions, group frames and separators
+// are painted by the host; tabbed groups become a TabControl.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -400,6 +401,7 @@ namespace DevExpress.XtraLayout
         private readonly Dictionary<Control, List<PaintOp>> _paint = new Dictionary<Control, List<PaintOp>>();
         private readonly List<KeyValuePair<Rectangle, LayoutGroup>> _expandHeaders = new List<KeyValuePair<Rectangle, LayoutGroup>>();
         private readonly Dictionary<Control, Size[]> _ownSizes = new Dictionary<Control, Size[]>();
+        private Point _laidAt;
 
         public LayoutControl()
         {
@@ -480,7 +482,15 @@ namespace DevExpress.XtraLayout
                     hidden.Add(h);
                     foreach (var c in h.HostedControls()) c.Visible = false;
                 }
+                // With less room than its items' least heights, the layout scrolls, as DevExpress's does, across the
+                // width left beside the scroll bar (which Mono's ClientSize doesn't take out).
+                int length, least;
+                Measure(_root, true, hidden, out length, out least);
+                AutoScroll = least > ClientSize.Height;
+                AutoScrollMinSize = new Size(0, AutoScroll ? least : 0);
                 var r = DisplayRectangle;
+                if (AutoScroll) r = new Rectangle(r.X, r.Y, Math.Min(ClientSize.Width, Width - SystemInformation.VerticalScrollBarWidth), least);
+                _laidAt = r.Location;
                 LayoutItem(_root, this, new Rectangle(r.X, r.Y, Math.Max(r.Width, 1), Math.Max(r.Height, 1)), hidden, true);
             }
             finally { _inLayout = false; }
@@ -618,15 +628,106 @@ namespace DevExpress.XtraLayout
             }
             if (extW == 0 || extH == 0) return;
             var content = new Rectangle(bounds.X + left, bounds.Y + top, Math.Max(bounds.Width - left - right, 1), Math.Max(bounds.Height - top - bottom, 1));
-            double sx = content.Width / (double)extW, sy = content.Height / (double)extH;
+            int taken, natural;
+            var xs = Edges(group, false, content.Width, hidden, out taken, out natural);
+            var ys = Edges(group, true, content.Height, hidden, out taken, out natural);
             foreach (BaseLayoutItem i in group.Items)
             {
-                int x = content.X + (int)Math.Round(i.Location.X * sx);
-                int y = content.Y + (int)Math.Round(i.Location.Y * sy);
-                int w = FixedWidth(i) ? i.Size.Width : content.X + (int)Math.Round((i.Location.X + i.Size.Width) * sx) - x;
-                int h = FixedHeight(i) ? i.Size.Height : content.Y + (int)Math.Round((i.Location.Y + i.Size.Height) * sy) - y;
-                LayoutItem(i, host, new Rectangle(x, y, Math.Max(w, 1), Math.Max(h, 1)), hidden, false);
+                if (!xs.ContainsKey(i)) { LayoutItem(i, host, Rectangle.Empty, hidden, false); continue; }
+                int w = FixedWidth(i) ? i.Size.Width : xs[i][1] - xs[i][0];
+                int h = FixedHeight(i) ? i.Size.Height : ys[i][1] - ys[i][0];
+                LayoutItem(i, host, new Rectangle(content.X + xs[i][0], content.Y + ys[i][0], Math.Max(w, 1), Math.Max(h, 1)), hidden, false);
             }
+        }
+
+        /// <summary>
+        /// Where the shown items of a group start and end along one axis in the room given, the room they take and their
+        /// designed length less hidden bands: a band that no shown item covers (a hidden one's) takes none; a band across
+        /// an item that can't grow keeps its length and the others share the rest (all are scaled when none can grow);
+        /// no item gets less than its least length, so that they take more than the room when they don't fit in it.
+        /// </summary>
+        private Dictionary<BaseLayoutItem, int[]> Edges(LayoutGroup group, bool v, int room, HashSet<BaseLayoutItem> hidden, out int total, out int natural)
+        {
+            var items = new List<BaseLayoutItem>();
+            var len = new Dictionary<BaseLayoutItem, int[]>(); // designed and least length
+            var set = new SortedSet<int>();
+            foreach (BaseLayoutItem i in group.Items)
+            {
+                if (!i.Shown || hidden.Contains(i)) continue;
+                items.Add(i);
+                var m = new int[2];
+                Measure(i, v, hidden, out m[0], out m[1]);
+                len[i] = m;
+                set.Add(Start(i, v)); set.Add(Start(i, v) + m[0]);
+            }
+            var e = new List<int>(set);
+            int n = e.Count - 1;
+            var design = new int[e.Count];
+            var free = new int[e.Count]; // the designed length of the bands below an edge that may grow
+            var rest = new Dictionary<int, int>(); // the least room from an edge to the last one
+            for (int k = 1; k <= n; k++)
+            {
+                var across = items.FindAll(i => Start(i, v) <= e[k - 1] && Start(i, v) + len[i][0] >= e[k]);
+                design[k] = design[k - 1] + (across.Count > 0 ? e[k] - e[k - 1] : 0);
+                free[k] = free[k - 1] + (across.Count > 0 && across.TrueForAll(i => len[i][1] < len[i][0]) ? e[k] - e[k - 1] : 0);
+            }
+            for (int k = n; k >= 0; k--)
+            {
+                rest[e[k]] = k < n ? rest[e[k + 1]] : 0;
+                foreach (var i in items) if (Start(i, v) == e[k]) rest[e[k]] = Math.Max(rest[e[k]], rest[e[k] + len[i][0]] + len[i][1]);
+            }
+            natural = n < 0 ? 0 : design[n];
+            total = n < 0 ? room : Math.Max(room, rest[e[0]]);
+            var pos = new Dictionary<int, int>();
+            for (int k = 0; k <= n; k++)
+            {
+                int least = k == 0 ? 0 : pos[e[k - 1]];
+                foreach (var i in items) if (len[i][0] > 0 && Start(i, v) + len[i][0] == e[k]) least = Math.Max(least, pos[Start(i, v)] + len[i][1]);
+                int scaled = design[n] == 0 ? 0 : free[n] == 0 ? (int)Math.Round(design[k] * (double)total / design[n])
+                    : design[k] - free[k] + (int)Math.Round(free[k] * (double)Math.Max(total - design[n] + free[n], 0) / free[n]);
+                pos[e[k]] = Math.Min(Math.Max(scaled, least), total - rest[e[k]]);
+            }
+            var places = new Dictionary<BaseLayoutItem, int[]>();
+            foreach (var i in items) places[i] = new[] { pos[Start(i, v)], pos[Start(i, v) + len[i][0]] };
+            return places;
+        }
+
+        private static int Start(BaseLayoutItem i, bool v) { return v ? i.Location.Y : i.Location.X; }
+
+        /// <summary>
+        /// The designed length of a shown item along an axis less its hidden bands, and its least length, at most that: none
+        /// across; for a group its frame and the least length of its items (of its longest page for tabs); its MinSize when
+        /// set; none for an empty space; the designed height of a one-line editor, button, label, caption or separator; for
+        /// another control its own least height (20 unless it sets one) and the item's padding.
+        /// </summary>
+        private void Measure(BaseLayoutItem i, bool v, HashSet<BaseLayoutItem> hidden, out int length, out int least)
+        {
+            int size = v ? i.Size.Height : i.Size.Width, ext = 0, pages = 0;
+            var c = i is LayoutControlItem ? ((LayoutControlItem)i).Control : null;
+            length = size;
+            if (i is TabbedControlGroup)
+            {
+                length = least = 0;
+                foreach (LayoutGroup p in ((TabbedControlGroup)i).TabPages)
+                {
+                    int l, m;
+                    Measure(p, v, hidden, out l, out m);
+                    length = Math.Max(length, l); least = Math.Max(least, m); pages = Math.Max(pages, v ? p.Size.Height : p.Size.Width);
+                }
+                length += size - pages; least += size - pages;
+            }
+            else if (i is LayoutGroup)
+            {
+                foreach (BaseLayoutItem item in ((LayoutGroup)i).Items) ext = Math.Max(ext, Start(item, v) + (v ? item.Size.Height : item.Size.Width));
+                Edges((LayoutGroup)i, v, 0, hidden, out least, out length);
+                length += Math.Max(size - ext, 0); least += Math.Max(size - ext, 0);
+            }
+            else if (!v || i is EmptySpaceItem && i.SizeConstraintsType != SizeConstraintsType.Custom) least = 0;
+            else if (i.SizeConstraintsType == SizeConstraintsType.Custom && i.MinSize.Height > 0) least = i.MinSize.Height;
+            else if (c == null || (c is TextBoxBase ? !((TextBoxBase)c).Multiline : c is ComboBox || c is UpDownBase || c is ButtonBase || c is Label || c is DateTimePicker)) least = size;
+            else least = Math.Max(c.MinimumSize.Height, 20) + 4;
+            length = Math.Max(length, 0);
+            least = Math.Max(Math.Min(v ? least : 0, length), 0);
         }
 
         private void LayoutTabbed(TabbedControlGroup tabbed, Control host, Rectangle bounds, HashSet<BaseLayoutItem> hidden)
@@ -700,6 +801,8 @@ namespace DevExpress.XtraLayout
 
         protected override void OnPaint(PaintEventArgs e)
         {
+            // A scroll moves the controls and not what is painted: lay it out again where it is scrolled to.
+            if (DisplayRectangle.Location != _laidAt) PerformLayout();
             base.OnPaint(e);
             HostPaint(this, e);
         }
