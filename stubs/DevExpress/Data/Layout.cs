@@ -697,8 +697,8 @@ namespace DevExpress.XtraLayout
         /// <summary>
         /// The designed length of a shown item along an axis less its hidden bands, and its least length, at most that: none
         /// across; for a group its frame and the least length of its items (of its longest page for tabs); its MinSize when
-        /// set; none for an empty space; the designed height of a one-line editor, button, label, caption or separator; for
-        /// another control its own least height (20 unless it sets one) and the item's padding.
+        /// set; none for an empty space; the designed height of a one-line editor, button, label (of a line or two), caption
+        /// or separator; for another control (a taller label too) its own least height (20 unless it sets one) and padding.
         /// </summary>
         private void Measure(BaseLayoutItem i, bool v, HashSet<BaseLayoutItem> hidden, out int length, out int least)
         {
@@ -724,7 +724,7 @@ namespace DevExpress.XtraLayout
             }
             else if (!v || i is EmptySpaceItem && i.SizeConstraintsType != SizeConstraintsType.Custom) least = 0;
             else if (i.SizeConstraintsType == SizeConstraintsType.Custom && i.MinSize.Height > 0) least = i.MinSize.Height;
-            else if (c == null || (c is TextBoxBase ? !((TextBoxBase)c).Multiline : c is ComboBox || c is UpDownBase || c is ButtonBase || c is Label || c is DateTimePicker)) least = size;
+            else if (c == null || (c is TextBoxBase ? !((TextBoxBase)c).Multiline : c is ComboBox || c is UpDownBase || c is ButtonBase || c is Label && size <= 2 * c.Font.Height + 4 || c is DateTimePicker)) least = size;
             else least = Math.Max(c.MinimumSize.Height, 20) + 4;
             length = Math.Max(length, 0);
             least = Math.Max(Math.Min(v ? least : 0, length), 0);
