@@ -541,6 +541,7 @@ namespace DevExpress.XtraLayout
             var lci = item as LayoutControlItem;
             if (lci == null) return;
             var area = inner;
+            PaintOp caption = null;
             if (lci.TextVisible && (lci.Text.Length > 0 || lci.TextSize.Width > 0))
             {
                 var measured = TextRenderer.MeasureText(lci.Text, font);
@@ -567,7 +568,7 @@ namespace DevExpress.XtraLayout
                         area = new Rectangle(area.X + tw + gap, area.Y, Math.Max(area.Width - tw - gap, 1), area.Height);
                         break;
                 }
-                if (lci.Text.Length > 0) Ops(host).Add(PaintOp.Text(textRect, lci.Text, font, color, Align(lci, lci.TextLocation == Locations.Top || lci.TextLocation == Locations.Bottom)));
+                if (lci.Text.Length > 0) Ops(host).Add(caption = PaintOp.Text(textRect, lci.Text, font, color, Align(lci, lci.TextLocation == Locations.Top || lci.TextLocation == Locations.Bottom)));
             }
             var ctl = lci.Control;
             if (ctl == null) return;
@@ -582,6 +583,9 @@ namespace DevExpress.XtraLayout
                 area = AlignRect(area, s, lci.ControlAlignment);
             }
             ctl.Bounds = area;
+            // A caption beside a control lower than its item (a one-line editor keeps its own height) stays level with the
+            // control, as DevExpress trims the item's client area to it.
+            if (caption != null && ctl.Height < area.Height && lci.TextLocation != Locations.Top && lci.TextLocation != Locations.Bottom) caption.CentreOn(ctl.Top + ctl.Height / 2);
             // An auto-sized control wider than its item (Mono's AutoSize label grows to the right) takes the room of an
             // empty space item just before it on its row, as DevExpress widens such an item into it.
             if (ctl.AutoSize && ctl.Width > area.Width && lci.Parent != null)
@@ -840,6 +844,7 @@ namespace DevExpress.XtraLayout
             public static PaintOp Text(Rectangle r, string text, Font f, Color c, TextFormatFlags flags) { return new PaintOp { _kind = 0, _rect = r, _text = text, _font = f, _color = c, _flags = flags }; }
             public static PaintOp Frame(Rectangle r, string text, Font f, int header) { return new PaintOp { _kind = 1, _rect = r, _text = text, _font = f, _header = header }; }
             public static PaintOp Line(Rectangle r) { return new PaintOp { _kind = 2, _rect = r }; }
+            public void CentreOn(int y) { _rect.Y = y - _rect.Height / 2; }
 
             public void Draw(Graphics g, Control host)
             {
