@@ -202,7 +202,12 @@ namespace DevExpress.XtraBars
             bool vertical = Dock == DockStyle.Left || Dock == DockStyle.Right;
             int total = 0;
             foreach (Control c in Controls)
-                if (c.Visible || !IsHandleCreated) total += vertical ? c.PreferredSize.Width : c.PreferredSize.Height;
+            {
+                // A bar counts by its own Visible (Visible is false for every bar while its form or panel is hidden, and a
+                // side laid out then at 0 px stays unmapped under Mono: the site tree's toolbar was never drawn).
+                var strip = c as DevExpress.XtraBars.Controls.CustomBarControl;
+                if (strip != null ? strip.Shown : c.Visible || !IsHandleCreated) total += vertical ? c.PreferredSize.Width : c.PreferredSize.Height;
+            }
             if (Dock == DockStyle.None || Dock == DockStyle.Fill) return;
             if (vertical) Width = total; else Height = total;
         }
@@ -514,7 +519,12 @@ namespace DevExpress.XtraBars
 namespace DevExpress.XtraBars.Controls
 {
     /// <summary>The ToolStrip that shows a bar.</summary>
-    public class CustomBarControl : ToolStrip { }
+    public class CustomBarControl : ToolStrip
+    {
+        /// <summary>The strip's own Visible, which a hidden parent doesn't change.</summary>
+        internal bool Shown = true;
+        protected override void SetVisibleCore(bool value) { Shown = value; base.SetVisibleCore(value); }
+    }
 }
 
 namespace DevExpress.XtraBars.Forms
