@@ -524,6 +524,10 @@ namespace DevExpress.XtraBars.Controls
         /// <summary>The strip's own Visible, which a hidden parent doesn't change.</summary>
         internal bool Shown = true;
         protected override void SetVisibleCore(bool value) { Shown = value; base.SetVisibleCore(value); }
+
+        // Mono lays the overflow menu out with the items it held while an item comes back to the bar, so that item keeps
+        // its place in the menu and is drawn over the bar's first item: the bar is laid out once more, its items in place.
+        protected override void OnLayout(LayoutEventArgs e) { base.OnLayout(e); LayoutEngine.Layout(this, e); }
     }
 }
 
