@@ -337,7 +337,10 @@ namespace DevExpress.XtraBars
             else
             {
                 barControl.Dock = System.Windows.Forms.DockStyle.Top;
-                barControl.LayoutStyle = OptionsBar.MultiLine ? ToolStripLayoutStyle.Flow : ToolStripLayoutStyle.HorizontalStackWithOverflow;
+                var style = OptionsBar.MultiLine ? ToolStripLayoutStyle.Flow : ToolStripLayoutStyle.HorizontalStackWithOverflow;
+                // Mono's flow layout leaves the items that the stack layout put in the overflow menu there, and its arrow
+                // shown (a multi-line bar is placed as one line first): the strip is given its items anew.
+                if (barControl.LayoutStyle != style) { barControl.LayoutStyle = style; barControl.OverflowButton.Visible = false; Rebuild(); }
             }
             if (Manager != null && Manager.StatusBar == this) barControl.RenderMode = ToolStripRenderMode.System;
             if (barControl.Parent != target)
