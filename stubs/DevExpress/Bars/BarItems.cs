@@ -158,7 +158,14 @@ namespace DevExpress.XtraBars
                 return tsi;
             }
         }
-        internal void Update() { if (tsi != null) Item.UpdateToolStripItem(this, tsi); }
+        internal void Update()
+        {
+            if (tsi == null) return;
+            bool available = tsi.Available;
+            Item.UpdateToolStripItem(this, tsi);
+            // An item shown again is laid out in its bar (Mono lays out only the strip it was last shown in, none for an item never shown).
+            if (tsi.Available != available && tsi.Owner != null) tsi.Owner.PerformLayout();
+        }
         internal void Release()
         {
             if (tsi != null) { var t = tsi; tsi = null; if (t.Owner != null) t.Owner.Items.Remove(t); }
