@@ -524,6 +524,12 @@ namespace DevExpress.XtraBars.Controls
     /// <summary>The ToolStrip that shows a bar.</summary>
     public class CustomBarControl : ToolStrip
     {
+        public CustomBarControl()
+        {
+            // A click on an item in the overflow menu closes the menu, as one on the bar does (Mono leaves it open).
+            OverflowButton.DropDown.ItemClicked += (s, e) => { if (!(e.ClickedItem is ToolStripDropDownItem)) OverflowButton.HideDropDown(); };
+        }
+
         /// <summary>The strip's own Visible, which a hidden parent doesn't change.</summary>
         internal bool Shown = true;
         protected override void SetVisibleCore(bool value) { Shown = value; base.SetVisibleCore(value); }
