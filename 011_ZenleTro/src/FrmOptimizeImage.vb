@@ -931,7 +931,7 @@ Public NotInheritable Class FrmOptimizeImage
     ''' Convertie l'image spécifiée pour un format spécifié
     ''' </summary>
     Private Function ConvertImage(ByVal source As String, ByVal dest As String, ByVal imgFormat As EnuImageFormat) As Boolean
-        ' System.Drawing writes the path as given: its separators are made this platform's, as the tools get them.
+        ' System.Drawing writes the path as given, so its backslashes become this platform's separator first.
         dest = dest.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
         Try
             Dim originalBmp As New Bitmap(source)
