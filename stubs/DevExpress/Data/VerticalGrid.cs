@@ -306,12 +306,22 @@ namespace DevExpress.XtraVerticalGrid
         {
             _rows.Clear();
             base.OnSelectedObjectsChanged(e);
+            _rowEventsDue = true;
             RaiseRowEvents();
         }
 
-        /// <summary>The per-row events handlers use to configure rows, once per filling of the grid.</summary>
+        protected override void OnVisibleChanged(EventArgs e) { base.OnVisibleChanged(e); RaiseRowEvents(); }
+
+        private bool _rowEventsDue;
+
+        /// <summary>
+        /// The per-row events handlers use to configure rows, once per filling of the grid. As DevExpress reads values only
+        /// to draw the rows it shows, a hidden grid (the Property panel with no page open) waits until it is shown.
+        /// </summary>
         private void RaiseRowEvents()
         {
+            if (!_rowEventsDue || !Visible) return;
+            _rowEventsDue = false;
             if (CustomRecordCellEdit == null && CustomRecordCellEditForEditing == null && CustomDrawRowHeaderCell == null && CustomDrawRowValueCell == null) return;
             foreach (var g in AllItems(RootItem()))
             {
