@@ -221,11 +221,23 @@ namespace DevExpress.XtraGrid
             base.OnDataError(false, e);
         }
 
-        protected override void OnCurrentCellDirtyStateChanged(EventArgs e)
+        protected override void OnCellContentClick(DataGridViewCellEventArgs e) { base.OnCellContentClick(e); CommitTick(); }
+        protected override void OnKeyUp(KeyEventArgs e) { base.OnKeyUp(e); if (e.KeyCode == Keys.Space) CommitTick(); }
+
+        /// <summary>
+        /// A tick commits at once, as the grid's check editor does, once the column editor's EditValueChanging lets it; a
+        /// cancelled tick keeps the old value. (Mono's check box cell toggles in edit mode and tells no dirty state.)
+        /// </summary>
+        private void CommitTick()
         {
-            base.OnCurrentCellDirtyStateChanged(e);
-            // Check boxes commit at once, as the grid's check editor does.
-            if (IsCurrentCellDirty && CurrentCell is DataGridViewCheckBoxCell) CommitEdit(DataGridViewDataErrorContexts.Commit);
+            var cell = CurrentCell as DataGridViewCheckBoxCell;
+            if (cell == null || !cell.IsInEditMode || !cell.EditingCellValueChanged) return;
+            var view = _mainView as ColumnView;
+            var col = view == null ? null : view.ColumnOf(cell.OwningColumn);
+            if (col == null || col.ColumnEdit == null || col.ColumnEdit.RaiseEditValueChanging(this, new ChangingEventArgs(cell.Value, cell.EditedFormattedValue))) EndEdit();
+            else CancelEdit();
+            cell.EditingCellValueChanged = false;
+            InvalidateCell(cell);
         }
 
         protected override void OnCellValueChanged(DataGridViewCellEventArgs e)
