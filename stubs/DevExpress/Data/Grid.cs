@@ -179,7 +179,9 @@ namespace DevExpress.XtraGrid
                 var col = view.Columns.ColumnByFieldName(dc.DataPropertyName);
                 if (col == null) { dc.Visible = !haveColumns; continue; }
                 col.BoundColumn = dc;
-                dc.Visible = col.Visible;
+                // DevExpress shows a grid view's column once its designer set it visible, beside its caption in a localizable
+                // form's resources; the resources here hold captions alone, so one with neither caption nor VisibleIndex stays hidden.
+                dc.Visible = col.Visible && (gv == null || col.VisibleIndexSet || !string.IsNullOrEmpty(col.Caption));
                 dc.HeaderText = col.OptionsColumn.ShowCaption ? (string.IsNullOrEmpty(col.Caption) ? col.FieldName : col.Caption) : "";
                 dc.ReadOnly = !editable || !col.OptionsColumn.AllowEdit || col.OptionsColumn.ReadOnly;
                 if (col.Width > 0) dc.Width = col.Width;
