@@ -903,7 +903,18 @@ namespace DevExpress.XtraBars
             var be = c as DevExpress.XtraEditors.BaseEdit;
             if (be != null) be.EditValueChanged += onChange; else c.TextChanged += onChange;
             c.Click += (s, e) => RaiseClick(link);
-            var host = new ToolStripControlHost(c);
+            Control shown = c;
+            if (link.IsLinkInMenu && !string.IsNullOrEmpty(Caption))
+            {
+                // In a menu the item's caption, in the menus' font, stands left of its editor.
+                var cap = new Label { Text = Caption, AutoSize = true, Font = SystemFonts.MenuFont };
+                shown = new Panel { Size = new Size(cap.PreferredWidth + 6 + c.Width, Math.Max(c.Height, cap.PreferredHeight)) };
+                cap.Location = new Point(0, (shown.Height - cap.PreferredHeight) / 2);
+                c.Location = new Point(cap.PreferredWidth + 6, (shown.Height - c.Height) / 2);
+                shown.Controls.Add(cap);
+                shown.Controls.Add(c);
+            }
+            var host = new ToolStripControlHost(shown);
             // Mono's host disposes its control from the finalizer (off the UI thread): a host dropped undisposed must not reach it.
             GC.SuppressFinalize(host);
             host.Disposed += (s, e) => editors.Remove(c);
@@ -917,8 +928,8 @@ namespace DevExpress.XtraBars
                     var dd = host.Owner as ToolStripDropDown;
                     if (dd == null || dd == hooked) return;
                     hooked = dd;
-                    dd.Opened += (s2, e2) => { if (host.Owner == dd && c.Parent != dd) dd.Controls.Add(c); };
-                    dd.Closed += (s2, e2) => { if (c.Parent == dd) dd.Controls.Remove(c); };
+                    dd.Opened += (s2, e2) => { if (host.Owner == dd && shown.Parent != dd) dd.Controls.Add(shown); };
+                    dd.Closed += (s2, e2) => { if (shown.Parent == dd) dd.Controls.Remove(shown); };
                 };
             }
             // On a bar the editor keeps its width (Mono's host takes the editor's preferred width, none for a text box).

@@ -657,7 +657,7 @@ namespace DevExpress.XtraBars.Ribbon.Gallery
                     outer.Controls.Add(cap);
                     height += 20;
                 }
-                var grid = new FlowLayoutPanel { Width = width - 24, WrapContents = true, Margin = Padding.Empty, AutoSize = true, MaximumSize = new Size(width - 24, 0) };
+                var grid = new FlowLayoutPanel { Width = width - 24, WrapContents = true, Margin = Padding.Empty };
                 int visibleItems = 0;
                 foreach (GalleryItem it in g.Items)
                 {
@@ -686,11 +686,13 @@ namespace DevExpress.XtraBars.Ribbon.Gallery
                     b.Disposed += (s, e) => item.Changed -= changed;
                     grid.Controls.Add(b);
                 }
+                grid.Height = ((visibleItems + cols - 1) / cols) * (itemH + 2);
                 outer.Controls.Add(grid);
-                height += ((visibleItems + cols - 1) / cols) * (itemH + 2);
+                height += grid.Height;
             }
             int maxH = Math.Max(1, RowCount) * (itemH + 2) + 60;
             outer.Size = new Size(width, Math.Min(Math.Max(height + 8, 40), Math.Max(maxH, 200)));
+            outer.MinimumSize = outer.MaximumSize = outer.Size; // Mono's drop-down gives a hosted control its preferred size
             return outer;
         }
     }
