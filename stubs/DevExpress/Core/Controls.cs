@@ -364,7 +364,8 @@ namespace DevExpress.XtraEditors
             {
                 if (!nb.Visible) continue;
                 var img = ImageCollection.GetImageListImage(Buttons.ImageList, nb.ImageIndex);
-                var b = new Button { Width = 24, Height = Math.Max(20, Height - 4), Margin = new Padding(1), Tag = nb, Enabled = nb.Enabled, Image = img, Text = img == null ? Glyphs[nb.ButtonType] : string.Empty, FlatStyle = FlatStyle.Flat };
+                // Mono's button draws no text unless it is at least 9 px taller than the text's font.
+                var b = new Button { Width = 24, Height = Math.Max(Font.Height + 9, Height - 4), Margin = new Padding(1), Tag = nb, Enabled = nb.Enabled, Image = img, Text = img == null ? Glyphs[nb.ButtonType] : string.Empty, FlatStyle = FlatStyle.Flat };
                 _tips.SetToolTip(b, nb.Hint);
                 b.Click += (s, e) => DoClick((NavigatorButton)((Control)s).Tag);
                 Controls.Add(b);
