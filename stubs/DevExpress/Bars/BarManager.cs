@@ -112,13 +112,7 @@ namespace DevExpress.XtraBars
         public Control Form
         {
             get { return form; }
-            set { form = value; PlaceBars(); if (value != null) value.VisibleChanged += CloseOverflows; }
-        }
-
-        // A bar's overflow menu closes with its form (Mono leaves a drop-down open when the form that opened it hides).
-        void CloseOverflows(object sender, EventArgs e)
-        {
-            if (!((Control)sender).Visible) foreach (Bar b in bars) b.Strip.OverflowButton.HideDropDown();
+            set { form = value; PlaceBars(); }
         }
 
         public BarItemLink HighlightedLink { get { return highlighted; } }

@@ -91,7 +91,7 @@ namespace DevExpress.XtraEditors
             try
             {
                 var active = ActiveForm;
-                if (IsMdiChild && !Modal && (!Enabled || (active != null && active != this && active.Modal))) CloseUnderModal();
+                if (IsMdiChild && (!Enabled || (active != null && active != this && active.Modal))) CloseUnderModal();
                 else base.WndProc(ref m);
             }
             finally { _inWmClose = false; }
