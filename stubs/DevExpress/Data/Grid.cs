@@ -179,7 +179,9 @@ namespace DevExpress.XtraGrid
                 var col = view.Columns.ColumnByFieldName(dc.DataPropertyName);
                 if (col == null) { dc.Visible = !haveColumns; continue; }
                 col.BoundColumn = dc;
-                dc.Visible = col.Visible;
+                // DevExpress shows a grid view's column once its designer set it visible, beside its caption in a localizable
+                // form's resources; the resources here hold captions alone, so one with neither caption nor VisibleIndex stays hidden.
+                dc.Visible = col.Visible && (gv == null || col.VisibleIndexSet || !string.IsNullOrEmpty(col.Caption));
                 dc.HeaderText = col.OptionsColumn.ShowCaption ? (string.IsNullOrEmpty(col.Caption) ? col.FieldName : col.Caption) : "";
                 dc.ReadOnly = !editable || !col.OptionsColumn.AllowEdit || col.OptionsColumn.ReadOnly;
                 if (col.Width > 0) dc.Width = col.Width;
@@ -221,11 +223,23 @@ namespace DevExpress.XtraGrid
             base.OnDataError(false, e);
         }
 
-        protected override void OnCurrentCellDirtyStateChanged(EventArgs e)
+        protected override void OnCellContentClick(DataGridViewCellEventArgs e) { base.OnCellContentClick(e); CommitTick(); }
+        protected override void OnKeyUp(KeyEventArgs e) { base.OnKeyUp(e); if (e.KeyCode == Keys.Space) CommitTick(); }
+
+        /// <summary>
+        /// A tick commits at once, as the grid's check editor does, once the column editor's EditValueChanging lets it; a
+        /// cancelled tick keeps the old value. (Mono's check box cell toggles in edit mode and tells no dirty state.)
+        /// </summary>
+        private void CommitTick()
         {
-            base.OnCurrentCellDirtyStateChanged(e);
-            // Check boxes commit at once, as the grid's check editor does.
-            if (IsCurrentCellDirty && CurrentCell is DataGridViewCheckBoxCell) CommitEdit(DataGridViewDataErrorContexts.Commit);
+            var cell = CurrentCell as DataGridViewCheckBoxCell;
+            if (cell == null || !cell.IsInEditMode || !cell.EditingCellValueChanged) return;
+            var view = _mainView as ColumnView;
+            var col = view == null ? null : view.ColumnOf(cell.OwningColumn);
+            if (col == null || col.ColumnEdit == null || col.ColumnEdit.RaiseEditValueChanging(this, new ChangingEventArgs(cell.Value, cell.EditedFormattedValue))) EndEdit();
+            else CancelEdit();
+            cell.EditingCellValueChanged = false;
+            InvalidateCell(cell);
         }
 
         protected override void OnCellValueChanged(DataGridViewCellEventArgs e)
