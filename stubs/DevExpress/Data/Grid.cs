@@ -182,7 +182,7 @@ namespace DevExpress.XtraGrid
                 // DevExpress shows a grid view's column once its designer set it visible, beside its caption in a localizable
                 // form's resources; the resources here hold captions alone, so one with neither caption nor VisibleIndex stays hidden.
                 dc.Visible = col.Visible && (gv == null || col.VisibleIndexSet || !string.IsNullOrEmpty(col.Caption));
-                dc.HeaderText = col.OptionsColumn.ShowCaption ? (string.IsNullOrEmpty(col.Caption) ? col.FieldName : col.Caption) : "";
+                dc.HeaderText = col.OptionsColumn.ShowCaption && !(col is Columns.LayoutViewColumn lvc && lvc.LayoutViewField?.TextVisible == false) ? (string.IsNullOrEmpty(col.Caption) ? col.FieldName : col.Caption) : "";
                 dc.ReadOnly = !editable || !col.OptionsColumn.AllowEdit || col.OptionsColumn.ReadOnly;
                 if (col.Width > 0) dc.Width = col.Width;
                 if (col.MinWidth > 0) dc.MinimumWidth = Math.Min(col.MinWidth, 65535);
