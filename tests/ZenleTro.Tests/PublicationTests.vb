@@ -92,4 +92,25 @@ Public Class PublicationTests
         Assert.True(ProgramFixture.EndProcesses("SyncFTP.exe", root))
     End Sub
 
+    ''' <summary>
+    ''' A folder protected by two IP addresses (the command the protection wizard saves), then a local publication:
+    ''' the folder's .htaccess holds each directive on its own line.
+    ''' </summary>
+    <Fact>
+    Public Sub LocalPublicationWritesAFolderIpProtectionOneDirectiveALine()
+        Directory.CreateDirectory(Path.Combine(JobBSite.Open(Fx), "members"))
+        Dim folder As New WebElement.LinksManager.Link()
+        folder.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, "members", Nothing)
+        Dim protect As New WebElement.HtAccess.HtCdePwdProtect(folder) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = New List(Of String) From {"192.168.1.10", "192.168.1.11"}}
+        Tools.Common.GlobalConfiguration.HtAccess.AddHtCommand(protect)
+        Fx.Drive(Sub() Fx.Main.BBIProjetLocalPublication.PerformClick())
+        Dim target As String = Tools.Common.Upload_TempDirectoryPath
+        Try
+            Assert.Contains(vbCrLf & "order deny,allow" & vbCrLf & "Deny from all" & vbCrLf & "Allow from 192.168.1.10" & vbCrLf & "Allow from 192.168.1.11" & vbCrLf, File.ReadAllText(Path.Combine(target, "members", ".htaccess")))
+        Finally
+            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(protect)
+            Directory.Delete(target, True)
+        End Try
+    End Sub
+
 End Class

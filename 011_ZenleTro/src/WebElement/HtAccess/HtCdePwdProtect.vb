@@ -186,9 +186,9 @@ Namespace WebElement.HtAccess
             If ListIP.Count > 0 Then
                 If Tools.Path.IsDirectory(Path.GetSitePath()) Then
                     _FreeScript = vbNewLine & "order deny,allow"
-                    _FreeScript = vbNewLine & _FreeScript & "Deny from all"
+                    _FreeScript = _FreeScript & vbNewLine & "Deny from all"
                     For Each _IP As String In ListIP
-                        _FreeScript = vbNewLine & _FreeScript & "Allow from " & _IP
+                        _FreeScript = _FreeScript & vbNewLine & "Allow from " & _IP
                     Next
                 Else
                     For Each _Lang As WebSite.Config.Language In Tools.Common.GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
