@@ -775,8 +775,6 @@ Namespace WebSite.Connection
             Return False
         End Function
 
-        Private ListParam As Dictionary(Of String, String)
-
         ''' <summary>
         ''' Accepts only text that, once trimmed, starts with "{" and ends with "}". Every "[]" is
         ''' removed before the text is read as a string-to-string dictionary. ListParam is replaced
