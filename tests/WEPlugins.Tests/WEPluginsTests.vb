@@ -109,9 +109,21 @@ Public Class WEPluginsTests
         Assert.DoesNotContain("<iframe", RenderHtml(map, page, Page.EnuTypeRenderMode.Editor))
     End Sub
 
+    ''' <summary>
+    ''' The element's code, typed in its editor, is in the head of the page as the program exports it (Page.Render),
+    ''' with the configuration of an open solo-work site (no favicon, an FTP online connection).
+    ''' </summary>
     <Fact>
     Public Sub AnalyticsPutsItsTrackingCodeInThePageHead()
+        Dim common As Type = Zenletro.GetType("ZenleTro.Tools.Common")
+        Dim config As Object = Activator.CreateInstance(Zenletro.GetType("ZenleTro.WebSite.Config.GlobalConfig"), Flags, Nothing, {True, [Enum].ToObject(Zenletro.GetType("ZenleTro.WebSite.Config.WorkType"), 1), Path.GetTempPath()}, Nothing)
+        config.GetType().GetProperty("FavIcon", Flags).SetValue(config, New LinksManager.Link())
+        Dim work As Object = config.GetType().GetProperty("WorkingSystem", Flags).GetValue(config)
+        work.GetType().GetMethod("SetOnlineConnection", Flags).Invoke(work, {Activator.CreateInstance(Zenletro.GetType("ZenleTro.WebSite.Connection.FTPConnection"), Flags, Nothing, {[Enum].ToObject(Zenletro.GetType("ZenleTro.WebSite.Config.ConnectionUsage"), 1)}, Nothing)})
+        common.GetField("GlobalConfiguration", Flags).SetValue(Nothing, config)
+        common.GetField("ExpertSiteConfig", Flags).SetValue(Nothing, Activator.CreateInstance(Zenletro.GetType("ZenleTro.WebSite.Config.SiteConfig+SiteConfigExpert"), {"", False, Nothing, False}))
         Dim page As New Page()
+        page.Initialize("analytics.dat", Nothing, Nothing)
         Dim analytics As New WEGoogleAnalytics(page, "XBody", "")
         Dim service As New EditorService(Sub(form)
                                              SetText(form, "scriptArea", "<script type=""text/javascript"">ga('create', 'UA-123456-7', 'auto');</script>")
@@ -120,12 +132,11 @@ Public Class WEPluginsTests
         analytics.Script = CStr(New UITypeGoogleAnalytics().EditValue(service, service, analytics.Script))
         Assert.Equal("ga('create', 'UA-123456-7', 'auto');", analytics.Script)
 
-        GetType(ElementBase).GetMethod("OnPageBeforeRender", Flags).Invoke(analytics, {Page.EnuTypeRenderMode.Export})
-        Dim manager As Object = GetType(Page).GetProperty("ScriptManager", Flags).GetValue(page)
-        Dim blocks As Object = manager.GetType().GetProperty("ScriptBlocks", Flags).GetValue(manager)
-        Dim headScripts As IEnumerable = CType(blocks(EnuScriptPosition.Head)(EnuScriptType.Javascript).Values, IEnumerable)
-        Dim block As ScriptBlock = headScripts.Cast(Of ScriptBlock)().Single(Function(b) b.KeyName = analytics.ID)
-        Assert.Contains("UA-123456-7", block.Code.GetValue(Nothing))
+        GetType(Page).GetMethod("AddElement", Flags).Invoke(page, {analytics, Nothing, -1, -1, -1, 0, 0, True})
+        Dim html As String = CStr(GetType(Page).GetMethod("Render", Flags).Invoke(page, {Page.EnuTypeRenderMode.Export, Page.EnuIncludeCssType.ExternalFiles, 1}))
+        common.GetField("GlobalConfiguration", Flags).SetValue(Nothing, Nothing)
+        common.GetField("ExpertSiteConfig", Flags).SetValue(Nothing, Nothing)
+        Assert.Matches("<head>[\s\S]*<script type=""text/javascript"">ga\('create', 'UA-123456-7', 'auto'\);\s*</script>[\s\S]*</head>", html)
     End Sub
 
     <Fact>
