@@ -57,6 +57,9 @@ namespace DevExpress.XtraRichEdit
         private static readonly Regex FieldLink = new Regex("HYPERLINK\\s+\"(?<uri>[^\"]*)\".*?\\\\fldrslt\\s*(?<text>(\\{[^{}]*\\}|[^{}])*)", RegexOptions.Singleline);
         // A whole HYPERLINK field, replaced by its result group: WinForms' RichTextBox under Mono drops a field's text.
         private static readonly Regex Field = new Regex("\\{\\\\field\\s*\\{\\\\\\*\\\\fldinst\\s+HYPERLINK[^{}]*\\}\\s*\\{\\\\fldrslt\\s*(?<text>(\\{[^{}]*\\}|[^{}])*)\\}\\s*\\}");
+        // RTF given before the window exists waits for it, as in .NET: Mono's text box gives all its text the control's font
+        // and colour when the window is made, which drops the RTF's and leaves lines that its layout stops on.
+        private string _rtfToLoad;
 
         public RichEditControl() { DetectUrls = false; }
 
@@ -68,9 +71,10 @@ namespace DevExpress.XtraRichEdit
 
         public string RtfText
         {
-            get { return Rtf; }
+            get { return _rtfToLoad ?? Rtf; }
             set
             {
+                if (!IsHandleCreated) { _rtfToLoad = value ?? string.Empty; return; }
                 _links.Clear();
                 string rtf = value ?? string.Empty;
                 foreach (Match m in FieldLink.Matches(rtf))
@@ -83,6 +87,14 @@ namespace DevExpress.XtraRichEdit
         }
 
         public IList<Hyperlink> Hyperlinks { get { return _links; } }
+
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            string rtf = _rtfToLoad;
+            _rtfToLoad = null;
+            if (rtf != null) RtfText = rtf;
+        }
 
         private Hyperlink LinkAt(int charIndex)
         {
