@@ -935,6 +935,20 @@ namespace DevExpress.XtraEditors
             base.OnClick(e);
         }
 
+        /// <summary>
+        /// The grayed state is drawn as DevExpress's skins draw it, a dimmed box with no tick: Mono's grey tick reads as
+        /// checked (the page sections dialog's ticks of sections that follow the template).
+        /// </summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            if (CheckState != CheckState.Indeterminate) return;
+            var box = new Rectangle(2, (Height - 13) / 2 + 2, 9, 9);
+            e.Graphics.FillRectangle(SystemBrushes.Control, box);
+            box.Inflate(-2, -2);
+            e.Graphics.FillRectangle(SystemBrushes.ControlDark, box);
+        }
+
         public void BeginInit() { _properties.BeginInit(); }
         public void EndInit() { _properties.EndInit(); }
     }
