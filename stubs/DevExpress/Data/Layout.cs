@@ -484,8 +484,8 @@ namespace DevExpress.XtraLayout
                 }
                 // With less room than its items' least heights, the layout scrolls, as DevExpress's does, across the
                 // width left beside the scroll bar (which Mono's ClientSize doesn't take out).
-                int length, least;
-                Measure(_root, true, hidden, out length, out least);
+                int least;
+                Measure(_root, true, hidden, out _, out least);
                 AutoScroll = least > ClientSize.Height;
                 AutoScrollMinSize = new Size(0, AutoScroll ? least : 0);
                 var r = DisplayRectangle;
@@ -632,9 +632,8 @@ namespace DevExpress.XtraLayout
             }
             if (extW == 0 || extH == 0) return;
             var content = new Rectangle(bounds.X + left, bounds.Y + top, Math.Max(bounds.Width - left - right, 1), Math.Max(bounds.Height - top - bottom, 1));
-            int taken, natural;
-            var xs = Edges(group, false, content.Width, hidden, out taken, out natural);
-            var ys = Edges(group, true, content.Height, hidden, out taken, out natural);
+            var xs = Edges(group, false, content.Width, hidden, out _, out _);
+            var ys = Edges(group, true, content.Height, hidden, out _, out _);
             foreach (BaseLayoutItem i in group.Items)
             {
                 if (!xs.ContainsKey(i)) { LayoutItem(i, host, Rectangle.Empty, hidden, false); continue; }
