@@ -401,6 +401,7 @@ namespace DevExpress.XtraLayout
         private readonly Dictionary<Control, List<PaintOp>> _paint = new Dictionary<Control, List<PaintOp>>();
         private readonly List<KeyValuePair<Rectangle, LayoutGroup>> _expandHeaders = new List<KeyValuePair<Rectangle, LayoutGroup>>();
         private readonly Dictionary<Control, Size[]> _ownSizes = new Dictionary<Control, Size[]>();
+        private readonly Dictionary<BaseLayoutItem, int> _captions = new Dictionary<BaseLayoutItem, int>();
         private Point _laidAt;
 
         public LayoutControl()
@@ -482,6 +483,7 @@ namespace DevExpress.XtraLayout
                     hidden.Add(h);
                     foreach (var c in h.HostedControls()) c.Visible = false;
                 }
+                FitCaptions(hidden);
                 // With less room than its items' least heights, the layout scrolls, as DevExpress's does, across the
                 // width left beside the scroll bar (which Mono's ClientSize doesn't take out).
                 int least;
@@ -506,6 +508,40 @@ namespace DevExpress.XtraLayout
 
         private static bool FixedWidth(BaseLayoutItem i) { return i.SizeConstraintsType == SizeConstraintsType.Custom && i.MaxSize.Width > 0 && i.MaxSize.Width <= i.Size.Width; }
         private static bool FixedHeight(BaseLayoutItem i) { return i.SizeConstraintsType == SizeConstraintsType.Custom && i.MaxSize.Height > 0 && i.MaxSize.Height <= i.Size.Height; }
+
+        /// <summary>
+        /// The caption width of each shown item captioned beside its control, as DevExpress fits it: its TextSize where its
+        /// size is custom, its text's width where it is auto-sized, else the widest text of the captions aligned with it (in
+        /// the group that aligns its own, else in the whole layout).
+        /// </summary>
+        private void FitCaptions(HashSet<BaseLayoutItem> hidden)
+        {
+            _captions.Clear();
+            var widest = new Dictionary<object, int>();
+            var scopes = new Dictionary<BaseLayoutItem, object>();
+            var items = new Stack<BaseLayoutItem>();
+            items.Push(_root);
+            while (items.Count > 0)
+            {
+                var i = items.Pop();
+                if (!i.Shown || hidden.Contains(i)) continue;
+                if (i is TabbedControlGroup) foreach (LayoutGroup p in ((TabbedControlGroup)i).TabPages) items.Push(p);
+                else if (i is LayoutGroup) foreach (BaseLayoutItem c in ((LayoutGroup)i).Items) items.Push(c);
+                var lci = i as LayoutControlItem;
+                if (lci == null || !lci.TextVisible || lci.TextLocation == Locations.Top || lci.TextLocation == Locations.Bottom) continue;
+                object scope = lci.TextAlignMode == TextAlignModeItem.CustomSize ? null : lci.TextAlignMode == TextAlignModeItem.AutoSize ? lci : (object)this;
+                for (var g = lci.Parent; scope == this && g != null; g = g.Parent)
+                {
+                    var mode = g.OptionsItemText.TextAlignMode;
+                    if (mode != TextAlignModeGroup.UseParentOptions) scope = mode == TextAlignModeGroup.CustomSize ? null : mode == TextAlignModeGroup.AutoSize ? lci : (object)g;
+                }
+                if (scope == null) { _captions[lci] = lci.TextSize.Width; continue; }
+                int w, text = lci.Text.Length > 0 ? TextRenderer.MeasureText(lci.Text, CaptionFont(lci)).Width : 0;
+                widest[scope] = widest.TryGetValue(scope, out w) ? Math.Max(w, text) : text;
+                scopes[lci] = scope;
+            }
+            foreach (var kv in scopes) _captions[kv.Key] = widest[kv.Value];
+        }
 
         private void LayoutItem(BaseLayoutItem item, Control host, Rectangle bounds, HashSet<BaseLayoutItem> hidden, bool isRoot)
         {
@@ -545,7 +581,7 @@ namespace DevExpress.XtraLayout
             if (lci.TextVisible && (lci.Text.Length > 0 || lci.TextSize.Width > 0))
             {
                 var measured = TextRenderer.MeasureText(lci.Text, font);
-                int tw = lci.TextSize.Width > 0 && lci.TextAlignMode != TextAlignModeItem.AutoSize ? lci.TextSize.Width : measured.Width;
+                int tw = _captions.ContainsKey(lci) ? _captions[lci] : measured.Width;
                 int th = Math.Max(lci.TextSize.Height, measured.Height);
                 int gap = lci.TextToControlDistance;
                 Rectangle textRect;
