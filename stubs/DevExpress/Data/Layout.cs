@@ -609,6 +609,14 @@ namespace DevExpress.XtraLayout
             var ctl = lci.Control;
             if (ctl == null) return;
             if (ctl.Parent != host) host.Controls.Add(ctl);
+            // An item stretched past its MaxSize keeps its control in the client size that MaxSize leaves, placed by
+            // ControlAlignment, as DevExpress does.
+            if (lci.SizeConstraintsType == SizeConstraintsType.Custom)
+            {
+                int mw = lci.MaxSize.Width > 0 ? lci.MaxSize.Width - bounds.Width + area.Width : area.Width;
+                int mh = lci.MaxSize.Height > 0 ? lci.MaxSize.Height - bounds.Height + area.Height : area.Height;
+                if (mw < area.Width || mh < area.Height) area = AlignRect(area, new Size(Math.Max(Math.Min(mw, area.Width), 1), Math.Max(Math.Min(mh, area.Height), 1)), lci.ControlAlignment);
+            }
             Size[] own = null;
             if (!lci.FillControlToClientArea)
             {
