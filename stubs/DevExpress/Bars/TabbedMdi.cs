@@ -106,8 +106,9 @@ namespace DevExpress.XtraTabbedMdi
                 child.FormClosed += (s, a) => Remove(page);
                 child.Disposed += (s, a) => Remove(page); // Mono disposes a form closed from its own FormClosing with no FormClosed
                 child.TextChanged += (s, a) => page.Text = child.Text;
-                // A document that takes the focus (Form.Focus(), as the site tree's open of a page already open calls) comes to the front as by its tab.
-                child.GotFocus += (s, a) => { if (parent != null && parent.ActiveMdiChild != child && !child.IsDisposed) SelectedPage = page; };
+                // A document that takes the focus (Form.Focus(), as the site tree's open of a page already open calls) comes to the front as by its tab;
+                // one that Mono has brought to the front itself (a click into it, with no MdiChildActivate) gets its tab selected.
+                child.GotFocus += (s, a) => { if (parent == null || child.IsDisposed) return; if (parent.ActiveMdiChild != child) SelectedPage = page; else if (SelectedPage != page) OnChildActivate(parent, a); };
                 syncing = true;
                 try { tabs.TabPages.Add(page.tab); } finally { syncing = false; }
                 tabs.Visible = true;
