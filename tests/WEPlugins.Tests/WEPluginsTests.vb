@@ -122,20 +122,24 @@ Public Class WEPluginsTests
         work.GetType().GetMethod("SetOnlineConnection", Flags).Invoke(work, {Activator.CreateInstance(Zenletro.GetType("ZenleTro.WebSite.Connection.FTPConnection"), Flags, Nothing, {[Enum].ToObject(Zenletro.GetType("ZenleTro.WebSite.Config.ConnectionUsage"), 1)}, Nothing)})
         common.GetField("GlobalConfiguration", Flags).SetValue(Nothing, config)
         common.GetField("ExpertSiteConfig", Flags).SetValue(Nothing, Activator.CreateInstance(Zenletro.GetType("ZenleTro.WebSite.Config.SiteConfig+SiteConfigExpert"), {"", False, Nothing, False}))
-        Dim page As New Page()
-        page.Initialize("analytics.dat", Nothing, Nothing)
-        Dim analytics As New WEGoogleAnalytics(page, "XBody", "")
-        Dim service As New EditorService(Sub(form)
-                                             SetText(form, "scriptArea", "<script type=""text/javascript"">ga('create', 'UA-123456-7', 'auto');</script>")
-                                             Press(form, "Btn_ok_Click")
-                                         End Sub)
-        analytics.Script = CStr(New UITypeGoogleAnalytics().EditValue(service, service, analytics.Script))
-        Assert.Equal("ga('create', 'UA-123456-7', 'auto');", analytics.Script)
+        Dim html As String
+        Try
+            Dim page As New Page()
+            page.Initialize("analytics.dat", Nothing, Nothing)
+            Dim analytics As New WEGoogleAnalytics(page, "XBody", "")
+            Dim service As New EditorService(Sub(form)
+                                                 SetText(form, "scriptArea", "<script type=""text/javascript"">ga('create', 'UA-123456-7', 'auto');</script>")
+                                                 Press(form, "Btn_ok_Click")
+                                             End Sub)
+            analytics.Script = CStr(New UITypeGoogleAnalytics().EditValue(service, service, analytics.Script))
+            Assert.Equal("ga('create', 'UA-123456-7', 'auto');", analytics.Script)
 
-        GetType(Page).GetMethod("AddElement", Flags).Invoke(page, {analytics, Nothing, -1, -1, -1, 0, 0, True})
-        Dim html As String = CStr(GetType(Page).GetMethod("Render", Flags).Invoke(page, {Page.EnuTypeRenderMode.Export, Page.EnuIncludeCssType.ExternalFiles, 1}))
-        common.GetField("GlobalConfiguration", Flags).SetValue(Nothing, Nothing)
-        common.GetField("ExpertSiteConfig", Flags).SetValue(Nothing, Nothing)
+            GetType(Page).GetMethod("AddElement", Flags).Invoke(page, {analytics, Nothing, -1, -1, -1, 0, 0, True})
+            html = CStr(GetType(Page).GetMethod("Render", Flags).Invoke(page, {Page.EnuTypeRenderMode.Export, Page.EnuIncludeCssType.ExternalFiles, 1}))
+        Finally
+            common.GetField("GlobalConfiguration", Flags).SetValue(Nothing, Nothing)
+            common.GetField("ExpertSiteConfig", Flags).SetValue(Nothing, Nothing)
+        End Try
         Assert.Matches("<head>[\s\S]*<script type=""text/javascript"">ga\('create', 'UA-123456-7', 'auto'\);\s*</script>[\s\S]*</head>", html)
     End Sub
 
