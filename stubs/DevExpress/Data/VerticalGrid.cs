@@ -195,6 +195,53 @@ namespace DevExpress.XtraVerticalGrid
 
         public DefaultEditorsCollection DefaultEditors { get; private set; }
         public RepositoryItemCollection RepositoryItems { get; private set; }
+
+        protected override Type DefaultTabType { get { return typeof(CheckRowsTab); } }
+
+        /// <summary>
+        /// The properties tab, whose Boolean rows are edited as DevExpress's check editor edits them: the value is set as a
+        /// Boolean and shown as True/False, whatever TypeConverter the property names (that one goes on serving the rest).
+        /// </summary>
+        private class CheckRowsTab : System.Windows.Forms.PropertyGridInternal.PropertiesTab
+        {
+            public override PropertyDescriptorCollection GetProperties(ITypeDescriptorContext context, object component, Attribute[] attributes)
+            {
+                var props = base.GetProperties(context, component, attributes);
+                if (props == null) return null;
+                var l = new PropertyDescriptor[props.Count];
+                for (int i = 0; i < l.Length; i++)
+                {
+                    var p = props[i];
+                    bool check = (p.PropertyType == typeof(bool) || p.PropertyType == typeof(bool?)) && !(p.Converter is BooleanConverter) && !(p.Converter is NullableConverter);
+                    l[i] = check ? new CheckRowDescriptor(p) : p;
+                }
+                return new PropertyDescriptorCollection(l);
+            }
+        }
+
+        private class CheckRowDescriptor : PropertyDescriptor
+        {
+            private readonly PropertyDescriptor _inner;
+            private readonly TypeConverter _converter;
+            public CheckRowDescriptor(PropertyDescriptor inner) : base(inner)
+            {
+                _inner = inner;
+                _converter = inner.PropertyType == typeof(bool) ? (TypeConverter)new BooleanConverter() : new NullableConverter(typeof(bool?));
+            }
+            public override TypeConverter Converter { get { return _converter; } }
+            public override Type ComponentType { get { return _inner.ComponentType; } }
+            public override bool IsReadOnly { get { return _inner.IsReadOnly; } }
+            public override Type PropertyType { get { return _inner.PropertyType; } }
+            public override string DisplayName { get { return _inner.DisplayName; } }
+            public override string Description { get { return _inner.Description; } }
+            public override string Category { get { return _inner.Category; } }
+            public override object GetValue(object component) { return _inner.GetValue(component); }
+            public override void SetValue(object component, object value) { _inner.SetValue(component, value); }
+            public override bool CanResetValue(object component) { return _inner.CanResetValue(component); }
+            public override void ResetValue(object component) { _inner.ResetValue(component); }
+            public override bool ShouldSerializeValue(object component) { return _inner.ShouldSerializeValue(component); }
+            public override object GetEditor(Type editorBaseType) { return _inner.GetEditor(editorBaseType); }
+        }
         public VGridOptionsBehavior OptionsBehavior { get; private set; }
         public object ImageList { get; set; }
         private ToolTipController _toolTipController;
