@@ -212,7 +212,7 @@ namespace DevExpress.XtraVerticalGrid
                 for (int i = 0; i < l.Length; i++)
                 {
                     var p = props[i];
-                    bool check = (p.PropertyType == typeof(bool) || p.PropertyType == typeof(bool?)) && !(p.Converter is BooleanConverter) && !(p.Converter is NullableConverter);
+                    bool check = p.PropertyType == typeof(bool) && !(p.Converter is BooleanConverter);
                     l[i] = check ? new CheckRowDescriptor(p) : p;
                 }
                 return new PropertyDescriptorCollection(l);
@@ -222,12 +222,8 @@ namespace DevExpress.XtraVerticalGrid
         private class CheckRowDescriptor : PropertyDescriptor
         {
             private readonly PropertyDescriptor _inner;
-            private readonly TypeConverter _converter;
-            public CheckRowDescriptor(PropertyDescriptor inner) : base(inner)
-            {
-                _inner = inner;
-                _converter = inner.PropertyType == typeof(bool) ? (TypeConverter)new BooleanConverter() : new NullableConverter(typeof(bool?));
-            }
+            private readonly TypeConverter _converter = new BooleanConverter();
+            public CheckRowDescriptor(PropertyDescriptor inner) : base(inner) { _inner = inner; }
             public override TypeConverter Converter { get { return _converter; } }
             public override Type ComponentType { get { return _inner.ComponentType; } }
             public override bool IsReadOnly { get { return _inner.IsReadOnly; } }
