@@ -583,6 +583,7 @@ Namespace WebElement
 					RenderValidators(writer)
 
 					RenderScriptManagerScriptBlocks(writer, Common.EnuScriptPosition.Header)
+					RenderScriptManagerScriptBlocks(writer, Common.EnuScriptPosition.Head)
 
 					If DB.IsDynamic Then DB.RenderPHPDynHeaderInline(writer)
 

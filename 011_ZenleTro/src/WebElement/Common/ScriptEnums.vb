@@ -30,7 +30,7 @@ Namespace WebElement.Common
         None = -1
         StartDocument
         Header
-        Head = Header
+        Head
         StartBody
         EndBody
         ' The positions a generic element's code block may take (ElementGeneric.GScriptBlock.GetPositionNames).
