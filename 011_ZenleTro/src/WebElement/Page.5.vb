@@ -328,7 +328,7 @@ Partial Public NotInheritable Class Page
                     Select Case scriptGroup.Key
                         Case Common.EnuScriptType.Javascript
                             RenderAddJsBlock(writer, script)
-                        Case Common.EnuScriptType.Css
+                        Case Common.EnuScriptType.Css, Common.EnuScriptType.styles
                             RenderAddCssBlock(writer, "OEScriptManager", script, Nothing)
                         Case Common.EnuScriptType.Php
                             writer.WritePhpBlock(script, True)
