@@ -274,9 +274,10 @@ Friend Class FrmHtPwdProtect
   Private Sub PageFinishDisplay()
     'Sauvegarde de la liste
     CurrentHtPassWrd.ListUser = CtlHtListUsers1.GetListUser()
+    If LblFinish.Tag Is Nothing Then LblFinish.Tag = LblFinish.Text
 
     If (RadioTypProtect.EditValue.Equals("IP")) Then
-      LblFinish.Text = String.Format(LblFinish.Text, _
+      LblFinish.Text = String.Format(CStr(LblFinish.Tag), _
                                      Path, _
                                      My.Resources.Text.Control._0146)
 
@@ -294,7 +295,7 @@ Friend Class FrmHtPwdProtect
       LayoutControlItemListUserName.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
       LayoutControlItemListIP.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
     Else
-      LblFinish.Text = String.Format(LblFinish.Text, _
+      LblFinish.Text = String.Format(CStr(LblFinish.Tag), _
                                      Path, _
                                      My.Resources.Text.Control._0145)
 
