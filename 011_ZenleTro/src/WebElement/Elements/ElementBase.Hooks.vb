@@ -158,7 +158,8 @@ Namespace WebElement.Elements
         ''' Culture code -> visible. A culture that is not listed is visible.
         ''' </summary>
         <LocalizableCatAtt("_Att13")>
-        <System.ComponentModel.DisplayName("VisiblePerLanguage")>
+        <LocalizableNameAtt("_0123_N")>
+        <LocalizableDescrAtt("_0123_D")>
         <System.ComponentModel.Editor(GetType(Editors.UITypeVisiblePerLanguage), GetType(System.Drawing.Design.UITypeEditor))>
         <System.ComponentModel.TypeConverter(GetType(Editors.Converter.TConvVisiblePerLanguage))>
         Public Property VisiblePerLanguage As Dictionary(Of String, Boolean)
