@@ -337,7 +337,8 @@ namespace DevExpress.XtraEditors
         public object ImageList { get; set; }
     }
 
-    /// <summary>A row of record-navigation buttons; a click raises ButtonClick with the button.</summary>
+    /// <summary>A row of record-navigation buttons; a click raises ButtonClick with the button, then, unless the handler set
+    /// Handled, moves or removes the focused record of the NavigatableControl's view.</summary>
     public class ControlNavigator : FlowLayoutPanel
     {
         private static readonly Dictionary<NavigatorButtonType, string> Glyphs = new Dictionary<NavigatorButtonType, string>
@@ -376,6 +377,8 @@ namespace DevExpress.XtraEditors
         {
             var e = new NavigatorButtonClickEventArgs(button);
             ButtonClick?.Invoke(this, e);
+            var grid = NavigatableControl as DevExpress.XtraGrid.GridControl;
+            if (!e.Handled && grid != null) grid.DoNavigatorAction(button.ButtonType);
         }
     }
 }

@@ -106,6 +106,17 @@ namespace DevExpress.XtraGrid
             }
         }
 
+        /// <summary>
+        /// The focused row stays in view when the grid grows. Mono's grid focused on its last row while it had no room for one
+        /// (a form's Load, before its layout) puts its first shown row past the end and shows no row at all, even once it is
+        /// bigger; focusing the current cell again scrolls it back into view.
+        /// </summary>
+        protected override void OnResize(EventArgs e)
+        {
+            base.OnResize(e);
+            if (CurrentCell != null && DisplayedRowCount(true) == 0) CurrentCell = CurrentCell;
+        }
+
         public BaseView GetViewAt(Point pt) { return ClientRectangle.Contains(pt) ? _mainView : null; }
 
         public void BeginInit() { _updateCount++; }
@@ -199,6 +210,21 @@ namespace DevExpress.XtraGrid
             }
             shown.Sort((a, b) => a.Key.CompareTo(b.Key));
             foreach (var kv in shown) kv.Value.DisplayIndex = Math.Min(order++, Columns.Count - 1);
+        }
+
+        /// <summary>A navigator's button acts on the main view: it moves the focused row, or removes it where the view lets rows be deleted.</summary>
+        internal void DoNavigatorAction(DevExpress.XtraEditors.NavigatorButtonType type)
+        {
+            var view = _mainView as ColumnView;
+            if (view == null) return;
+            switch (type)
+            {
+                case DevExpress.XtraEditors.NavigatorButtonType.First: view.MoveFirst(); break;
+                case DevExpress.XtraEditors.NavigatorButtonType.Prev: view.MovePrev(); break;
+                case DevExpress.XtraEditors.NavigatorButtonType.Next: view.MoveNext(); break;
+                case DevExpress.XtraEditors.NavigatorButtonType.Last: view.MoveLast(); break;
+                case DevExpress.XtraEditors.NavigatorButtonType.Remove: if (view.OptionsBehavior.AllowDeleteRows == DefaultBoolean.True) view.DeleteRow(view.FocusedRowHandle); break;
+            }
         }
 
         protected override void OnCellFormatting(DataGridViewCellFormattingEventArgs e)
