@@ -584,6 +584,11 @@ namespace DevExpress.XtraLayout
                 int tw = _captions.ContainsKey(lci) ? _captions[lci] : measured.Width;
                 int th = Math.Max(lci.TextSize.Height, measured.Height);
                 int gap = lci.TextToControlDistance;
+                // Beside its caption the control keeps at least its least width (its MinimumSize where set, else 40 px), as
+                // DevExpress never shrinks an item below its caption and its control's minimum size: in an item squeezed
+                // narrower (a layout laid out before its form has its size) the control runs past the item instead of keeping
+                // no room (Mono's combo box created with no width loops when its caret is moved).
+                int room = Math.Max(area.Width - tw - gap, lci.Control != null && lci.Control.MinimumSize.Width > 0 ? lci.Control.MinimumSize.Width : 40);
                 Rectangle textRect;
                 switch (lci.TextLocation)
                 {
@@ -596,12 +601,12 @@ namespace DevExpress.XtraLayout
                         area = new Rectangle(area.X, area.Y, area.Width, Math.Max(area.Height - th - gap, 1));
                         break;
                     case Locations.Right:
-                        textRect = new Rectangle(area.Right - tw, area.Y, tw, area.Height);
-                        area = new Rectangle(area.X, area.Y, Math.Max(area.Width - tw - gap, 1), area.Height);
+                        textRect = new Rectangle(area.X + room + gap, area.Y, tw, area.Height);
+                        area = new Rectangle(area.X, area.Y, room, area.Height);
                         break;
                     default:
                         textRect = new Rectangle(area.X, area.Y, tw, area.Height);
-                        area = new Rectangle(area.X + tw + gap, area.Y, Math.Max(area.Width - tw - gap, 1), area.Height);
+                        area = new Rectangle(area.X + tw + gap, area.Y, room, area.Height);
                         break;
                 }
                 if (lci.Text.Length > 0) Ops(host).Add(caption = PaintOp.Text(textRect, lci.Text, font, color, Align(lci, lci.TextLocation == Locations.Top || lci.TextLocation == Locations.Bottom)));
