@@ -890,9 +890,11 @@ namespace DevExpress.XtraBars
             editors.Add(c);
             syncing = true;
             try { SetEditorValue(c, editValue); } catch (Exception) { } finally { syncing = false; }
+            bool edited = false;
             EventHandler onChange = (s, e) =>
             {
                 if (syncing) return;
+                edited = true;
                 var v = GetEditorValue(c);
                 if (Equals(v, editValue)) return;
                 editValue = v;
@@ -921,6 +923,15 @@ namespace DevExpress.XtraBars
             if (link.IsLinkInMenu)
             {
                 host.AutoSize = true;
+                // DevExpress validates an editor in a menu (its repository item's Validating) on Enter, and when the menu
+                // closes once it was edited, unless Esc cancels the edit: Mono's drop-down raises no Validating.
+                Action validate = () =>
+                {
+                    edited = false;
+                    var te = c as DevExpress.XtraEditors.TextEdit;
+                    if (te != null) te.DoValidate(); else if (edit != null) edit.RaiseValidating(c, new CancelEventArgs());
+                };
+                c.KeyDown += (s, e) => { if (e.KeyCode == Keys.Enter) validate(); };
                 // Mono's drop-down menus don't take a hosted control in: the opened menu is given it.
                 ToolStripDropDown hooked = null;
                 host.OwnerChanged += (s, e) =>
@@ -929,7 +940,7 @@ namespace DevExpress.XtraBars
                     if (dd == null || dd == hooked) return;
                     hooked = dd;
                     dd.Opened += (s2, e2) => { if (host.Owner == dd && shown.Parent != dd) dd.Controls.Add(shown); };
-                    dd.Closed += (s2, e2) => { if (shown.Parent == dd) dd.Controls.Remove(shown); };
+                    dd.Closed += (s2, e2) => { if (shown.Parent == dd) dd.Controls.Remove(shown); if (edited && e2.CloseReason != ToolStripDropDownCloseReason.Keyboard) validate(); edited = false; };
                 };
             }
             // On a bar the editor keeps its width (Mono's host takes the editor's preferred width, none for a text box).
