@@ -639,6 +639,13 @@ namespace DevExpress.XtraEditors
 
         protected override void OnKeyDown(KeyEventArgs e) { _properties.RaiseKeyDown(this, e); base.OnKeyDown(e); }
         protected override void OnValidating(CancelEventArgs e) { base.OnValidating(e); _properties.RaiseValidating(this, e); }
+        // Mono's text box keeps the scroll it took while it was narrower than its text (a layout laid out before its form has
+        // its size): once wider, a combo that is not being edited shows its text from the start, as it does in DevExpress.
+        protected override void OnSizeChanged(EventArgs e)
+        {
+            base.OnSizeChanged(e);
+            if (!Focused && DropDownStyle == ComboBoxStyle.DropDown && Width > 40) Select(0, 0);
+        }
 
         public void ShowPopup() { DroppedDown = true; }
         public void ClosePopup() { DroppedDown = false; }
