@@ -203,7 +203,11 @@ namespace DevExpress.XtraBars
                 if (strip != null ? strip.Shown : c.Visible || !IsHandleCreated) total += vertical ? c.PreferredSize.Width : c.PreferredSize.Height;
             }
             if (Dock == DockStyle.None || Dock == DockStyle.Fill) return;
-            if (vertical) Width = total; else Height = total;
+            // A side with no bar shown is hidden rather than laid out at 0 px: Mono unmaps a 0 px window and maps it again
+            // only when it is given a size, and a size reported by X in between can make the bar's height the current one,
+            // so the side stayed unmapped (the Styles panel's bar, hidden while the panel loads, shown for a page).
+            if (total > 0) { if (vertical) Width = total; else Height = total; }
+            Visible = total > 0;
         }
 
         protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Fit(); }
