@@ -524,8 +524,24 @@ namespace DevExpress.XtraBars.Controls
     {
         public CustomBarControl()
         {
-            // A click on an item in the overflow menu closes the menu, as one on the bar does (Mono leaves it open).
+            // A click on an item in the overflow menu, or in a sub-menu opened from it, closes the menu, as one on the bar
+            // does (Mono leaves it open: the Styles panel's menu stayed over the program after Export > Export to a file).
             OverflowButton.DropDown.ItemClicked += (s, e) => { if (!(e.ClickedItem is ToolStripDropDownItem)) OverflowButton.HideDropDown(); };
+            OverflowButton.DropDownOpening += (s, e) => { foreach (ToolStripItem i in Items) CloseOnSubMenuClick(i as ToolStripDropDownItem); };
+        }
+
+        readonly HashSet<ToolStripDropDownItem> subMenus = new HashSet<ToolStripDropDownItem>();
+
+        void CloseOnSubMenuClick(ToolStripDropDownItem item)
+        {
+            if (item == null || !subMenus.Add(item)) return;
+            item.DropDownOpening += (s, e) => { foreach (ToolStripItem i in item.DropDownItems) CloseOnSubMenuClick(i as ToolStripDropDownItem); };
+            item.DropDownItemClicked += (s, e) =>
+            {
+                var sub = e.ClickedItem as ToolStripDropDownItem;
+                if (sub == null || !sub.HasDropDownItems) OverflowButton.HideDropDown();
+            };
+            item.Disposed += (s, e) => subMenus.Remove(item);
         }
 
         /// <summary>The strip's own Visible, which a hidden parent doesn't change.</summary>
