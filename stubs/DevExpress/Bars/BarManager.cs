@@ -203,7 +203,11 @@ namespace DevExpress.XtraBars
                 if (strip != null ? strip.Shown : c.Visible || !IsHandleCreated) total += vertical ? c.PreferredSize.Width : c.PreferredSize.Height;
             }
             if (Dock == DockStyle.None || Dock == DockStyle.Fill) return;
-            if (vertical) Width = total; else Height = total;
+            // A side with no bar shown is hidden rather than laid out at 0 px: Mono unmaps a 0 px window and maps it again
+            // only when it is given a size, and a size reported by X in between can make the bar's height the current one,
+            // so the side stayed unmapped (the Styles panel's bar, hidden while the panel loads, shown for a page).
+            if (total > 0) { if (vertical) Width = total; else Height = total; }
+            Visible = total > 0;
         }
 
         protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); Fit(); }
@@ -520,8 +524,24 @@ namespace DevExpress.XtraBars.Controls
     {
         public CustomBarControl()
         {
-            // A click on an item in the overflow menu closes the menu, as one on the bar does (Mono leaves it open).
+            // A click on an item in the overflow menu, or in a sub-menu opened from it, closes the menu, as one on the bar
+            // does (Mono leaves it open: the Styles panel's menu stayed over the program after Export > Export to a file).
             OverflowButton.DropDown.ItemClicked += (s, e) => { if (!(e.ClickedItem is ToolStripDropDownItem)) OverflowButton.HideDropDown(); };
+            OverflowButton.DropDownOpening += (s, e) => { foreach (ToolStripItem i in Items) CloseOnSubMenuClick(i as ToolStripDropDownItem); };
+        }
+
+        readonly HashSet<ToolStripDropDownItem> subMenus = new HashSet<ToolStripDropDownItem>();
+
+        void CloseOnSubMenuClick(ToolStripDropDownItem item)
+        {
+            if (item == null || !subMenus.Add(item)) return;
+            item.DropDownOpening += (s, e) => { foreach (ToolStripItem i in item.DropDownItems) CloseOnSubMenuClick(i as ToolStripDropDownItem); };
+            item.DropDownItemClicked += (s, e) =>
+            {
+                var sub = e.ClickedItem as ToolStripDropDownItem;
+                if (sub == null || !sub.HasDropDownItems) OverflowButton.HideDropDown();
+            };
+            item.Disposed += (s, e) => subMenus.Remove(item);
         }
 
         /// <summary>The strip's own Visible, which a hidden parent doesn't change.</summary>
