@@ -128,6 +128,9 @@ namespace DevExpress.XtraEditors
             base.OnFormClosing(byResult);
             e.Cancel = byResult.Cancel;
         }
+        // WinForms lays a form's docked controls out when its window is made, before Load; Mono only after Load, so a Load
+        // handler read them at their designer sizes (the frame editor centred its picture in a 200x100 panel).
+        protected override void OnLoad(EventArgs e) { PerformLayout(); base.OnLoad(e); }
     }
 
     /// <summary>A user control with an appearance and a look-and-feel.</summary>
