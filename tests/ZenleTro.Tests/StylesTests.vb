@@ -310,4 +310,22 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Skip(before).Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    ''' <summary>Styles panel, CSS tab, Tools > Edit the frame: the frame editor opens on the selection; OK with no picture imported links no frame.</summary>
+    <Fact>
+    Public Sub FrameEditorOpensAndOkWithoutPictureLinksNoFrame()
+        Dim frm = OpenTwoTexts("frame")
+        Dim main = BaseForm.CurrentFrmMain
+        Dim shown As Boolean
+        Fx.Drive(Sub() main.CtlStyles.BBICadreEdit.PerformClick(),
+                 Sub()
+                     Dim d = Application.OpenForms.OfType(Of WebElement.Editors.Form.FrmSkinEditFrame)().FirstOrDefault(Function(f) f.Visible)
+                     If d Is Nothing OrElse shown Then Return
+                     shown = True
+                     d.Btn_ok.PerformClick()
+                 End Sub)
+        Assert.True(shown)
+        Assert.All(frm.Selected.Elements, Sub(el) Assert.True(String.IsNullOrEmpty(el.FrameDataID)))
+        Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
 End Class
