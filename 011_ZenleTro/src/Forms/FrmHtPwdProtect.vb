@@ -111,7 +111,7 @@ Friend Class FrmHtPwdProtect
     WithSave = pWithSave
     _ListHtHtPasswd = pListHTHTPasswd
     _HtCde = CType(phtCde, HtCdePwdProtect)
-    Path = HtCde.Path.GetLink()
+    Path = HtCde.Path.GetSitePath()
     LblIntro.Text = String.Format(LblIntro.Text, Path)
 
     FillData()
