@@ -116,8 +116,8 @@ Friend NotInheritable Class FrmHtMain
                     If FrmHtPwdProtect.ShowDialog(changeHtCde, HtAccess.ListHtPasswrd, False) = DialogResult.OK Then
                         HtAccess.ListHtCde(Index) = FrmHtPwdProtect.HtCde
                         HtAccess.ListHtPasswrd = FrmHtPwdProtect.ListHtHtPasswd
-                        FrmHtPwdProtect.Dispose()
                     End If
+                    FrmHtPwdProtect.Dispose()
             End Select
 
             ' The row is rewritten from changeHtCde, the instance passed to the editor. This
