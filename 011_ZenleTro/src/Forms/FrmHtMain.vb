@@ -100,18 +100,18 @@ Friend NotInheritable Class FrmHtMain
                 Case WebElement.HtAccess.EnuType.ErrorDocument
                     If FrmHtErrorDoc.ShowDialog(changeHtCde) = DialogResult.OK Then
                         HtAccess.ListHtCde(Index) = FrmHtErrorDoc.HtCde
-                        FrmHtErrorDoc.Dispose()
                     End If
+                    FrmHtErrorDoc.Dispose()
                 Case WebElement.HtAccess.EnuType.Redirect
                     If FrmHtRedirect.ShowDialog(changeHtCde) = DialogResult.OK Then
                         HtAccess.ListHtCde(Index) = FrmHtRedirect.HtCde
-                        FrmHtRedirect.Dispose()
                     End If
+                    FrmHtRedirect.Dispose()
                 Case WebElement.HtAccess.EnuType.FreeScript
                     If FrmHtFreeScript.ShowDialog(changeHtCde) = DialogResult.OK Then
                         HtAccess.ListHtCde(Index) = FrmHtFreeScript.HtCde
-                        FrmHtFreeScript.Dispose()
                     End If
+                    FrmHtFreeScript.Dispose()
                 Case WebElement.HtAccess.EnuType.Security
                     If FrmHtPwdProtect.ShowDialog(changeHtCde, HtAccess.ListHtPasswrd, False) = DialogResult.OK Then
                         HtAccess.ListHtCde(Index) = FrmHtPwdProtect.HtCde
