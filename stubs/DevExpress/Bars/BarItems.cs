@@ -952,7 +952,8 @@ namespace DevExpress.XtraBars
         {
             t.Name = Name;
             t.Enabled = Enabled;
-            t.Available = Visibility != BarItemVisibility.Never && Visibility != BarItemVisibility.OnlyInCustomizing;
+            // Visible, not Available: Mono's Available leaves the hosted editor shown on the bar.
+            t.Visible = Visibility != BarItemVisibility.Never && Visibility != BarItemVisibility.OnlyInCustomizing;
             t.ToolTipText = Hint;
             t.Alignment = Alignment == BarItemLinkAlignment.Right ? ToolStripItemAlignment.Right : ToolStripItemAlignment.Left;
         }
