@@ -113,4 +113,48 @@ Public Class PublicationTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' .htaccess > Properties on the default free script rule, Cancel in its editor, then Add > Free script: the
+    ''' editor opens empty for a new rule, not on the cancelled rule's script.
+    ''' </summary>
+    <Fact>
+    Public Sub HtaccessAddOpensANewRuleAfterACancelledProperties()
+        JobBSite.Open(Fx)
+        Dim stage As Integer
+        Dim script As String = Nothing
+        Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
+                 Sub()
+                     Dim editor = Application.OpenForms.OfType(Of Forms.FrmHtFreeScript)().FirstOrDefault(Function(f) f.Visible)
+                     Dim add = Application.OpenForms.OfType(Of Forms.FrmHtAdd)().FirstOrDefault(Function(f) f.Visible)
+                     Dim main = Application.OpenForms.OfType(Of Forms.FrmHtMain)().FirstOrDefault(Function(f) f.Visible)
+                     If editor IsNot Nothing AndAlso (stage = 1 OrElse stage = 4) Then
+                         If stage = 4 Then script = editor.MemoScript.Text
+                         stage += 1
+                         editor.BeginInvoke(Sub() editor.BtnCancel.PerformClick())
+                     ElseIf editor Is Nothing AndAlso add IsNot Nothing Then
+                         If stage = 3 Then
+                             stage = 4
+                             add.ComboBoxCde.SelectedIndex = 2
+                             add.BeginInvoke(Sub() add.BtnAdd.PerformClick())
+                         ElseIf stage = 5 Then
+                             stage = 6
+                             add.Close()
+                         End If
+                     ElseIf editor Is Nothing AndAlso add Is Nothing AndAlso main IsNot Nothing Then
+                         If stage = 0 Then
+                             stage = 1
+                             main.BeginInvoke(Sub() main.BtnProperties.PerformClick())
+                         ElseIf stage = 2 Then
+                             stage = 3
+                             main.BeginInvoke(Sub() main.BtnAdd.PerformClick())
+                         ElseIf stage = 6 Then
+                             stage = 7
+                             main.BeginInvoke(Sub() main.BtnCancel.PerformClick())
+                         End If
+                     End If
+                 End Sub)
+        Assert.Equal(7, stage)
+        Assert.Equal("", script)
+    End Sub
+
 End Class
