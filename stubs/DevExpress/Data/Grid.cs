@@ -79,6 +79,7 @@ namespace DevExpress.XtraGrid
             BackgroundColor = SystemColors.Window;
             BorderStyle = System.Windows.Forms.BorderStyle.None;
             RowHeadersWidth = 24;
+            VerticalScrollBar.VisibleChanged += (s, e) => FitColumns();
         }
 
         public BaseView MainView
@@ -115,6 +116,55 @@ namespace DevExpress.XtraGrid
         {
             base.OnResize(e);
             if (CurrentCell != null && DisplayedRowCount(true) == 0) CurrentCell = CurrentCell;
+            FitColumns();
+        }
+
+        /// <summary>
+        /// A grid painted after it is bound shows its rows from the first, as many as fit: Mono scrolled a row focused in
+        /// between (the Open dialog's Load focuses the last Recent card) to the bottom edge even where it was partly in view,
+        /// hiding the first card. Focusing the current cell again brings it into view where it is not among them.
+        /// </summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            if (_bound)
+            {
+                _bound = false;
+                VerticalScrollBar.Value = 0;
+                base.OnResize(EventArgs.Empty); // Mono takes the first shown row from the scroll bar's value there
+                if (CurrentCell != null && CurrentCell.RowIndex >= DisplayedRowCount(true)) CurrentCell = CurrentCell;
+            }
+            base.OnPaint(e);
+        }
+
+        private bool _bound;
+
+        /// <summary>
+        /// A grid view's ColumnAutoWidth (DevExpress's default): the shown columns share the client width in proportion to the
+        /// widths the view gave them (kept as FillWeight), none below its MinWidth; a fixed-width column keeps its width and
+        /// one with a MaxWidth keeps at most that.
+        /// </summary>
+        private void FitColumns()
+        {
+            var gv = _mainView as GridView;
+            if (gv == null || !gv.OptionsView.ColumnAutoWidth) return;
+            int room = ClientSize.Width - (RowHeadersVisible ? RowHeadersWidth : 0) - (VerticalScrollBar.Visible ? VerticalScrollBar.Width : 0), x = 0;
+            float weight = 0, sum = 0;
+            var fit = new List<DataGridViewColumn>();
+            foreach (DataGridViewColumn dc in Columns)
+            {
+                var col = gv.ColumnOf(dc);
+                if (!dc.Visible) continue;
+                if (col != null && col.MaxWidth > 0) dc.Width = Math.Max(dc.MinimumWidth, Math.Min(dc.Width, col.MaxWidth));
+                if (col != null && (col.OptionsColumn.FixedWidth || col.MaxWidth > 0)) room -= dc.Width;
+                else { fit.Add(dc); weight += dc.FillWeight; }
+            }
+            foreach (var dc in fit)
+            {
+                sum += dc.FillWeight;
+                int next = (int)Math.Round(room * sum / weight);
+                dc.Width = Math.Max(dc.MinimumWidth, next - x);
+                x = next;
+            }
         }
 
         public BaseView GetViewAt(Point pt) { return ClientRectangle.Contains(pt) ? _mainView : null; }
@@ -145,6 +195,7 @@ namespace DevExpress.XtraGrid
         protected override void OnDataBindingComplete(DataGridViewBindingCompleteEventArgs e)
         {
             base.OnDataBindingComplete(e);
+            _bound = true;
             ApplyView();
         }
 
@@ -195,7 +246,7 @@ namespace DevExpress.XtraGrid
                 dc.Visible = col.Visible && (gv == null || col.VisibleIndexSet || !string.IsNullOrEmpty(col.Caption));
                 dc.HeaderText = col.OptionsColumn.ShowCaption && !(col is Columns.LayoutViewColumn lvc && lvc.LayoutViewField?.TextVisible == false) ? (string.IsNullOrEmpty(col.Caption) ? col.FieldName : col.Caption) : "";
                 dc.ReadOnly = !editable || !col.OptionsColumn.AllowEdit || col.OptionsColumn.ReadOnly;
-                if (col.Width > 0) dc.Width = col.Width;
+                if (col.Width > 0) dc.FillWeight = dc.Width = col.Width;
                 if (col.MinWidth > 0) dc.MinimumWidth = Math.Min(col.MinWidth, 65535);
                 if (col.OptionsColumn.FixedWidth || !col.OptionsColumn.AllowSize) dc.Resizable = DataGridViewTriState.False;
                 bool sortable = (gv == null || gv.OptionsCustomization.AllowSort) && col.OptionsColumn.AllowSort;
@@ -210,6 +261,7 @@ namespace DevExpress.XtraGrid
             }
             shown.Sort((a, b) => a.Key.CompareTo(b.Key));
             foreach (var kv in shown) kv.Value.DisplayIndex = Math.Min(order++, Columns.Count - 1);
+            FitColumns();
         }
 
         /// <summary>A navigator's button acts on the main view: it moves the focused row, or removes it where the view lets rows be deleted.</summary>
@@ -767,7 +819,7 @@ namespace DevExpress.XtraGrid.Views.Grid
 
     public class GridOptionsView
     {
-        public GridOptionsView() { ShowGroupPanel = true; ShowIndicator = true; ShowHorzLines = true; ShowVertLines = true; ShowColumnHeaders = true; ShowGroupExpandCollapseButtons = true; }
+        public GridOptionsView() { ShowGroupPanel = true; ShowIndicator = true; ShowHorzLines = true; ShowVertLines = true; ShowColumnHeaders = true; ShowGroupExpandCollapseButtons = true; ColumnAutoWidth = true; }
         public bool ShowGroupPanel { get; set; }
         public bool ShowIndicator { get; set; }
         public bool ShowGroupExpandCollapseButtons { get; set; }
