@@ -17,10 +17,6 @@ Public Class DBPackTests
         Fx.Drive(Sub() WebSite.UIAction.PageEdit.CloseAll())
     End Sub
 
-    Private Shared Function Visible(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
-    End Function
-
     <Fact>
     Public Sub TwoActionPacksAreSavedAsAPack()
         Dim editor = PageEditorSite.OpenNewPage(Fx, "packs")
@@ -33,9 +29,9 @@ Public Class DBPackTests
         Dim steps As New Queue(Of String)({"onload", "clone", "close"})
         Fx.Drive(Sub() PressKey(editor, Keys.D, 3),
                  Sub()
-                     Dim dbl = Visible(Of DB.DBForm.FrmDBDoubleList)()
+                     Dim dbl = ProgramFixture.Visible(Of DB.DBForm.FrmDBDoubleList)()
                      If dbl IsNot Nothing Then dbl.BOk.PerformClick() : Return
-                     Dim frm = Visible(Of DB.DBForm.FrmDBStructureEditor)()
+                     Dim frm = ProgramFixture.Visible(Of DB.DBForm.FrmDBStructureEditor)()
                      If frm Is Nothing OrElse steps.Count = 0 Then Return
                      Select Case steps.Dequeue()
                          Case "onload" : frm.BeginInvoke(Sub() frm.BHandleOnLoad.PerformClick())
@@ -52,7 +48,7 @@ Public Class DBPackTests
         Dim okInside As Boolean
         Fx.Drive(Sub() PressKey(editor, Keys.P, 3),
                  Sub()
-                     Dim info = Visible(Of DB.DBForm.FrmDBEditPackInfo)()
+                     Dim info = ProgramFixture.Visible(Of DB.DBForm.FrmDBEditPackInfo)()
                      If info Is Nothing OrElse names.Count = 0 Then Return
                      okInside = info.ClientRectangle.Contains(info.RectangleToClient(info.BOk.Parent.RectangleToScreen(info.BOk.Bounds)))
                      info.TName.Text = names.Dequeue()

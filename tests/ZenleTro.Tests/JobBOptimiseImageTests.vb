@@ -36,8 +36,8 @@ Public Class JobBOptimiseImageTests
         Try
             Fx.Drive(Sub() Fx.Main.BBIProjectPagesPreference.PerformClick(),
                      Sub()
-                         Dim opt = Application.OpenForms.OfType(Of FrmOptimizeImage)().FirstOrDefault(Function(f) f.Visible)
-                         Dim adm = Application.OpenForms.OfType(Of Forms.FrmAdmin)().FirstOrDefault(Function(f) f.Visible)
+                         Dim opt = ProgramFixture.Visible(Of FrmOptimizeImage)()
+                         Dim adm = ProgramFixture.Visible(Of Forms.FrmAdmin)()
                          ' Its sizes show once its page has loaded.
                          If opt IsNot Nothing AndAlso opt.LabelSizeResult.Text.Contains("%") Then
                              shown = opt.LabelSizeResult.Text

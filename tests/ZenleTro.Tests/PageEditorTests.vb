@@ -208,7 +208,7 @@ Public Class PageEditorTests
         Dim shown As List(Of String) = Nothing, above, onTarget As Boolean
         Fx.Drive(Sub() BaseForm.CurrentFrmMain.PMTextBBICreateLink.PerformClick(),
                  Sub()
-                     Dim d = Application.OpenForms.OfType(Of WebElement.Editors.Form.FrmSelectLink)().FirstOrDefault(Function(f) f.Visible)
+                     Dim d = ProgramFixture.Visible(Of WebElement.Editors.Form.FrmSelectLink)()
                      If d Is Nothing OrElse shown IsNot Nothing Then Return
                      Try
                          above = d.TEFilter.Visible AndAlso d.TEFilter.Bottom <= d.TreeList.Top

@@ -59,7 +59,7 @@ Public Class PageRibbonTests
         Dim closed As Boolean
         Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIPageManagementSections.PerformClick(),
                  Sub()
-                     Dim d = Application.OpenForms.OfType(Of Forms.FrmPageSection)().FirstOrDefault(Function(f) f.Visible)
+                     Dim d = ProgramFixture.Visible(Of Forms.FrmPageSection)()
                      If d Is Nothing OrElse closed Then Return
                      closed = True
                      d.CtlSectionEdit.TabControl.SelectedTabPage = d.CtlSectionEdit.TabPageTop

@@ -73,6 +73,11 @@ Public Class ProgramFixture
         End Try
     End Sub
 
+    ''' <summary>The shown open form of type T, or Nothing.</summary>
+    Public Shared Function Visible(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+    End Function
+
     ''' <summary>ZENLETRO_TEST_LOG names a file that gets a trace of the dialogs answered (for debugging a test).</summary>
     Private Shared ReadOnly LogFile As String = Environment.GetEnvironmentVariable("ZENLETRO_TEST_LOG")
     Public Shared Sub Log(text As String)

@@ -19,9 +19,9 @@ Public Class PublicationTests
         Dim stage As Integer
         Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
                  Sub()
-                     Dim doc = Application.OpenForms.OfType(Of Forms.FrmHtErrorDoc)().FirstOrDefault(Function(f) f.Visible)
-                     Dim add = Application.OpenForms.OfType(Of Forms.FrmHtAdd)().FirstOrDefault(Function(f) f.Visible)
-                     Dim main = Application.OpenForms.OfType(Of Forms.FrmHtMain)().FirstOrDefault(Function(f) f.Visible)
+                     Dim doc = ProgramFixture.Visible(Of Forms.FrmHtErrorDoc)()
+                     Dim add = ProgramFixture.Visible(Of Forms.FrmHtAdd)()
+                     Dim main = ProgramFixture.Visible(Of Forms.FrmHtMain)()
                      If doc IsNot Nothing AndAlso stage = 2 Then
                          stage = 3
                          doc.TxtUrl.Text = url
@@ -81,7 +81,7 @@ Public Class PublicationTests
         Fx.Messages.Clear()
         Fx.Drive(Sub() Fx.Main.BBIProjectPublicationFtp.PerformClick(),
                  Sub()
-                     Dim frm = Application.OpenForms.OfType(Of Forms.FrmUpload)().FirstOrDefault(Function(f) f.Visible)
+                     Dim frm = ProgramFixture.Visible(Of Forms.FrmUpload)()
                      If frm Is Nothing OrElse answered Then Return
                      answered = True
                      frm.BeginInvoke(Sub() frm.BtnOk.PerformClick())
@@ -124,9 +124,9 @@ Public Class PublicationTests
         Dim script As String = Nothing
         Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
                  Sub()
-                     Dim editor = Application.OpenForms.OfType(Of Forms.FrmHtFreeScript)().FirstOrDefault(Function(f) f.Visible)
-                     Dim add = Application.OpenForms.OfType(Of Forms.FrmHtAdd)().FirstOrDefault(Function(f) f.Visible)
-                     Dim main = Application.OpenForms.OfType(Of Forms.FrmHtMain)().FirstOrDefault(Function(f) f.Visible)
+                     Dim editor = ProgramFixture.Visible(Of Forms.FrmHtFreeScript)()
+                     Dim add = ProgramFixture.Visible(Of Forms.FrmHtAdd)()
+                     Dim main = ProgramFixture.Visible(Of Forms.FrmHtMain)()
                      If editor IsNot Nothing AndAlso (stage = 1 OrElse stage = 4) Then
                          If stage = 4 Then script = editor.MemoScript.Text
                          stage += 1

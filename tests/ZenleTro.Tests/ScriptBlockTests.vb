@@ -84,7 +84,7 @@ Public Class ScriptBlockTests
                      End While
                  End Sub,
                  Sub()
-                     Dim d = Application.OpenForms.OfType(Of WebElement.Editors.Form.FrmCodeBlock)().FirstOrDefault(Function(f) f.Visible)
+                     Dim d = ProgramFixture.Visible(Of WebElement.Editors.Form.FrmCodeBlock)()
                      If d Is Nothing OrElse written Then Return
                      written = True
                      d.CtlCodeEdit1.JsUpdateSourceCode("<p>one</p>")

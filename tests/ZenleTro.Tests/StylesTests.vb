@@ -228,7 +228,7 @@ Public Class StylesTests
             Sub(d) AllControls(d).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick()})
         Fx.Drive(Sub() links().Last().Item.PerformClick(),
                  Sub()
-                     Dim d = Application.OpenForms.OfType(Of FrmMediaQueries)().FirstOrDefault(Function(f) f.Visible)
+                     Dim d = ProgramFixture.Visible(Of FrmMediaQueries)()
                      If d IsNot Nothing AndAlso steps.Count > 0 Then steps.Dequeue()(d)
                  End Sub)
         Fx.Drive(Sub() menu.ShowPopupFrom(main.PMPageRespBBIView.Links(0), Drawing.Point.Empty))
@@ -260,7 +260,7 @@ Public Class StylesTests
         Try
             Fx.Drive(Sub() main.BBIElementModelPlusSaveNew.PerformClick(),
                      Sub()
-                         Dim d = Application.OpenForms.OfType(Of WebElement.FrmNewModel)().FirstOrDefault(Function(f) f.Visible)
+                         Dim d = ProgramFixture.Visible(Of WebElement.FrmNewModel)()
                          ' Save waits for the model's thumbnail (WebScreenshot, at most 5 s).
                          If d Is Nothing OrElse Not d.ButtonSave.Enabled Then Return
                          d.TextFullName.Text = If(Fx.Messages.Count > before, "Blue text", "")
@@ -286,7 +286,7 @@ Public Class StylesTests
         Dim filled As Boolean
         Fx.Drive(Sub() main.BBIPageManagementReferencement.PerformClick(),
                  Sub()
-                     Dim d = Application.OpenForms.OfType(Of FrmReferencement)().FirstOrDefault(Function(f) f.Visible)
+                     Dim d = ProgramFixture.Visible(Of FrmReferencement)()
                      If d Is Nothing OrElse filled Then Return
                      filled = True
                      d.Txt_title.Text = "Tea room"
@@ -318,7 +318,7 @@ Public Class StylesTests
         Dim shown As Boolean
         Fx.Drive(Sub() main.CtlStyles.BBICadreEdit.PerformClick(),
                  Sub()
-                     Dim d = Application.OpenForms.OfType(Of WebElement.Editors.Form.FrmSkinEditFrame)().FirstOrDefault(Function(f) f.Visible)
+                     Dim d = ProgramFixture.Visible(Of WebElement.Editors.Form.FrmSkinEditFrame)()
                      If d Is Nothing OrElse shown Then Return
                      shown = True
                      d.Btn_ok.PerformClick()
