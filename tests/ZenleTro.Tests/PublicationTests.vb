@@ -157,4 +157,39 @@ Public Class PublicationTests
         Assert.Equal("", script)
     End Sub
 
+    ''' <summary>
+    ''' .htaccess > Properties on a 401 error page rule, OK in its editor: the list holds it as a 401 error page still.
+    ''' The list is then cancelled, so nothing is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub HtaccessPropertiesKeepsA401ErrorPage()
+        JobBSite.Open(Fx)
+        Dim rule As New WebElement.HtAccess.HtCdeErrorDocument("401", "http://localhost/login.htm", Global.ZenleTro.My.Resources.Text.Control._0165)
+        Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Insert(0, rule)
+        Dim stage As Integer
+        Dim code As String = Nothing
+        Try
+            Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
+                     Sub()
+                         Dim doc = ProgramFixture.Visible(Of Forms.FrmHtErrorDoc)()
+                         Dim main = ProgramFixture.Visible(Of Forms.FrmHtMain)()
+                         If doc IsNot Nothing AndAlso stage = 1 Then
+                             stage = 2
+                             doc.BeginInvoke(Sub() doc.BtnOk.PerformClick())
+                         ElseIf doc Is Nothing AndAlso main IsNot Nothing AndAlso stage = 0 Then
+                             stage = 1
+                             main.BeginInvoke(Sub() main.BtnProperties.PerformClick())
+                         ElseIf doc Is Nothing AndAlso main IsNot Nothing AndAlso stage = 2 Then
+                             stage = 3
+                             code = CType(main.HtAccess.ListHtCde(0), WebElement.HtAccess.HtCdeErrorDocument).ErrorCode
+                             main.BeginInvoke(Sub() main.BtnCancel.PerformClick())
+                         End If
+                     End Sub)
+            Assert.Equal(3, stage)
+            Assert.Equal("401", code)
+        Finally
+            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(rule)
+        End Try
+    End Sub
+
 End Class

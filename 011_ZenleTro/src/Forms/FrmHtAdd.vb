@@ -15,24 +15,24 @@ Friend NotInheritable Class FrmHtAdd
                 ' HtCde is read before Dispose, and the default instance is disposed so the next
                 ' use opens a fresh editor.
                 HtCde = FrmHtErrorDoc.HtCde
-                FrmHtErrorDoc.Dispose()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
+            FrmHtErrorDoc.Dispose()
         ElseIf CdeType = WebElement.HtAccess.EnuType.Redirect Then
             If FrmHtRedirect.ShowDialog = Windows.Forms.DialogResult.OK Then
                 HtCde = FrmHtRedirect.HtCde
-                FrmHtRedirect.Dispose()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
+            FrmHtRedirect.Dispose()
         ElseIf CdeType = WebElement.HtAccess.EnuType.FreeScript Then
             If FrmHtFreeScript.ShowDialog = Windows.Forms.DialogResult.OK Then
                 HtCde = FrmHtFreeScript.HtCde
-                FrmHtFreeScript.Dispose()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
+            FrmHtFreeScript.Dispose()
         ElseIf CdeType = WebElement.HtAccess.EnuType.Security Then
 
         End If

@@ -40,7 +40,7 @@ Friend NotInheritable Class FrmHtErrorDoc
         ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0162, "403"))
         ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0163, "500"))
         ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0164, "400"))
-        ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0164, "401"))
+        ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0165, "401"))
         ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0166, "408"))
         ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0167, "414"))
         ComboTypeError.Properties.Items.Add(New ComboBoxItem(My.Resources.Text.Control._0168, "415"))

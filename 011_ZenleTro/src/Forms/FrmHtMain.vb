@@ -120,8 +120,9 @@ Friend NotInheritable Class FrmHtMain
                     FrmHtPwdProtect.Dispose()
             End Select
 
-            ' The row is rewritten from changeHtCde, the instance passed to the editor. This
-            ' happens, and Modified is set, whatever the dialog returned.
+            ' The row is rewritten from the rule now stored at Index, the editor's copy after OK.
+            ' This happens, and Modified is set, whatever the dialog returned.
+            changeHtCde = HtAccess.ListHtCde(Index)
             Dim RowCde As DataRow = TableHtCde.Rows(ActiveID)
             RowCde("Title") = changeHtCde.Title
             RowCde("Description") = changeHtCde.ToString()

@@ -110,7 +110,7 @@ Friend Class FrmHtPwdProtect
                                        ByVal pWithSave As Boolean) As DialogResult
     WithSave = pWithSave
     _ListHtHtPasswd = pListHTHTPasswd
-    _HtCde = CType(phtCde, HtCdePwdProtect)
+    _HtCde = Serialization.Clone(Of HtCommand)(phtCde)
     Path = HtCde.Path.GetSitePath()
     LblIntro.Text = String.Format(LblIntro.Text, Path)
 
