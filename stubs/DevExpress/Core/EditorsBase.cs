@@ -128,6 +128,9 @@ namespace DevExpress.XtraEditors
             base.OnFormClosing(byResult);
             e.Cancel = byResult.Cancel;
         }
+        // WinForms starts each ShowDialog with no DialogResult; Mono keeps the last showing's, so a reused dialog closed by
+        // its close box returned that one (OK) instead of Cancel.
+        protected override void SetVisibleCore(bool value) { if (value && Modal && !Visible) DialogResult = DialogResult.None; base.SetVisibleCore(value); }
         // WinForms lays a form's docked controls out when its window is made, before Load; Mono only after Load, so a Load
         // handler read them at their designer sizes (the frame editor centred its picture in a 200x100 panel).
         protected override void OnLoad(EventArgs e) { PerformLayout(); base.OnLoad(e); }
