@@ -237,6 +237,14 @@ namespace DevExpress.XtraTab
                 BeginInvoke((Action)(() => { if (!IsDisposed && _prev == cur && SelectedTabPage == cur) SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(null, cur)); }));
         }
 
+        // Mono's TabControl, its handle made again (its form shown again), shows the selected page but leaves the page shown
+        // before visible over it: the body of the tab selected while the form was hidden stayed under the old page.
+        protected override void CreateHandle()
+        {
+            base.CreateHandle();
+            if (SelectedTab != null) foreach (TabPage p in base.TabPages) if (p != SelectedTab) ((Control)p).Visible = false;
+        }
+
         public void BeginInit() { }
         public void EndInit() { _prev = SelectedTabPage; }
         public void MakePageVisible(XtraTabPage page) { if (page != null) page.PageVisible = true; }
