@@ -1174,6 +1174,15 @@ namespace DevExpress.XtraEditors
             if (p.ErrorImage != null) ErrorImage = p.ErrorImage;
             if (p.InitialImage != null) InitialImage = p.InitialImage;
             if (p.ShowMenu && !p.ReadOnly) EnsureMenu(); else if (ContextMenuStrip == _menu) ContextMenuStrip = null;
+            Invalidate();
+        }
+
+        // With no picture the editor shows its NullText, centred.
+        protected override void OnPaint(PaintEventArgs pe)
+        {
+            base.OnPaint(pe);
+            if (base.Image == null && !string.IsNullOrEmpty(_properties.NullText))
+                TextRenderer.DrawText(pe.Graphics, _properties.NullText, Font, ClientRectangle, ForeColor, TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter | TextFormatFlags.WordBreak);
         }
 
         private void EnsureMenu()
