@@ -228,9 +228,16 @@ namespace DevExpress.XtraGrid
             var cm = CurrencyManagerOf();
             var table = cm == null ? null : cm.List is System.Data.DataView ? ((System.Data.DataView)cm.List).Table : null;
             _addingPictures = true; // each Add binds the grid again (Mono remakes its own columns after the added ones)
+            // A grid bound to a new source lays out as on its first binding: Mono kept the pictures added for the former
+            // source ahead of the columns it made again, so they go and come back after them.
+            if (_picturesFor != DataSource) { foreach (var dc in _pictures) Columns.Remove(dc); _pictures.Clear(); _picturesFor = DataSource; }
             foreach (GridColumn c in view.Columns)
                 if (table != null && !string.IsNullOrEmpty(c.FieldName) && table.Columns.Contains(c.FieldName) && table.Columns[c.FieldName].DataType == typeof(byte[]) && !HasBoundColumn(c.FieldName))
-                    Columns.Add(new DataGridViewImageColumn { DataPropertyName = c.FieldName, Name = c.FieldName });
+                {
+                    var pc = new DataGridViewImageColumn { DataPropertyName = c.FieldName, Name = c.FieldName };
+                    _pictures.Add(pc);
+                    Columns.Add(pc);
+                }
             _addingPictures = false;
             if (Columns.Count == 0) return;
             bool haveColumns = view.Columns.Count > 0;
@@ -288,6 +295,8 @@ namespace DevExpress.XtraGrid
 
         private static readonly Bitmap _noPicture = new Bitmap(1, 1);
         private bool _addingPictures;
+        private readonly List<DataGridViewColumn> _pictures = new List<DataGridViewColumn>();
+        private object _picturesFor;
 
         private bool HasBoundColumn(string field)
         {
