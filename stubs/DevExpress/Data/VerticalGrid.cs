@@ -351,6 +351,9 @@ namespace DevExpress.XtraVerticalGrid
             base.OnSelectedObjectsChanged(e);
             _rowEventsDue = true;
             RaiseRowEvents();
+            // Mono focuses the new objects' first row without raising SelectedGridItemChanged; DevExpress tells the new
+            // focused row (FocusedRowChanged, ShowingEditor for typing straight into it).
+            if (SelectedGridItem != null) OnSelectedGridItemChanged(new SelectedGridItemChangedEventArgs(null, SelectedGridItem));
         }
 
         protected override void OnVisibleChanged(EventArgs e) { base.OnVisibleChanged(e); RaiseRowEvents(); }
