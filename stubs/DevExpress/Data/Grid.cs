@@ -196,6 +196,7 @@ namespace DevExpress.XtraGrid
         {
             base.OnDataBindingComplete(e);
             _bound = true;
+            _picturesFor = null; // Mono bound the grid again: it made its own columns again, after the pictures
             ApplyView();
         }
 
@@ -228,8 +229,8 @@ namespace DevExpress.XtraGrid
             var cm = CurrencyManagerOf();
             var table = cm == null ? null : cm.List is System.Data.DataView ? ((System.Data.DataView)cm.List).Table : null;
             _addingPictures = true; // each Add binds the grid again (Mono remakes its own columns after the added ones)
-            // A grid bound to a new source lays out as on its first binding: Mono kept the pictures added for the former
-            // source ahead of the columns it made again, so they go and come back after them.
+            // A grid bound again (to a new source, or by Mono when it gets its handle) lays out as on its first binding:
+            // Mono kept the pictures added before ahead of the columns it made again, so they go and come back after them.
             if (_picturesFor != DataSource) { foreach (var dc in _pictures) Columns.Remove(dc); _pictures.Clear(); _picturesFor = DataSource; }
             foreach (GridColumn c in view.Columns)
                 if (table != null && !string.IsNullOrEmpty(c.FieldName) && table.Columns.Contains(c.FieldName) && table.Columns[c.FieldName].DataType == typeof(byte[]) && !HasBoundColumn(c.FieldName))
