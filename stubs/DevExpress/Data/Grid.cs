@@ -228,7 +228,7 @@ namespace DevExpress.XtraGrid
             // Mono's DataGridView makes no column for a byte[] field, which DevExpress's grid shows as a picture.
             var cm = CurrencyManagerOf();
             var table = cm == null ? null : cm.List is System.Data.DataView ? ((System.Data.DataView)cm.List).Table : null;
-            _addingPictures = true; // each Add binds the grid again (Mono remakes its own columns after the added ones)
+            _addingPictures = true; // Mono binds a grid again when it gets its first column, which would run ApplyView within this one
             // A grid bound again (to a new source, or by Mono when it gets its handle) lays out as on its first binding:
             // Mono kept the pictures added before ahead of the columns it made again, so they go and come back after them.
             if (_picturesFor != DataSource) { foreach (var dc in _pictures) Columns.Remove(dc); _pictures.Clear(); _picturesFor = DataSource; }

@@ -471,7 +471,7 @@ namespace DevExpress.XtraTreeList
             RemoveFromSelection(node);
             owner.Items.Remove(node);
             _syncing++;
-            try { node.View.Remove(); } finally { _syncing--; }
+            try { RemoveView(node.View); } finally { _syncing--; }
             if (hadFocus) ChangeFocus(SelectedNode == null ? null : SelectedNode.Tag as TreeListNode);
         }
 
@@ -639,7 +639,7 @@ namespace DevExpress.XtraTreeList
             _syncing++;
             try
             {
-                node.View.Remove();
+                RemoveView(node.View);
                 node.ParentNode = newParent;
                 var owner = newParent == null ? _nodes : newParent.Nodes;
                 index = Math.Max(0, Math.Min(index, owner.Items.Count));
@@ -659,12 +659,17 @@ namespace DevExpress.XtraTreeList
             return i;
         }
 
+        // Mono's TreeView numbers the rows after a removed node on from the node before it, even one hidden in a
+        // collapsed parent, whose number is stale: the rows below then drew over the rows above. Within an update it
+        // skips that, and at the update's end numbers every row again if a shown one went.
+        private void RemoveView(TreeNode view) { BeginUpdate(); try { view.Remove(); } finally { EndUpdate(); } }
+
         internal void UpdateNodeVisibility(TreeListNode node)
         {
             _syncing++;
             try
             {
-                if (!node.Visible) { if (node.View.TreeView != null || node.View.Parent != null) node.View.Remove(); }
+                if (!node.Visible) { if (node.View.TreeView != null || node.View.Parent != null) RemoveView(node.View); }
                 else if (node.View.TreeView == null && node.View.Parent == null)
                 {
                     var coll = node.ParentNode == null ? base.Nodes : node.ParentNode.View.Nodes;
