@@ -114,6 +114,29 @@ Public Class PublicationTests
     End Sub
 
     ''' <summary>
+    ''' An IP protection on a page that has no link yet (a new page not saved, as Page > Protect leaves it), then a
+    ''' local publication: the root .htaccess holds no <Files> section for it.
+    ''' </summary>
+    <Fact>
+    Public Sub LocalPublicationWritesNoFilesSectionForAnIpProtectedPageWithNoLink()
+        JobBSite.Open(Fx)
+        Dim page As New WebElement.LinksManager.Link()
+        page.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, "/draft.dat", Nothing)
+        Dim protect As New WebElement.HtAccess.HtCdePwdProtect(page) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = New List(Of String) From {"10.1.2.3"}}
+        Tools.Common.GlobalConfiguration.HtAccess.AddHtCommand(protect)
+        Fx.Drive(Sub() Fx.Main.BBIProjetLocalPublication.PerformClick())
+        Dim target As String = Tools.Common.Upload_TempDirectoryPath
+        Try
+            Dim htaccess As String = File.ReadAllText(Path.Combine(target, ".htaccess"))
+            Assert.DoesNotContain("<Files >", htaccess)
+            Assert.DoesNotContain("10.1.2.3", htaccess)
+        Finally
+            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(protect)
+            Directory.Delete(target, True)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' .htaccess > Properties on the default free script rule, Cancel in its editor, then Add > Free script: the
     ''' editor opens empty for a new rule, not on the cancelled rule's script.
     ''' </summary>

@@ -112,6 +112,7 @@ Friend Class FrmHtPwdProtect
     _ListHtHtPasswd = pListHTHTPasswd
     _HtCde = Serialization.Clone(Of HtCommand)(phtCde)
     Path = HtCde.Path.GetSitePath()
+    IndexHtCde = GlobalConfiguration.HtAccess.ContainHtPwdProtectCde(Path)
     LblIntro.Text = String.Format(LblIntro.Text, Path)
 
     FillData()
@@ -185,7 +186,8 @@ Friend Class FrmHtPwdProtect
       ' -1 means the placeholder was chosen. The new list is appended as-is; an existing one is
       ' overwritten at its index with a clone.
       If (IndexHtPasswrd = -1) Then
-        GlobalConfiguration.HtAccess.ListHtPasswrd.Add(CurrentHtPassWrd)
+        If ListHtHtPasswd IsNot Nothing Then _ListHtHtPasswd.Add(CurrentHtPassWrd)
+        If ListHtHtPasswd Is Nothing OrElse _IsFormClosing Then GlobalConfiguration.HtAccess.ListHtPasswrd.Add(CurrentHtPassWrd)
       Else
         ' When the caller supplied its own list (second overload), only that list is updated. The
         ' global list changes only when saving from the close prompt.

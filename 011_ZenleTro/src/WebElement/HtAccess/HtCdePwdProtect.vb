@@ -193,6 +193,7 @@ Namespace WebElement.HtAccess
                 Else
                     For Each _Lang As WebSite.Config.Language In Tools.Common.GlobalConfiguration.ListLanguage.ListOfActiveLanguage()
                         Dim _FileName As String = Tools.Path.GetFileOrFolderName(Path.GetLink(_Lang.Code), True)
+                        If String.IsNullOrEmpty(_FileName) Then Continue For
                         If _FileName.StartsWith("/") Then
                             _FileName = _FileName.Substring(1, _FileName.Length - 1)
                         End If
