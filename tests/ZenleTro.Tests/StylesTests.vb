@@ -328,4 +328,53 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    ''' <summary>
+    ''' The frame editor on an element of a page read back from its file (saved on close, opened again from
+    ''' the site tree): a 240x160 PNG imported through its file dialog, then OK writes the frame's CSS and its 8 pictures.
+    ''' </summary>
+    <Fact>
+    Public Sub FrameEditorOkWritesTheFrameOfAnElementOfAReopenedPage()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "framereopen")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""))
+        JobBSite.Focus("framereopen.dat")
+        Fx.Drive(Sub() JobBSite.SiteTree().PMOpen.PerformClick())
+        pe = BaseForm.CurrentFrmPageEdit
+        PageEditorSite.SelectIds(Fx, pe, a)
+        Dim png = Path.Combine(Fx.Temp, "frame.png")
+        Using bmp As New Drawing.Bitmap(240, 160)
+            bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim done As Integer
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.CtlStyles.BBICadreEdit.PerformClick(),
+                 Sub()
+                     Dim d = ProgramFixture.Visible(Of WebElement.Editors.Form.FrmSkinEditFrame)()
+                     Dim files = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm")
+                     If done = 0 AndAlso d IsNot Nothing Then
+                         done = 1
+                         d.BeginInvoke(Sub() d.BBIImportPicture.PerformClick())
+                     ElseIf done = 1 AndAlso files IsNot Nothing Then
+                         ' The file name typed in the dialog's name box, then Open.
+                         Dim label = AllControls(files).First(Function(c) c.Text = "File name:")
+                         AllControls(files).OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - label.Top) < 8).Text = png
+                         AllControls(files).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                         done = 2
+                     ElseIf done = 2 AndAlso files Is Nothing AndAlso d IsNot Nothing Then
+                         done = 3
+                         d.Btn_ok.PerformClick()
+                     ElseIf done = 3 AndAlso d IsNot Nothing Then
+                         ' Still open after OK (its save failed): Cancel, so that the test ends.
+                         d.btn_cancel.PerformClick()
+                     End If
+                 End Sub)
+        Dim el = pe.PageConnection.Page.FindElementByID(a)
+        Assert.False(String.IsNullOrEmpty(el.FrameDataID))
+        ' The 8 pieces (corners and sides), each the background picture of its zone, written with the page.
+        Dim pictures = Enumerable.Range(1, 4).SelectMany(Function(i) {"DivLeft" & i, "DivRight" & i}).Select(Function(z) el.StylesSkin.GetZone(z).GetStyles("DEFAULT", StylesZone.EnuStyleState.Normal).Background.ImageLink.GetSitePath()).ToList()
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""))
+        Assert.Equal(8, pictures.Distinct().Count())
+        Assert.All(pictures, Sub(p) Assert.True(File.Exists(Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, p)), p))
+        Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
+    End Sub
+
 End Class

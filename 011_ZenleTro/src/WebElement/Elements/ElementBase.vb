@@ -571,6 +571,7 @@ Namespace WebElement.Elements
         <System.Runtime.Serialization.OnDeserialized()>
         Private Sub OnDeserialized(context As System.Runtime.Serialization.StreamingContext)
             Try
+                StylesSkin.Element = Me
                 StylesSkin.Zones.OnDeserialization(Nothing)
                 Templates.Templates.OnDeserialization(Nothing)
             Catch ex As Exception

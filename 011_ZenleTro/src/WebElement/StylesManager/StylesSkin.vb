@@ -9,7 +9,7 @@ Namespace WebElement.StylesManager
 #Region "Constructor - Dispose"
 
         ''' <summary>
-        ''' Not serialized, so after deserialization Element is Nothing until it is set again.
+        ''' Not serialized: the element sets it again once it is deserialized (ElementBase.OnDeserialized).
         ''' </summary>
         <NonSerialized> Private _Element As Elements.ElementBase
         Public Sub New(ByRef element As zenleTro.WebElement.Elements.ElementBase)
