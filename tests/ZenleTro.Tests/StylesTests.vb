@@ -354,10 +354,15 @@ Public Class StylesTests
                          done = 1
                          d.BeginInvoke(Sub() d.BBIImportPicture.PerformClick())
                      ElseIf done = 1 AndAlso files IsNot Nothing Then
-                         ' The file name typed in the dialog's name box, then Open.
+                         ' The folder, then the file name, typed in the dialog's name box, each followed by Open: Mono's dialog
+                         ' refuses a file while it shows a folder that no longer exists (the last one it used, kept in ~/.mono).
                          Dim label = AllControls(files).First(Function(c) c.Text = "File name:")
-                         AllControls(files).OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - label.Top) < 8).Text = png
-                         AllControls(files).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                         Dim box = AllControls(files).OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - label.Top) < 8)
+                         Dim open = AllControls(files).OfType(Of System.Windows.Forms.Button)().First(Function(b) b.Text.Replace("&", "") = "Open")
+                         box.Text = Fx.Temp
+                         open.PerformClick()
+                         box.Text = png
+                         open.PerformClick()
                          done = 2
                      ElseIf done = 2 AndAlso files Is Nothing AndAlso d IsNot Nothing Then
                          done = 3
