@@ -99,18 +99,8 @@ Public Class PublicationTests
     <Fact>
     Public Sub LocalPublicationWritesAFolderIpProtectionOneDirectiveALine()
         Directory.CreateDirectory(Path.Combine(JobBSite.Open(Fx), "members"))
-        Dim folder As New WebElement.LinksManager.Link()
-        folder.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, "members", Nothing)
-        Dim protect As New WebElement.HtAccess.HtCdePwdProtect(folder) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = New List(Of String) From {"192.168.1.10", "192.168.1.11"}}
-        Tools.Common.GlobalConfiguration.HtAccess.AddHtCommand(protect)
-        Fx.Drive(Sub() Fx.Main.BBIProjetLocalPublication.PerformClick())
-        Dim target As String = Tools.Common.Upload_TempDirectoryPath
-        Try
-            Assert.Contains(vbCrLf & "order deny,allow" & vbCrLf & "Deny from all" & vbCrLf & "Allow from 192.168.1.10" & vbCrLf & "Allow from 192.168.1.11" & vbCrLf, File.ReadAllText(Path.Combine(target, "members", ".htaccess")))
-        Finally
-            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(protect)
-            Directory.Delete(target, True)
-        End Try
+        Dim htaccess As String = PublishedHtaccessWithIpProtection("members", "members", "192.168.1.10", "192.168.1.11")
+        Assert.Contains(vbCrLf & "order deny,allow" & vbCrLf & "Deny from all" & vbCrLf & "Allow from 192.168.1.10" & vbCrLf & "Allow from 192.168.1.11" & vbCrLf, htaccess)
     End Sub
 
     ''' <summary>
@@ -120,21 +110,29 @@ Public Class PublicationTests
     <Fact>
     Public Sub LocalPublicationWritesNoFilesSectionForAnIpProtectedPageWithNoLink()
         JobBSite.Open(Fx)
-        Dim page As New WebElement.LinksManager.Link()
-        page.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, "/draft.dat", Nothing)
-        Dim protect As New WebElement.HtAccess.HtCdePwdProtect(page) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = New List(Of String) From {"10.1.2.3"}}
+        Dim htaccess As String = PublishedHtaccessWithIpProtection("/draft.dat", "", "10.1.2.3")
+        Assert.DoesNotContain("<Files >", htaccess)
+        Assert.DoesNotContain("10.1.2.3", htaccess)
+    End Sub
+
+    ''' <summary>
+    ''' An IP protection (the command the protection wizard saves) on the link to linkPath, then a local publication:
+    ''' the text of the published .htaccess in folder. The protection and the published site are removed again.
+    ''' </summary>
+    Private Function PublishedHtaccessWithIpProtection(linkPath As String, folder As String, ParamArray ips As String()) As String
+        Dim link As New WebElement.LinksManager.Link()
+        link.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, linkPath, Nothing)
+        Dim protect As New WebElement.HtAccess.HtCdePwdProtect(link) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = ips.ToList()}
         Tools.Common.GlobalConfiguration.HtAccess.AddHtCommand(protect)
         Fx.Drive(Sub() Fx.Main.BBIProjetLocalPublication.PerformClick())
         Dim target As String = Tools.Common.Upload_TempDirectoryPath
         Try
-            Dim htaccess As String = File.ReadAllText(Path.Combine(target, ".htaccess"))
-            Assert.DoesNotContain("<Files >", htaccess)
-            Assert.DoesNotContain("10.1.2.3", htaccess)
+            Return File.ReadAllText(Path.Combine(target, folder, ".htaccess"))
         Finally
             Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(protect)
             Directory.Delete(target, True)
         End Try
-    End Sub
+    End Function
 
     ''' <summary>
     ''' .htaccess > Properties on the default free script rule, Cancel in its editor, then Add > Free script: the
