@@ -183,6 +183,8 @@ namespace DevExpress.XtraEditors
         public object GetItemValue(int index) { return GetItem(index); }
         public void BeginInit() { }
         public void EndInit() { }
+        // Once all its rows fit it shows them from the first, as DevExpress's does (Mono keeps the scroll it took while smaller).
+        protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); if (Items.Count * ItemHeight <= ClientSize.Height) TopIndex = 0; }
     }
 
     /// <summary>A checked list of CheckedListBoxItems; ItemCheck is raised after the state changed.</summary>
