@@ -117,19 +117,38 @@ Public Class PublicationTests
 
     ''' <summary>
     ''' An IP protection (the command the protection wizard saves) on the link to linkPath, then a local publication:
-    ''' the text of the published .htaccess in folder. The protection and the published site are removed again.
+    ''' the text of the published .htaccess in folder.
     ''' </summary>
     Private Function PublishedHtaccessWithIpProtection(linkPath As String, folder As String, ParamArray ips As String()) As String
+        Return PublishedHtaccessWith(linkPath, folder, Function(link) New WebElement.HtAccess.HtCdePwdProtect(link) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = ips.ToList()})
+    End Function
+
+    ''' <summary>
+    ''' A redirect (the command FrmHtRedirect saves) from a page no longer in the links map, as renaming or deleting
+    ''' the page leaves it, then a local publication: the .htaccess holds no redirect (not one of the whole site).
+    ''' </summary>
+    <Fact>
+    Public Sub LocalPublicationWritesNoRedirectFromAPageNoLongerInTheLinksMap()
+        JobBSite.Open(Fx)
+        Dim htaccess As String = PublishedHtaccessWith("/gone.dat", "", Function(link) New WebElement.HtAccess.HtCdeRedirect(WebElement.HtAccess.HtCdeRedirect.EnuTypeRedirect.Permanent, link, "http://www.example.test/new.htm"))
+        Assert.DoesNotContain("Redirect permanent", htaccess)
+    End Sub
+
+    ''' <summary>
+    ''' The rule makeRule gives for the link to linkPath, then a local publication: the text of the published .htaccess
+    ''' in folder. The rule and the published site are removed again.
+    ''' </summary>
+    Private Function PublishedHtaccessWith(linkPath As String, folder As String, makeRule As Func(Of WebElement.LinksManager.Link, WebElement.HtAccess.HtCommand)) As String
         Dim link As New WebElement.LinksManager.Link()
         link.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, linkPath, Nothing)
-        Dim protect As New WebElement.HtAccess.HtCdePwdProtect(link) With {.TypProtect = WebElement.HtAccess.HtCdePwdProtect.EnuTypProtect.IP, .ListIP = ips.ToList()}
-        Tools.Common.GlobalConfiguration.HtAccess.AddHtCommand(protect)
+        Dim rule As WebElement.HtAccess.HtCommand = makeRule(link)
+        Tools.Common.GlobalConfiguration.HtAccess.AddHtCommand(rule)
         Fx.Drive(Sub() Fx.Main.BBIProjetLocalPublication.PerformClick())
         Dim target As String = Tools.Common.Upload_TempDirectoryPath
         Try
             Return File.ReadAllText(Path.Combine(target, folder, ".htaccess"))
         Finally
-            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(protect)
+            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Remove(rule)
             Directory.Delete(target, True)
         End Try
     End Function

@@ -93,7 +93,7 @@ Namespace WebElement.HtAccess
                 _WebSiteUrl &= "/"
             End If
             Dim sudURL As String = OdlUrl.GetLink
-            If sudURL Is Nothing Then
+            If String.IsNullOrEmpty(sudURL) Then
                 Return ""
             End If
             If DB.DBTools.S1(_WebSiteUrl) Then
