@@ -382,4 +382,27 @@ Public Class StylesTests
         Assert.Empty(Fx.Messages.Where(Function(m) m.StartsWith("error report")))
     End Sub
 
+    ''' <summary>
+    ''' Issue 57: a background picture of an element (a skin picture, made as the CSS grid's picture editor makes it),
+    ''' the page saved and closed in the editor, then Site > Close: its clean-up of WEFiles/Image/Skin keeps the picture.
+    ''' </summary>
+    <Fact>
+    Public Sub SiteCloseKeepsTheBackgroundPictureOfAPageSavedAndClosed()
+        Dim frm = OpenTwoTexts("skinkept")
+        Dim png = Path.Combine(Fx.Temp, "back.png")
+        Using bmp As New Drawing.Bitmap(64, 64)
+            bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim link As New WebElement.LinksManager.Link
+        link.CreateAutoRessourceByFile(WebElement.LinksManager.Link.EnuLinkType.SkinImage, png, "WEFiles/Image/Skin/" & link.ID & ".png", 0)
+        Zone(frm, 0).Background.ImageLink = link
+        Dim picture = Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, link.GetSitePath())
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIPageDocumentSave.PerformClick())
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""))
+        Assert.True(File.Exists(picture), picture)
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIProjectHomeClose.PerformClick())
+        Assert.Null(Tools.Common.GlobalConfiguration)
+        Assert.True(File.Exists(picture), picture)
+    End Sub
+
 End Class

@@ -201,6 +201,8 @@ namespace DevExpress.XtraVerticalGrid
         /// <summary>
         /// The properties tab, whose Boolean rows are edited as DevExpress's check editor edits them: the value is set as a
         /// Boolean and shown as True/False, whatever TypeConverter the property names (that one goes on serving the rest).
+        /// A category named as one of the properties (Background, Border) gets a trailing space: Mono, sorting by category,
+        /// takes that property's row for the category and drops both, with every row of that category.
         /// </summary>
         private class CheckRowsTab : System.Windows.Forms.PropertyGridInternal.PropertiesTab
         {
@@ -208,12 +210,15 @@ namespace DevExpress.XtraVerticalGrid
             {
                 var props = base.GetProperties(context, component, attributes);
                 if (props == null) return null;
+                var names = new HashSet<string>();
+                foreach (PropertyDescriptor p in props) { names.Add(p.Name); names.Add(p.DisplayName); }
                 var l = new PropertyDescriptor[props.Count];
                 for (int i = 0; i < l.Length; i++)
                 {
                     var p = props[i];
                     bool check = p.PropertyType == typeof(bool) && !(p.Converter is BooleanConverter);
-                    l[i] = check ? new CheckRowDescriptor(p) : p;
+                    bool named = p.Category != null && names.Contains(p.Category);
+                    l[i] = check || named ? new CheckRowDescriptor(p, check, named ? p.Category + " " : p.Category) : p;
                 }
                 return new PropertyDescriptorCollection(l);
             }
@@ -222,15 +227,16 @@ namespace DevExpress.XtraVerticalGrid
         private class CheckRowDescriptor : PropertyDescriptor
         {
             private readonly PropertyDescriptor _inner;
-            private readonly TypeConverter _converter = new BooleanConverter();
-            public CheckRowDescriptor(PropertyDescriptor inner) : base(inner) { _inner = inner; }
+            private readonly TypeConverter _converter;
+            private readonly string _category;
+            public CheckRowDescriptor(PropertyDescriptor inner, bool check, string category) : base(inner) { _inner = inner; _converter = check ? new BooleanConverter() : inner.Converter; _category = category; }
             public override TypeConverter Converter { get { return _converter; } }
             public override Type ComponentType { get { return _inner.ComponentType; } }
             public override bool IsReadOnly { get { return _inner.IsReadOnly; } }
             public override Type PropertyType { get { return _inner.PropertyType; } }
             public override string DisplayName { get { return _inner.DisplayName; } }
             public override string Description { get { return _inner.Description; } }
-            public override string Category { get { return _inner.Category; } }
+            public override string Category { get { return _category; } }
             public override object GetValue(object component) { return _inner.GetValue(component); }
             public override void SetValue(object component, object value) { _inner.SetValue(component, value); }
             public override bool CanResetValue(object component) { return _inner.CanResetValue(component); }

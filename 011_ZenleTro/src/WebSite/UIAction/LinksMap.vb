@@ -90,7 +90,7 @@ Friend NotInheritable Class LinksMap
         For Each linksPage In list
 
             If linksMapConnection.LinksMap Is Nothing Then Return False
-            linksMapConnection.LinksMap.AddOrReplaceLinksPage(linksPage.DataPagePath, linksPage)
+            linksMapConnection.LinksMap.AddOrReplaceLinksPage(linksPage.DataPagePath, Serialization.Clone(Of LinksPage)(linksPage))
 
         Next
 
