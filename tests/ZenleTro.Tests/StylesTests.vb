@@ -383,7 +383,7 @@ Public Class StylesTests
     End Sub
 
     ''' <summary>
-    ''' Issue 57: a background picture of an element (a skin picture, made as the CSS grid's picture editor makes it),
+    ''' A background picture of an element (a skin picture, made as the CSS grid's picture editor makes it),
     ''' the page saved and closed in the editor, then Site > Close: its clean-up of WEFiles/Image/Skin keeps the picture.
     ''' </summary>
     <Fact>
