@@ -405,4 +405,29 @@ Public Class StylesTests
         Assert.True(File.Exists(picture), picture)
     End Sub
 
+    ''' <summary>
+    ''' A background picture alone in the page's main block (nothing else set in that zone), the page saved, closed and
+    ''' opened again from the site tree: the zone still has its picture.
+    ''' </summary>
+    <Fact>
+    Public Sub BackgroundPictureAloneInAZoneIsKeptWhenThePageIsReopened()
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "pictalone")
+        Dim png = Path.Combine(Fx.Temp, "alone.png")
+        Using bmp As New Drawing.Bitmap(64, 64)
+            bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim link As New WebElement.LinksManager.Link
+        link.CreateAutoRessourceByFile(WebElement.LinksManager.Link.EnuLinkType.SkinImage, png, "WEFiles/Image/Skin/" & link.ID & ".png", 0)
+        Dim main = pe.PageConnection.Page.XBody.StylesSkin.BaseDiv.GetStyles("DEFAULT", StylesZone.EnuStyleState.Normal)
+        Assert.Equal("", main.ToCssSerialization())
+        main.Background.ImageLink = link
+        Dim picture = link.GetSitePath()
+        Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIPageDocumentSave.PerformClick())
+        Fx.Drive(Sub() WebSite.UIAction.PageEdit.Close(""))
+        JobBSite.Focus("pictalone.dat")
+        Fx.Drive(Sub() JobBSite.SiteTree().PMOpen.PerformClick())
+        main = BaseForm.CurrentFrmPageEdit.PageConnection.Page.XBody.StylesSkin.BaseDiv.GetStyles("DEFAULT", StylesZone.EnuStyleState.Normal)
+        Assert.Equal(picture, main.Background.ImageLink.GetSitePath())
+    End Sub
+
 End Class

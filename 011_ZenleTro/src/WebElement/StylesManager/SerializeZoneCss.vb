@@ -71,7 +71,7 @@ Public Class SerializeZoneCss
             ' Css
             css = styles.ToCssSerialization
             ' Ajoute le contenu s'il y a
-            If Not String.IsNullOrEmpty(css) Then
+            If Not styles.IsEmpty() Then
                 ' The media entry must already exist, as the mediaKey overloads create it. A
                 ' second style for the same state makes Add throw, and that style is logged and
                 ' skipped.
@@ -106,8 +106,8 @@ Public Class SerializeZoneCss
     End Sub
 
     ''' <summary>
-    ''' Every state of this media is stored. Styles with empty CSS are left out, so a media can end
-    ''' up with an empty dictionary.
+    ''' Every state of this media is stored. Styles with neither CSS nor a picture are left out, so
+    ''' a media can end up with an empty dictionary.
     ''' </summary>
     Private Sub Serialize(sytlesZone As StylesZone, mediaKey As String)
         Try
