@@ -232,4 +232,65 @@ Public Class PublicationTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' .htaccess > Properties on a folder's user-name rule; in its wizard an unused user list is deleted and another
+    ''' picked, Finish, OK on the list, then a local publication: the other lists are as they were and the folder's
+    ''' .htaccess names the picked list. The rules and lists are put back after.
+    ''' </summary>
+    <Fact>
+    Public Sub HtaccessWizardDeletingAnUnusedListKeepsTheOtherLists()
+        Directory.CreateDirectory(Path.Combine(JobBSite.Open(Fx), "members"))
+        Dim saved As WebElement.HtAccess.HtAccess = Tools.Common.GlobalConfiguration.HtAccess
+        Tools.Common.GlobalConfiguration.HtAccess = Serialization.Clone(saved)
+        Dim lists = {New WebElement.HtAccess.HtPasswd("unused"), New WebElement.HtAccess.HtPasswd("used"), New WebElement.HtAccess.HtPasswd("picked")}
+        Tools.Common.GlobalConfiguration.HtAccess.ListHtPasswrd.AddRange(lists)
+        ' A user-name rule renders only for a set up connection with the server's root path.
+        Dim online = Tools.Common.GlobalConfiguration.WorkingSystem.OnlineConnection
+        Dim activated As Boolean = online.Activated
+        online.Activated = True
+        online.ListParam("RootPath") = "/home/u/www"
+        Dim stage As Integer
+        Try
+            Dim htaccess As String = PublishedHtaccessWith("members", "members",
+                Function(link)
+                    Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Insert(0, New WebElement.HtAccess.HtCdePwdProtect(link) With {.IdHtpasswd = lists(1).Id})
+                    Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
+                             Sub()
+                                 Dim wizard = ProgramFixture.Visible(Of Forms.FrmHtPwdProtect)()
+                                 Dim main = ProgramFixture.Visible(Of Forms.FrmHtMain)()
+                                 If wizard IsNot Nothing AndAlso stage = 1 Then
+                                     stage = 2
+                                     wizard.ListBoxHtPasswrd.SelectedIndex = 1
+                                     wizard.BeginInvoke(Sub() wizard.LabelDeleteListUser.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(wizard.LabelDeleteListUser, {EventArgs.Empty}))
+                                 ElseIf wizard IsNot Nothing AndAlso stage = 2 AndAlso wizard.ListBoxHtPasswrd.Items.Count = 3 Then
+                                     stage = 3
+                                     wizard.ListBoxHtPasswrd.SelectedIndex = 2
+                                     While wizard.WizardControl1.SelectedPage IsNot wizard.PageFinish
+                                         wizard.WizardControl1.SetNextPage()
+                                     End While
+                                     wizard.BeginInvoke(Sub() wizard.WizardControl1.PerformFinish())
+                                 ElseIf wizard Is Nothing AndAlso main IsNot Nothing AndAlso stage = 0 Then
+                                     stage = 1
+                                     main.BeginInvoke(Sub() main.BtnProperties.PerformClick())
+                                 ElseIf wizard Is Nothing AndAlso main IsNot Nothing AndAlso stage = 3 Then
+                                     stage = 4
+                                     main.BeginInvoke(Sub() main.BtnOk.PerformClick())
+                                 End If
+                             End Sub)
+                    ' OK on the list put its copy in the configuration: the rule as the wizard left it, for the
+                    ' helper to add again.
+                    Dim edited = Tools.Common.GlobalConfiguration.HtAccess.ListHtCde(0)
+                    Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.RemoveAt(0)
+                    Return edited
+                End Function)
+            Assert.Equal(4, stage)
+            Assert.Equal({"used", "picked"}, Tools.Common.GlobalConfiguration.HtAccess.ListHtPasswrd.Select(Function(l) l.Name))
+            Assert.Contains(".htpasswd_" & lists(2).Id, htaccess)
+        Finally
+            Tools.Common.GlobalConfiguration.HtAccess = saved
+            online.Activated = activated
+            online.ListParam.Remove("RootPath")
+        End Try
+    End Sub
+
 End Class

@@ -138,7 +138,7 @@ Friend Class FrmHtPwdProtect
     ListBoxHtPasswrd.Items.Clear()
     ListBoxHtPasswrd.Items.Add(New ComboBoxItem(CurrentHtPassWrd.Name, _
                                                 CurrentHtPassWrd))
-    For Each curHtPassWrd In GlobalConfiguration.HtAccess.ListHtPasswrd
+    For Each curHtPassWrd In If(ListHtHtPasswd, GlobalConfiguration.HtAccess.ListHtPasswrd)
 
       Dim cItem As New ComboBoxItem(curHtPassWrd.Name, _
                                     Serialization.Clone(Of HtPasswd)(curHtPassWrd)) 'Doit cloner sinon, supprimer sur l'interface supprime dans la liste principale
@@ -348,9 +348,9 @@ Friend Class FrmHtPwdProtect
     ' Index 0 is the placeholder and -1 means no selection. Neither can be deleted.
     If ListBoxHtPasswrd.SelectedIndex <= 0 Then Return
     Dim oHtPassWrd As HtPasswd = Nothing
-    ' The list box holds clones, so the global instance is found by Id. The removal below must act
-    ' on that instance, not on the clone.
-    For Each curHtPassWrd In GlobalConfiguration.HtAccess.ListHtPasswrd
+    ' The list box holds clones, so the instance in the list the box was filled from (the caller's
+    ' copy, else the configuration's) is found by Id. The removal below must act on that instance.
+    For Each curHtPassWrd In If(ListHtHtPasswd, GlobalConfiguration.HtAccess.ListHtPasswrd)
       If CurrentHtPassWrd.Id.Equals(curHtPassWrd.Id) Then
         oHtPassWrd = curHtPassWrd
         Exit For
@@ -378,8 +378,7 @@ Friend Class FrmHtPwdProtect
           End If
         End If
       Next
-      'supprime global
-      GlobalConfiguration.HtAccess.ListHtPasswrd.Remove(oHtPassWrd)
+      Call If(ListHtHtPasswd, GlobalConfiguration.HtAccess.ListHtPasswrd).Remove(oHtPassWrd)
 
       'supprime sur l'affichage
       ListBoxHtPasswrd.Items.Remove(ListBoxHtPasswrd.SelectedItem)
