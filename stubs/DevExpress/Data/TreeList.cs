@@ -288,6 +288,7 @@ namespace DevExpress.XtraTreeList
         private TreeListNode _postedNode; // the node whose edited value CellValueChanged handlers may still cancel
         private object[] _postedOldValues;
         private bool _focusCancelled;
+        private bool _gettingFocus;
 
         public TreeList()
         {
@@ -895,10 +896,25 @@ namespace DevExpress.XtraTreeList
             if (_syncing > 0) return;
             var node = e.Node == null ? null : e.Node.Tag as TreeListNode;
             if (node == null || node == _focused) return;
+            // The focus alone focuses no row (Mono's TreeView selects its top row when it gets the focus with none).
+            if (_gettingFocus) { e.Cancel = true; return; }
             var args = new BeforeFocusNodeEventArgs(_focused, node);
             if (BeforeFocusNode != null) BeforeFocusNode(this, args);
             e.Cancel = !args.CanFocus;
             _focusCancelled = e.Cancel;
+        }
+
+        protected override void OnGotFocus(EventArgs e)
+        {
+            _gettingFocus = true;
+            try { base.OnGotFocus(e); } finally { _gettingFocus = false; }
+        }
+
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            // With no row selected Mono's TreeView moves by no arrow key: Up or Down focuses the top row.
+            if (SelectedNode == null && TopNode != null && (e.KeyCode == Keys.Up || e.KeyCode == Keys.Down)) { SelectedNode = TopNode; return; }
+            base.OnKeyDown(e);
         }
 
         protected override void OnAfterSelect(TreeViewEventArgs e)
