@@ -52,6 +52,7 @@ Friend NotInheritable Class FrmOpenProject
 #End Region
 
     Private Sub FrmOpenProject_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Text = My.Resources.Text.Control._0079
         ' With no recent projects, the recent tab is not filled and the dialog starts on the file
         ' system.
         If Common.OpenRecentProjet.RecentProjectsList.Count = 0 Then

@@ -336,6 +336,7 @@ Namespace WebElement.Editors.Form
             Me.Controls.Add(Me.LayoutControl4)
             Me.Controls.Add(Me.BarDockControl1)
             Me.Name = "FrmSelectLink"
+            Me.Text = "Link"
             Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         End Sub
 
