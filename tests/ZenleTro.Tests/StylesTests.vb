@@ -389,12 +389,7 @@ Public Class StylesTests
     <Fact>
     Public Sub SiteCloseKeepsTheBackgroundPictureOfAPageSavedAndClosed()
         Dim frm = OpenTwoTexts("skinkept")
-        Dim png = Path.Combine(Fx.Temp, "back.png")
-        Using bmp As New Drawing.Bitmap(64, 64)
-            bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
-        End Using
-        Dim link As New WebElement.LinksManager.Link
-        link.CreateAutoRessourceByFile(WebElement.LinksManager.Link.EnuLinkType.SkinImage, png, "WEFiles/Image/Skin/" & link.ID & ".png", 0)
+        Dim link = NewSkinPicture("back")
         Zone(frm, 0).Background.ImageLink = link
         Dim picture = Path.Combine(Tools.Common.GlobalConfiguration.LocalRootPath, link.GetSitePath())
         Fx.Drive(Sub() BaseForm.CurrentFrmMain.BBIPageDocumentSave.PerformClick())
@@ -412,12 +407,7 @@ Public Class StylesTests
     <Fact>
     Public Sub BackgroundPictureAloneInAZoneIsKeptWhenThePageIsReopened()
         Dim pe = PageEditorSite.OpenNewPage(Fx, "pictalone")
-        Dim png = Path.Combine(Fx.Temp, "alone.png")
-        Using bmp As New Drawing.Bitmap(64, 64)
-            bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
-        End Using
-        Dim link As New WebElement.LinksManager.Link
-        link.CreateAutoRessourceByFile(WebElement.LinksManager.Link.EnuLinkType.SkinImage, png, "WEFiles/Image/Skin/" & link.ID & ".png", 0)
+        Dim link = NewSkinPicture("alone")
         Dim main = pe.PageConnection.Page.XBody.StylesSkin.BaseDiv.GetStyles("DEFAULT", StylesZone.EnuStyleState.Normal)
         Assert.Equal("", main.ToCssSerialization())
         main.Background.ImageLink = link
@@ -429,5 +419,18 @@ Public Class StylesTests
         main = BaseForm.CurrentFrmPageEdit.PageConnection.Page.XBody.StylesSkin.BaseDiv.GetStyles("DEFAULT", StylesZone.EnuStyleState.Normal)
         Assert.Equal(picture, main.Background.ImageLink.GetSitePath())
     End Sub
+
+    ''' <summary>
+    ''' A skin picture link to a blank 64x64 PNG, made as the CSS grid's picture editor makes it.
+    ''' </summary>
+    Private Function NewSkinPicture(name As String) As WebElement.LinksManager.Link
+        Dim png = Path.Combine(Fx.Temp, name & ".png")
+        Using bmp As New Drawing.Bitmap(64, 64)
+            bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim link As New WebElement.LinksManager.Link
+        link.CreateAutoRessourceByFile(WebElement.LinksManager.Link.EnuLinkType.SkinImage, png, "WEFiles/Image/Skin/" & link.ID & ".png", 0)
+        Return link
+    End Function
 
 End Class
