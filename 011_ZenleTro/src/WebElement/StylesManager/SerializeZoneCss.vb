@@ -71,7 +71,7 @@ Public Class SerializeZoneCss
             ' Css
             css = styles.ToCssSerialization
             ' Ajoute le contenu s'il y a
-            If Not styles.IsEmpty() Then
+            If Not String.IsNullOrEmpty(css) OrElse Not styles.Background.ImageLink.IsEmpty() Then
                 ' The media entry must already exist, as the mediaKey overloads create it. A
                 ' second style for the same state makes Add throw, and that style is logged and
                 ' skipped.
