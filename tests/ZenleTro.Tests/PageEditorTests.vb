@@ -231,4 +231,38 @@ Public Class PageEditorTests
         Assert.Contains("_blank", File.ReadAllText(Directory.GetFiles(Tools.Common.GlobalConfiguration.LocalRootPath, "linkfrom.dat", SearchOption.AllDirectories).Single()))
         Assert.Equal("", PageEditorSite.ErrorReports(Fx))
     End Sub
+    ''' <summary>
+    ''' Styles > Link on a text's link: OK puts a page in the link; the dialog opened again on that link (the text,
+    ''' as the script hands it, holds its anchor), another page focused, Cancel leaves the link as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub LinkDialogCancelKeepsTheLink()
+        JobBSite.Open(Fx)
+        JobBSite.NewPage(Fx, "keptdest")
+        Dim pe = PageEditorSite.OpenNewPage(Fx, "keptfrom")
+        Dim a = PageEditorSite.Drop(Fx, pe, "WEText")
+        Fx.Drive(Sub() PageEditorSite.Script(pe).SelectElements(Newtonsoft.Json.JsonConvert.SerializeObject({a}), "BaseDiv", "Text", ""))
+        Dim pick = Sub(name As String, button As Func(Of WebElement.Editors.Form.FrmSelectLink, DevExpress.XtraEditors.SimpleButton))
+                       Dim done = False
+                       Fx.Drive(Sub() BaseForm.CurrentFrmMain.PMTextBBICreateLink.PerformClick(),
+                                Sub()
+                                    Dim d = ProgramFixture.Visible(Of WebElement.Editors.Form.FrmSelectLink)()
+                                    If d Is Nothing OrElse done Then Return
+                                    done = True
+                                    d.TreeList.FocusedNode = AllNodes(d.TreeList.Nodes).First(Function(n) n.GetDisplayText(0) = name)
+                                    button(d).PerformClick()
+                                End Sub)
+                   End Sub
+        pick("keptdest", Function(d) d.ButtonOk)
+        Dim text = pe.PageConnection.Page.FindElementByID(a).Properties("Text")
+        Dim id = text.Links.Values.Single().ID
+        Dim html = "<a href=""" & WebElement.DataType.LocalizableHtml.CreateOelink(id, a, "Text") & """>x</a>"
+        Fx.Drive(Sub()
+                     PageEditorSite.Script(pe).UpdateTextEdit(a, "Text", "", html)
+                     PageEditorSite.Script(pe).SelectElements(Newtonsoft.Json.JsonConvert.SerializeObject({a}), "BaseDiv", "Text", Newtonsoft.Json.JsonConvert.SerializeObject(New With {.Html = html, .FontName = "Arial", .FontSize = "", .ForeColor = ""}))
+                 End Sub)
+        pick("keptfrom", Function(d) d.ButtonCancel)
+        Assert.Contains("keptdest", text.Links(id).GetSitePath(Nothing))
+        Assert.Equal("", PageEditorSite.ErrorReports(Fx))
+    End Sub
 End Class

@@ -284,7 +284,7 @@ Namespace Forms.RibbonCore.RPStyles
                     Else
                         currentpath = currentSelectLink.GetListSitePath
                     End If
-                    Dim frm = New WebElement.Editors.Form.FrmSelectLink("DEFAULT", currentSelectLink)
+                    Dim frm = New WebElement.Editors.Form.FrmSelectLink("DEFAULT", Serialization.Clone(Of Link)(currentSelectLink))
 
                     ' Only DialogResult.Yes applies the link. Any other result leaves the text
                     ' unchanged.
