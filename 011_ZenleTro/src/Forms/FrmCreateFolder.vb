@@ -66,7 +66,7 @@ Friend NotInheritable Class FrmCreateFolder
                 For i As Integer = 0 To InvalideCaracterArr.Length - 1
                     ' For "<" and ">" this builds "'<' , '>' , ", including the trailing
                     ' separator.
-                    m &= "'" & InvalideCaracterArr(i) & "' , "
+                    m &= "'" & InvalideCaracterArr(i).Replace("&", "&&") & "' , "
                 Next
 
                 Modules.ModMsgBox.OEMsgBox(String.Format(My.Resources.Text.MsgBox._0105, m), Modules.ModMsgBox.MsgBoxType.Critique, "")
