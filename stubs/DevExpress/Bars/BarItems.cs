@@ -332,6 +332,7 @@ namespace DevExpress.XtraBars
         public event ItemClickEventHandler ItemClick;
         public event ItemClickEventHandler ItemDoubleClick;
         public event ItemClickEventHandler ItemPress;
+        internal bool HasItemClick { get { return ItemClick != null; } }
 
         public string Name { get; set; }
         public int Id { get; set; }
@@ -755,7 +756,15 @@ namespace DevExpress.XtraBars
                 itemLinks.FillInto(d.DropDownItems);
             };
             d.DropDownClosed += (s, e) => { var h = CloseUp; if (h != null) h(this, EventArgs.Empty); };
-            d.Click += (s, e) => OnClick(link);
+            // A handled click in a menu closes the menus and is posted, as a menu button's is: a handler that rebuilds the menu would
+            // otherwise take the item out of it while its sub-menu shows. With no handler the click only opens the sub-menu.
+            d.Click += (s, e) =>
+            {
+                if (!link.IsLinkInMenu || !HasItemClick) { OnClick(link); return; }
+                var owner = d.Owner;
+                for (var dd = owner as ToolStripDropDown; dd != null; dd = dd.OwnerItem == null ? null : dd.OwnerItem.Owner as ToolStripDropDown) dd.Close(ToolStripDropDownCloseReason.ItemClicked);
+                if (owner is ToolStripDropDown && owner.IsHandleCreated) owner.BeginInvoke((Action)(() => OnClick(link))); else OnClick(link);
+            };
             d.Disposed += (s, e) => shown.Remove(d);
             itemLinks.FillInto(d.DropDownItems);
             return d;
