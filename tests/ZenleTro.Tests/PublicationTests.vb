@@ -293,4 +293,64 @@ Public Class PublicationTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' .htaccess > Properties on p1's user-name rule, a new list ListD, Finish; then Properties on p2's rule, "Delete the
+    ''' selected list" on ListD: refused with the "still used" message, and ListD stays in the .htaccess list's copy.
+    ''' The list is cancelled and the rules are put back after.
+    ''' </summary>
+    <Fact>
+    Public Sub HtaccessWizardRefusesDeletingAListMadeForAnotherRuleOfTheSameList()
+        JobBSite.Open(Fx)
+        Dim saved As WebElement.HtAccess.HtAccess = Tools.Common.GlobalConfiguration.HtAccess
+        Tools.Common.GlobalConfiguration.HtAccess = Serialization.Clone(saved)
+        Dim list As New WebElement.HtAccess.HtPasswd("p")
+        Tools.Common.GlobalConfiguration.HtAccess.ListHtPasswrd.Add(list)
+        For Each page In {"/p2.dat", "/p1.dat"}
+            Dim link As New WebElement.LinksManager.Link()
+            link.UpdateLink(WebElement.LinksManager.Link.EnuLinkType.AutoPage, page, Nothing)
+            Tools.Common.GlobalConfiguration.HtAccess.ListHtCde.Insert(0, New WebElement.HtAccess.HtCdePwdProtect(link) With {.IdHtpasswd = list.Id})
+        Next
+        Dim stage As Integer
+        Dim kept As Boolean
+        Try
+            Fx.Drive(Sub() Fx.Main.BBIProjectPagesHtaccess.PerformClick(),
+                     Sub()
+                         Dim wizard = ProgramFixture.Visible(Of Forms.FrmHtPwdProtect)()
+                         Dim main = ProgramFixture.Visible(Of Forms.FrmHtMain)()
+                         If wizard IsNot Nothing AndAlso stage = 1 Then
+                             stage = 2
+                             wizard.ListBoxHtPasswrd.SelectedIndex = 0
+                             While wizard.WizardControl1.SelectedPage IsNot wizard.PageFinish
+                                 wizard.WizardControl1.SetNextPage()
+                             End While
+                             wizard.TxtListUserName.Text = "ListD"
+                             wizard.BeginInvoke(Sub() wizard.WizardControl1.PerformFinish())
+                         ElseIf wizard IsNot Nothing AndAlso stage = 3 Then
+                             stage = 4
+                             wizard.ListBoxHtPasswrd.SelectedIndex = wizard.ListBoxHtPasswrd.Items.Count - 1
+                             wizard.BeginInvoke(Sub() wizard.LabelDeleteListUser.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(wizard.LabelDeleteListUser, {EventArgs.Empty}))
+                         ElseIf wizard IsNot Nothing AndAlso stage = 4 Then
+                             stage = 5
+                             wizard.Close()
+                         ElseIf wizard Is Nothing AndAlso main IsNot Nothing AndAlso stage = 0 Then
+                             stage = 1
+                             main.BeginInvoke(Sub() main.BtnProperties.PerformClick())
+                         ElseIf wizard Is Nothing AndAlso main IsNot Nothing AndAlso stage = 2 Then
+                             stage = 3
+                             main.ActiveCdeID = main.HtAccess.ListHtCde(1).ID
+                             main.BeginInvoke(Sub() main.BtnProperties.PerformClick())
+                         ElseIf wizard Is Nothing AndAlso main IsNot Nothing AndAlso stage = 5 Then
+                             stage = 6
+                             kept = main.HtAccess.ListHtPasswrd.Any(Function(l) l.Name = "ListD")
+                             main.BeginInvoke(Sub() main.BtnCancel.PerformClick())
+                         End If
+                     End Sub)
+            Assert.Equal(6, stage)
+            Assert.True(kept)
+            Assert.Contains(Fx.Messages, Function(m) m.Contains("It is still used by a protection."))
+        Finally
+            Tools.Common.GlobalConfiguration.HtAccess = saved
+        End Try
+    End Sub
+
 End Class

@@ -363,7 +363,7 @@ Friend Class FrmHtPwdProtect
       ModMsgBox.MsgBoxReturn.Yes Then
       'si un security est présent sur le fichier dans l'html
 
-      For Each curHtCde In GlobalConfiguration.HtAccess.ListHtCde
+      For Each curHtCde In If(ListHtHtPasswd Is Nothing, GlobalConfiguration.HtAccess, FrmHtMain.HtAccess).ListHtCde
         ' Deletion is refused while another live security command still points at this list. The
         ' command being edited is ignored, because it is about to be rewritten.
         If (curHtCde.Type = EnuType.Security AndAlso _
