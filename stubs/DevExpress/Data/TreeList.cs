@@ -427,9 +427,12 @@ namespace DevExpress.XtraTreeList
             if (_loadCount == 0 && _pendingStyle.Count > 0 && IsHandleCreated && !_styleScheduled) { _styleScheduled = true; BeginInvoke((MethodInvoker)ApplyPendingStyles); }
         }
 
-        public TreeListNode AppendNode(object nodeData, TreeListNode parentNode)
+        public TreeListNode AppendNode(object nodeData, TreeListNode parentNode) { return AppendNode(nodeData, parentNode, (System.Data.DataRow)null); }
+
+        // A bound node has its data row before it may be focused: the focus handlers read its fields.
+        private TreeListNode AppendNode(object nodeData, TreeListNode parentNode, System.Data.DataRow row)
         {
-            var node = new TreeListNode(this, parentNode, _nextId++);
+            var node = new TreeListNode(this, parentNode, _nextId++) { Row = row };
             node.SetValues(nodeData);
             var owner = parentNode == null ? _nodes : parentNode.Nodes;
             owner.Items.Add(node);
@@ -439,6 +442,8 @@ namespace DevExpress.XtraTreeList
             try { coll.Add(node.View); } finally { _syncing--; }
             if (CheckBoxes) SyncCheck(node);
             if (OptionsBehavior.AutoFocusNewNode || OptionsNavigation.AutoFocusNewNode) FocusedNode = node;
+            // As DevExpress's AppendNode, the first node appended to an empty tree is focused.
+            else if (parentNode == null && _nodes.Count == 1) FocusedNode = node;
             return node;
         }
 
@@ -484,7 +489,8 @@ namespace DevExpress.XtraTreeList
         public void ClearNodes()
         {
             _syncing++;
-            try { base.Nodes.Clear(); } finally { _syncing--; }
+            // Nothing selected first: Mono collapses a selected node it removes, which needs the window (gone once disposed).
+            try { SelectedNode = null; base.Nodes.Clear(); } finally { _syncing--; }
             _nodes.Items.Clear();
             Selection.Clear();
             _nextId = 0;
@@ -623,8 +629,7 @@ namespace DevExpress.XtraTreeList
                 var f = Columns[i].FieldName;
                 if (!string.IsNullOrEmpty(f) && row.Table.Columns.Contains(f)) values[i] = row[f];
             }
-            var node = AppendNode(values, parent);
-            node.Row = row;
+            var node = AppendNode(values, parent, row);
             if (!string.IsNullOrEmpty(ImageIndexFieldName) && row.Table.Columns.Contains(ImageIndexFieldName) && !(row[ImageIndexFieldName] is DBNull))
                 node.ImageIndex = Convert.ToInt32(row[ImageIndexFieldName]);
             List<System.Data.DataRow> list;
@@ -880,7 +885,8 @@ namespace DevExpress.XtraTreeList
             set
             {
                 if (value == _focused) return;
-                if (value == null) { ChangeFocus(null); return; }
+                // No focused node: no row of the view is selected either.
+                if (value == null) { _syncing++; try { SelectedNode = null; } finally { _syncing--; } ChangeFocus(null); return; }
                 _focusCancelled = false;
                 SelectedNode = value.View;
                 // Without a handle (or for a hidden node) the TreeView raises no selection events.

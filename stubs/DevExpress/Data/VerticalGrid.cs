@@ -347,7 +347,9 @@ namespace DevExpress.XtraVerticalGrid
         public void EndDataUpdate() { if (_dataUpdate > 0) _dataUpdate--; if (_dataUpdate == 0) Refresh(); }
         public void RetrieveFields() { Refresh(); }
         public void ShowEditor() { Focus(); }
-        public void HideEditor() { }
+        // Mono's grid keeps the focused row's editor open: the editor HideEditor closes opens again at once, so the row's
+        // next edit has its own ShowingEditor, as DevExpress raises it when it opens the editor for the next edit.
+        public void HideEditor() { if (SelectedGridItem != null && SelectedGridItem.GridItemType == GridItemType.Property && ShowingEditor != null) ShowingEditor(this, new CancelEventArgs()); }
         public void CloseEditor() { }
         public void UpdateRows() { Refresh(); }
 
