@@ -281,4 +281,24 @@ Public Class DBActionTests
         Assert.Contains("pages`", text)
     End Sub
 
+    ''' <summary>A Get made in the Actions view, then the Sources view shown: Delete acts on that view, the Get stays.</summary>
+    <Fact>
+    Public Sub DeleteAfterAViewSwitchKeepsTheFormerViewsAction()
+        Dim ds As WebElement.PageDynStructure = Nothing
+        Run("views", {Function(s) s.DynActions,
+                      Function(s)
+                          Dim frm = ProgramFixture.Visible(Of DB.DBForm.FrmDBStructureEditor)()
+                          frm.CBShowSrc.Checked = True
+                          frm.BDelete.PerformClick()
+                          frm.CBActions.Checked = True
+                          Return s.DynEvents
+                      End Function},
+            Function(f)
+                If Not (TypeOf f Is DB.DBForm.FrmDBInputChoice OrElse TypeOf f Is DB.DBForm.FrmDBEditAction OrElse TypeOf f Is DB.DBForm.FrmDBActionRead) Then Return False
+                Click(f, "OK")
+                Return True
+            End Function, ds)
+        Assert.Single(ds.DynActions)
+    End Sub
+
 End Class

@@ -976,10 +976,12 @@ Public Class FrmDBStructureEditor
 
     ''' <summary>
     ''' CBShowSrc, CBShowRel and CBActions share GroupIndex 1, so only one is checked at a time. A
-    ''' switch raises CheckedChanged on two buttons and rebuilds the tree twice.
+    ''' switch raises CheckedChanged on two buttons and rebuilds the tree twice. The buttons then act
+    ''' on the node the new view focuses (its first), not on a node of the former view.
     ''' </summary>
     Private Sub CBShowSrc_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CBShowSrc.CheckedChanged, CBShowRel.CheckedChanged, CBActions.CheckedChanged
         _UpdateTree()
+        _UpdateUI()
     End Sub
 
     Private Sub BListSelectCancel_Click(sender As Object, e As EventArgs) Handles BListSelectCancel.Click
