@@ -78,6 +78,11 @@ Public Class ProgramFixture
         Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
     End Function
 
+    ''' <summary>A click on c as the user's (its protected OnClick, which raises Click for a control that has no PerformClick).</summary>
+    Public Shared Sub RaiseClick(c As Control)
+        c.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>ZENLETRO_TEST_LOG names a file that gets a trace of the dialogs answered (for debugging a test).</summary>
     Private Shared ReadOnly LogFile As String = Environment.GetEnvironmentVariable("ZENLETRO_TEST_LOG")
     Public Shared Sub Log(text As String)

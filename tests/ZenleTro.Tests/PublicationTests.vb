@@ -261,13 +261,11 @@ Public Class PublicationTests
                                  If wizard IsNot Nothing AndAlso stage = 1 Then
                                      stage = 2
                                      wizard.ListBoxHtPasswrd.SelectedIndex = 1
-                                     wizard.BeginInvoke(Sub() wizard.LabelDeleteListUser.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(wizard.LabelDeleteListUser, {EventArgs.Empty}))
+                                     wizard.BeginInvoke(Sub() ProgramFixture.RaiseClick(wizard.LabelDeleteListUser))
                                  ElseIf wizard IsNot Nothing AndAlso stage = 2 AndAlso wizard.ListBoxHtPasswrd.Items.Count = 3 Then
                                      stage = 3
                                      wizard.ListBoxHtPasswrd.SelectedIndex = 2
-                                     While wizard.WizardControl1.SelectedPage IsNot wizard.PageFinish
-                                         wizard.WizardControl1.SetNextPage()
-                                     End While
+                                     ToFinishPage(wizard)
                                      wizard.BeginInvoke(Sub() wizard.WizardControl1.PerformFinish())
                                  ElseIf wizard Is Nothing AndAlso main IsNot Nothing AndAlso stage = 0 Then
                                      stage = 1
@@ -320,15 +318,13 @@ Public Class PublicationTests
                          If wizard IsNot Nothing AndAlso stage = 1 Then
                              stage = 2
                              wizard.ListBoxHtPasswrd.SelectedIndex = 0
-                             While wizard.WizardControl1.SelectedPage IsNot wizard.PageFinish
-                                 wizard.WizardControl1.SetNextPage()
-                             End While
+                             ToFinishPage(wizard)
                              wizard.TxtListUserName.Text = "ListD"
                              wizard.BeginInvoke(Sub() wizard.WizardControl1.PerformFinish())
                          ElseIf wizard IsNot Nothing AndAlso stage = 3 Then
                              stage = 4
                              wizard.ListBoxHtPasswrd.SelectedIndex = wizard.ListBoxHtPasswrd.Items.Count - 1
-                             wizard.BeginInvoke(Sub() wizard.LabelDeleteListUser.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(wizard.LabelDeleteListUser, {EventArgs.Empty}))
+                             wizard.BeginInvoke(Sub() ProgramFixture.RaiseClick(wizard.LabelDeleteListUser))
                          ElseIf wizard IsNot Nothing AndAlso stage = 4 Then
                              stage = 5
                              wizard.Close()
@@ -351,6 +347,13 @@ Public Class PublicationTests
         Finally
             Tools.Common.GlobalConfiguration.HtAccess = saved
         End Try
+    End Sub
+
+    ''' <summary>Moves the protection wizard on to its last page, where Finish is.</summary>
+    Private Shared Sub ToFinishPage(wizard As Forms.FrmHtPwdProtect)
+        While wizard.WizardControl1.SelectedPage IsNot wizard.PageFinish
+            wizard.WizardControl1.SetNextPage()
+        End While
     End Sub
 
 End Class

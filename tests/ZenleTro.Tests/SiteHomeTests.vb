@@ -43,7 +43,7 @@ Public Class SiteHomeTests
         RunWizard(Sub(frm)
                       frm.TxtProjectName.Text = "Solo One"
                       frm.CtliziConLocal1.ChangeTxtPath(root)
-                      frm.PctUser.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.PctUser, {EventArgs.Empty})
+                      ProgramFixture.RaiseClick(frm.PctUser)
                       Assert.Equal("SoloWork", frm.RadioWorkType_tmp.EditValue)
                       frm.CheckOpenProject.Checked = False
                   End Sub, Function(frm) False)

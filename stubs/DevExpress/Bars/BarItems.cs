@@ -390,6 +390,14 @@ namespace DevExpress.XtraBars
 
         internal virtual void RaiseClick(BarItemLink link) { OnClick(link); }
 
+        // Closes the menus the item shows in, then runs its click once they are gone (posted), as the bar manager does.
+        internal static void CloseMenusThenClick(ToolStripItem item, Action click)
+        {
+            var owner = item.Owner;
+            for (var dd = owner as ToolStripDropDown; dd != null; dd = dd.OwnerItem == null ? null : dd.OwnerItem.Owner as ToolStripDropDown) dd.Close(ToolStripDropDownCloseReason.ItemClicked);
+            if (owner is ToolStripDropDown && owner.IsHandleCreated) owner.BeginInvoke(click); else click();
+        }
+
         protected virtual void OnClick(BarItemLink link)
         {
             var h = ItemClick;
@@ -558,9 +566,7 @@ namespace DevExpress.XtraBars
                 mi.Click += (s, e) =>
                 {
                     if (ActAsDropDown && DropDownControl != null) { ShowDropDown(link); return; }
-                    var owner = mi.Owner;
-                    for (var dd = owner as ToolStripDropDown; dd != null; dd = dd.OwnerItem == null ? null : dd.OwnerItem.Owner as ToolStripDropDown) dd.Close(ToolStripDropDownCloseReason.ItemClicked);
-                    if (owner is ToolStripDropDown && owner.IsHandleCreated) owner.BeginInvoke((Action)(() => RaiseClick(link))); else RaiseClick(link);
+                    CloseMenusThenClick(mi, () => RaiseClick(link));
                 };
                 return mi;
             }
@@ -761,9 +767,7 @@ namespace DevExpress.XtraBars
             d.Click += (s, e) =>
             {
                 if (!link.IsLinkInMenu || !HasItemClick) { OnClick(link); return; }
-                var owner = d.Owner;
-                for (var dd = owner as ToolStripDropDown; dd != null; dd = dd.OwnerItem == null ? null : dd.OwnerItem.Owner as ToolStripDropDown) dd.Close(ToolStripDropDownCloseReason.ItemClicked);
-                if (owner is ToolStripDropDown && owner.IsHandleCreated) owner.BeginInvoke((Action)(() => OnClick(link))); else OnClick(link);
+                CloseMenusThenClick(d, () => OnClick(link));
             };
             d.Disposed += (s, e) => shown.Remove(d);
             itemLinks.FillInto(d.DropDownItems);
